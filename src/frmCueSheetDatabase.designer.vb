@@ -1,0 +1,52 @@
+Partial Class frmCueSheetDatabase
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents mnuAddItemToQuickList As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashQ As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuFileClose As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuCsdsMusicPlayer As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashMM As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuRoundCueSheetDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuLyricsDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashMusic As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuMusicHistoryList As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicQuickList As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicSpecialEvents As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicQueue As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashQIQI As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuMusicLabels As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusic As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuColorsAndFonts As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDisplayFontSize As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashDisplay1 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuDisplayShowPreviewPane As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuPreviewPane As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuGrid As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuViewCueSheetHtml As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuViewCueSheetRtf As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuViewRawCueSheet As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuViewOnWeb As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashIO As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuViewLyrics As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashAA As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuDefinitionDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuView As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuClearContents As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashVic1 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuEditParseDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashVic2 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuSeqDatabaseFromOmcs As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqDatabaseFromFigures As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashVic3 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuValidateAllOmcs As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuValidateAllFigures As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuTools As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents MainMenu1 As System.Windows.Forms.MenuStrip
+    Public WithEvents WebBrowserPreview As System.Windows.Forms.WebBrowser
+    Public WithEvents panelContainer As System.Windows.Forms.Panel
+    Public WithEvents Toolbar1 As System.Windows.Forms.ToolStrip
+    Public WithEvents lblHidden As System.Windows.Forms.Label
+    Public WithEvents lblUniqueId As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,52 @@
+Partial Class frmDanceView
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents mnuDisplayNotProofread As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDisplayProblems As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDisplaySeqIdStr As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDisplaySequences As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuHtmlStyleSheet As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuCueSheetDecrease As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuCueSheetIncrease As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuHtmlCueSheet As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuRtfStyleSheet As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuRtfLyrics As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuHtmlZoomOut As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuHtmlZoomIn As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuHtmlDocuments As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashOOO As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuScreenNormal As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuScreenSplit As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuScreenFull As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuScreen As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuToggleFullHeightMode As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashOQOQ As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuShowEmptySeqFrames As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDisplay As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuEditDance As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuEditDanceInfo As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashEditDanceX As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuEditFrameTitle As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuEditFrameBackground As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashEditS As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuDocumentEdit As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashF As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuDocumentAdd As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDocumentChange As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDocumentRemove As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashIEEY As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuEditText As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuEditGraphics As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuProblemIt As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSwapHeadsSides As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMisc As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashWQQ As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuParseSequence As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuProofread As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashJJ As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuMoveWithinToFirst As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMoveWithinToPrevious As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMoveWithinToNext As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMoveWithinToLast As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMoveWithinFrameXXX As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmDanceView
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents mnuShuffleSeqAllFrames As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuShuffleSeqMainFrame As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuShuffleSeq As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSortSeqAllFrames As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSortSeqMainFrame As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSortSeq As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashMove As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuUseIt As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuRemoveIt As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuUndoLastRemove As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuEdit As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicPlayer As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashIQOQ As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuSquareCueSheetDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuRoundCueSheetDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuLyricsDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicDash1 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuMusicDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicHistoryList As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicQuickList As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicSpecialEvents As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicQueue As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashArf As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuMusicLabels As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusic As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuTimerTipStart As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuTimerBreakStart As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuTimerStop As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashIIGE As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuTimerSettings As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuTimer As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuEllavanChestDefinitions As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuOther As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents MainMenu1 As System.Windows.Forms.MenuStrip
+    Public WithEvents lblTimer1 As System.Windows.Forms.Label
+    Public WithEvents panelTimer1 As System.Windows.Forms.Panel
+    Public WithEvents timerHideMain As System.Windows.Forms.Timer
+    Public WithEvents lblSplitHelp As System.Windows.Forms.Label
+    Public WithEvents panelSplitHelp As System.Windows.Forms.Panel
+    Public WithEvents panelBorderBottom As System.Windows.Forms.PictureBox
+    Public WithEvents panelBorderRight As System.Windows.Forms.PictureBox
+    Public WithEvents panelBorderTop As System.Windows.Forms.PictureBox
+    Public WithEvents panelBorderLeft As System.Windows.Forms.PictureBox
+    Public WithEvents lblMessage As System.Windows.Forms.Label
+    Public WithEvents panelMessage As System.Windows.Forms.Panel
+    Public WithEvents lblCurrentBpmValue As System.Windows.Forms.Label
+    Public WithEvents lblCurrentBpmUnits As System.Windows.Forms.Label
+    Public WithEvents panelEffectiveBpm As System.Windows.Forms.Panel
+    Public WithEvents lblHiddenSplitScreen As System.Windows.Forms.Label
+    Public WithEvents panelSplitMenu As System.Windows.Forms.Panel
+    Public WithEvents RichTextBoxTemp As System.Windows.Forms.RichTextBox
+    Public WithEvents ToolbarSequence As System.Windows.Forms.ToolStrip
+End Class

@@ -1,0 +1,52 @@
+Partial Class frmDanceView
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuMoveSeq2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuEditFrameTitle2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEditFrameBackground2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSeqPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuPopupRtf As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuRtfEditSource As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuRtfChangeDocument As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRtfRemoveDocument As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRtfDashDocument As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuRtfPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuRtfProperties As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuHtml As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuWebDocumentChange As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuWebDocumentRemove As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuWebDashDocument As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuWebEditFrameTitle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuWebDashFrameTitle As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuWebDocumentEditSource As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuWebOpenWith As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuWebRefresh As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuWebPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuWebProperties As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents panelSightCallInner As System.Windows.Forms.Panel
+    Public WithEvents rtfSightFocus As System.Windows.Forms.RichTextBox
+    Public WithEvents lblHiddenSightCall As System.Windows.Forms.Label
+    Public WithEvents lblBackground As System.Windows.Forms.Label
+    Public WithEvents ToolbarSightCall As System.Windows.Forms.ToolStrip
+    Friend WithEvents panelSightCallOuter As System.Windows.Forms.Panel
+    Friend WithEvents cmdTimerBreakPlus As System.Windows.Forms.Button
+    Friend WithEvents cmdTimerBreakMinus As System.Windows.Forms.Button
+    Friend WithEvents PanelUpDownBreak As System.Windows.Forms.Panel
+    Friend WithEvents PanelUpDownTip As System.Windows.Forms.Panel
+    Friend WithEvents cmdTimerTipPlus As System.Windows.Forms.Button
+    Friend WithEvents cmdTimerTipMinus As System.Windows.Forms.Button
+    Friend WithEvents PanelUpDownCurrent As System.Windows.Forms.Panel
+    Friend WithEvents cmdTimerCurrentPlus As System.Windows.Forms.Button
+    Friend WithEvents cmdTimerCurrentMinus As System.Windows.Forms.Button
+    Friend WithEvents mnuDefinitionDatabase As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuShowProgression As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuShowProgression2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHiddenProofread As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripSeparator
+End Class

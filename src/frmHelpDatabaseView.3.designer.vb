@@ -1,0 +1,51 @@
+Partial Class frmHelpDatabaseView
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuToolsClearDatabase As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDatabaseProperties As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuZoomOut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuZoomIn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuToolsTreeViewDump As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuPopupPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPopupFindOnThisPage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFeedback As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPopupViewSource As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDashToolsXRef As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuImageCrossReference As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAdmin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAdminEditTitle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAdminEditHtml As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuAdminAddImages As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuAdminImageData As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAdminImageToFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuAdminUploadOneRecord As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAdminUploadAll As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents Toolbar1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents mnuFindByID As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRemoveItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuTreeViewFont As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPopupEditTitle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPopupEditHtml As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PopupSpacerBeforeFind As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPopupUploadOneRecord As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAdminReplaceImage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPopupReplaceImage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuOpenHelpWebPage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPopupImageProperties As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuImageProperties As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPopupViewItemOnWeb As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDeleteUniqueIdOnWeb As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSortByTitle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSortByID As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEditSelectNone As System.Windows.Forms.ToolStripMenuItem
+End Class

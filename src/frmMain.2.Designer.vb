@@ -1,0 +1,52 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents mnuSqdbGenGetouts As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSqdbInternetGetouts As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuAutoGen As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashGetinTree As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuMakeGetinTree As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuGenGetin As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuGetinTreeDumpDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuGetinTree As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashSqdbSpecialReport As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuSqdbSpecialReport As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuGetInOrOut As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuListManager As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashListEE As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuListDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDash07 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuLevelsChange As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuListModLevels As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuListLevelView As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuList As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicPlayer As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashMusicX As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuMusicDatabaseEdit As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashFFF As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuSquareCueSheetDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuRoundCueSheetDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuLyricsDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicDash As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuMusicLoadFromQuickList As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicLoadFromHistoryList As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicLoadFromDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicLoadFromFile As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicSpecialEvents As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicQueue As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashMMIE As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuMusicGenreFlags As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicLabels As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusic As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuParseParseString As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDash35 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuParseOneSqdbRec As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuParseSquareDb As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDash43 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuParseOneSeqRec As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuParseSeq As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashIIEX As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuParseSeqPrintList As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuParseSeqDate As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuParseSeqAllDb As System.Windows.Forms.ToolStripMenuItem
+End Class

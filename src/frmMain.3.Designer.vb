@@ -1,0 +1,53 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents mnuParseDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuAbbreviationDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuParse As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqCreateGraphics As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqEditGraphics As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqReEditGraphics As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqReEditHistoryGraphics As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashSeqGraphics As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuSeqCreateText As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqEdit As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqReEditText As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqReEditHistoryText As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashRR2 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuSeqFindGeneral As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqImport As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqPrint As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqPrintNotDonePL As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqPrintNotDoneReg As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqPrintNotDone As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuProofPrintList As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuProofSeq As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuProofAllSeqDb As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqProof As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqCap As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqFindDup As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqTools As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqView As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashSeqPrint As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuSeqAllDatabases As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashSeqFind2 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuSeqSearch As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSeqSubstitution As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSequences As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSnapViewRec As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDash17 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuSnapImport As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSnapExport As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDash36 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuSnapValidateHandleLists As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSnapValidateRecAccess As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSnapUndeleteAllRecords As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSnapValidate As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDash16 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuSnapSortDb As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSnapshot As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDatesAdd As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDatesEdit As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashDatesBefProof As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuProofDatesUsed As System.Windows.Forms.ToolStripMenuItem
+End Class

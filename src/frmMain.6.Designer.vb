@@ -1,0 +1,50 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PrivateLabelsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Toolbar1 As ToolStrip
+    Friend WithEvents ContextMenuStrip1 As ContextMenuStrip
+    Friend WithEvents popupSetBackgroundPicture As ToolStripMenuItem
+    Friend WithEvents popupClearBackgroundPicture As ToolStripMenuItem
+    Friend WithEvents ChangeApplicationDataFolderToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpecialtySquaresOLD As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpecialtyKaleidoscope As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpecialtyTandem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpecialtyProgressive As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpecialtyContraBecket As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSpecialtyHex As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpecialtyTriangle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSpecialtyRectangle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSpecialtyExploding As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpecialtyKaleidoscopeVic As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpecialtySicilianCircle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpecialtyContraImproper As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuExtractGETOUTsFromSequences As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GridHiddenToLoadFtt As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents mnuWebChoreoDatabase As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InProgressControl1 As InProgressControl
+    Public WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFaqDatabase As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuHelpDash5 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuHelpInternet As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashHelp5 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuHelpAbout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MusicControl1 As MusicControl
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuErrorLogViewer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuParseDatabaseEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuParseDatabaseDumpShort As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAbbreviationDatabaseEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAbbreviationDatabaseDumpByAbbreviation As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuListDatabaseEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuListDatabaseDump As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuParseDatabaseDumpLong As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripSeparator
+End Class

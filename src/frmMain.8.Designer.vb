@@ -1,0 +1,52 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuUploadHelpMdb As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDef2Picture As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAutoUpdateFromWeb As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRunPreviousVersion As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents NowPlayingControl1 As csds2.NowPlayingControl
+    Friend WithEvents popupUserName As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuPopupEnterUserKey As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuGenerateIcons As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents popupSizeModeStretchImage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents popupSizeModeZoom As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSpecialty As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem17 As ToolStripSeparator
+    Friend WithEvents cmdDanceMoveUsedSeqsToDate As ToolStripMenuItem
+    Friend WithEvents mnuUploadListMdb As ToolStripMenuItem
+    Friend WithEvents mnuUploadPartsmdb As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem18 As ToolStripSeparator
+    Friend WithEvents mnuSeqDatabaseCompact As ToolStripMenuItem
+    Friend WithEvents mnuUploadWebChoreomdb As ToolStripMenuItem
+    Friend WithEvents mnuUploadLyricsMdb As ToolStripMenuItem
+    Friend WithEvents mnuUploadSquareCueMdb As ToolStripMenuItem
+    Friend WithEvents chkWinampDebug As CheckBox
+    Friend WithEvents mnuMusicCompositeHistoryList As ToolStripMenuItem
+    Friend WithEvents DashBefComposite As ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem19 As ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem20 As ToolStripSeparator
+    Friend WithEvents mnuMusicPreferences As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem21 As ToolStripSeparator
+    Friend WithEvents mnuSeqMoveWithin As ToolStripMenuItem
+    Friend WithEvents ImageListPlayers As ImageList
+    Friend WithEvents Toolbar2 As ToolStrip
+    Friend WithEvents mnuSnapFindByMasterId As ToolStripMenuItem
+    Friend WithEvents mnuSnapFindByRecNumber As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem22 As ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem23 As ToolStripSeparator
+    Friend WithEvents mnuSeqMoveWithinViaDialogBox As ToolStripMenuItem
+    Friend WithEvents mnuSeqMoveWithinViaGrid As ToolStripMenuItem
+    Friend WithEvents DanceMusicHistoryToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem24 As ToolStripSeparator
+    Friend WithEvents mnuSeqFreqCount As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem25 As ToolStripSeparator
+    Friend WithEvents mnuSeqNewSDSeq As ToolStripMenuItem
+    Friend WithEvents mnuSeqViewAllSeqsInDatabase As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem26 As ToolStripSeparator
+    Friend WithEvents mnuSnapUpdateMasterIDs As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem27 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,50 @@
+Partial Class frmMusicEditDb
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GridControl1 As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents NowPlayingControl1 As csds2.NowPlayingControl
+    Friend WithEvents InProgressControl1 As csds2.InProgressControl
+    Friend WithEvents mnuGridCustomize As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuGrid As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuPopupComments As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPopupFlags As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPopupRating As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPopupEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPopupPlay As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPopupRemoveFromDatabase As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPopupRemoveFromGrid As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPopupRenameMusicFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPopupProperties As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPopupQuickListAdd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPopupMusicQueueAdd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPopupTestLoop As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDatabaseProperties As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents panelFilterButton As System.Windows.Forms.Panel
+    Public WithEvents lblHiddenFilter As System.Windows.Forms.Label
+    Public WithEvents lblFilter As System.Windows.Forms.Label
+    Friend WithEvents ContextMenuFilterButton As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuFilterButtonInvoke As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFilterButtonSetToGridFilter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFilterButtonEditCaption As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFilterButtonClear As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFilterButtonSwap As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPreviewComments As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdGridCollapseAll As System.Windows.Forms.Button
+    Friend WithEvents cmdGridExpandAll As System.Windows.Forms.Button
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFilterColorBackground As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFilterColorText As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFilterColorUseDefault As System.Windows.Forms.ToolStripMenuItem
+End Class

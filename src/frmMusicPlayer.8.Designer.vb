@@ -1,0 +1,50 @@
+Partial Class frmMusicPlayer
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents UdLoopEnd1 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents UdLoopEnd0 As System.Windows.Forms.NumericUpDown
+    Public WithEvents cmdJumpToLoopStart As System.Windows.Forms.Button
+    Public WithEvents cmdLoopSetStart As System.Windows.Forms.Button
+    Public WithEvents cmdJumpToLoopEnd As System.Windows.Forms.Button
+    Public WithEvents cmdLoopEndSet As System.Windows.Forms.Button
+    Friend WithEvents cmdLoopShiftPlus As System.Windows.Forms.Button
+    Friend WithEvents cmdLoopShiftMinus As System.Windows.Forms.Button
+    Friend WithEvents cmdTimerShiftPlus As System.Windows.Forms.Button
+    Friend WithEvents cmdTimerShiftMinus As System.Windows.Forms.Button
+    Public WithEvents lblHelpTempo As System.Windows.Forms.Label
+    Public WithEvents lblWaveBalance As System.Windows.Forms.Label
+    Friend WithEvents GridMarkers As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
+    Public WithEvents hscrlTempo As System.Windows.Forms.HScrollBar
+    Public WithEvents cmdMarkerDelete As System.Windows.Forms.Button
+    Public WithEvents cmdMarkerEdit As System.Windows.Forms.Button
+    Public WithEvents cmdMarkerNew As System.Windows.Forms.Button
+    Friend WithEvents pictProgressBar As System.Windows.Forms.PictureBox
+    Friend WithEvents lblProgressBar As System.Windows.Forms.Label
+    Friend WithEvents TimerAfterPlay As System.Windows.Forms.Timer
+    Public WithEvents cmdSaveChangesToMusicDatabase As System.Windows.Forms.Button
+    Public WithEvents optOutputWindowsMedia As System.Windows.Forms.RadioButton
+    Public WithEvents lblOptOutputWindowsMedia As System.Windows.Forms.Label
+    Public WithEvents ImageOptOutputWindowsMedia As System.Windows.Forms.PictureBox
+    Public WithEvents cmdFlags As System.Windows.Forms.Button
+    Public WithEvents cmdPitchDefault As System.Windows.Forms.Button
+    Public WithEvents cmdBalanceDefault As System.Windows.Forms.Button
+    Public WithEvents cmdTempoDefault As System.Windows.Forms.Button
+    Public WithEvents cmdOverallTempoDefault As System.Windows.Forms.Button
+    Public WithEvents cmdWaveBalanceDefault As System.Windows.Forms.Button
+    Public WithEvents cmdVolumeMax As System.Windows.Forms.Button
+    Public WithEvents cmdBalanceRight As System.Windows.Forms.Button
+    Public WithEvents cmdTempoMax As System.Windows.Forms.Button
+    Public WithEvents cmdPitchMin As System.Windows.Forms.Button
+    Public WithEvents cmdBalanceLeft As System.Windows.Forms.Button
+    Public WithEvents cmdTempoMin As System.Windows.Forms.Button
+    Public WithEvents cmdVolumeMin As System.Windows.Forms.Button
+    Public WithEvents lblTickMarkLoopEnd As System.Windows.Forms.Label
+    Public WithEvents lblTickMarkLoopBeg As System.Windows.Forms.Label
+    Public WithEvents cmdMarkerDelayAndPlay As System.Windows.Forms.Button
+    Friend WithEvents lblHelpDelayAndPlay1 As System.Windows.Forms.Label
+    Public WithEvents cmdPitchMax As System.Windows.Forms.Button
+    Friend WithEvents lblHelpDelayAndPlay3 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblHelpDelayAndPlay2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+End Class

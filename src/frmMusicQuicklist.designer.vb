@@ -1,0 +1,55 @@
+Partial Class frmMusicQuicklist
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents mnuFileEdit As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFileCopy As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFileDelete As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFileDash1 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuFileHistory As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashFileHistory As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuFileClose As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuNewItem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashMrs As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuEditItem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashQQO As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuEditRemoveItem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashEdit As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuEditShuffle As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashQ As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuEditSelectAll As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuEditSelectNone As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuEditSelectInvert As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuEditTop As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuCsdsMusicPlayer As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashIQO As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuSquareCueSheetDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuRoundCueSheetDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuLyricsDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicDash1 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuMusicHistoryList As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicSpecialEvents As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicQueue As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashQOQ As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuMusicLabels As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusic As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuGrid As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuEditClearList As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashQQOF As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuCopyMusicFiles As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashOOOII As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuExportToFile As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuTools As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuListViewList As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashZAQ As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuViewCueSheet As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuViewLyrics As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashQQE As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuViewProperties As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuView As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents MainMenu1 As System.Windows.Forms.MenuStrip
+    Public WithEvents lblCurrentItem As System.Windows.Forms.Label
+    Public WithEvents lblCurrentLabelAndRec As System.Windows.Forms.Label
+    Public WithEvents lblArtist As System.Windows.Forms.Label
+End Class

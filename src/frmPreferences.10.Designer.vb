@@ -1,0 +1,57 @@
+Partial Class frmPreferences
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents UpDownSecondsTip As System.Windows.Forms.NumericUpDown
+    Friend WithEvents UpDownMinutesTip As System.Windows.Forms.NumericUpDown
+    Friend WithEvents UpDownSecondsBreak As System.Windows.Forms.NumericUpDown
+    Friend WithEvents UpDownMinutesBreak As System.Windows.Forms.NumericUpDown
+    Friend WithEvents cmdClose As System.Windows.Forms.Button
+    Friend WithEvents cmdColorValue0 As System.Windows.Forms.Button
+    Friend WithEvents cmdColorValue2 As System.Windows.Forms.Button
+    Friend WithEvents cmdColorValue5 As System.Windows.Forms.Button
+    Friend WithEvents cmdColorValue6 As System.Windows.Forms.Button
+    Friend WithEvents cmdBrowseMainWindowBackground As System.Windows.Forms.Button
+    Friend WithEvents cmdWinampDefault As System.Windows.Forms.Button
+    Friend WithEvents cmdWinampBrowse As System.Windows.Forms.Button
+    Friend WithEvents cmdWinampPlayer As System.Windows.Forms.Button
+    Friend WithEvents cmdSeqColorsAndFonts As System.Windows.Forms.Button
+    Friend WithEvents cmdTimerTipBeepTest As System.Windows.Forms.Button
+    Friend WithEvents cmdTimerTipBrowse As System.Windows.Forms.Button
+    Friend WithEvents cmdTimerTipFileTest As System.Windows.Forms.Button
+    Friend WithEvents cmdTimerBreakBrowse As System.Windows.Forms.Button
+    Friend WithEvents cmdTimerBreakBeepTest As System.Windows.Forms.Button
+    Friend WithEvents cmdTimerBreakFileTest As System.Windows.Forms.Button
+    Friend WithEvents cmdRatings As System.Windows.Forms.Button
+    Friend WithEvents cmdColorsDefaultAll As System.Windows.Forms.Button
+    Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
+    Public WithEvents GroupBoxFonts As System.Windows.Forms.GroupBox
+    Friend WithEvents cmdFontCueSheets As System.Windows.Forms.Button
+    Friend WithEvents cmdFontLyrics As System.Windows.Forms.Button
+    Public WithEvents GroupBoxFolders As System.Windows.Forms.GroupBox
+    Friend WithEvents cmdLyricsFolderBrowse As System.Windows.Forms.Button
+    Public WithEvents txtLyricsFolder As System.Windows.Forms.TextBox
+    Public WithEvents txtCueSheetFolder As System.Windows.Forms.TextBox
+    Friend WithEvents cmdCueSheetFolderBrowse As System.Windows.Forms.Button
+    Public WithEvents txtMp3Folder As System.Windows.Forms.TextBox
+    Friend WithEvents cmdMp3FolderBrowse As System.Windows.Forms.Button
+    Friend WithEvents cmdOutputFolderBrowse As System.Windows.Forms.Button
+    Public WithEvents txtOutputFolder As System.Windows.Forms.TextBox
+    Public WithEvents txtTempFolder As System.Windows.Forms.TextBox
+    Friend WithEvents cmdTempFolderBrowse As System.Windows.Forms.Button
+    Public WithEvents lblLyricsFolder As System.Windows.Forms.Label
+    Public WithEvents lblTempAbout3 As System.Windows.Forms.Label
+    Public WithEvents lblTempAbout2 As System.Windows.Forms.Label
+    Public WithEvents lblTempAbout1 As System.Windows.Forms.Label
+    Public WithEvents lblCueSheetFolder As System.Windows.Forms.Label
+    Public WithEvents lblMp3Folder As System.Windows.Forms.Label
+    Public WithEvents lblOutputFolder As System.Windows.Forms.Label
+    Public WithEvents lblTempFolder As System.Windows.Forms.Label
+    Public WithEvents lblTempAbout0 As System.Windows.Forms.Label
+    Public WithEvents GroupBoxDancers As System.Windows.Forms.GroupBox
+    Public WithEvents PictureSmall As System.Windows.Forms.PictureBox
+    Public WithEvents PictureNormal As System.Windows.Forms.PictureBox
+    Friend WithEvents TrackBarSmall As System.Windows.Forms.TrackBar
+    Friend WithEvents TrackBarNormal As System.Windows.Forms.TrackBar
+    Public WithEvents chkPdfDoubleWidth As System.Windows.Forms.CheckBox
+    Public WithEvents PictureHidden As System.Windows.Forms.PictureBox
+End Class

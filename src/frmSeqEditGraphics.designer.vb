@@ -1,0 +1,53 @@
+Partial Class frmSeqEditGraphics
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents mnuDispBeforePicture As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDrawGrid As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDisplayShowListPanel As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashGOC As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuGetoutCount As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDisplay As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuShowMeViaPrefixAndCall As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuShowMeViaSnapshot As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashFindGetout As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuFindGetout As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuReplaceWithGetin As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashBefGetoutLimit As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuGetoutLimitOnMaxLevel As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFind As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSetAllFlags As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuClearAllFlags As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashEER As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuNoExpand As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuNoExtrapolate As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuNoSplit As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuNoFuzzy As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashDeb As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuDebug As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFlags As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuViewList As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuAhDash As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuViewLastGetoutUsed As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuViewLastSnapshotUsed As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashIEGE As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuViewFormation As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashDancerDebug As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuViewDancerData As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuViewDatesUsed As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuViewLevel As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuView As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents MainMenu1 As System.Windows.Forms.MenuStrip
+    Public WithEvents chkSecondaryOutOfRange As System.Windows.Forms.CheckBox
+    Public WithEvents chkPrimaryOutOfRange As System.Windows.Forms.CheckBox
+    Public WithEvents chkSecondaryInRange As System.Windows.Forms.CheckBox
+    Public WithEvents chkPrimaryInRange As System.Windows.Forms.CheckBox
+    Public WithEvents panelList2 As System.Windows.Forms.Panel
+    Public WithEvents ToolbarListXX As System.Windows.Forms.ToolStrip
+    Public WithEvents lblUseCount As System.Windows.Forms.Label
+    Public WithEvents lblListHeader As System.Windows.Forms.Label
+    Public WithEvents panelList As System.Windows.Forms.Panel
+    Public WithEvents comboRating As System.Windows.Forms.ComboBox
+    Public WithEvents comboDifficulty As System.Windows.Forms.ComboBox
+    Public WithEvents chkStar As System.Windows.Forms.CheckBox
+End Class

@@ -1,0 +1,49 @@
+Partial Class frmSeqSelectDb
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GridControl1 As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents cmdCancel As System.Windows.Forms.Button
+    Friend WithEvents cmdOK As System.Windows.Forms.Button
+    Friend WithEvents cmdDateOpen As System.Windows.Forms.Button
+    Friend WithEvents cmdDateClose As System.Windows.Forms.Button
+    Friend WithEvents cmdPrior As System.Windows.Forms.Button
+    Friend WithEvents GridControlDate As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GridView2 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents TimerButton As System.Windows.Forms.Timer
+    Friend WithEvents mnuGridCustomize As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSeqPropertiesEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuDate As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuHiddenDateSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuHiddenDateEditSingle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHiddenDateEditAllDatesForSeq As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolbarNavigate As System.Windows.Forms.ToolStrip
+    Friend WithEvents mnuDatesForThisSequence As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuShowProgression As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuButton As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuRemoveThisButton As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuDatabaseGrid As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuDatabaseDelete2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDatabaseProperties2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDatabaseBackgroundColor2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuDatabaseRename2 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents lblDifficulty As System.Windows.Forms.Label
+    Public WithEvents lblRating As System.Windows.Forms.Label
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuRefreshDatabaseList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuDatabaseCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDatabaseCopy2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdPreviewClose As System.Windows.Forms.Button
+    Friend WithEvents cmdPreviewOpen As System.Windows.Forms.Button
+    Public WithEvents panelContainer As System.Windows.Forms.Panel
+    Public WithEvents rtfPreview As System.Windows.Forms.RichTextBox
+    Friend WithEvents mnuPreviewPane As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDisplayShowPreviewPane As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSeqFontNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDisplayColorsAndFonts As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmSeqView
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmdDateOpen As System.Windows.Forms.Button
+    Friend WithEvents cmdDateClose As System.Windows.Forms.Button
+    Friend WithEvents NowPlayingControl1 As csds2.NowPlayingControl
+    Friend WithEvents ContextMenuGrid As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuHiddenShowPosition As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHiddenShowDefinitions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuHiddenEditGraphics As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHiddenEditText As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuHiddenDateEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuHiddenPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuHiddenAddToDance As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHiddenMoveToAnotherDatabase As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHiddenUpload As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuProperties2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GridControlDate As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents ContextMenuDate As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuHiddenDateSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuHiddenDateEditSingle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHiddenDateEditAllDatesForSeq As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPrimarySpacingPlaceHolder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDatesForThisSequence As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProblems2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPreferences As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuShowProgression As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuShowProgression2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MusicControl1 As csds2.MusicControl
+    Friend WithEvents mnuDisplayMusicControl As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ContextMenuButton As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuRemoveThisButton As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuClear2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuDisplayAsymmetric As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDatesForThisSequence2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TimerAfterLoad As System.Windows.Forms.Timer
+    Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSpecifiedSeq As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewItemOnWeb As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewItemOnWeb2 As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmSeqView
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents mnuAddToDance As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMoveToAnotherDatabase As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuUpload As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashOther2 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuProperties As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFileDashG As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuClose As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuEditGraphics As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuEditText As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDash As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuClear As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashIIEE As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuDateEdit As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashArf As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuProblemSeq As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSwapHeadsSides As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuOtherDash As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuParse As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuProofread As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuEdit As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFindText As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFindNext As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFindBySeqId As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFindDash As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuPrevSeq As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuNextSeq As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFirstSeq As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuLastSeq As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuPosition As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDisplayColorsAndFonts As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuChangeFont As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuChangeFormationSize As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashIIRR As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuPrimarySpacingRoot As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashDisplayDates As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuDisplayBlankline3 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashQQW As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuDisplayAtLevel As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDisplayDates As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDisplayDifficulty As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDisplayOutOfRange As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDisplayNotProofread As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDisplayProblems As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDisplaySeqIdStr As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuOptions As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuMusicPlayer As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDashQIQ As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuSquareCueSheetDatabase As System.Windows.Forms.ToolStripMenuItem
+End Class

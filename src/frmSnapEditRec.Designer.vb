@@ -1,0 +1,54 @@
+Partial Class frmSnapEditRec
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmdSetAll As System.Windows.Forms.Button
+    Friend WithEvents cmdActive As System.Windows.Forms.Button
+    Friend WithEvents cmdInvertAll As System.Windows.Forms.Button
+    Friend WithEvents cmdClearAll As System.Windows.Forms.Button
+    Friend WithEvents cmdSmallHeader As System.Windows.Forms.Button
+    Friend WithEvents cmdMove0 As System.Windows.Forms.Button
+    Friend WithEvents cmdMove1 As System.Windows.Forms.Button
+    Friend WithEvents cmdMove2 As System.Windows.Forms.Button
+    Friend WithEvents cmdMove3 As System.Windows.Forms.Button
+    Friend WithEvents cmdMove4 As System.Windows.Forms.Button
+    Friend WithEvents cmdMove5 As System.Windows.Forms.Button
+    Friend WithEvents cmdMove6 As System.Windows.Forms.Button
+    Friend WithEvents cmdMove7 As System.Windows.Forms.Button
+    Friend WithEvents cmdMove8 As System.Windows.Forms.Button
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents ContextMenuFacing As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuFacingUp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFacingDown As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFacingVertical As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFacingRight As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFacingLeft As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFacingHorizontal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDashSpotC As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFacingAny As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuActive As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuActiveAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuActiveNone As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuActiveInvert As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuActiveBoys As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuActiveGirls As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuActiveHeads As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuActiveSides As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuActiveHeadCorners As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuActiveSideCorners As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ComboDancer As System.Windows.Forms.ComboBox
+    Friend WithEvents ImageList2 As System.Windows.Forms.ImageList
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuGraphicDancersOnOff As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuZoomIn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuZoomOut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImageListNose As System.Windows.Forms.ImageList
+    Friend WithEvents pictDown As System.Windows.Forms.PictureBox
+    Friend WithEvents pictAny As System.Windows.Forms.PictureBox
+    Friend WithEvents pictVert As System.Windows.Forms.PictureBox
+    Friend WithEvents pictUp As System.Windows.Forms.PictureBox
+End Class

@@ -1,0 +1,4 @@
+Partial Friend Class frmSnapFindRec
+    Inherits System.Windows.Forms.Form
+
+End Class

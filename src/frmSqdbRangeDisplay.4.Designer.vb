@@ -1,0 +1,50 @@
+Partial Class frmSqdbRangeDisplay
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GridControl1 As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents cmdClose As System.Windows.Forms.Button
+    Friend WithEvents cmdFindViaCallWithPrefix As System.Windows.Forms.Button
+    Friend WithEvents cmdFindViaSnapshot As System.Windows.Forms.Button
+    Friend WithEvents cmdUseAndInsert As System.Windows.Forms.Button
+    Friend WithEvents cmdTryACall As System.Windows.Forms.Button
+    Friend WithEvents cmdClearCall As System.Windows.Forms.Button
+    Friend WithEvents cmdProofread As System.Windows.Forms.Button
+    Friend WithEvents cmdAfterOpen As System.Windows.Forms.Button
+    Friend WithEvents cmdAfterClose As System.Windows.Forms.Button
+    Friend WithEvents cmdNoGrouping As System.Windows.Forms.Button
+    Friend WithEvents cmdHome As System.Windows.Forms.Button
+    Friend WithEvents cmdLA As System.Windows.Forms.Button
+    Friend WithEvents cmdProm As System.Windows.Forms.Button
+    Friend WithEvents cmdRLG As System.Windows.Forms.Button
+    Friend WithEvents cmdMainstream As System.Windows.Forms.Button
+    Friend WithEvents cmdPlus As System.Windows.Forms.Button
+    Friend WithEvents cmdA1 As System.Windows.Forms.Button
+    Friend WithEvents cmdA2 As System.Windows.Forms.Button
+    Friend WithEvents cmdC1 As System.Windows.Forms.Button
+    Friend WithEvents cmdC2 As System.Windows.Forms.Button
+    Friend WithEvents cmdC3A As System.Windows.Forms.Button
+    Friend WithEvents cmdC3B As System.Windows.Forms.Button
+    Friend WithEvents PictureAfter As System.Windows.Forms.PictureBox
+    Friend WithEvents mnuGridCustomize As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents lblHelpRed As System.Windows.Forms.Label
+    Public WithEvents lblHelpBold As System.Windows.Forms.Label
+    Public WithEvents lblHelpItalic As System.Windows.Forms.Label
+    Friend WithEvents TimerAfterNavigate As System.Windows.Forms.Timer
+    Public WithEvents lblAfter As System.Windows.Forms.Label
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuViewProgression2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuEditRecord2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuParse2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProofread2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuRemoveRecFromList2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDelete2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuViewBitmapBefore2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewBitmapAfter2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblHiddenError As System.Windows.Forms.Label
+    Friend WithEvents cmdGridCollapseAll As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,212 @@
+Option Strict Off
+Option Explicit On
+
+
+Imports csds2
+Namespace Global.lanlelix
+''' <summary>
+''' Each upload closes its database, compacts the file, uploads it under the same file name and then
+''' reopens it, so the server receives a compacted copy.
+''' </summary>
+Public Module UploadDatabase
+    Public Sub UploadDatabaseContraCalls(ByVal CurForm As System.Windows.Forms.Form)
+
+        Try
+            ' The open database is released first so the file is not held open while it is
+            ' compacted and uploaded.
+            ContraCallsDatabase.MyDispose()
+            ContraCallsDatabase = Nothing
+
+            Dim Filepath As String
+            Filepath = FileRoutX.FolderAndFilename(CSDS1.MdbFolder, "ContraCalls.mdb")
+
+            DatabaseCompactAndRepairX.DatabaseCompactAndRepair(CurForm, Filepath, 0)
+
+            CsdsX.NorleniaUploadMdb("ContraCalls.mdb")
+
+            ContraCallsDatabase = New clsContraCallsDatabase
+            ContraCallsDatabase.Init()
+
+        Catch ex As Exception
+            ' Errors are shown and not rethrown, so the caller carries on either way.
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+    Public Sub UploadDatabaseFaq(ByVal CurForm As System.Windows.Forms.Form)
+
+        Try
+            FaqDatabaseX.FaqDatabase.DatabaseClose()
+            Dim Filepath As String
+            Filepath = FileRoutX.FolderAndFilename(CSDS1.MdbFolder, "faq.mdb")
+
+            DatabaseCompactAndRepairX.DatabaseCompactAndRepair(CurForm, Filepath, 0)
+
+            CsdsX.NorleniaUploadMdb("faq.mdb")
+
+            FaqDatabaseX.FaqDatabase.DatabaseOpen(Filepath)
+
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+    Public Sub UploadDatabaseHelp(ByVal CurForm As System.Windows.Forms.Form)
+
+        Try
+            HelpDatabaseX.HelpDatabase.DatabaseClose()
+            Dim Filepath As String
+            Filepath = FileRoutX.FolderAndFilename(CSDS1.MdbFolder, "Help.mdb")
+
+            DatabaseCompactAndRepairX.DatabaseCompactAndRepair(CurForm, Filepath, 0)
+
+            CsdsX.NorleniaUploadMdb("Help.mdb")
+
+            HelpDatabaseX.HelpDatabase.DatabaseOpen(1, Filepath, 1)
+
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+    ''' <summary>
+    ''' The server gets the list database without user-defined entries, and the user's own file is
+    ''' put back afterwards.
+    ''' </summary>
+    Public Sub UploadDatabaseList(ByVal CurForm As System.Windows.Forms.Form)
+
+        'Delete all user-defined lists
+
+        Dim Db As dao.DATABASE
+        Dim JetReindex As Boolean
+        Dim JetError As Boolean
+
+        Try
+            'Close database
+            ListDatabase.DatabaseClose()
+
+            Dim FileOrig As String
+            Dim Sql As String
+
+            Dim Filepath As String
+            Filepath = FileRoutX.FolderAndFilename(CSDS1.MdbFolder, "List.mdb")
+
+            DatabaseCompactAndRepairX.DatabaseCompactAndRepair(CurForm, Filepath, 0)
+
+            FileOrig = Filepath & ".ORIG"
+            ' The copy is taken after the compact and before any delete, so the restored file is
+            ' compacted but still keeps every user entry.
+            FileCopy(Filepath, FileOrig)
+
+            Db = DatabaseRout2X.MdbDatabaseOpen(Filepath, JetError)
+            If JetError Then
+                MsgBox("Error A")
+                Exit Sub
+            End If
+
+            'TableList
+            Sql = "DELETE FROM TableList WHERE Handle >= " & CStr(20000)
+
+            ' Rows with Handle 20000 or more are removed, and rows with lower handles are kept.
+            DatabaseRout2X.SqlExecute(Db, Sql, 0)
+
+            'TableLdf
+            Sql = "DELETE FROM TableLdf"
+
+            DatabaseRout2X.SqlExecute(Db, Sql, 0)
+
+            'TableSecondary
+            Sql = "DELETE FROM TableSecondary"
+
+            DatabaseRout2X.SqlExecute(Db, Sql, 0)
+
+            ' The database is closed before the upload so the file sent already holds the deletes.
+            DatabaseRout2X.MdbDatabaseClose(Db)
+
+            CsdsX.NorleniaUploadMdb("List.mdb")
+
+            ' The stripped file is replaced by the saved copy, so only the uploaded file loses the
+            ' user entries.
+            FileRoutX.FileDelete(Filepath, 0)
+            FileRoutX.FileRename(FileOrig, Filepath, JetReindex, 0)
+            ListDatabase.DatabaseOpen(0) 'Reopen
+
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+    Public Sub UploadDatabaseParts(ByVal CurForm As System.Windows.Forms.Form)
+
+        Try
+            PartsDatabase.MyDispose()
+            PartsDatabase = Nothing
+
+            Dim Filepath As String
+            Filepath = FileRoutX.FolderAndFilename(CSDS1.MdbFolder, "Parts.mdb")
+            DatabaseCompactAndRepairX.DatabaseCompactAndRepair(CurForm, Filepath, 0)
+
+            CsdsX.NorleniaUploadMdb("Parts.mdb")
+
+            PartsDatabase = New clsPartsDatabase
+            PartsDatabase.Init()
+
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+    Public Sub UploadDatabaseWebChoreo(ByVal CurForm As System.Windows.Forms.Form)
+
+        Try
+            WebChoreoDatabase.MyDispose()
+            WebChoreoDatabase = Nothing
+
+            Dim Filepath As String
+            Filepath = FileRoutX.FolderAndFilename(CSDS1.MdbFolder, "WebChoreo.mdb")
+
+            DatabaseCompactAndRepairX.DatabaseCompactAndRepair(CurForm, Filepath, 0)
+
+            CsdsX.NorleniaUploadMdb("WebChoreo.mdb")
+
+            WebChoreoDatabase = New clsWebChoreoDatabase
+
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+    Public Sub UploadDatabaseLyrics(ByVal CurForm As System.Windows.Forms.Form)
+
+        Try
+            LyricsDatabase.MyDispose()
+            LyricsDatabase = Nothing
+
+            Dim Filepath As String
+            Filepath = FileRoutX.FolderAndFilename(CSDS1.MdbFolder, "Lyrics.mdb")
+
+            DatabaseCompactAndRepairX.DatabaseCompactAndRepair(CurForm, Filepath, 0)
+
+            CsdsX.NorleniaUploadMdb("Lyrics.mdb")
+
+            LyricsDatabase = New clsLyricsDatabase
+
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+    Public Sub UploadDatabaseSquareCue(ByVal CurForm As System.Windows.Forms.Form)
+
+        Try
+            CueSheetDatabase.DatabaseClose()
+            CueSheetDatabase = Nothing
+
+            Dim Filepath As String
+            Filepath = FileRoutX.FolderAndFilename(CSDS1.MdbFolder, "SquareCue.mdb")
+            DatabaseCompactAndRepairX.DatabaseCompactAndRepair(CurForm, Filepath, 0)
+
+            CsdsX.NorleniaUploadMdb("SquareCue.mdb")
+
+            CueSheetDatabase = New clsCueSheetDatabase
+            CueSheetDatabase.Init()
+
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+End Module
+End Namespace
