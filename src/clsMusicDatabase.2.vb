@@ -1,6 +1,5 @@
 Imports VB = Microsoft.VisualBasic
 Imports System.Runtime.InteropServices
-Imports DAO = dao
 Partial Friend Class clsMusicDatabase
 
     Private Sub PhaseTablePopulate()

@@ -122,8 +122,6 @@ Partial Friend Class clsMusicDatabase
     ''' </summary>
     Private Const BAD_UNIQUE_ID As Short = -3333
 
-    Private Const MAXLEN_FILTER_CAPTION As Int32 = 50
-
     Private Const FILTER_SPACING As String = "        "
 
     Private IsOpenFlag As Boolean = False

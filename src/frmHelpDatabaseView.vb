@@ -158,7 +158,6 @@ Partial Friend Class frmHelpDatabaseView
     ''' </summary>
     Const HISTORY_UNUSED As Integer = -55555
     Const HISTORY_SEARCHSTR As Integer = 0
-    Const HISTORY_EXTERNAL_LINK As Integer = -22222
 
     Dim HistoryPtr As Integer
     ''' <summary>
@@ -167,6 +166,12 @@ Partial Friend Class frmHelpDatabaseView
     ''' </summary>
     Dim NHistory As Integer = 0
     Dim MaxNHistory As Integer
+    Private Structure HistoryRecord
+        Dim UniqueId As Integer
+        Dim ScrollTop As Integer
+        Dim SearchStr As String
+        Dim Url As String
+    End Structure
     ''' <summary>
     ''' The history list is Nothing until it is dimensioned.
     ''' </summary>

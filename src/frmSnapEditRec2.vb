@@ -1,6 +1,6 @@
 #Region "Imports"
 Imports VB = Microsoft.VisualBasic
-Imports CDS1_ = CSDS1
+Imports CDS1_ = csds2.CSDS1
 Imports DevExpress.XtraGrid.Views.Base
 Imports DevExpress.XtraEditors
 #End Region

@@ -199,7 +199,7 @@ Partial Friend Class frmSnapShowMeViaPandC
         None = 0
         Level = 1
         Heads = 2
-        NumDancer = 3
+        NDancer = 3
     End Enum
 
     Dim FilterToApply As EnumFilterToApply = EnumFilterToApply.None

@@ -2,7 +2,6 @@ Option Explicit On
 Option Strict On
 
 Imports csds2
-Namespace Global.lanlelix
 ''' <summary>
 ''' Entry points that show frmAskIntTwoValues and hand the two integers back through ByRef
 ''' arguments. Each value has its own range, and the dialog opens either unowned, over an owner
@@ -173,4 +172,3 @@ Friend Module AskIntTwoValuesX
     End Try
   End Sub
 End Module
-End Namespace

@@ -1,7 +1,6 @@
 Option Explicit On
 Option Strict On
 Imports csds2
-Namespace Global.lanlelix
 Partial Module BigEditX
     ''' <summary>
     ''' Lengths above this or at or below 0 get no "chars max" caption suffix. RichTextBox.MaxLength
@@ -421,4 +420,3 @@ Partial Module BigEditX
 #End Region
 
 End Module
-End Namespace

@@ -2,7 +2,6 @@ Option Explicit On
 Option Strict On
 
 Imports csds2
-Namespace Global.lanlelix
 Partial Module BigEditX
     ''' <summary>
     ''' Values run from 0 (DOCUMENT) to 7 (TEXT); NONE is -1.
@@ -19,4 +18,3 @@ Partial Module BigEditX
         TEXT
     End Enum
 End Module
-End Namespace

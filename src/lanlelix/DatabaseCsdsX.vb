@@ -1,5 +1,4 @@
 Imports csds2
-Namespace Global.lanlelix
 Public Module DatabaseCsdsX
 
     '****************************************
@@ -1060,4 +1059,3 @@ Public Module DatabaseCsdsX
         Dim NTextLine As Int32
     End Structure
 End Module
-End Namespace

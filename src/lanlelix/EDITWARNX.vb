@@ -1,5 +1,4 @@
 Imports csds2
-Namespace Global.lanlelix
 Module EDITWARNX
 
     ''' <summary>
@@ -25,4 +24,3 @@ Module EDITWARNX
     End Sub
 
 End Module
-End Namespace

@@ -5,7 +5,6 @@ Imports csds2
 Imports System.Math
 Imports Microsoft.VisualBasic.ControlChars
 
-Namespace Global.lanlelix
 Partial Module ExecuteCall2X
     ''' <summary>
     ''' Runs the call on only the identified dancers, then requires them to end on the same set of
@@ -782,4 +781,3 @@ ByRef ECR As ExecuteCallRecord, _
     End Sub
 
 End Module
-End Namespace

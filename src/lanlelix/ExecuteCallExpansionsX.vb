@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 Imports csds2
-Namespace Global.lanlelix
 Module ExecuteCallExpansionsX
 
     ''' <summary>
@@ -16,7 +15,7 @@ Module ExecuteCallExpansionsX
     ''' </summary>
     Public Sub ExecuteCallTryExpansions(ByRef ECR As ExecuteCall1X.ExecuteCallRecord,
       ByRef BeforeFlag As Boolean, ByRef Handl() As Short, ByRef NHandl As Integer,
-      ByRef PassedStateData As DatabasePelsazaX.StateDataRecord, ByRef NewStateData As DatabasePelsazaX.StateDataRecord, ByRef FoundInfoRec As ExecuteCall1X.FoundInfoRecord,
+      ByRef PassedStateData As DatabaseCsdsX.StateDataRecord, ByRef NewStateData As DatabaseCsdsX.StateDataRecord, ByRef FoundInfoRec As ExecuteCall1X.FoundInfoRecord,
       XeqMask As ExecuteCall1X.XEQ)
 
         ' Shared by every call, including nested ones reached through ExecuteCall, so it caps the
@@ -40,7 +39,7 @@ Module ExecuteCallExpansionsX
             ExecuteCallSupportRout.FoundInfoClear(FoundInfoRec, Method)
 
             ' Gives the caller a defined result even when no expansion is tried.
-            NewStateData = DatabasePelsazaX.CopyOfStateDataRecord(PassedStateData)
+            NewStateData = DatabaseCsdsX.CopyOfStateDataRecord(PassedStateData)
 
             Dim FoundDodgeFlag As Boolean = False
             Dim FoundEcho As Boolean = False
@@ -449,4 +448,3 @@ Module ExecuteCallExpansionsX
         n_Recursion -= 1
     End Sub
 End Module
-End Namespace

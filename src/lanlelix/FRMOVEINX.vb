@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 Imports csds2
-Namespace Global.lanlelix
 Module FRMOVEINX
 
     ''' <summary>
@@ -10,12 +9,12 @@ Module FRMOVEINX
     ''' only when that run succeeds.
     ''' </summary>
     Public Sub ExecuteCallTryMoveIn(ByRef ECR As ExecuteCall1X.ExecuteCallRecord,
-      ByRef CurStateData As DatabasePelsazaX.StateDataRecord,
+      ByRef CurStateData As DatabaseCsdsX.StateDataRecord,
       ByRef PassedHandleArray() As Short, PassedNHandl As Integer,
-      ByRef NewStateData As DatabasePelsazaX.StateDataRecord, ByRef FoundInfoRec As ExecuteCall1X.FoundInfoRecord,
+      ByRef NewStateData As DatabaseCsdsX.StateDataRecord, ByRef FoundInfoRec As ExecuteCall1X.FoundInfoRecord,
       FindRecXeqMask As ExecuteCall1X.XEQ, OptionMask As Short)
 
-        Dim NewCurStateData As DatabasePelsazaX.StateDataRecord
+        Dim NewCurStateData As DatabaseCsdsX.StateDataRecord
         Dim CapIndex As Integer
         Dim TempFoundInfoRec As ExecuteCall1X.FoundInfoRecord
         Dim CapListIncludeX(40) As Short
@@ -29,7 +28,7 @@ Module FRMOVEINX
         Dim IncludeX(40) As Short
         Dim NFoundDancers As Integer
         Dim NIncludeX As Integer
-        Dim NewStateNoHandsData As DatabasePelsazaX.StateDataRecord
+        Dim NewStateNoHandsData As DatabaseCsdsX.StateDataRecord
         Dim ReqId As String
         Dim SaveIncludeX() As Short
         Dim SaveNHandl As Integer
@@ -152,7 +151,7 @@ Module FRMOVEINX
 
             ' The copy is moved, so CurStateData still holds the original facings used when the
             ' result is restored.
-            NewCurStateData = DatabasePelsazaX.CopyOfStateDataRecord(CurStateData)
+            NewCurStateData = DatabaseCsdsX.CopyOfStateDataRecord(CurStateData)
             ' These sentinels stay put if no selected dancer lies off-centre on that axis. Dancers
             ' exactly at 0 are left out of the minimum search.
             XPosSave = 10000
@@ -286,7 +285,7 @@ B:          If TempFoundInfoRec.FoundFlag = False AndAlso (HandleListFixUpX.Spli
             If TempFoundInfoRec.FoundFlag Then
                 FoundInfoRec = TempFoundInfoRec
 
-                NewStateData = DatabasePelsazaX.CopyOfStateDataRecord(NewStateNoHandsData)
+                NewStateData = DatabaseCsdsX.CopyOfStateDataRecord(NewStateNoHandsData)
                 For i = 1 To NewStateData.NDancer
 
                     ' Only facing codes 253 to 255 in the result are replaced by the dancer's
@@ -314,4 +313,3 @@ NotOK:
         ExecuteCall1X.CallStackPop("ExecuteCallTryMoveIn")
     End Sub
 End Module
-End Namespace

@@ -15,7 +15,6 @@ Imports DevExpress.Utils
 Imports Pelsaza.AudioX
 
 
-Namespace Global.lanlelix
 Module MusicX
 
     Public Enum Mpc
@@ -220,4 +219,3 @@ Module MusicX
     End Sub ' MusicQueueConfirmAndClear
 
 End Module
-End Namespace

@@ -1,5 +1,4 @@
 Imports csds2
-Namespace Global.lanlelix
 Module PluralX
 
     ''' <summary>
@@ -81,4 +80,3 @@ Module PluralX
     End Function
 
 End Module
-End Namespace

@@ -1,5 +1,4 @@
 Imports csds2
-Namespace Global.lanlelix
 Module PreviewRout
 
     ''' <summary>
@@ -95,4 +94,3 @@ Module PreviewRout
     End Sub
 
 End Module
-End Namespace

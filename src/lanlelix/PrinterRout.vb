@@ -1,7 +1,6 @@
 Option Explicit On
 
 Imports csds2
-Namespace Global.lanlelix
 Module PrinterRout
     Private Const REG_GLOBAL_PRINTER_NAME As String = "GlobalPrinterName"
     ''' <summary>
@@ -110,4 +109,3 @@ Module PrinterRout
     End Function
 
 End Module
-End Namespace

@@ -3,7 +3,6 @@ Option Explicit On
 
 
 Imports csds2
-Namespace Global.lanlelix
 ''' <summary>
 ''' Each upload closes its database, compacts the file, uploads it under the same file name and then
 ''' reopens it, so the server receives a compacted copy.
@@ -209,4 +208,3 @@ Public Module UploadDatabase
         End Try
     End Sub
 End Module
-End Namespace

@@ -2,10 +2,9 @@ Option Strict Off
 Option Explicit On
 
 Imports csds2
-Imports lanlelix.DatabasePelsazaX
+Imports csds2.DatabaseCsdsX
 Imports dao
 
-Namespace Global.lanlelix
 Partial Friend Class clsMusicDatabase
 
     ' ===============================================================================================================================================
@@ -694,7 +693,7 @@ ReadAhead1:
 
     End Sub
 
-    Friend Sub GenreReadRecord(ByRef RsGenre As Recordset, ByRef MusicFlagRec As DatabasePelsazaX.MusicFlagRecord)
+    Friend Sub GenreReadRecord(ByRef RsGenre As Recordset, ByRef MusicFlagRec As DatabaseCsdsX.MusicFlagRecord)
 
         Try
 
@@ -713,7 +712,7 @@ ReadAhead1:
 
     End Sub
 
-    Friend Sub GenreWriteRecord(ByRef RsGenre As Recordset, ByRef MusicFlagRec As DatabasePelsazaX.MusicFlagRecord, NewFlag As Boolean)
+    Friend Sub GenreWriteRecord(ByRef RsGenre As Recordset, ByRef MusicFlagRec As DatabaseCsdsX.MusicFlagRecord, NewFlag As Boolean)
 
         Try
 
@@ -793,4 +792,3 @@ ReadAhead1:
 #End Region ' Rhythm Table & methods
 
 End Class
-End Namespace

@@ -6,7 +6,6 @@ Imports DevExpress.XtraEditors
 Imports System.Windows.Forms
 Imports DevExpress.XtraGrid
 
-Namespace Global.lanlelix
 Partial Friend Class clsMusicDatabase
 
 
@@ -481,7 +480,7 @@ Partial Friend Class clsMusicDatabase
     ''' otherwise. It then replaces the track's markers and updates the in-memory id-to-label table.
     ''' For an edit, RsMusic must already be positioned on the row to change.
     ''' </summary>
-    Friend Sub RecordsetWrite(ByRef RsMusic As dao.Recordset, ByRef MusicRec As DatabasePelsazaX.MusicRecord, ByVal IsNewFlag As Boolean)
+    Friend Sub RecordsetWrite(ByRef RsMusic As dao.Recordset, ByRef MusicRec As DatabaseCsdsX.MusicRecord, ByVal IsNewFlag As Boolean)
         Dim MusicId As Integer
         Dim GotMarkerFlag As Boolean
         Dim I As Integer
@@ -613,4 +612,3 @@ Partial Friend Class clsMusicDatabase
 
 
 End Class
-End Namespace

@@ -1,5 +1,4 @@
 Imports csds2
-Namespace Global.lanlelix
 ''' <summary>
 ''' Plays a CD track or a media file through the Mm* calls, all addressed by the alias in LocalName.
 ''' Call Initialize before anything else, and Terminate to close the device.
@@ -302,4 +301,3 @@ Friend Class clsPlayerApi
     End Property
 
 End Class
-End Namespace

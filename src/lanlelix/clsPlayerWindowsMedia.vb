@@ -1,5 +1,4 @@
 Imports csds2
-Namespace Global.lanlelix
 ''' <summary>
 ''' Wraps a Windows Media Player object. Initialize creates it and Terminate closes and releases it.
 ''' Before Initialize or after Terminate, member access raises error 91, which most members swallow
@@ -293,12 +292,11 @@ Friend Class clsPlayerWindowsMedia
 
             eItem = oMedia.Error
             sMsg = "Media error " & eItem.errorCode.ToString("X") & vbCrLf & vbCrLf & "File = " & oMedia.sourceURL
-            MsgBox(sMsg, vbOKOnly, "PELSAZA - Windows Media Player")
+            MsgBox(sMsg, vbOKOnly, "CSDS - Windows Media Player")
 
         Catch exInvalidCast As InvalidCastException
-            MsgBox("InvalidCastException", vbOKOnly, "PELSAZA - Windows Media Player")
+            MsgBox("InvalidCastException", vbOKOnly, "CSDS - Windows Media Player")
         End Try
     End Sub
 
 End Class
-End Namespace

@@ -1,5 +1,4 @@
 Imports csds2
-Namespace Global.lanlelix
 Class clsToolbarColors
     Const REG_COLOR_BACKGROUND As String = "ToolbarColorBackground"
     Const REG_COLOR_FOREGROUND As String = "ToolbarColorForeground"
@@ -128,4 +127,3 @@ Class clsToolbarColors
     End Sub
 
 End Class
-End Namespace

@@ -1,5 +1,4 @@
 Imports csds2
-Namespace Global.lanlelix
 Partial Class clsWebChoreoDatabase
     Inherits System.Windows.Forms.Form
 
@@ -14,4 +13,3 @@ Partial Class clsWebChoreoDatabase
 
     End Sub
 End Class
-End Namespace

@@ -3,9 +3,7 @@ Option Explicit On
 
 Imports csds2
 Imports VB = Microsoft.VisualBasic
-Imports dao = DAO
 
-Namespace Global.lanlelix
 Friend Class clsWebChoreoDatabase
 
     ''' <summary>
@@ -1462,4 +1460,3 @@ Friend Class clsWebChoreoDatabase
 
     End Function
 End Class
-End Namespace

@@ -8,16 +8,13 @@ Imports System.Drawing.Color
 Imports System.IO
 Imports RegExtensionMethods
 Imports VbHelpers.GraphicsX
-Imports PELSAZA1
+Imports csds2.CSDS1
 Imports VbHelpers.RichTextBoxX
 Imports System.Diagnostics.CodeAnalysis
 Imports DevExpress.XtraEditors
 
-Namespace Global.lanlelix
 Partial Public Class frmDanceView
 	Inherits System.Windows.Forms.Form
-	
-	Public WithEvents mnuUndoLastRemove As System.Windows.Forms.ToolStripMenuItem
 	
 	<SuppressMessage("Microsoft.Globalization", "CA1303")> _
 	Private Sub UpdateAfterPreferenceChange()
@@ -235,7 +232,7 @@ Partial Public Class frmDanceView
 			'Open the dance file for processing
 			
 			MyDanceData = New clsDanceData
-			Call MyDanceData.DatabaseOpen(PELSAZA1.DvDanceName, True, WasFound)
+			Call MyDanceData.DatabaseOpen(CSDS1.DvDanceName, True, WasFound)
 			' A True WasFound from DatabaseOpen is handled as a failure here, and the move stops
 			' with nothing written.
 			If (WasFound) Then
@@ -791,7 +788,7 @@ ExitSub:
     End Sub
 
     Private Sub mnuTimerBreakStart_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuTimerBreakStart.Click
-        Call Pelsaza2X.TipTimer.StartTimer(clsTipTimer.EnumTipTimerType.Break)
+        Call Csds2X.TipTimer.StartTimer(clsTipTimer.EnumTipTimerType.Break)
     End Sub
 
     Private Sub mnuTimerSettings_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuTimerSettings.Click
@@ -799,11 +796,11 @@ ExitSub:
     End Sub
 
     Private Sub mnuTimerStop_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuTimerStop.Click
-        Call Pelsaza2X.TipTimer.StopTimer()
+        Call Csds2X.TipTimer.StopTimer()
     End Sub
 
     Private Sub mnuTimerTipStart_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuTimerTipStart.Click
-        Call Pelsaza2X.TipTimer.StartTimer(clsTipTimer.EnumTipTimerType.Tip)
+        Call Csds2X.TipTimer.StartTimer(clsTipTimer.EnumTipTimerType.Tip)
     End Sub
 
     Private Sub mnuToggleFullHeightMode_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuToggleFullHeightMode.Click
@@ -824,7 +821,7 @@ ExitSub:
         Dim FrameTabCaption As String = String.Empty
 
         Dim ErrorCode As SeqIoRoutX.EnumSeqIoError
-        Dim SeqRec As DatabasePelsazaX.SeqRecord
+        Dim SeqRec As DatabaseCsdsX.SeqRecord
         Dim SeqTextArray() As String
 
 		Dim tempRefParam As Boolean
@@ -942,7 +939,7 @@ ExitSub:
             ' A cue sheet or lyrics file named _temp_ is edited through the music record rather
             ' than as a file. UseSecondPlayerFlag is 1 for a cue sheet and 2 for lyrics.
             If MusicChangedFlag Then
-                Call MusicEditItemByUniqueId(PELSAZA1.MusicToLoadRec.UniqueId, DisplayWasCanceled, UseSecondPlayerFlag)
+                Call MusicEditItemByUniqueId(CSDS1.MusicToLoadRec.UniqueId, DisplayWasCanceled, UseSecondPlayerFlag)
                 If DisplayWasCanceled Then
                     MusicPlayerUpdateNonEssentials()
                     Exit Sub
@@ -984,4 +981,3 @@ ExitSub:
     End Sub
 
 End Class
-End Namespace

@@ -2,16 +2,10 @@ Option Strict Off
 Option Explicit On
 Imports csds2
 Imports VB = Microsoft.VisualBasic
-Namespace Global.lanlelix
 Partial Public Class frmDanceView
     Inherits System.Windows.Forms.Form
 
 #Region "Legacy Windows Form Designer Support"
-    Public WithEvents timerHideMain As System.Windows.Forms.Timer
-    Public WithEvents lblTimeUntilReset As System.Windows.Forms.Label
-    Public WithEvents panelTimeUntilReset As System.Windows.Forms.Panel
-    Public WithEvents ToolbarMain As System.Windows.Forms.ToolStrip
-    Public WithEvents lblBackground As System.Windows.Forms.Label
 #End Region
 
     '==========================================================
@@ -32,12 +26,8 @@ Partial Public Class frmDanceView
     '    Dimensions
     '----------------------------------------------------------------------
 
-    Private Const SORT_BY_SEQ_ID_DESC As Integer = 12
-    Private Const SORT_BY_CREATION_DATE_DESC As Integer = 13
     Private Const SORT_BY_DIFFICULTY_DESC As Integer = 14
     Private Const SORT_BY_TLM_DESC As Integer = 15
-
-    Private Const SIGHT_MAX_NROW As Integer = 10
 
     '------------------------------------------------------------------------------------
     '   FRAME IDENTIFIER PROCESSING ROUTINES
@@ -975,4 +965,3 @@ Partial Public Class frmDanceView
 
 
 End Class
-End Namespace

@@ -1,5 +1,4 @@
 Imports csds2
-Namespace Global.lanlelix
 Partial Class frmEllavanChestDefinitions
     Inherits System.Windows.Forms.Form
 
@@ -769,4 +768,3 @@ Partial Class frmEllavanChestDefinitions
     End Sub
 
 End Class
-End Namespace

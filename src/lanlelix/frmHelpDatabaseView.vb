@@ -1,54 +1,10 @@
 Imports csds2
 Imports System.Text
 
-Namespace Global.lanlelix
 Partial Class frmHelpDatabaseView
   Inherits System.Windows.Forms.Form
 
-  Public AllowEditFlag As Boolean
-
-  Public dbs As dao.Database
-
-  Private Const KEY_CHILD As String = "Child"
-
-  Private COLOR_DIRTY As System.Drawing.Color
-
-  Private CurItemIsImageFlag As Boolean
-  Private IsClosingFlag As Boolean
-
-  Private ZoomPercent As Integer
-
-  Private HistoryPtr As Integer
-  Private HistoryList() As HistoryRecord
-
-  Private AdminTreeviewSort As EnumAdminSort
-
   ' ###############################################################################################
-
-  Private FindOnPageIpFlag As Boolean
-
-  Private NavUniqueId As Integer
-  Private NavHelpTitle As String
-
-  Public WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
-  Public WithEvents TreeView1 As System.Windows.Forms.TreeView
-  Friend WithEvents mnuPopupViewSource As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents mnuDashToolsXRef As System.Windows.Forms.ToolStripSeparator
-  Friend WithEvents mnuImageCrossReference As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents mnuAdmin As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents mnuPopupEditTitle As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents mnuPopupEditHtml As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents mnuPopupUploadOneRecord As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents mnuSortByTitle As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents mnuSortByID As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents mnuSortByLastModified As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents mnuDashBeforeSort As System.Windows.Forms.ToolStripSeparator
-  Friend WithEvents TimerEnable As System.Windows.Forms.Timer
-  Friend WithEvents ToolStripMenuItemOne As System.Windows.Forms.ToolStripSeparator
-  Friend WithEvents mnuPopupHtmlSourceForValidator As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents mnuPopupToggleDone As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents mnuViewSource As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents mnuHtmlSourceForValidator As System.Windows.Forms.ToolStripMenuItem
 
   ''' <summary>
   ''' Uploads the blob file, then the parameter file, then calls the update script. On success it
@@ -864,4 +820,3 @@ Partial Class frmHelpDatabaseView
 
 End Class
 
-End Namespace

@@ -1,5 +1,4 @@
 Imports csds2
-Namespace Global.lanlelix
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmImageSelect
     Inherits System.Windows.Forms.Form
@@ -234,7 +233,7 @@ Partial Class frmImageSelect
     Friend WithEvents panelOuter As System.Windows.Forms.Panel
     Friend WithEvents PanelInner As System.Windows.Forms.Panel
     Friend WithEvents lblTop As System.Windows.Forms.Label
-    Friend WithEvents InProgressControl1 As lanlelix.InProgressControl
+    Friend WithEvents InProgressControl1 As InProgressControl
     Friend WithEvents TimerScroll As System.Windows.Forms.Timer
     Friend WithEvents Popup As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents mnuView2 As System.Windows.Forms.ToolStripMenuItem
@@ -258,4 +257,3 @@ Partial Class frmImageSelect
     Friend WithEvents PanelSelected As System.Windows.Forms.Panel
     Friend WithEvents TimerSelected As System.Windows.Forms.Timer
 End Class
-End Namespace

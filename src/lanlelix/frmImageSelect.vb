@@ -1,5 +1,4 @@
 Imports csds2
-Namespace Global.lanlelix
 Public Class frmImageSelect
     Public SelectedItem As Integer = -1
     Public CallName As String = ""
@@ -532,4 +531,3 @@ Public Class frmImageSelect
         Me.Close()
     End Sub
 End Class
-End Namespace

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 Imports csds2
-Namespace Global.lanlelix
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class frmListDatabaseEdit
 #Region "Windows Form Designer generated code "
 	<System.Diagnostics.DebuggerNonUserCode()> Public Sub New()
@@ -1038,4 +1037,3 @@ Namespace Global.lanlelix
     End Sub
 #End Region
 End Class
-End Namespace

@@ -4,7 +4,6 @@ Option Explicit On
 Imports csds2
 Imports DevExpress.XtraGrid.Views.Grid
 
-Namespace Global.lanlelix
 Friend Class frmListDatabaseEdit
 	Inherits System.Windows.Forms.Form
 
@@ -278,7 +277,7 @@ Friend Class frmListDatabaseEdit
 					.Text = " Updating list database... "
 					.Visible = True
 				End With
-	            Pelsaza2X.ListDatabase.UpdateFromEdit()
+	            Csds2X.ListDatabase.UpdateFromEdit()
 				With lblInProgress
 					.Text = ""
 					.Visible = False
@@ -319,12 +318,12 @@ Friend Class frmListDatabaseEdit
 			
 			EditInProgressFlag = False
 			
-			MeLastNorleniaHandle = Pelsaza2X.ListDatabase.LastNorleniaHandle
-			MeLastUserHandle = Pelsaza2X.ListDatabase.LastUserHandle
+			MeLastNorleniaHandle = Csds2X.ListDatabase.LastNorleniaHandle
+			MeLastUserHandle = Csds2X.ListDatabase.LastUserHandle
 			
 			' The edit buffer is sized to the record count, and records are copied starting at
 			' index 1.
-			MASTERX.MasterInit(Pelsaza2X.ListDatabase.NRec, MASTERX.EnumMasterWhoInd.LIST)
+			MASTERX.MasterInit(Csds2X.ListDatabase.NRec, MASTERX.EnumMasterWhoInd.LIST)
 
 			' copy records into db so we can modify database.
 			' first record is dummy.
@@ -1037,11 +1036,11 @@ Friend Class frmListDatabaseEdit
     End Sub
 
     Private Sub GridView1_CustomDrawCell(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowCellCustomDrawEventArgs) Handles GridView1.CustomDrawCell
-        PelsazaMisc2X.LevelCustomDrawCell(sender, e, FIELDNAME_LEVEL)
+        CsdsMisc2X.LevelCustomDrawCell(sender, e, FIELDNAME_LEVEL)
     End Sub
 
     Private Sub GridView1_CustomDrawGroupRow(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowObjectCustomDrawEventArgs) Handles GridView1.CustomDrawGroupRow
-        PelsazaMisc2X.LevelCustomDrawGroupRow(sender, e, FIELDNAME_LEVEL)
+        CsdsMisc2X.LevelCustomDrawGroupRow(sender, e, FIELDNAME_LEVEL)
     End Sub
 
     Private Sub GridView1_FocusedRowChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles GridView1.FocusedRowChanged
@@ -1104,4 +1103,3 @@ Friend Class frmListDatabaseEdit
         MeViewDefinition()
     End Sub
 End Class
-End Namespace

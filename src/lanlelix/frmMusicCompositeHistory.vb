@@ -7,32 +7,8 @@ Imports DevExpress.Data
 Imports DevExpress.XtraGrid.Views.Base
 Imports DevExpress.XtraGrid.Views.Grid
 
-Namespace Global.lanlelix
 Partial Public Class frmMusicCompositeHistory
     Inherits System.Windows.Forms.Form
-
-    Friend WithEvents cmdGridCollapseAll As System.Windows.Forms.Button
-    Friend WithEvents cmdGridExpandAll As System.Windows.Forms.Button
-    Friend WithEvents InProgressControl1 As lanlelix.InProgressControl
-    Friend WithEvents MusicControl1 As lanlelix.MusicControl
-    Friend WithEvents GridControl1 As DevExpress.XtraGrid.GridControl
-    Friend WithEvents ContextMenuGrid As System.Windows.Forms.ContextMenuStrip
-    Public WithEvents ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents TimerAfterNavigate As System.Windows.Forms.Timer
-
-    '***ok
-    Const FIELDNAME_MUSIC_UNIQUE_ID As String = "MusicUniqueId" 'MUSIC TABLE UniqueId - NOT MusicHistory table UniqueId
-    Const FIELDNAME_LAST_PLAYED As String = "LastPlayed"
-    Const FIELDNAME_TITLE As String = "Title"
-    Const FIELDNAME_LABEL As String = "Label"
-    Const FIELDNAME_LABEL_NUMBER As String = "LabelNum"
-    Const FIELDNAME_UNIQUE_ID As String = "ID" 'MUSIC HISTORY TABLE UniqueId - NOT MusicUniqueId
-
-    ''' <summary>
-    ''' Handlers check this flag and return without acting while it is True.
-    ''' </summary>
-    Dim LoadDataIpFlag As Boolean
-    Private GridDataTable As System.Data.DataTable
 
     '***ok
     Private Sub Me_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
@@ -330,8 +306,6 @@ Partial Public Class frmMusicCompositeHistory
         End Try
     End Sub
 
-    '***ok
-    Private TB() As Integer
     Private Sub Toolbar1_ItemClicked(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles Toolbar1.ItemClicked
         If LoadDataIpFlag Then Exit Sub
         ' Static guard so a second toolbar click cannot start while an earlier one is still being
@@ -425,7 +399,7 @@ Partial Public Class frmMusicCompositeHistory
             If XtraGridDataRowCount(GridControl1) <= 0 Then Exit Sub
 
             Dim Msg As String
-            Dim Sel As VbMsgBoxResult
+            Dim Sel As MsgBoxResult
 
             Msg = "Add all grid items to Music Quick List?" & vbCrLf
             Msg = Msg & vbCrLf
@@ -637,8 +611,6 @@ Partial Public Class frmMusicCompositeHistory
         AfterNavigate()
     End Sub
 
-    Private MeGridInfo As clsGridDataInformation        'INI GRID
-
     '***ok
     Private Sub mnuGridCustomize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuGridCustomize.Click
         MeGridCustomize()
@@ -749,7 +721,7 @@ Partial Public Class frmMusicCompositeHistory
                     Msg = Msg & vbCrLf
                     Msg = Msg & ActionStr & " this item?"
                     MsgTitle = "Several items selected"
-                    Dim Sel As VbMsgBoxResult = MyMsgBox2(Msg, vbOKCancel, MsgTitle, MMB2.NONE, 2, 0, 0, "", "", "")
+                    Dim Sel As MsgBoxResult = MyMsgBox2(Msg, vbOKCancel, MsgTitle, MMB2.NONE, 2, 0, 0, "", "", "")
                     If Sel = vbOK Then
                         ' With bit 1 of OptionMask clear, the selection is cut down to the focused
                         ' row. GetMusicUniqueId needs exactly one selected row, so it can then
@@ -901,4 +873,3 @@ Partial Public Class frmMusicCompositeHistory
     End Sub
 
 End Class
-End Namespace

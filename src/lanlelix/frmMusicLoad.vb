@@ -6,18 +6,13 @@ Imports DevExpress.XtraGrid.Columns
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraEditors
 
-Namespace Global.lanlelix
 Partial Friend Class frmMusicLoad
     Inherits System.Windows.Forms.Form
-
-    Dim CurFilterButtonIndex As Integer
-    Friend WithEvents GridControl1 As DevExpress.XtraGrid.GridControl
-    Friend WithEvents mnuFilterSortByTitle As System.Windows.Forms.ToolStripMenuItem
 
     Private Sub MeWebUploadClips()
         Try
             If Not WebMiscRout.GotInternetConnection("MusicLoad.WebUploadClips", True) Then Exit Sub
-            If Not lanlelix.WebExecSql.WebExecSql.PromptForPassword(Me) Then Exit Sub
+            If Not WebExecSql.WebExecSql.PromptForPassword(Me) Then Exit Sub
 
             Dim ss1 As String = "Select Items to Upload"
             Dim s2(2) As String
@@ -101,7 +96,7 @@ Partial Friend Class frmMusicLoad
 
             Dim sErrors As New System.Text.StringBuilder
 
-            Dim dr As DatabasePelsazaX.MusicRecord
+            Dim dr As DatabaseCsdsX.MusicRecord
             Dim bTest As Boolean
             Dim sFilePathname, ffmpeg_exe_path, sRunArguments, sOutPathname As String
             Dim sOutFilename As String = ""
@@ -122,7 +117,7 @@ Partial Friend Class frmMusicLoad
                 i += 1
                 ip.TryDoEvents()
 
-                dr = Pelsaza2X.MusicDatabase.RecordReadByUniqueId(arUniqueIds(i), bTest, 1)
+                dr = Csds2X.MusicDatabase.RecordReadByUniqueId(arUniqueIds(i), bTest, 1)
                 sFilePathname = MusicX.GetMp3Pathname(dr.MusicPathname, bOk)
                 If Not bOk Then
                     sErr.AppendLine("File not found = " & dr.MusicPathname)
@@ -162,7 +157,7 @@ Partial Friend Class frmMusicLoad
                 iPos = ArraySearchX.IndexOfValueInStringArray(sOutFilename, aFileList, 0, aFileList.Length - 1, 0)
                 If Debugx Then
                     msg = dr.Title & vbCrLf & _
-                        Pelsaza2X.MusicLabels.IdToLabelName(dr.LabelId, 4) & " " & sNumber & _
+                        Csds2X.MusicLabels.IdToLabelName(dr.LabelId, 4) & " " & sNumber & _
                         vbCrLf & "OutFilename = " & sOutFilename & vbCrLf & "IC = " & iPos
                     MyMsgBox2X.MyMsgBox2NoReturn(msg, MsgBoxStyle.OkOnly, "", MyMsgBox2X.MMB2.NONE, 0, 0, 0, "", "", "")
                 End If
@@ -272,7 +267,7 @@ Partial Friend Class frmMusicLoad
 
                     If iRs <= 0 Then
                         ProcessThisFlag = False
-                        sErr.AppendLine("Not found on web  --  " & Pelsaza2X.MusicLabels.IdToLabelName(dr.LabelId, 4) & " " & sNumber & "  --  " & dr.Title)
+                        sErr.AppendLine("Not found on web  --  " & Csds2X.MusicLabels.IdToLabelName(dr.LabelId, 4) & " " & sNumber & "  --  " & dr.Title)
                         If Debugx Then MsgBox("WebRecordId <= 0")
                         GoTo NextMusic
                     End If
@@ -355,7 +350,7 @@ Partial Friend Class frmMusicLoad
                 ' an integer and goes in unquoted.
                 sUpdate = sUpdate & " = '" & sOutFilename.Replace("'", "''") & "'"
                 sUpdate = sUpdate & " WHERE RecordId = " & iRs
-                lanlelix.WebExecSql.WebExecSql.ExecuteSqlStr(Me, dr.Title, sUpdate, Err, sMsg, 0)
+                WebExecSql.WebExecSql.ExecuteSqlStr(Me, dr.Title, sUpdate, Err, sMsg, 0)
                 If Err Then
                     sErr.AppendLine("WebSqlExecSqlStr error")
                 Else
@@ -403,7 +398,7 @@ NextMusic:
 
 
     Private Sub mnuFilterSortByTitle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFilterSortByTitle.Click
-        Pelsaza2X.MusicDatabase.FilterButtonSortByTitle(CurFilterButtonIndex)
+        Csds2X.MusicDatabase.FilterButtonSortByTitle(CurFilterButtonIndex)
     End Sub
 
 
@@ -411,7 +406,7 @@ NextMusic:
         Try
             ' Any exception while reading the filter leaves the menu item in its previous enabled
             ' state.
-            Dim fr As MusicDatabaseRoutX.MusicFilterRecordNew = Pelsaza2X.MusicDatabase.FilterButtonNthItemGet(CurFilterButtonIndex)
+            Dim fr As MusicDatabaseRoutX.MusicFilterRecordNew = Csds2X.MusicDatabase.FilterButtonNthItemGet(CurFilterButtonIndex)
 
             Dim bEnableSort As Boolean = True
             ' Sorting by title is offered unless the button is already sorted on Title with
@@ -439,13 +434,13 @@ NextMusic:
             If Not WebMiscRout.GotInternetConnection("MusicLoad.WebUploadRatingBpmDuration", True) Then
                 Exit Sub
             End If
-            If Not lanlelix.WebExecSql.WebExecSql.PromptForPassword(Me) Then
+            If Not WebExecSql.WebExecSql.PromptForPassword(Me) Then
                 Exit Sub
             End If
 
             Dim bTest As Boolean
 
-            Dim Rs As DatabasePelsazaX.MusicRecord
+            Dim Rs As DatabaseCsdsX.MusicRecord
 
             Dim Debug01 As Boolean = False
 
@@ -483,7 +478,7 @@ NextMusic:
                 k1 += 1
                 ip.TryDoEvents()
 
-                Rs = Pelsaza2X.MusicDatabase.RecordReadByUniqueId(arUniqueIds(k1), bTest, 1)
+                Rs = Csds2X.MusicDatabase.RecordReadByUniqueId(arUniqueIds(k1), bTest, 1)
 
                 If Rs.LabelId <= 0 Then
                     If Debug01 Then
@@ -537,4 +532,3 @@ NextMusic:
 
 
 End Class
-End Namespace

@@ -6,7 +6,6 @@ Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic
 
 
-Namespace Global.lanlelix
 Partial Friend Class frmMusicPlayer
     Inherits System.Windows.Forms.Form
 #Region "Windows Form Designer generated code "
@@ -801,4 +800,3 @@ Partial Friend Class frmMusicPlayer
     End Sub
 #End Region 
 End Class
-End Namespace

@@ -1,5 +1,4 @@
 Imports csds2
-Namespace Global.lanlelix
 Partial Class frmMusicQuicklist
     Inherits System.Windows.Forms.Form
 
@@ -57,7 +56,7 @@ Partial Class frmMusicQuicklist
         Me.mnuEditSelectInvert = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuSelectRandomRow = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuMusic = New System.Windows.Forms.ToolStripMenuItem
-        Me.mnuPelsazaMusicPlayer = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuCsdsMusicPlayer = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuDashIQO = New System.Windows.Forms.ToolStripSeparator
         Me.mnuSquareCueSheetDatabase = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuRoundCueSheetDatabase = New System.Windows.Forms.ToolStripMenuItem
@@ -128,9 +127,9 @@ Partial Class frmMusicQuicklist
         Me.GridView1 = New DevExpress.XtraGrid.Views.Grid.GridView
         Me.cmdClose = New System.Windows.Forms.Button
         Me.cmdLoad = New System.Windows.Forms.Button
-        Me.InProgressControl1 = New lanlelix.InProgressControl
-        Me.NowPlayingControl1 = New lanlelix.NowPlayingControl
-        Me.MusicControl1 = New lanlelix.MusicControl
+        Me.InProgressControl1 = New InProgressControl
+        Me.NowPlayingControl1 = New NowPlayingControl
+        Me.MusicControl1 = New MusicControl
         Me.TimerAfterNavigate = New System.Windows.Forms.Timer(Me.components)
         Me.panelFilterButton = New System.Windows.Forms.Panel
         Me.ContextMenuFilterButton = New System.Windows.Forms.ContextMenuStrip(Me.components)
@@ -458,17 +457,17 @@ Partial Class frmMusicQuicklist
         '
         'mnuMusic
         '
-        Me.mnuMusic.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuPelsazaMusicPlayer, Me.mnuDashIQO, Me.mnuSquareCueSheetDatabase, Me.mnuRoundCueSheetDatabase, Me.mnuLyricsDatabase, Me.mnuMusicDash1, Me.mnuMusicHistoryList, Me.mnuMusicDatabase, Me.mnuMusicSpecialEvents, Me.mnuMusicQueue, Me.ToolStripMenuItem14, Me.mnuMusicCompositeHistoryList, Me.mnuDashQOQ, Me.mnuMusicLabels})
+        Me.mnuMusic.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuCsdsMusicPlayer, Me.mnuDashIQO, Me.mnuSquareCueSheetDatabase, Me.mnuRoundCueSheetDatabase, Me.mnuLyricsDatabase, Me.mnuMusicDash1, Me.mnuMusicHistoryList, Me.mnuMusicDatabase, Me.mnuMusicSpecialEvents, Me.mnuMusicQueue, Me.ToolStripMenuItem14, Me.mnuMusicCompositeHistoryList, Me.mnuDashQOQ, Me.mnuMusicLabels})
         Me.mnuMusic.Name = "mnuMusic"
         Me.mnuMusic.Size = New System.Drawing.Size(59, 24)
         Me.mnuMusic.Text = "&Music"
         '
-        'mnuPelsazaMusicPlayer
+        'mnuCsdsMusicPlayer
         '
-        Me.mnuPelsazaMusicPlayer.Name = "mnuPelsazaMusicPlayer"
-        Me.mnuPelsazaMusicPlayer.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.M), System.Windows.Forms.Keys)
-        Me.mnuPelsazaMusicPlayer.Size = New System.Drawing.Size(359, 24)
-        Me.mnuPelsazaMusicPlayer.Text = "PELSAZA Music Player"
+        Me.mnuCsdsMusicPlayer.Name = "mnuCsdsMusicPlayer"
+        Me.mnuCsdsMusicPlayer.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.M), System.Windows.Forms.Keys)
+        Me.mnuCsdsMusicPlayer.Size = New System.Drawing.Size(359, 24)
+        Me.mnuCsdsMusicPlayer.Text = "CSDS Music Player"
         '
         'mnuDashIQO
         '
@@ -1245,4 +1244,3 @@ Partial Class frmMusicQuicklist
 
     End Sub
 End Class
-End Namespace

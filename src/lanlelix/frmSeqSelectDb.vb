@@ -6,7 +6,6 @@ Imports VB = Microsoft.VisualBasic
 Imports DevExpress.XtraGrid.Columns
 Imports DevExpress.XtraGrid.Views.Grid
 
-Namespace Global.lanlelix
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Friend Class frmSeqSelectDb
 	Inherits System.Windows.Forms.Form
 
@@ -48,95 +47,6 @@ Namespace Global.lanlelix
 	Public WithEvents mnuDashProp As System.Windows.Forms.ToolStripSeparator
 	Public WithEvents mnuFileHistoryPlaceHolder As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuDashFileHistory As System.Windows.Forms.ToolStripSeparator
-	Public WithEvents mnuClose As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuDatabase As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuSeqShowPosition As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuSeqDefinitions As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuDashHiddenShowPosition As System.Windows.Forms.ToolStripSeparator
-	Public WithEvents mnuSeqPrint As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuDashPopUpB As System.Windows.Forms.ToolStripSeparator
-	Public WithEvents mnuSeqAddToDance As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuSeqUpload As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuSeqDateEdit As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuDashOOQ As System.Windows.Forms.ToolStripSeparator
-	Public WithEvents mnuSeqProblems As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuSeqSwapHeadsSides As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuDashQQQZZ As System.Windows.Forms.ToolStripSeparator
-	Public WithEvents mnuSeqProperties As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuSequence As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuSeqColors As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuSeqFont As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuSeqInsertedFormationSize As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuDisplay As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuGrid As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents MainMenu1 As System.Windows.Forms.MenuStrip
-	Public WithEvents lblSeqId As System.Windows.Forms.Label
-	Public WithEvents lblCurrentDatabase As System.Windows.Forms.Label
-	Public WithEvents timerDoubleClick As System.Windows.Forms.Timer
-	Public WithEvents panelLeft As System.Windows.Forms.Panel
-	Public WithEvents txtIndex As System.Windows.Forms.TextBox
-	Public WithEvents txtStartIndex As System.Windows.Forms.TextBox
-	Public WithEvents txtEndIndex As System.Windows.Forms.TextBox
-	Public WithEvents lblIndexRange As System.Windows.Forms.Label
-	Public WithEvents lblIndex As System.Windows.Forms.Label
-	Public WithEvents lblEndIndex As System.Windows.Forms.Label
-	Public WithEvents lblStartIndex As System.Windows.Forms.Label
-	Public WithEvents panelIndex As System.Windows.Forms.Panel
-	Public WithEvents ToolbarDatabases As System.Windows.Forms.ToolStrip
-	Public WithEvents TabPage0 As System.Windows.Forms.TabPage
-	Public WithEvents chkPrintList As System.Windows.Forms.CheckBox
-	Public WithEvents RichTextBox1 As System.Windows.Forms.RichTextBox
-	Public WithEvents ToolbarSequence As System.Windows.Forms.ToolStrip
-	Public WithEvents lblParse As System.Windows.Forms.Label
-	Public WithEvents lblDateStr As System.Windows.Forms.Label
-	Public WithEvents lblSdFormat As System.Windows.Forms.Label
-	Public WithEvents TabPage1 As System.Windows.Forms.TabPage
-	Public WithEvents SSTab1 As System.Windows.Forms.TabControl
-	Public WithEvents GridControl1 As DevExpress.XtraGrid.GridControl
-	Public WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
-	Public WithEvents cmdCancel As System.Windows.Forms.Button
-	Public WithEvents cmdOK As System.Windows.Forms.Button
-	Public WithEvents cmdDateOpen As System.Windows.Forms.Button
-	Public WithEvents cmdDateClose As System.Windows.Forms.Button
-	Public WithEvents cmdPrior As System.Windows.Forms.Button
-	Public WithEvents GridControlDate As DevExpress.XtraGrid.GridControl
-	Public WithEvents GridView2 As DevExpress.XtraGrid.Views.Grid.GridView
-	Public WithEvents TimerButton As System.Windows.Forms.Timer
-	Public WithEvents mnuGridCustomize As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuSeqPropertiesEdit As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents ContextMenuDate As System.Windows.Forms.ContextMenuStrip
-	Public WithEvents mnuHiddenDateSettings As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
-	Public WithEvents mnuHiddenDateEditSingle As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuHiddenDateEditAllDatesForSeq As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents ToolbarNavigate As System.Windows.Forms.ToolStrip
-	Public WithEvents mnuDatesForThisSequence As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuShowProgression As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents ContextMenuButton As System.Windows.Forms.ContextMenuStrip
-	Public WithEvents mnuRemoveThisButton As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents ContextMenuDatabaseGrid As System.Windows.Forms.ContextMenuStrip
-	Public WithEvents mnuDatabaseDelete2 As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuDatabaseProperties2 As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuDatabaseBackgroundColor2 As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
-	Public WithEvents mnuDatabaseRename2 As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents lblDifficulty As System.Windows.Forms.Label
-	Public WithEvents lblRating As System.Windows.Forms.Label
-	Public WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
-	Public WithEvents mnuRefreshDatabaseList As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
-	Public WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
-	Public WithEvents mnuDatabaseCopy As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuDatabaseCopy2 As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents cmdPreviewClose As System.Windows.Forms.Button
-	Public WithEvents cmdPreviewOpen As System.Windows.Forms.Button
-	Public WithEvents panelContainer As System.Windows.Forms.Panel
-	Public WithEvents rtfPreview As System.Windows.Forms.RichTextBox
-	Public WithEvents mnuPreviewPane As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuDisplayShowPreviewPane As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
-	Public WithEvents mnuSeqFontNew As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnuDisplayColorsAndFonts As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
 	Public WithEvents mnuModifyList As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
@@ -272,4 +182,3 @@ Namespace Global.lanlelix
 
 	Private Const PREFIX_CMD_HISTORY As String = "cmdHistory"
 End Class
-End Namespace

@@ -1,5 +1,4 @@
 Imports csds2
-Namespace Global.lanlelix
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmSnapEditCallName
     Inherits System.Windows.Forms.Form
@@ -502,4 +501,3 @@ Partial Class frmSnapEditCallName
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
 End Class
-End Namespace

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 Imports csds2
-Namespace Global.lanlelix
 Friend Class frmSnapEditCallName
 	Inherits System.Windows.Forms.Form
     Public FromWhere As ADDREC2X.EnumFromTypes
@@ -551,4 +550,3 @@ Friend Class frmSnapEditCallName
         zt = False
     End Sub
 End Class
-End Namespace

@@ -7,65 +7,8 @@ Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.Data
 Imports DevExpress.XtraGrid
 
-Namespace Global.lanlelix
 Partial Friend Class frmSnapShowMeViaPandC
 	Inherits System.Windows.Forms.Form
-
-    Public ToolTip1 As System.Windows.Forms.ToolTip
-
-    Public WithEvents comboPrefix As System.Windows.Forms.ComboBox
-    Public WithEvents Toolbar1 As System.Windows.Forms.ToolStrip
-    Public WithEvents lblHelpItalic As System.Windows.Forms.Label
-    Public WithEvents lblNMatch As System.Windows.Forms.Label
-
-    Public ListName As String
-    Public FindOtherVal As Integer
-    Public OrigStateData As StateDataRecord
-
-    Private Const MAX_N_HANDL As Integer = 20
-
-
-    Private Const FIELDNAME_UNIQUEID As String = "ID"
-    Private Const FIELDNAME_LEVEL As String = "Level"
-    Private Const FIELDNAME_CALL_NAME As String = "Call"
-    Private Const FIELDNAME_FLAG_FUZZY As String = "Flags"
-    Private Const FIELDNAME_NUM_DANCER As String = "Dancers"
-    Private Const FIELDNAME_LAST_SNAPSHOT_USED As String = "LastSnapshot"
-
-    Private Const GRID_SAVE As String = "SnapShow2"
-
-    Private LoadDataIpFlag As Boolean
-    Private SpecialCaseFlag As Boolean
-
-    Private KeepSearchingFlag As Boolean
-    Private UnloadRequestedFlag As Boolean
-
-    Private PrefixHandl() As Short
-    Private PrefixNHandl As System.Int32
-    Private SuffixHandl() As Short
-    Private SuffixNHandl As System.Int32
-
-    Private GridLeft As Integer
-    Private GridTop As Integer
-    Private GridWidth As Integer
-
-    Private MeGridInfo As clsGridDataInformation
-    Private GridDataTable As System.Data.DataTable
-
-    Private AfterStateData As StateDataRecord
-
-    Private Enum EnumFilterToApply
-        None
-        Heads
-        NDancer
-        Level
-    End Enum
-    Private FilterToApply As EnumFilterToApply
-
-    Private Const PREFIX_CMD_SHOWDEF As String = "cmdShowDef"
-    Private cmdShowDef() As System.Windows.Forms.Button
-
-    Private TB() As Integer
 
     ''' <summary>
     ''' These values index TB. The last member, dimension, equals the number of toolbar buttons,
@@ -257,7 +200,7 @@ Partial Friend Class frmSnapShowMeViaPandC
     End Sub
 
     Private Sub MeGridCustomize()
-        XtraGridCustomize(GridControl1, MeGridInfo, "Snap Find By Call And Prefix", PELSAZA1.OutputFolder)
+        XtraGridCustomize(GridControl1, MeGridInfo, "Snap Find By Call And Prefix", CSDS1.OutputFolder)
 
     End Sub
 
@@ -515,4 +458,3 @@ Partial Friend Class frmSnapShowMeViaPandC
     End Sub
 
 End Class
-End Namespace

@@ -1,48 +1,8 @@
 Imports csds2
-Namespace Global.lanlelix
 Partial Friend Class frmSnapShowMeViaPandC
     Inherits System.Windows.Forms.Form
 
 #Region "Windows Form Designer generated code "
-	Friend WithEvents GridControl1 As DevExpress.XtraGrid.GridControl
-	Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
-	Friend WithEvents cmdClose As System.Windows.Forms.Button
-	Friend WithEvents cmdSearchOther As System.Windows.Forms.Button
-	Friend WithEvents cmdStartSearch As System.Windows.Forms.Button
-	Friend WithEvents cmdClearAndStart2 As System.Windows.Forms.Button
-	Friend WithEvents cmdEditList As System.Windows.Forms.Button
-	Friend WithEvents cmdResetList As System.Windows.Forms.Button
-	Friend WithEvents cmdClearSuffix As System.Windows.Forms.Button
-	Friend WithEvents cmdClearPrefix As System.Windows.Forms.Button
-	Friend WithEvents cmdAfterOpen As System.Windows.Forms.Button
-	Friend WithEvents cmdAfterClose As System.Windows.Forms.Button
-    Public WithEvents panelDefinitions As System.Windows.Forms.Panel
-    Public WithEvents lblDefHidden As System.Windows.Forms.Label
-	Friend WithEvents InProgressControl1 As lanlelix.InProgressControl
-	Friend WithEvents PictureAfter As System.Windows.Forms.PictureBox
-	Friend WithEvents PictureBefore As System.Windows.Forms.PictureBox
-    Public WithEvents lblAfter As System.Windows.Forms.Label
-    Public WithEvents rtfPreviousCall As System.Windows.Forms.RichTextBox
-    Public WithEvents lblPreviousCallHeader As System.Windows.Forms.Label
-    Public WithEvents lblPreviousCall As System.Windows.Forms.Label
-	Friend WithEvents TimerAfterNavigate As System.Windows.Forms.Timer
-	Friend WithEvents PanelLowerRight As System.Windows.Forms.Panel
-	Friend WithEvents cmdGetout As System.Windows.Forms.Button
-	Friend WithEvents cmdExecute As System.Windows.Forms.Button
-	Friend WithEvents cmdGridCollapseAll As System.Windows.Forms.Button
-	Friend WithEvents cmdGridExpandAll As System.Windows.Forms.Button
-	Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
-	Friend WithEvents mnuRemove As System.Windows.Forms.ToolStripMenuItem
-	Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
-	Friend WithEvents mnuView As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents lblF1 As System.Windows.Forms.Label
-    Public WithEvents lblF4 As System.Windows.Forms.Label
-    Public WithEvents lblF3 As System.Windows.Forms.Label
-    Public WithEvents lblF2 As System.Windows.Forms.Label
-    Friend WithEvents cmdFilterNDancer As System.Windows.Forms.Button
-    Friend WithEvents cmdFilterHeads As System.Windows.Forms.Button
-    Friend WithEvents cmdFilterLevel As System.Windows.Forms.Button
-	Friend WithEvents cmdUseRangeEdit As System.Windows.Forms.Button
 #End Region 
 	
 	Private Sub chkFuzzy_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkFuzzy.CheckStateChanged
@@ -236,4 +196,3 @@ Partial Friend Class frmSnapShowMeViaPandC
 	End Sub
 	
 End Class
-End Namespace

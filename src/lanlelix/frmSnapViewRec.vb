@@ -12,7 +12,6 @@ Imports DevExpress.XtraGrid
 Imports DevExpress.XtraEditors
 #End Region
 
-Namespace Global.lanlelix
 Partial Friend Class frmSnapViewRec
     Inherits System.Windows.Forms.Form
 
@@ -819,7 +818,7 @@ Partial Friend Class frmSnapViewRec
                 If MirrorFlag Then
                     ' The conversion works on a copy so that NewSnapData, already saved for the
                     ' clone, is not turned into mirror data.
-                    MirrorSnapData = DatabasePelsazaX.CopyOfSnapDataRecord(NewSnapData)
+                    MirrorSnapData = DatabaseCsdsX.CopyOfSnapDataRecord(NewSnapData)
                     Call SnapDataConvertX.SnapDataConvertToMirror(MirrorSnapData)
                     ' The mirror is saved with the roles swapped: its own handles as the call and
                     ' the clone's handles as its mirror, with the same flag mask, priority and
@@ -945,4 +944,3 @@ Partial Friend Class frmSnapViewRec
     End Sub
 #End Region
 End Class
-End Namespace

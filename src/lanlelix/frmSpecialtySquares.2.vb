@@ -1,70 +1,8 @@
 Option Compare Text
 
 Imports csds2
-Namespace Global.lanlelix
 Partial Public Class frmSpecialtySquares
     Inherits System.Windows.Forms.Form
-
-    ''' <summary>
-    ''' Layout selected by the caller: 6 Hollis kaleidoscope, 7 progressive, 8 Brandt kaleidoscope,
-    ''' 9 tandem, 10 Becket contra, 11 improper contra, 12 Sicilian circle, 13 hex, 14 triangle, 15
-    ''' six-couple, 16 exploding.
-    ''' </summary>
-    Friend PassedSeqType As Integer
-    Public PassedSeqDbName As String
-    ''' <summary>
-    ''' A non-empty PassedSeqDbName together with an index above 0 means the sequence was opened
-    ''' from the database.
-    ''' </summary>
-    Public PassedSeqIndex As Integer
-
-
-    Private Const REG_PROGSQR_NROW As String = "ProgSqNRow"
-    Private Const REG_PROGSQR_NCOL As String = "ProgSqNCol"
-    Private Const REG_PROGSQR_CONTRA_BECKET_NBOX As String = "ProgSqContraBecketNBox"
-    Private Const REG_PROGSQR_CONTRA_IMPROPER_NBOX As String = "ProgSqContraNormalNBox"
-    Private Const REG_PROGSQR_SICILIAN_NBOX As String = "ProgSqSicilianNBox"
-
-    Private Const REG_PROGSQR_EXTRA_COLORS As String = "ProgSqExtraColors"
-    Private Const REG_PROGSQR_EXTRA_IDENTIFIERS As String = "ProgSqExtraIdentifiers"
-    Private Const REG_FONT_SIZE As String = "ProgSqFontSize"
-    Private Const REG_FONT_NAME As String = "ProgSqFontName"
-    Private Const REG_DANCER_SIZE As String = "ProgSqDancerSize"
-
-
-    Private CanSearchForGetoutFlag As Boolean
-    Private LoadedFlag As Boolean
-    Private MeAbortFlag As Boolean ' my form load event ends prematurely
-    Private ExplodingState As EnumExplodingState
-
-    Private NDancer As Integer
-    Private NSet As Integer
-    Private DancerSize As Integer
-    Private LastSnapshotRecordIndex As Integer
-    Private SsMaxLevelIndex As Integer
-    Private MeFontSize As Single
-    Private MeFontName As String
-    Private LastSavedText As String
-    Private WhatStr As String
-
-    ''' <summary>
-    ''' Indexed (row, column) from 1 for progressive squares. Cell (1, 1) is the one actually
-    ''' danced.
-    ''' </summary>
-    Private ProgStateData(,) As StateDataRecord
-    ''' <summary>
-    ''' One record per set or box, indexed from 1.
-    ''' </summary>
-    Private StateData() As StateDataRecord
-
-    Private NRow As Integer ' number of rows in Progresive Sequence
-    Private NCol As Integer ' number of columns
-
-    Private ExtraDisplayFlag As Boolean
-    Private ExtraColorsFlag As Boolean
-    Private ExtraIdentifiersFlag As Boolean
-
-    Private ExplodingColorDisabled As Color
 
     Private Sub Me_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim ShowFlag As Boolean
@@ -659,4 +597,3 @@ Partial Public Class frmSpecialtySquares
         Dim MoveOk As Boolean = MoveOn()
     End Sub
 End Class
-End Namespace

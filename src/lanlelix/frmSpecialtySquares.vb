@@ -1,51 +1,6 @@
 Imports csds2
-Namespace Global.lanlelix
 Partial Public Class frmSpecialtySquares
     Inherits System.Windows.Forms.Form
-
-    Friend WithEvents mnuViewFormationBitmap As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ContextMenuToolbarSaveAs As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents mnuSaveAsText2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuSaveAsRtf2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuSeqDatabaseWriteNewSeq2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ContextMenuText As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents mnuCopyTextToClipboard2 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents panelDone As System.Windows.Forms.Panel
-    Public WithEvents rtfProcessed As System.Windows.Forms.RichTextBox
-    Public WithEvents lblNLines As System.Windows.Forms.Label
-    Public WithEvents lblHeader As System.Windows.Forms.Label
-    Public WithEvents panelEditHelp As System.Windows.Forms.Panel
-    Public WithEvents lblCurrentItem As System.Windows.Forms.Label
-    Friend WithEvents mnuNumberOfBoxes As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuNumberOfRowsAndColumns As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuDashNSet As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuExtraColors As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PanelExplodingInner As System.Windows.Forms.Panel
-    Friend WithEvents PictureBox5 As System.Windows.Forms.PictureBox
-    Friend WithEvents PictureBox6 As System.Windows.Forms.PictureBox
-    Friend WithEvents PictureBox7 As System.Windows.Forms.PictureBox
-    Friend WithEvents PictureBox8 As System.Windows.Forms.PictureBox
-    Friend WithEvents PictureBox9 As System.Windows.Forms.PictureBox
-    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuSaveAsCopyTextToClipboard As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuDashBefExtraColors As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuExtraIdentifiers As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PictureComposite As System.Windows.Forms.PictureBox
-    Friend WithEvents mnuHelpExplodingSquares As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents cmdHexAdjust As System.Windows.Forms.Button
-    Friend WithEvents PopupText As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents mnuPopupCopyProcessedTextToClipboard As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuiuPopupCopyAllTextToClipboard As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuAddToDance As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents PanelKaleidoExtra As System.Windows.Forms.Panel
-    Friend WithEvents cmd34 As System.Windows.Forms.Button
-    Friend WithEvents cmd24 As System.Windows.Forms.Button
-    Friend WithEvents cmd23 As System.Windows.Forms.Button
-    Friend WithEvents cmd14 As System.Windows.Forms.Button
-    Friend WithEvents cmd13 As System.Windows.Forms.Button
-    Friend WithEvents cmd12 As System.Windows.Forms.Button
-
 
     ''' <summary>
     ''' Activated fires every time the form regains focus. The flag limits sizing, nav-button update
@@ -184,4 +139,3 @@ Partial Public Class frmSpecialtySquares
 
 
 End Class
-End Namespace

@@ -1,5 +1,5 @@
 Imports csds2
-Imports lanlelix.ExecuteCall1X.XEQ
+Imports csds2.ExecuteCall1X.XEQ
 Imports IWshRuntimeLibrary
 Imports Shell32
 Imports System.ComponentModel
@@ -12,103 +12,12 @@ Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraGrid
 Imports System.Drawing.Printing
 
-Namespace Global.lanlelix
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmWebChoreoDatabase
     Inherits System.Windows.Forms.Form
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
-
-    ''' <summary>
-    ''' Assigning a WithEvents field attaches the Handles methods for that object and detaches them
-    ''' from the object the field held before. Replacing one of these controls at run time therefore
-    ''' moves its event handlers with it.
-    ''' </summary>
-    Friend WithEvents cmdPreviewOpen As System.Windows.Forms.Button
-    Friend WithEvents InProgressControl1 As lanlelix.InProgressControl
-    Friend WithEvents GridControl1 As DevExpress.XtraGrid.GridControl
-    Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
-    Friend WithEvents panelContainer As System.Windows.Forms.Panel
-    Friend WithEvents cmdPreviewClose As System.Windows.Forms.Button
-    Friend WithEvents rtfPreview As System.Windows.Forms.RichTextBox
-    Friend WithEvents Toolbar1 As System.Windows.Forms.ToolStrip
-    Friend WithEvents lblUniqueId As System.Windows.Forms.Label
-    Friend WithEvents MainMenu1 As System.Windows.Forms.MenuStrip
-    Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuAutoUpdateFromWeb As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuEditOnWeb As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuDeleteItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuDash1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuDatabaseProperties As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuFileClose As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuDisplay As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuDisplayFontSize As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuDashDisplay1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuDisplayShowPreviewPane As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuGrid As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuGridCustomize As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuView As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuViewOnWeb As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuTools As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuClearContents As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ContextMenuGrid As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents mnuViewOnWeb2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents TimerAfterNavigate As System.Windows.Forms.Timer
-    Friend WithEvents TimerFtt As System.Windows.Forms.Timer
-    Friend WithEvents cmdClose As System.Windows.Forms.Button
-    Friend WithEvents cmdGridCollapseAll As System.Windows.Forms.Button
-    Friend WithEvents cmdGridExpandAll As System.Windows.Forms.Button
-    Friend WithEvents ToolStripMenuItemToolsSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuProofreadAllNonproofread As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents cmdAdminPage As System.Windows.Forms.Button
-    Friend WithEvents ToolStripMenuItemPopupSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuHandleList As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuHandleList2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuShowProgression As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuShowProgression2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuFindByID As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuEditOnWeb2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuDeleteItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents cmdShowProgression As System.Windows.Forms.Button
-    Friend WithEvents mnuPrint2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuPrint As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuExport2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuExport As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuCopyTextToClipboard As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuCopyTextToClipboard2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuProofreadGraphics As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuProofreadGraphics2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuNewSequenceGraphics As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuValidateHandleListVsLevel As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuParseItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuParseItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuEditParseDatabase As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuCleanUpAll As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuFindSequencesStartingWithSides As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuParseRecordsAndUpdateWebIfNecessary As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuUpdateAuthorTableFromWeb As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuUpdateItemFromWeb As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuUpdateItemFromWeb2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuDashOne As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuParseTextString As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuDashTwo As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuEditListDatabase As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuToolsUpdateAdminWebFiles As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents WebBrowserAdmin As System.Windows.Forms.WebBrowser
-    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuToolsUpdateWebSeqDatabases As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuProofreadItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuProofreadItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuToolsAll3 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuToolsParseAll As System.Windows.Forms.ToolStripMenuItem
 
   ''' <summary>
   ''' The delimiter has a space on each side, so joined pieces never touch the two dots.
@@ -138,7 +47,6 @@ Partial Public Class frmWebChoreoDatabase
 #Region " Database table definitions (start)"
   '~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~
 
-  Const FIELDNAME_KEYID As String = "ID"                                ' 042113
   ''' <summary>
   ''' Code that uses these constants sees only the string values. Changing a value changes every use
   ''' of the constant at once, and the constant name can stay the same.
@@ -173,13 +81,7 @@ Partial Public Class frmWebChoreoDatabase
 
   Dim GridDataTable As DataTable                                          ' 042013
 
-  ''' <summary>
-  ''' AllThreeFlag and AllThreeDebugThisFlag start False. AllThreeDebugIndex starts at 0 as an
-  ''' Integer default.
-  ''' </summary>
-  Dim AllThreeFlag As Boolean = False                                     ' 021013
   Dim AllThreeDebugThisFlag As Boolean = False                            ' 010914
-  Dim AllThreeDebugIndex As Integer
 
   Dim CleanUpGotConnectionFlag As Boolean = True
 
@@ -243,20 +145,12 @@ Partial Public Class frmWebChoreoDatabase
 #Region " ParseAllRecords variables (start)"
   '~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~
 
-  Dim PaOutStr As StringBuilder                                           ' 032413
-
-  ''' <summary>
-  ''' PaRecordset is also Nothing until code assigns it.
-  ''' </summary>
-  Dim PaRecordset As dao.Recordset
-
-  Dim PaCurStateData As DatabasePelsazaX.StateDataRecord
+  Dim PaCurStateData As DatabaseCsdsX.StateDataRecord
 
   ''' <summary>
   ''' PaIRec and PaCount both start at 0 too.
   ''' </summary>
   Dim PaIRec As Integer
-  Dim PaCount As Integer
 
   ''' <summary>
   ''' This array has 13 slots, indexes 0 through 12 inclusive. An index of 13 throws
@@ -293,4 +187,3 @@ Partial Public Class frmWebChoreoDatabase
     End Sub
 
 End Class
-End Namespace

@@ -1,5 +1,4 @@
 Imports csds2
-Namespace Global.lanlelix
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmXtraGridCustomize
     Inherits System.Windows.Forms.Form
@@ -518,4 +517,3 @@ Partial Class frmXtraGridCustomize
     Friend WithEvents cmdPreviewFont As System.Windows.Forms.Button
     Friend WithEvents cmdReport As System.Windows.Forms.Button
 End Class
-End Namespace

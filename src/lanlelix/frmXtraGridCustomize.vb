@@ -2,7 +2,6 @@ Imports csds2
 Imports System.Text             '...needed for 'StringBuilder'.
 Imports DevExpress.XtraGrid
 
-Namespace Global.lanlelix
 ''' <summary>
 ''' Settings take effect on the grid immediately, through the XtraGridRout1X calls, with no separate
 ''' apply step. GridControl and GridInfo must be assigned before Show.
@@ -664,4 +663,3 @@ Public Class frmXtraGridCustomize
     End Sub
 
 End Class
-End Namespace

@@ -1,0 +1,176 @@
+Module CSDSINITX
+    ' Start-up of the program, the mirror of CSDSTERMX.CsdsTerm: frmMain's timerLoad runs CsdsInit
+    ' once the main window shows. OkayFlag False means the program must end (no data folder, or
+    ' the user cancelled the user key dialogs).
+
+    Private Const REG_RUN_FROM_PORTABLE_DRIVE_FLAG As String = "RunFromPortableDriveFlag"
+
+    Public Sub CsdsInit(ByRef OkayFlag As Boolean)
+        OkayFlag = False
+        If CsdsInitIpFlag Then Exit Sub
+        CsdsInitIpFlag = True
+        Try
+            StartupDebugFlag = GetSwitchX.CommandLineSwitchExists("/debug")
+
+            ' Data folder; Cancel in frmAppFolder ends the program.
+            MainX.MainCurrentlyProcessing("Locating data folder", False)
+            Dim FolderOkay As Boolean
+            AppDataFolderX.GetAppDataFolder(frmMain, CSDS1.PROGRAM_NAME, "", FolderOkay, 0S)
+            If Not FolderOkay Then Exit Try
+            MeFoldersInit()
+            PortableDriveInit()
+
+            ' Licence: users of userinfo.mdb, then the user key of this machine.
+            MainX.MainCurrentlyProcessing("Checking user key", False)
+            Dim NotExistFlag As Boolean
+            USERROUTX.UserInfoGetPathname(NotExistFlag, 0S)
+            USERROUTX.UserInfoRead(USERROUTX.LM_CSDS)
+            CsdsVersionChangedFlag = (RegistryX.RegistryReadString(USERROUTX.REG_REVISION, "") <> Misc.ProgramVersion(1))
+            Dim LicenseOkay As Boolean
+            USERROUTX.UserGetLicensedUser(USERROUTX.LM_CSDS, CsdsVersionChangedFlag, LicenseOkay, 0S)
+            If Not LicenseOkay Then Exit Try
+            If StartupDebugFlag Then CsdsX.StartupDebug(1)
+
+            MeStep("Reading settings", Sub() IniFileX.CsdsRegistryRead())
+            MeStep("Opening databases", AddressOf MeDatabasesOpen)
+            MeStep("Reading histories", AddressOf MeHistoriesInit)
+            If StartupDebugFlag Then CsdsX.StartupDebug(2)
+            MeStep("Opening parse database", Sub() PARSROUTX.ParseDatabaseOpen(0S))
+            MeStep("Opening snapshot database", Sub() SnapDbRout.SnapDatabaseOpen())
+            If MainAbortProgramFlag Then Exit Try
+            MeStep("Reading settings", AddressOf MeSettingsRead)
+            If StartupDebugFlag Then CsdsX.StartupDebug(3)
+            MeStep("", Sub() UpdateProgram.BackgroundCheckForExeUpdate())
+            OkayFlag = True
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        Finally
+            CsdsInitIpFlag = False
+            MainX.MainCurrentlyProcessing("", False)
+        End Try
+    End Sub
+
+    ' One step of the start-up: a failure is reported and the start goes on with the next step.
+    Private Sub MeStep(ByVal What As String, ByVal Work As Action)
+        Try
+            If What.Length > 0 Then MainX.MainCurrentlyProcessing(What, False)
+            Work()
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, What)
+        End Try
+    End Sub
+
+    ' The program's files lie in the data folder; the folders that Preferences lets the user
+    ' choose are kept in the registry.
+    Private Sub MeFoldersInit()
+        Dim DataFolder As String = AppDataFolderX.AppDataFolder.TrimEnd("\"c)
+        MdbFolder = DataFolder
+        AbbrevFolder = DataFolder
+        CallerlabFolder = DataFolder
+        DanceFolder = DataFolder
+        GetoutFolder = DataFolder
+        LabelsFolder = DataFolder
+        ParseFolder = DataFolder
+        PermuteFolder = DataFolder
+        PictureFolder = DataFolder
+        SeqFolder = DataFolder
+        SnapshotFolder = DataFolder
+        OutputFolder = RegistryX.RegistryReadString(REG_OUTPUT_FOLDER, DataFolder)
+        TempFolder = RegistryX.RegistryReadString(REG_TEMP_FOLDER, System.IO.Path.GetTempPath.TrimEnd("\"c, "/"c))
+        If Not NorleniaMisc.ExistFolder(TempFolder) Then TempFolder = DataFolder
+        HtmlTempFolder = TempFolder
+        Mp3Folder = RegistryX.RegistryReadString(REG_MP3_FOLDER, "")
+        CueSheetFolder = RegistryX.RegistryReadString(REG_CUE_SHEET_FOLDER, "")
+        LyricsFolder = RegistryX.RegistryReadString(REG_LYRICS_FOLDER, "")
+        DocumentFolder = RegistryX.RegistryReadString(REG_DOCUMENT_FOLDER, "")
+    End Sub
+
+    ' The global objects of Csds2X; their constructors and Init open their own files.
+    Private Sub MeDatabasesOpen()
+        DanceManager = New clsDanceManager
+        DatesDatabase = New clsDatesDatabase
+        MusicDatabase = New clsMusicDatabase
+        MusicDatabase.Init(True)
+        EditMusicDatabase = New clsMusicDatabase
+        EditMusicDatabase.Init(False)
+        MusicFlags = New clsMusicFlags
+        MusicLabels = New clsMusicLabels
+        MusicHistory = New clsMusicHistory
+        MusicQueue = New clsMusicList(MusicX.EnumMusicListType.MusicQueue)
+        MusicSpecialEvents = New clsMusicList(MusicX.EnumMusicListType.SpecialEvents)
+        MusicQuick = New clsMusicQuick
+        MusicQuick.RegistryRead()
+        MusicQuick.DataRead(1S)
+        ContraCallsDatabase = New clsContraCallsDatabase
+        ContraCallsDatabase.Init()
+        HelpDatabase = New clsHelpDatabase
+        HelpDatabase.DatabaseOpen(CSDS_HELP_DATABASE_PROGRAM_ID, FileRoutX.FolderAndFilename(MdbFolder, "Help.mdb"), 1S)
+        FaqDatabase = New clsFaqDatabase
+        FaqDatabase.DatabaseOpen(FileRoutX.FolderAndFilename(MdbFolder, "faq.mdb"))
+        ListDatabase = New clsListDatabase
+        ListDatabase.DatabaseOpen(0)
+        AbbreviationDatabase = New clsAbbreviationDatabase
+        AbbreviationDatabase.DatabaseOpen(CS.OpenFlagEnum.NORMAL)
+        CueSheetDatabase = New clsCueSheetDatabase
+        CueSheetDatabase.Init()
+        DefinitionDatabase = New clsDefinitionDatabase
+        Dim DefinitionErrorFlag As Boolean
+        DefinitionDatabase.DatabaseOpen(DefinitionErrorFlag)
+        LyricsDatabase = New clsLyricsDatabase
+        PartsDatabase = New clsPartsDatabase
+        PartsDatabase.Init()
+        WebChoreoDatabase = New clsWebChoreoDatabase
+        SeqDatabaseList = New clsSeqDatabaseList
+        TipTimer = New clsTipTimer
+    End Sub
+
+    ' Recent sequences, the sequence print list and recent dances (shown in the Dance menu).
+    Private Sub MeHistoriesInit()
+        SeqHistory = New clsHistory
+        SeqHistory.RegistryKey = "SeqHistory"
+        SeqHistory.RegistryRead("")
+        SeqPrintList = New clsPrintList
+        SeqPrintList.Init(8)
+        SeqPrintList.OpenIt(FileRoutX.FolderAndFilename(SeqFolder, "PrintList.dat"))
+        DanceHistory = New clsDanceHistory
+        frmMain.DanceHistoryUpdateMenu()
+    End Sub
+
+    ' Settings of the parts of the program that read theirs once, at start-up.
+    Private Sub MeSettingsRead()
+        SeqLastEditedX.SeqLastEditedInit()
+        DanceViewX.DanceViewRegistryRead()
+        DanceGridDataX.DanceGridDataRead()
+        WebBrowserRoutX.WebBrowserRegistryRead()
+        MusicX.MusicInitSoundFileType()
+        MyMsgBox2X.ImageListForMsgBoxInitialize()
+        MyMsgBox2X.InitializeMmb2Me(frmMain.PictureCsds32.Image)
+        LISTVIEWX.ListViewColorRegistryRead()
+    End Sub
+
+    ' Run from a portable (USB) drive: the drive letter of the program replaces the one stored in
+    ' music pathnames (see MusicX), and the main window says so.
+    Public Sub PortableDriveInit()
+        Try
+            RunFromPortableDriveFlag = RegistryX.RegistryReadBoolean(REG_RUN_FROM_PORTABLE_DRIVE_FLAG, False)
+            PortableDriveLetter = String.Empty
+            Dim ExeFolder As String = NorleniaMisc.AppExeFolder()
+            If RunFromPortableDriveFlag AndAlso InStr(ExeFolder, ":") = 2 Then PortableDriveLetter = ExeFolder.Substring(0, 2).ToUpper
+            With frmMain.lblPortableDrive
+                .Text = "Portable drive " & PortableDriveLetter
+                .Visible = RunFromPortableDriveFlag
+            End With
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    Public Sub PortableDriveTerm()
+        Try
+            If Not MainAbortProgramFlag Then RegistryX.RegistryWriteBoolean(REG_RUN_FROM_PORTABLE_DRIVE_FLAG, RunFromPortableDriveFlag)
+            PortableDriveLetter = String.Empty
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+End Module

@@ -1,0 +1,72 @@
+''' <summary>
+''' Whether a snapshot record can be reached: its call is executed on its before formation and
+''' the record the engine answers with is compared with it.
+''' </summary>
+Module SnapValidateAccess
+
+    Private Const NOT_REACHED As String = "NOT REACHED"
+
+    Public Function GetActiveStr(ByVal ActiveFlag As Boolean, ByVal ShortFlag As Boolean) As String
+        If ShortFlag Then Return If(ActiveFlag, "A", "-")
+        Return If(ActiveFlag, "Active", "Inactive")
+    End Function
+
+    ''' <summary>
+    ''' Handl(1..NHandl) gets the record's handle list and Message the report. Style 256 runs the
+    ''' engine in debug mode.
+    ''' </summary>
+    Public Sub SnapValidateIsolatedSingleRecord(ByRef SnapRec As DatabaseCsdsX.SnapshotRecord, ByVal IRec4 As Integer, ByRef Handl() As Short, ByRef NHandl As Integer, ByRef Message As String, ByVal Style As Short)
+        Dim Bef, Aft, NewSD As DatabaseCsdsX.StateDataRecord
+        Dim Found As ExecuteCall1X.FoundInfoRecord
+        Dim ECR As ExecuteCall1X.ExecuteCallRecord
+        Dim Name As String
+        Dim I As Integer
+        Try
+            If Handl Is Nothing OrElse Handl.Length < 21 Then ReDim Handl(20)
+            XYZTOXYZX.SnapRecExtractHandleList(SnapRec, NHandl, Handl)
+            Name = PARSROUTX.HandleListToCallName(Handl, NHandl)
+            If NHandl <= 0 Then
+                Message = "Record " & CStr(IRec4) & " has no handles."
+                Exit Sub
+            End If
+            Bef = SNAPROUTX.SnapRecToStateData(SnapRec, SNAPROUTX.EnumBeforeAfter.BEFORE)
+            Aft = SNAPROUTX.SnapRecToStateData(SnapRec, SNAPROUTX.EnumBeforeAfter.AFTER)
+            NewSD = New DatabaseCsdsX.StateDataRecord
+            NewSD.Initialize()
+            ECR = ExecuteCall1X.ExecuteCallInit("SnapValidateAccess")
+            ECR.DebugFlag = (Style And 256) <> 0
+            ExecuteCall1X.ExecuteCall(ECR, Bef, NewSD, Handl, NHandl, Found, ExecuteCall1X.XEQ.NO_PROMPT)
+            Message = "Record " & CStr(IRec4) & "  (master " & CStr(SnapRec.MasterUniqueId) & ")" & vbCrLf & Name & vbCrLf & vbCrLf
+            If Not Found.FoundFlag Then
+                Message &= NOT_REACHED & ": the call is not found (" & Found.FailReason.ToString & ")."
+            ElseIf Found.FoundSnapshotRecIndex = IRec4 Then
+                Message &= "Reached: the call uses this record."
+            Else
+                Message &= NOT_REACHED & ": the call is answered by " & If(Found.FoundSnapshotRecIndex > 0, "record " & CStr(Found.FoundSnapshotRecIndex) & " (master " & CStr(Found.FoundSnapshotMasterId) & ")", Found.FailReason.ToString) & "."
+                For I = 1 To Aft.NDancer
+                    If NewSD.X(I) <> Aft.X(I) OrElse NewSD.Y(I) <> Aft.Y(I) OrElse NewSD.Facing(I) <> Aft.Facing(I) Then
+                        Message &= vbCrLf & "That result differs from this record's after formation."
+                        Exit For
+                    End If
+                Next I
+            End If
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows the report's failures in red.
+    ''' </summary>
+    Public Sub SnapValidateRtfUpdate(ByVal Rtb As System.Windows.Forms.RichTextBox)
+        Dim P As Integer = Rtb.Find(NOT_REACHED)
+        Do While P >= 0
+            Rtb.Select(P, NOT_REACHED.Length)
+            Rtb.SelectionColor = Color.Red
+            If P + NOT_REACHED.Length >= Rtb.TextLength Then Exit Do
+            P = Rtb.Find(NOT_REACHED, P + NOT_REACHED.Length, RichTextBoxFinds.None)
+        Loop
+        Rtb.Select(0, 0)
+    End Sub
+
+End Module

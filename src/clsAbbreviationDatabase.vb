@@ -1,0 +1,2 @@
+Public Class clsAbbreviationDatabase
+End Class

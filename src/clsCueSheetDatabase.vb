@@ -1,0 +1,2 @@
+Public Class clsCueSheetDatabase
+End Class

@@ -1,0 +1,2 @@
+Public Class clsDefinitionDatabase
+End Class

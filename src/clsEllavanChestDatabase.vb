@@ -1,0 +1,2 @@
+Public Class clsEllavanChestDatabase
+End Class

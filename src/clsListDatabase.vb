@@ -1,0 +1,2 @@
+Public Class clsListDatabase
+End Class

@@ -1,0 +1,2 @@
+Public Class clsLyricsDatabase
+End Class

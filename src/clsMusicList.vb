@@ -1,0 +1,2 @@
+Public Class clsMusicList
+End Class

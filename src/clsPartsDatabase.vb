@@ -1,0 +1,2 @@
+Public Class clsPartsDatabase
+End Class

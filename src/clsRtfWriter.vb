@@ -1,0 +1,61 @@
+''' <summary>
+''' Writes formatted text into a RichTextBox: each Append uses the current font, colour and indent.
+''' </summary>
+Friend Class clsRtfWriter
+  Private Rtb As RichTextBox
+  Public FontName As String = "Microsoft Sans Serif"
+  Public FontSize As Single = 10
+  Public FontBold As Boolean = False
+  Public ForeColor As Color = Color.Black
+  ''' <summary>Left indent in pixels.</summary>
+  Public Indent As Integer = 0
+
+  Public Sub New(ByVal RichTextBox1 As RichTextBox)
+    Rtb = RichTextBox1
+    If Rtb.Font IsNot Nothing Then
+      FontName = Rtb.Font.Name
+      FontSize = Rtb.Font.Size
+    End If
+  End Sub
+
+  Public Sub Append(ByVal Text As String, ByVal Alignment As HorizontalAlignment)
+    Try
+      With Rtb
+        .SelectionStart = .TextLength
+        .SelectionLength = 0
+        .SelectionFont = New Font(FontName, FontSize, If(FontBold, FontStyle.Bold, FontStyle.Regular))
+        .SelectionColor = ForeColor
+        .SelectionIndent = Indent
+        .SelectionAlignment = Alignment
+        .SelectedText = Text
+      End With
+    Catch ex As Exception
+      ExceptionMessage(ex, "")
+    End Try
+  End Sub
+
+  Public Sub AppendLine(ByVal Text As String, ByVal Alignment As HorizontalAlignment)
+    Append(Text & vbLf, Alignment)
+  End Sub
+
+  ''' <summary>
+  ''' Inserts the image at the end, as a PNG picture in the RTF.
+  ''' </summary>
+  Public Sub AppendImage(ByVal Img As Image)
+    If Img Is Nothing Then Exit Sub
+    Try
+      Dim Ms As New IO.MemoryStream
+      Img.Save(Ms, Imaging.ImageFormat.Png)
+      Dim Hex As New System.Text.StringBuilder
+      For Each B As Byte In Ms.ToArray
+        Hex.Append(B.ToString("x2"))
+      Next
+      ' Goal sizes are in twips: 15 twips per pixel at 96 dpi.
+      Rtb.SelectionStart = Rtb.TextLength
+      Rtb.SelectedRtf = "{\rtf1{\pict\pngblip\picw" & Img.Width & "\pich" & Img.Height & _
+          "\picwgoal" & Img.Width * 15 & "\pichgoal" & Img.Height * 15 & " " & Hex.ToString & "}}"
+    Catch ex As Exception
+      ExceptionMessage(ex, "")
+    End Try
+  End Sub
+End Class

@@ -1,0 +1,3 @@
+Friend Class frmContraCallsDatabase
+    Inherits System.Windows.Forms.Form
+End Class

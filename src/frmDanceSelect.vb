@@ -1,0 +1,3 @@
+Friend Class frmDanceSelect
+    Inherits System.Windows.Forms.Form
+End Class

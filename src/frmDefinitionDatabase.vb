@@ -1,0 +1,3 @@
+Friend Class frmDefinitionDatabase
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,3 @@
+Friend Class frmLyricsDatabase
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,3 @@
+Friend Class frmMusicLabels
+    Inherits System.Windows.Forms.Form
+End Class

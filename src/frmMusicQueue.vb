@@ -1,0 +1,3 @@
+Friend Class frmMusicQueue
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,3 @@
+Friend Class frmMusicRecorder
+    Inherits System.Windows.Forms.Form
+End Class

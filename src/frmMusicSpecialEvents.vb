@@ -1,0 +1,3 @@
+Friend Class frmMusicSpecialEvents
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,3 @@
+Friend Class frmRoundCueSheetDatabase
+    Inherits System.Windows.Forms.Form
+End Class
