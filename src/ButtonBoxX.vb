@@ -37,6 +37,13 @@ Module ButtonBoxX
     End Sub
 
     ''' <summary>
+    ''' As ButtonBox, with the icon IconIndex of TheImageList beside the prompt.
+    ''' </summary>
+    Public Sub ButtonBoxWithIcon(ByVal TheImageList As ImageList, ByVal IconIndex As Integer, ByVal FormCaption As String, ByVal Prompt As String, ByVal NButton As Integer, ByVal ButtonText() As String, ByRef Choice As Integer, ByVal HelpId As Integer, ByVal OptionMask As Integer)
+        Choice = ButtonBoxShow(Form.ActiveForm, FormCaption, Prompt, NButton, ButtonText, Nothing, ListImage(TheImageList, IconIndex), Nothing, Nothing, Choice, OptionMask)
+    End Sub
+
+    ''' <summary>
     ''' As ButtonBox, with images of TheImageList: IconIndex beside the prompt and ImageIndex(i)
     ''' on button i.
     ''' </summary>

@@ -32,13 +32,13 @@ Module CSDSINITX
             If StartupDebugFlag Then CsdsX.StartupDebug(1)
 
             MeStep("Reading settings", Sub() IniFileX.CsdsRegistryRead())
-            MeStep("Opening databases", AddressOf MeDatabasesOpen)
-            MeStep("Reading histories", AddressOf MeHistoriesInit)
+            MeDatabasesOpen()
+            MeHistoriesInit()
             If StartupDebugFlag Then CsdsX.StartupDebug(2)
             MeStep("Opening parse database", Sub() PARSROUTX.ParseDatabaseOpen(0S))
             MeStep("Opening snapshot database", Sub() SnapDbRout.SnapDatabaseOpen())
             If MainAbortProgramFlag Then Exit Try
-            MeStep("Reading settings", AddressOf MeSettingsRead)
+            MeSettingsRead()
             If StartupDebugFlag Then CsdsX.StartupDebug(3)
             MeStep("", Sub() UpdateProgram.BackgroundCheckForExeUpdate())
             OkayFlag = True
@@ -85,67 +85,98 @@ Module CSDSINITX
         DocumentFolder = RegistryX.RegistryReadString(REG_DOCUMENT_FOLDER, "")
     End Sub
 
-    ' The global objects of Csds2X; their constructors and Init open their own files.
+    ' The global objects of Csds2X; their constructors and Init open their own files. Each is a
+    ' step of its own, so one database that fails to open leaves the others usable.
     Private Sub MeDatabasesOpen()
-        DanceManager = New clsDanceManager
-        DatesDatabase = New clsDatesDatabase
-        MusicDatabase = New clsMusicDatabase
-        MusicDatabase.Init(True)
-        EditMusicDatabase = New clsMusicDatabase
-        EditMusicDatabase.Init(False)
-        MusicFlags = New clsMusicFlags
-        MusicLabels = New clsMusicLabels
-        MusicHistory = New clsMusicHistory
-        MusicQueue = New clsMusicList(MusicX.EnumMusicListType.MusicQueue)
-        MusicSpecialEvents = New clsMusicList(MusicX.EnumMusicListType.SpecialEvents)
-        MusicQuick = New clsMusicQuick
-        MusicQuick.RegistryRead()
-        MusicQuick.DataRead(1S)
-        ContraCallsDatabase = New clsContraCallsDatabase
-        ContraCallsDatabase.Init()
-        HelpDatabase = New clsHelpDatabase
-        HelpDatabase.DatabaseOpen(CSDS_HELP_DATABASE_PROGRAM_ID, FileRoutX.FolderAndFilename(MdbFolder, "Help.mdb"), 1S)
-        FaqDatabase = New clsFaqDatabase
-        FaqDatabase.DatabaseOpen(FileRoutX.FolderAndFilename(MdbFolder, "faq.mdb"))
-        ListDatabase = New clsListDatabase
-        ListDatabase.DatabaseOpen(0)
-        AbbreviationDatabase = New clsAbbreviationDatabase
-        AbbreviationDatabase.DatabaseOpen(CS.OpenFlagEnum.NORMAL)
-        CueSheetDatabase = New clsCueSheetDatabase
-        CueSheetDatabase.Init()
-        DefinitionDatabase = New clsDefinitionDatabase
-        Dim DefinitionErrorFlag As Boolean
-        DefinitionDatabase.DatabaseOpen(DefinitionErrorFlag)
-        LyricsDatabase = New clsLyricsDatabase
-        PartsDatabase = New clsPartsDatabase
-        PartsDatabase.Init()
-        WebChoreoDatabase = New clsWebChoreoDatabase
-        SeqDatabaseList = New clsSeqDatabaseList
-        TipTimer = New clsTipTimer
+        Const W As String = "Opening databases"
+        MeStep(W, Sub() DanceManager = New clsDanceManager)
+        MeStep(W, Sub() DatesDatabase = New clsDatesDatabase)
+        MeStep(W, Sub()
+                      MusicDatabase = New clsMusicDatabase
+                      MusicDatabase.Init(True)
+                  End Sub)
+        MeStep(W, Sub()
+                      EditMusicDatabase = New clsMusicDatabase
+                      EditMusicDatabase.Init(False)
+                  End Sub)
+        MeStep(W, Sub() MusicFlags = New clsMusicFlags)
+        MeStep(W, Sub() MusicLabels = New clsMusicLabels)
+        MeStep(W, Sub() MusicHistory = New clsMusicHistory)
+        MeStep(W, Sub() MusicQueue = New clsMusicList(MusicX.EnumMusicListType.MusicQueue))
+        MeStep(W, Sub() MusicSpecialEvents = New clsMusicList(MusicX.EnumMusicListType.SpecialEvents))
+        MeStep(W, Sub()
+                      MusicQuick = New clsMusicQuick
+                      MusicQuick.RegistryRead()
+                      MusicQuick.DataRead(1S)
+                  End Sub)
+        MeStep(W, Sub()
+                      ContraCallsDatabase = New clsContraCallsDatabase
+                      ContraCallsDatabase.Init()
+                  End Sub)
+        MeStep(W, Sub()
+                      HelpDatabase = New clsHelpDatabase
+                      HelpDatabase.DatabaseOpen(CSDS_HELP_DATABASE_PROGRAM_ID, FileRoutX.FolderAndFilename(MdbFolder, "Help.mdb"), 1S)
+                  End Sub)
+        MeStep(W, Sub()
+                      FaqDatabase = New clsFaqDatabase
+                      FaqDatabase.DatabaseOpen(FileRoutX.FolderAndFilename(MdbFolder, "faq.mdb"))
+                  End Sub)
+        MeStep(W, Sub()
+                      ListDatabase = New clsListDatabase
+                      ListDatabase.DatabaseOpen(0)
+                  End Sub)
+        MeStep(W, Sub()
+                      AbbreviationDatabase = New clsAbbreviationDatabase
+                      AbbreviationDatabase.DatabaseOpen(CS.OpenFlagEnum.NORMAL)
+                  End Sub)
+        MeStep(W, Sub()
+                      CueSheetDatabase = New clsCueSheetDatabase
+                      CueSheetDatabase.Init()
+                  End Sub)
+        MeStep(W, Sub()
+                      DefinitionDatabase = New clsDefinitionDatabase
+                      Dim DefinitionErrorFlag As Boolean
+                      DefinitionDatabase.DatabaseOpen(DefinitionErrorFlag)
+                  End Sub)
+        MeStep(W, Sub() LyricsDatabase = New clsLyricsDatabase)
+        MeStep(W, Sub()
+                      PartsDatabase = New clsPartsDatabase
+                      PartsDatabase.Init()
+                  End Sub)
+        MeStep(W, Sub() WebChoreoDatabase = New clsWebChoreoDatabase)
+        MeStep(W, Sub() SeqDatabaseList = New clsSeqDatabaseList)
+        MeStep(W, Sub() TipTimer = New clsTipTimer)
     End Sub
 
     ' Recent sequences, the sequence print list and recent dances (shown in the Dance menu).
     Private Sub MeHistoriesInit()
-        SeqHistory = New clsHistory
-        SeqHistory.RegistryKey = "SeqHistory"
-        SeqHistory.RegistryRead("")
-        SeqPrintList = New clsPrintList
-        SeqPrintList.Init(8)
-        SeqPrintList.OpenIt(FileRoutX.FolderAndFilename(SeqFolder, "PrintList.dat"))
-        DanceHistory = New clsDanceHistory
-        frmMain.DanceHistoryUpdateMenu()
+        Const W As String = "Reading histories"
+        MeStep(W, Sub()
+                      SeqHistory = New clsHistory
+                      SeqHistory.RegistryKey = "SeqHistory"
+                      SeqHistory.RegistryRead("")
+                  End Sub)
+        MeStep(W, Sub()
+                      SeqPrintList = New clsPrintList
+                      SeqPrintList.Init(8)
+                      SeqPrintList.OpenIt(FileRoutX.FolderAndFilename(SeqFolder, "PrintList.dat"))
+                  End Sub)
+        MeStep(W, Sub()
+                      DanceHistory = New clsDanceHistory
+                      frmMain.DanceHistoryUpdateMenu()
+                  End Sub)
     End Sub
 
     ' Settings of the parts of the program that read theirs once, at start-up.
     Private Sub MeSettingsRead()
-        SeqLastEditedX.SeqLastEditedInit()
-        DanceViewX.DanceViewRegistryRead()
-        DanceGridDataX.DanceGridDataRead()
-        WebBrowserRoutX.WebBrowserRegistryRead()
-        MusicX.MusicInitSoundFileType()
-        MyMsgBox2X.ImageListForMsgBoxInitialize()
-        MyMsgBox2X.InitializeMmb2Me(frmMain.PictureCsds32.Image)
-        LISTVIEWX.ListViewColorRegistryRead()
+        Const W As String = "Reading settings"
+        MeStep(W, Sub() SeqLastEditedX.SeqLastEditedInit())
+        MeStep(W, Sub() DanceViewX.DanceViewRegistryRead())
+        MeStep(W, Sub() DanceGridDataX.DanceGridDataRead())
+        MeStep(W, Sub() WebBrowserRoutX.WebBrowserRegistryRead())
+        MeStep(W, Sub() MusicX.MusicInitSoundFileType())
+        MeStep(W, Sub() MyMsgBox2X.InitializeMmb2Me(frmMain.PictureCsds32.Image))
+        MeStep(W, Sub() LISTVIEWX.ListViewColorRegistryRead())
     End Sub
 
     ' Run from a portable (USB) drive: the drive letter of the program replaces the one stored in

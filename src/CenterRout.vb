@@ -37,6 +37,10 @@ Module CenterRout
         MeMove(Ctl, Left, Top, Width)
     End Sub
 
+    Public Sub RadioButtonMove(ByVal Ctl As Control, ByVal Left As Integer, ByVal Top As Integer, Optional ByVal Width As Integer = -1)
+        MeMove(Ctl, Left, Top, Width)
+    End Sub
+
     Public Sub TextBoxMove(ByVal Ctl As Control, ByVal Left As Integer, ByVal Top As Integer, Optional ByVal Width As Integer = -1)
         MeMove(Ctl, Left, Top, Width)
     End Sub

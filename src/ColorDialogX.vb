@@ -5,6 +5,13 @@ Module ColorDialogX
     ''' returned; Cancel leaves it. FullOpenFlag opens the custom-color part at once.
     ''' </summary>
     Public Function ColorDialog(ByRef TheColor As Color, ByVal FullOpenFlag As Boolean) As Boolean
+        Return ColorDialogWithTitle(TheColor, "", FullOpenFlag)
+    End Function
+
+    ''' <summary>
+    ''' As ColorDialog. The system color dialog has no caption of its own, so Title is not shown.
+    ''' </summary>
+    Public Function ColorDialogWithTitle(ByRef TheColor As Color, ByVal Title As String, ByVal FullOpenFlag As Boolean) As Boolean
         Try
             Using Dlg As New System.Windows.Forms.ColorDialog
                 Dlg.Color = TheColor

@@ -13,4 +13,11 @@ Module HexRout
         Return SB.ToString
     End Function
 
+    ''' <summary>
+    ''' Value (0 to 255) as two hexadecimal digits in capitals: 10 gives "0A".
+    ''' </summary>
+    Public Function Hex2(ByVal Value As Integer) As String
+        Return (Value And &HFF).ToString("X2")
+    End Function
+
 End Module

@@ -31,4 +31,17 @@ Module ImageResizeX
         Return Result
     End Function
 
+    ''' <summary>
+    ''' A copy of Source with a frame of BorderWidth pixels in BorderColor drawn inside its edges.
+    ''' </summary>
+    Public Function ImageDrawBorder(ByVal Source As Image, ByVal BorderWidth As Integer, ByVal BorderColor As Color) As Image
+        If Source Is Nothing Then Return Nothing
+        Dim Result As New Bitmap(Source)
+        Using G As Graphics = Graphics.FromImage(Result), P As New Pen(BorderColor, BorderWidth)
+            P.Alignment = Drawing2D.PenAlignment.Inset
+            G.DrawRectangle(P, 0, 0, Result.Width, Result.Height)
+        End Using
+        Return Result
+    End Function
+
 End Module

@@ -28,6 +28,16 @@ Partial Module PARSROUTX
         Return ParseRecordReadByFileUnitAndRecIndex(ParseDatabaseFile, IRec)
     End Function
 
+    ''' <summary>
+    ''' Writes record IRec (NRec + 1 appends one); the parse words are reloaded on the next parse.
+    ''' </summary>
+    Public Sub ParseRecordWriteByRecIndex(ByVal IRec As Integer, ByVal Rec As ParseRecord)
+        If IRec < 1 OrElse IRec > ParseDatabaseNRec + 1 Then Exit Sub
+        ParseRecordWriteByFileUnitAndRecIndex(ParseDatabaseFile, Rec, IRec)
+        If IRec > ParseDatabaseNRec Then ParseDatabaseNRec = IRec
+        ParseDictionary = Nothing
+    End Sub
+
     Public Sub ParseDatabaseClose()
         Try
             If ParseDatabaseFile > 0 Then FileClose(ParseDatabaseFile)

@@ -51,6 +51,11 @@ Module RegistryX
         Return DefaultValue
     End Function
 
+    ' True when a value is stored under ValueName.
+    Public Function RegistryHasKey(ByVal ValueName As String) As Boolean
+        Return MeRead(ValueName) IsNot Nothing
+    End Function
+
     Public Function RegistryReadString(ByVal ValueName As String, ByVal DefaultValue As String) As String
         Dim S As String = MeRead(ValueName)
         If S Is Nothing Then Return DefaultValue

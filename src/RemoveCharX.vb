@@ -74,4 +74,12 @@ Module RemoveCharX
         Return SB.ToString
     End Function
 
+    ''' <summary>
+    ''' Drops the dashes (and the spaces among them) at the end of TextStr: "Title --" gives "Title".
+    ''' </summary>
+    Public Function RemoveTrailingDash(ByVal TextStr As String) As String
+        If String.IsNullOrEmpty(TextStr) Then Return String.Empty
+        Return TextStr.TrimEnd(" "c, "-"c)
+    End Function
+
 End Module

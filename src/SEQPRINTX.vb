@@ -26,8 +26,7 @@ Module SEQPRINTX
   ''' Prints the sequence as plain text on one page. BadFlag: more than the lines that fit
   ''' (Longest returns that maximum + 1). LongFlag: a line is too wide (Longest returns its line
   ''' number). LinesFlag: the sequence has no lines. Nothing is printed in these cases.
-  ''' OptionMask bit 2 shows a preview; bit 4 writes a text file instead (the user gives its name);
-  ''' bit 8 only checks.
+  ''' OptionMask bit 2 shows a preview; bit 4 writes a text file instead (the user gives its name).
   ''' </summary>
   Public Sub SeqPrintStyleNormal(ByVal SeqDbName As String, ByVal SeqIndex As Integer, ByRef BadFlag As Boolean, _
       ByRef LongFlag As Boolean, ByRef LinesFlag As Boolean, ByRef Longest As Integer, ByVal OptionMask As Short)
@@ -52,14 +51,16 @@ Module SEQPRINTX
         Exit Sub
       End If
       For i As Integer = 1 To NLines
-        Lines(i) = SeqUnconvertUlDl(Lines(i).Replace(UNDERLINE_CH & UNDERLINE_CH, ChrW(1)).Replace(DOUBLELINE_CH & DOUBLELINE_CH, ChrW(2)).Replace(UNDERLINE_CH, "").Replace(DOUBLELINE_CH, ""))
+        ' Plain text has no underline or bold: the single markers go, doubled ones stay as characters.
+        Dim L As String = Lines(i)
+        SeqConvertUlDl(L)
+        Lines(i) = SeqUnconvertUlDl(L.Replace(UNDERLINE_CH, "").Replace(DOUBLELINE_CH, ""))
         If Lines(i).Length > NORMAL_MAX_LINE_LENGTH Then
           LongFlag = True
           Longest = i
           Exit Sub
         End If
       Next
-      If (OptionMask And 8) <> 0 Then Exit Sub
       Dim Title As String = SeqDbName & "-" & SeqIndex
       If (OptionMask And 4) <> 0 Then
         Dim Dlg As New SaveFileDialog

@@ -48,4 +48,14 @@ Module SeqFindX
     End Try
   End Sub
 
+  ''' <summary>
+  ''' True when the settings ask for anything (a text or one of the flags), so Find Next can run.
+  ''' </summary>
+  Public Function SeqFindSearchSpecified(ByRef Find As CSDS1.SeqFindType) As Boolean
+    With Find
+      Return (If(.Text, "").Trim.Length > 0) OrElse .ProblemFlag OrElse .WarningFlag OrElse .NotProofFlag OrElse _
+        .StarFlag OrElse .EndsAtHomeFlag OrElse .DifficultyFlag OrElse .RatingFlag OrElse .HandleToLimit > 0
+    End With
+  End Function
+
 End Module

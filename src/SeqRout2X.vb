@@ -205,26 +205,21 @@ Module SeqRout2X
       ByVal SeqRec As SeqRecord, ByVal SeqToRtfStyle As SEQLINE1X.SeqToRtfStyleRecord, ByVal OptionMask As Short)
     Try
       RichTextBox1.Rtf = SEQLINE1X.SeqToRtf(SeqDbName, SeqIndex, SeqRec, SeqToRtfStyle, OptionMask)
-      RtfSdFormatting(RichTextBox1, SeqToRtfStyle.SdFormatFontSize)
+      If (SeqRec.FlagMask And SEQ_SD_STYLE_BIT) <> 0 Then RtfSdFormatting(RichTextBox1, SeqToRtfStyle.SdFormatFontSize)
     Catch ex As Exception
       ExceptionMessage(ex, "")
     End Try
   End Sub
 
   ''' <summary>
-  ''' SD formation lines are shown in a fixed-pitch font so the dancers line up.
+  ''' An SD-formatted sequence is laid out in columns and formation drawings, so its lines are
+  ''' shown in a fixed-pitch font of SdFormatFontSize, keeping every line break.
   ''' </summary>
   Public Sub RtfSdFormatting(ByVal RichTextBox1 As RichTextBox, ByVal SdFormatFontSize As Single)
     Try
       If SdFormatFontSize <= 0 Then SdFormatFontSize = 10
-      Dim Start As Integer = 0
-      For Each L As String In RichTextBox1.Lines
-        If SdFormationText(L) Then
-          RichTextBox1.Select(Start, L.Length)
-          RichTextBox1.SelectionFont = New Font("Courier New", SdFormatFontSize)
-        End If
-        Start += L.Length + 1
-      Next
+      RichTextBox1.SelectAll()
+      RichTextBox1.SelectionFont = New Font("Courier New", SdFormatFontSize)
       RichTextBox1.Select(0, 0)
     Catch ex As Exception
       ExceptionMessage(ex, "")
@@ -638,6 +633,8 @@ Module SeqRout2X
       Next
       Dim Pick As Integer = MePickFromList("Add to Dance " & DanceName, "Add " & PluralX.Plural(NSeq, "sequence", 0) & " to frame", Frames)
       If Pick <= 0 Then Exit Sub
+      If CSDS1.SeqAddToDanceConfirmFlag AndAlso MyMsgBox2X.MyMsgBox2("Add " & PluralX.Plural(NSeq, "sequence", 0) & " to dance " & DanceName & _
+          ", " & Frames(Pick - 1) & "?", MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, "Add to Dance", MyMsgBox2X.MMB2.DOCUMENT, 0, 0, 0, "", "", "") <> MsgBoxResult.Ok Then Exit Sub
       Dim NAdded As Integer
       DanceFileRoutX.DanceSequenceAdd(DanceName, Pick - 1, 4, False, NSeq, SeqDbName, SeqIndex, NAdded)
       CSDS1.DefaultDanceName = DanceName
@@ -730,6 +727,34 @@ Module SeqRout2X
       ExceptionMessage(ex, "")
     End Try
     Db.DatabaseClose()
+  End Sub
+
+  ''' <summary>
+  ''' Exchanges the words Heads and Sides in the sequence text (keeping their case), then parses it
+  ''' again, e.g. "Heads Square Thru 4" becomes "Sides Square Thru 4".
+  ''' </summary>
+  Public Sub SeqSwapHeadsSides(ByVal SeqDbName As String, ByVal SeqIndex As Integer)
+    Try
+      Dim Ier As SeqIoRoutX.EnumSeqIoError
+      Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet(SeqDbName, SeqIndex, 1, Ier)
+      If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS OrElse String.IsNullOrEmpty(R.Text) Then Exit Sub
+      Dim NewText As String = Text.RegularExpressions.Regex.Replace(R.Text, "\b(heads?|sides?)\b", _
+        Function(m As Text.RegularExpressions.Match)
+          Dim W As String = m.Value
+          Dim Other As String = If(W.ToLower.StartsWith("h"), "sides", "heads")
+          If W.ToLower.EndsWith("d") OrElse W.ToLower.EndsWith("e") Then Other = Other.Substring(0, 4)
+          If W = W.ToUpper Then Return Other.ToUpper
+          If Char.IsUpper(W(0)) Then Return Char.ToUpper(Other(0)) & Other.Substring(1)
+          Return Other
+        End Function, Text.RegularExpressions.RegexOptions.IgnoreCase)
+      If NewText = R.Text Then Exit Sub
+      SeqRecordRoutX.SeqRecordInsertText(R, NewText)
+      SeqIoRoutX.SeqDbDataRecPut(SeqDbName, SeqIndex, R)
+      Dim NeedToEdit As SEQEDITX.EnumNeedToEdit
+      PROCSEQXX.ProcSeq(SeqDbName, SeqIndex, R, True, NeedToEdit, 16)
+    Catch ex As Exception
+      ExceptionMessage(ex, "")
+    End Try
   End Sub
 
   '=========================================================================================

@@ -60,4 +60,60 @@ Module WindowRoutX
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Caption of the window hWnd when it is one of the program's; else an empty string.
+    ''' </summary>
+    Public Function WindowTitleBarTextGet(ByVal hWnd As IntPtr) As String
+        Dim Ctl As Control = Control.FromHandle(hWnd)
+        Return If(Ctl Is Nothing, String.Empty, Ctl.Text)
+    End Function
+
+    ''' <summary>
+    ''' Maximizes the window hWnd when it is one of the program's forms.
+    ''' </summary>
+    Public Sub WindowMaximize(ByVal hWnd As IntPtr)
+        Dim TheForm As Form = TryCast(Control.FromHandle(hWnd), Form)
+        If TheForm IsNot Nothing Then TheForm.WindowState = FormWindowState.Maximized
+    End Sub
+
+    Private LockedControl As Control
+
+    ''' <summary>
+    ''' Holds the layout of window hWnd while it is changed in many steps; IntPtr.Zero releases the
+    ''' window held before, which then lays out and redraws once.
+    ''' </summary>
+    Public Sub WindowLock(ByVal hWnd As IntPtr)
+        If LockedControl IsNot Nothing AndAlso Not LockedControl.IsDisposed Then
+            LockedControl.ResumeLayout(True)
+            LockedControl.Refresh()
+        End If
+        LockedControl = If(hWnd = IntPtr.Zero, Nothing, Control.FromHandle(hWnd))
+        If LockedControl IsNot Nothing Then LockedControl.SuspendLayout()
+    End Sub
+
+    ''' <summary>
+    ''' Shows or hides the form's title bar; without it the form has no border either. The form
+    ''' keeps its place and size.
+    ''' </summary>
+    Public Sub WindowTitleBarShow(ByVal TheForm As Form, ByVal ShowFlag As Boolean)
+        If TheForm Is Nothing Then Exit Sub
+        Dim R As Rectangle = TheForm.Bounds
+        TheForm.FormBorderStyle = If(ShowFlag, FormBorderStyle.Sizable, FormBorderStyle.None)
+        If TheForm.WindowState = FormWindowState.Normal Then TheForm.Bounds = R
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the form of hWnd above other windows.
+    ''' </summary>
+    Public Sub WindowSetTopmost(ByVal hWnd As IntPtr)
+        Dim Ctl As Control = Control.FromHandle(hWnd)
+        Dim TheForm As Form = TryCast(Ctl, Form)
+        If TheForm Is Nothing AndAlso Ctl IsNot Nothing Then TheForm = Ctl.FindForm
+        If TheForm IsNot Nothing Then TheForm.TopMost = True
+    End Sub
+
+    Public Sub WindowEnable(ByVal TheForm As Form, ByVal EnableFlag As Boolean)
+        If TheForm IsNot Nothing Then TheForm.Enabled = EnableFlag
+    End Sub
+
 End Module

@@ -41,6 +41,15 @@ Partial Module XtraGridRout1X
     Public Property ColorGridGroupingBack As System.Drawing.Color
     Public Property ColorGridGroupingFore As System.Drawing.Color
 
+    ''' <summary>Focus rectangle kinds, numbered as the grid's DrawFocusRectStyle (passed by older
+    ''' callers as XtraGridInitGridView's view options).</summary>
+    Public Enum FocusRectStyle As Short
+        NONE = 0
+        CELL_FOCUS = 1
+        ROW_FOCUS = 2
+        ROW_FULL_FOCUS = 3
+    End Enum
+
     ''' <summary>Column kinds for clsGridDataInformation.ColumnAdd (its OptionMask type bits).</summary>
     Public Enum GridCellStyleEnum As Short
         NotSet_Number = 1

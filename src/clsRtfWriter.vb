@@ -39,23 +39,10 @@ Friend Class clsRtfWriter
   End Sub
 
   ''' <summary>
-  ''' Inserts the image at the end, as a PNG picture in the RTF.
+  ''' Inserts the image at the end.
   ''' </summary>
   Public Sub AppendImage(ByVal Img As Image)
-    If Img Is Nothing Then Exit Sub
-    Try
-      Dim Ms As New IO.MemoryStream
-      Img.Save(Ms, Imaging.ImageFormat.Png)
-      Dim Hex As New System.Text.StringBuilder
-      For Each B As Byte In Ms.ToArray
-        Hex.Append(B.ToString("x2"))
-      Next
-      ' Goal sizes are in twips: 15 twips per pixel at 96 dpi.
-      Rtb.SelectionStart = Rtb.TextLength
-      Rtb.SelectedRtf = "{\rtf1{\pict\pngblip\picw" & Img.Width & "\pich" & Img.Height & _
-          "\picwgoal" & Img.Width * 15 & "\pichgoal" & Img.Height * 15 & " " & Hex.ToString & "}}"
-    Catch ex As Exception
-      ExceptionMessage(ex, "")
-    End Try
+    Rtb.SelectionStart = Rtb.TextLength
+    RtfImageX.RtfImageInsert(Rtb, Img)
   End Sub
 End Class

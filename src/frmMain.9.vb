@@ -76,7 +76,7 @@ Partial Friend Class frmMain
             ' Before the start has finished (or after an abort) there is nothing to save.
             If Not FormLoadedFlag OrElse CsdsAbortIpFlag OrElse CsdsExitIpFlag Then Exit Sub
             If eventArgs.CloseReason = CloseReason.UserClosing AndAlso PromptForExitProgramFlag Then
-                If MyMsgBox2X.MyMsgBox2Owner(Me, "Exit " & My.Application.Info.Title & "?", _
+                If MyMsgBox2X.MyMsgBox2Owner(Me, "Exit " & Me.Text & "?", _
                         MsgBoxStyle.Question Or MsgBoxStyle.YesNo, "Exit Program", MyMsgBox2X.MMB2.ME, 0S, 0S, 0S, "", "", "") <> MsgBoxResult.Yes Then
                     eventArgs.Cancel = True
                     Exit Sub
@@ -122,14 +122,22 @@ Partial Friend Class frmMain
             CenterRout.LabelMove(lblPortableDrive, W - lblPortableDrive.Width - 8, Top + 8, -1)
             chkWinampDebug.Top = Top + 8
 
-            Dim Y As Integer = H - MusicControl1.Height - 8
-            MusicControl1.SetBounds((W - MusicControl1.Width) \ 2, Y, 0, 0, BoundsSpecified.Location)
-            Y -= NowPlayingControl1.Height + 8
-            NowPlayingControl1.SetBounds((W - NowPlayingControl1.Width) \ 2, Y, 0, 0, BoundsSpecified.Location)
+            MusicControl1.SetBounds((W - MusicControl1.Width) \ 2, H - MusicControl1.Height - 8, 0, 0, BoundsSpecified.Location)
+            PositionNowPlaying()
 
             CenterRout.LabelMove(lblInProgress, (W - lblInProgress.Width) \ 2, H \ 2 - lblInProgress.Height - 4, -1)
             CenterRout.LabelMove(lblCurrentlyProcessing, (W - lblCurrentlyProcessing.Width) \ 2, H \ 2 + 4, -1)
             InProgressControl1.Center(W, H)
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ' What is playing, centred above the music controls (MusicX updates it as the music changes).
+    Public Sub PositionNowPlaying()
+        Try
+            NowPlayingControl1.SetBounds(Math.Max(8, (Me.ClientSize.Width - NowPlayingControl1.Width) \ 2), _
+                MusicControl1.Top - NowPlayingControl1.Height - 8, 0, 0, BoundsSpecified.Location)
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
         End Try
@@ -157,6 +165,11 @@ Partial Friend Class frmMain
         For Each SubItem As ToolStripItem In DropDown.DropDownItems
             MeShowPrivateItems(SubItem)
         Next
+    End Sub
+
+    ' <WinAmp Debug>, shown to the administrator only.
+    Private Sub chkWinampDebug_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkWinampDebug.CheckedChanged
+        WinampDebugFlag = chkWinampDebug.Checked
     End Sub
 
     ' The recent dances at the end of the Dance menu; the first call makes their menu items

@@ -138,7 +138,7 @@ Friend Class frmSeqSelectOneOrAll
         Dim F As SeqFirstRecord = Csds2X.SeqDatabaseList.FirstRecGet(MeDbName, Ier)
         If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then Exit Sub
         Dim SameDb As Boolean = String.Compare(MeDbName, OneOrAll.DatabaseName, True) = 0
-        UpDownStart.Minimum = Math.Min(F.StartSeqIndex, 0) : UpDownStart.Maximum = Math.Max(F.EndSeqIndex, F.StartSeqIndex)
+        UpDownStart.Minimum = F.StartSeqIndex : UpDownStart.Maximum = Math.Max(F.EndSeqIndex, F.StartSeqIndex)
         UpDownEnd.Minimum = UpDownStart.Minimum : UpDownEnd.Maximum = UpDownStart.Maximum
         UpDownStart.Value = If(SameDb AndAlso OneOrAll.StartRecIndex4 >= F.StartSeqIndex AndAlso OneOrAll.StartRecIndex4 <= UpDownStart.Maximum, OneOrAll.StartRecIndex4, F.StartSeqIndex)
         UpDownEnd.Value = If(SameDb AndAlso OneOrAll.EndRecIndex4 >= F.StartSeqIndex AndAlso OneOrAll.EndRecIndex4 <= UpDownEnd.Maximum, OneOrAll.EndRecIndex4, UpDownEnd.Maximum)

@@ -100,6 +100,8 @@ Namespace DAO
                 n = READ_ONLY
             ElseIf lm.Contains("not a database") OrElse lm.Contains("malformed") Then
                 n = 3049
+            ElseIf lm.Contains("unable to open") Then
+                n = 3044
             ElseIf lm.Contains("syntax error") Then
                 n = 3075
             End If

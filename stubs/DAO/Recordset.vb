@@ -13,6 +13,9 @@ Namespace DAO
         Private ReadOnly mTable As String
         Private ReadOnly mTableType As Boolean
         Private ReadOnly mUpdatable As Boolean
+        Private ReadOnly mSource As String
+        Private ReadOnly mParamNames As List(Of String)
+        Private ReadOnly mParamValues As List(Of Object)
         Private ReadOnly Names As New List(Of String)
         Private ReadOnly Types As New List(Of Integer)
         Private Rows As New List(Of Object())
@@ -32,6 +35,7 @@ Namespace DAO
         Friend Sub New(ByVal Owner As Database, ByVal Source As String, ByVal TableType As Boolean, ByVal ParamNames As List(Of String), ByVal ParamValues As List(Of Object), ByVal IsReadOnly As Boolean)
             Db = Owner
             mTableType = TableType
+            mSource = Source : mParamNames = ParamNames : mParamValues = ParamValues
             Dim sql As String
             If TableType Then
                 mName = Source : mTable = Source
@@ -361,8 +365,7 @@ Namespace DAO
         ''' <summary>Reads the rows again from the database.</summary>
         Public Sub Requery(Optional ByVal NewQueryDef As Object = Nothing)
             CheckOpen()
-            Dim fresh As Recordset = If(mTableType, New Recordset(Db, mTable, True, Nothing, Nothing, False), Nothing)
-            If fresh Is Nothing Then DaoErr.Raise(3251, "Operation is not supported for this type of object.")
+            Dim fresh As New Recordset(Db, mSource, mTableType, mParamNames, mParamValues, Not mUpdatable)
             Rows = fresh.Rows : RowIds = fresh.RowIds : Gone = fresh.Gone
             Pos = fresh.Pos : mBOF = fresh.mBOF : mEOF = fresh.mEOF
             If mIndex <> "" Then Index = mIndex
@@ -461,7 +464,6 @@ Namespace DAO
         ''' <summary>Tests each record against the Jet criteria by letting SQLite evaluate it on the record's values.</summary>
         Private Sub Find(ByVal Criteria As String, ByVal Start As Integer, ByVal Stp As Integer)
             CheckOpen()
-            If mTableType Then DaoErr.Raise(3251, "Operation is not supported for this type of object.")
             LeaveEdit()
             Dim cols As New List(Of String)
             For k As Integer = 0 To Names.Count - 1

@@ -233,7 +233,8 @@ Namespace DAO
             For Each col As Object() In Columns()
                 If String.Equals(CStr(col(0)), f.Name, StringComparison.OrdinalIgnoreCase) Then DaoErr.Raise(3191, "Cannot define field more than once.")
             Next
-            If (f.Attributes And FieldAttributeEnum.dbAutoIncrField) <> 0 Then DaoErr.Raise(3219, "Invalid operation.")
+            ' SQLite adds no AutoNumber column to a table: the table is made again with it (rows numbered 1, 2, ...).
+            If (f.Attributes And FieldAttributeEnum.dbAutoIncrField) <> 0 Then Rebuild(Nothing, 0, 0, Nothing, f) : Return
             Db.Exec("ALTER TABLE [" & mName & "] ADD COLUMN " & f.ColumnSql())
         End Sub
 
@@ -252,11 +253,11 @@ Namespace DAO
         ''' with the changed column, the rows copied over (values converted to the new type), the
         ''' old table dropped and the indexes made again.
         ''' </summary>
-        Friend Sub Rebuild(ByVal FieldName As String, ByVal NewType As Integer, ByVal NewSize As Integer, ByVal NewZl As Object)
+        Friend Sub Rebuild(ByVal FieldName As String, ByVal NewType As Integer, ByVal NewSize As Integer, ByVal NewZl As Object, Optional ByVal NewField As Field = Nothing)
             Db.CheckWrite()
             Dim cols As List(Of Object()) = Columns()
             Dim defs As New List(Of String), names As New List(Of String)
-            Dim found As Boolean = False
+            Dim found As Boolean = NewField IsNot Nothing
             Dim oldType As Integer = 0
             For Each col As Object() In cols
                 Dim f As Field = Field.FromColumn(col, 0)
@@ -271,6 +272,7 @@ Namespace DAO
                 names.Add("[" & f.Name & "]")
             Next
             If Not found Then DaoErr.Raise(DaoErr.NOT_IN_COLLECTION, "Item not found in this collection.")
+            If NewField IsNot Nothing Then defs.Add(NewField.ColumnSql())
             Dim idxSql As New List(Of String)
             Using c As SqliteCommand = Db.Cmd("SELECT sql FROM sqlite_master WHERE type='index' AND tbl_name=@p0 AND sql IS NOT NULL", mName)
                 Using r As SqliteDataReader = c.ExecuteReader()

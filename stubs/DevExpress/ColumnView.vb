@@ -153,8 +153,30 @@ Namespace DevExpress.XtraGrid.Views.Base
         Private Sub DataListChanged(ByVal sender As Object, ByVal e As ListChangedEventArgs)
             If mInRefresh Then Return
             If mInPush Then mDirty = True : Return
-            If e.ListChangedType = ListChangedType.ItemChanged AndAlso mFilter = "" AndAlso mFind = "" AndAlso SortedColumns.Count = 0 Then
+            Dim plain = mFilter = "" AndAlso mFind = "" AndAlso SortedColumns.Count = 0
+            If e.ListChangedType = ListChangedType.ItemChanged AndAlso plain Then
                 Invalidate()
+            ElseIf e.ListChangedType = ListChangedType.ItemAdded AndAlso plain AndAlso mLock = 0 AndAlso e.NewIndex = mRows.Count AndAlso
+                    mDv.RowFilter = mBaseFilter AndAlso mBaseFilter = "" Then
+                ' a row added at the end of an unsorted, unfiltered view: append it alone
+                Dim r = mDv(e.NewIndex).Row
+                mRowIndex(r) = mRows.Count : mRows.Add(r)
+                mVisPos(mRows.Count - 1) = mVisible.Count : mVisible.Add(mRows.Count - 1)
+                Dim g = Dgv
+                If g IsNot Nothing Then
+                    mSyncing = True
+                    Try
+                        g.RowCount = mVisible.Count
+                    Finally
+                        mSyncing = False
+                    End Try
+                End If
+                If mFocused = INVALID Then
+                    SetFocusedCore(0, False)
+                    SyncFocusToGrid()
+                End If
+                mLastDataCount = mRows.Count
+                RaiseEvent RowCountChanged(Me, EventArgs.Empty)
             Else
                 RefreshData()
             End If

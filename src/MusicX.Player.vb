@@ -1,0 +1,99 @@
+''' <summary>
+''' The player engine, the player size and the calls that drive the music player window from the
+''' other windows (main window, tip timer, lists, editors).
+''' </summary>
+Partial Module MusicX
+
+    Public Const SECONDS_TO_MILLISEC As Integer = 1000
+
+    ''' <summary>
+    ''' The engine that plays the music. The values are the ones stored in the registry under
+    ''' "MusicPlayerType" and named by PlayerNameFromPlayerType.
+    ''' </summary>
+    Public Enum MusicPlayerTypeEnum
+        WMP = 1
+        WINAMP = 2
+        APICONTROL = 6
+        DIRECT_SHOW = 7
+    End Enum
+    ''' <summary>
+    ''' The same engines under the names the player's load code uses.
+    ''' </summary>
+    Public Enum EnumMusicPlayerType
+        VB6_WINDOWS_MEDIA = 1
+        WINAMP_API = 2
+        WINDOWS_API = 6
+        DIRECTSHOW = 7
+    End Enum
+    ''' <summary>
+    ''' The same engines under the names of the player's output buttons.
+    ''' </summary>
+    Public Enum EnumMusicOutputModule
+        WINDOWS_MEDIA = 1
+        WINAMP = 2
+        WINDOWS_APLUGIN = 6
+        DIRECTSHOW = 7
+    End Enum
+
+    ''' <summary>
+    ''' Engine of the music player window (one of MusicPlayerTypeEnum), DirectShow by default.
+    ''' </summary>
+    Public MusicPlayerType As Integer = MusicPlayerTypeEnum.DIRECT_SHOW
+    ''' <summary>
+    ''' Engine of the listen window: 1 Windows Media, 6 Windows API or 7 DirectShow (no Winamp).
+    ''' </summary>
+    Public ListenPlayerType As Integer = MusicPlayerTypeEnum.DIRECT_SHOW
+    ''' <summary>
+    ''' Height of the player window, 1 (small) to 3 (large); see PlayerWidths.
+    ''' </summary>
+    Public MusicPlayerHeight As Integer = 3
+
+    ''' <summary>
+    ''' Passes one command to the music player window. Nothing is done when the window is not
+    ''' loaded, because there is then no music to act on.
+    ''' </summary>
+    Public Sub MusicPlayerControl(ByVal Command As Mpc)
+        Try
+            If MusicPlayerLoadedFlag = False OrElse FormMusicPlayer Is Nothing Then Exit Sub
+            With FormMusicPlayer
+                Select Case Command
+                    Case Mpc.FADE_OUT
+                        .ControlFadeOut()
+                    Case Mpc.LOOP_JUMP_TO_START
+                        .LoopJumpToStart()
+                    Case Mpc.PAUSE_OR_PLAY
+                        .ControlPauseOrPlay(0)
+                    Case Mpc.PLAY
+                        ' Play only starts: music already playing is not paused.
+                        If .MusicIsPlaying = False Then .ControlPauseOrPlay(0)
+                    Case Mpc.STOP_AND_REWIND
+                        .ControlStopAndRewind()
+                    Case Mpc.REWIND
+                        ' Back to the start without changing play or pause.
+                        .SetPositionSec(0)
+                End Select
+            End With
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Opens the music player window if it is not loaded, and brings it to the front.
+    ''' </summary>
+    Public Sub MusicPlayerSetFocus()
+        Static IpFlag As Boolean
+        If IpFlag Then Exit Sub
+        IpFlag = True
+        Try
+            If MusicPlayerLoadedFlag = False OrElse FormMusicPlayer Is Nothing OrElse FormMusicPlayer.IsDisposed Then
+                FormMusicPlayer = New frmMusicPlayer
+            End If
+            FormSizeX.FormEnsureVisible(MusicPlayerLoadedFlag, FormMusicPlayer)
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+        IpFlag = False
+    End Sub
+
+End Module
