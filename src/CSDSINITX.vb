@@ -65,6 +65,7 @@ Module CSDSINITX
     Private Sub MeFoldersInit()
         Dim DataFolder As String = AppDataFolderX.AppDataFolder.TrimEnd("\"c)
         MdbFolder = DataFolder
+        DatabaseSchemaX.DatabaseSchemaCreateMissing(MdbFolder)
         AbbrevFolder = DataFolder
         CallerlabFolder = DataFolder
         DanceFolder = DataFolder

@@ -142,3 +142,16 @@ Public Enum EnumPlugIn As Integer
     Pacemaker = 1
     Chronotron = 2
 End Enum
+
+''' <summary>
+''' Sex codes of a dancer (StateDataRecord.Sex), as csdsC.gBOY and csdsC.gGirl.
+''' </summary>
+Public Enum GenderConstants As Short
+    BOY = 0
+    GIRL = 1
+End Enum
+
+Public Enum SexValue As Short
+    Male = 0
+    Female = 1
+End Enum

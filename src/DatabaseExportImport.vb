@@ -140,7 +140,7 @@ Module DatabaseExportImport
             Dim FieldNames(0) As String
             Dim NField As Int32
             Dim TD As String
-            TD = TableDescribeWithArrays(RefreshData, dbs, TableName, FieldNames, NField, FieldData, EnumDatabaseStyle.ACCESS)
+            TD = TableDescribeWithArrays(RefreshData, dbs, TableName, FieldNames, NField, FieldData, EnumDatabaseStyle.ACCESS, 0)
             sb.Append(ROWID_FIELDS)
             For i As Integer = 0 To NField
                 sb.Append(Delimiter)
@@ -407,7 +407,7 @@ Finished:
                                     If IndexPrimaryKey > 0 Then
                                         ' A successful locate leaves the recordset on the existing
                                         ' record, which is what Edit below acts on.
-                                        OK = RecordsetLocateByFieldAndInt32(RsImp, FieldNames(IndexPrimaryKey), ValInt32(FileLineArr(IndexPrimaryKey)))
+                                        OK = RecordsetLocateByFieldAndInt32(RsImp, FieldNames(IndexPrimaryKey), ValInt32(FileLineArr(IndexPrimaryKey)), 0)
                                         AddNewRecord = Not OK
                                         If OK Then
                                             '--Record already exists WARN

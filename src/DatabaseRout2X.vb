@@ -128,13 +128,13 @@ Module DatabaseRout2X
 
     '//*** SQL and tables *******************************************************************
 
-    ''' <summary>Runs an action query. Returns True on success; a failure is reported unless OptionMask bit 1 is set.</summary>
+    ''' <summary>Runs an action query (Jet SQL). Returns True on success; a failure is reported.</summary>
     Public Function SqlExecute(ByRef dbs As DAO.Database, ByVal SqlString As String, Optional ByVal OptionMask As Short = 0) As Boolean
         Try
             dbs.Execute(SqlString, DAO.RecordsetOptionEnum.dbFailOnError)
             Return True
         Catch ex As Exception
-            If (OptionMask And 1) = 0 Then ExceptionMessage(ex, "Sql = " & SqlString)
+            ExceptionMessage(ex, "Sql = " & SqlString)
         End Try
         Return False
     End Function

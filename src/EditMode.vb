@@ -1,9 +1,9 @@
 ''' <summary>
 ''' OptionMask values of the music record routines (MusicEditItemByUniqueId,
-''' MeRecordReadByUniqueId): Normal sets no bit; ModifiedOnly limits the work to a record that was
-''' changed.
+''' MeRecordReadByUniqueId): Normal sets no bit; ModifiedOnly, a bit the record read does not
+''' otherwise use, asks for a record that is to be written back only where it changed.
 ''' </summary>
 Public Enum EditMode
     Normal = 0
-    ModifiedOnly = 1
+    ModifiedOnly = 16
 End Enum

@@ -257,6 +257,26 @@ Module ExecuteCallSupportRout
     End Sub
 
     ''' <summary>
+    ''' Breathing after each dancer has done their part: the dancers close up as in BreatheInward.
+    ''' </summary>
+    Public Sub BreatheAfterDoYourPart(ByRef StateData As DatabaseCsdsX.StateDataRecord)
+        BreatheInward(StateData)
+    End Sub
+
+    ''' <summary>
+    ''' A box of four is degenerate unless it has two leaders and two trailers, and two beaus and
+    ''' two belles (roles as DetermineLeaderTrailerBeauBelleFrom2x2 gives them in Cord).
+    ''' </summary>
+    Public Function Degeneate4(ByRef StateData As DatabaseCsdsX.StateDataRecord, ByRef Cord() As Short) As Boolean
+        Dim I, NLead, NBeau As Integer
+        For I = 1 To 4
+            If (Cord(I) And 1) <> 0 Then NLead += 1
+            If (Cord(I) And 8) <> 0 Then NBeau += 1
+        Next I
+        Return NLead <> 2 OrElse NBeau <> 2
+    End Function
+
+    ''' <summary>
     ''' The four dancers nearest the centre, when they stand clearly nearer than the rest.
     ''' </summary>
     Private Function CenterFour(ByRef StateData As DatabaseCsdsX.StateDataRecord, ByRef Center As DatabaseCsdsX.StateDataRecord) As Boolean

@@ -34,6 +34,16 @@ Module PARSCNAMX
     End Sub
 
     ''' <summary>
+    ''' ParseCallName for callers that need only the handles and whether the text parsed.
+    ''' </summary>
+    Public Sub ParseCallNameFewerArguments(ByVal CallStr As String, ByRef NHandl As Integer, ByRef Handl() As Short, ByRef OkFlag As Boolean)
+        Dim LevelIndex As Integer
+        Dim ErrorStr As String = ""
+        Dim BracketFlag As Boolean
+        ParseCallName(CallStr, NHandl, Handl, LevelIndex, OkFlag, ErrorStr, BracketFlag, 8)
+    End Sub
+
+    ''' <summary>
     ''' Squiggle brackets hold a caller's remark inside call text, e.g. "Swing Thru {A1}". With
     ''' Mode 1 (display) the brackets become parentheses and the remark stays; with Mode 2
     ''' (parse) each bracketed part is removed. LevelIndex gets the level named by a remark, such

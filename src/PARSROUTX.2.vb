@@ -314,10 +314,10 @@ Partial Module PARSROUTX
 
     Private Const SIZE_OF_TT As Integer = 15
 
-    Private TTMid() As Integer
-    Private TT() As ParseRecord
-    Private TTAft() As Integer
-    Private TTBef() As Integer
+    Private TTMid(SIZE_OF_TT) As Integer
+    Private TT(SIZE_OF_TT) As ParseRecord
+    Private TTAft(SIZE_OF_TT) As Integer
+    Private TTBef(SIZE_OF_TT) As Integer
 
 #End Region
 

@@ -5,6 +5,7 @@ Partial Module PARSROUTX
     ''' first parse after ParseDatabaseOpen. ParseMaxWords is the most words in any record text.
     ''' </summary>
     Private ParseDictionary As Dictionary(Of String, Short())
+    Private ParseDictionaryNRec As Integer
     Private ParseMaxWords As Integer
 
     ''' <summary>
@@ -80,6 +81,7 @@ Partial Module PARSROUTX
         Dim Key As String
         Dim H() As Short
         ParseDictionary = New Dictionary(Of String, Short())
+        ParseDictionaryNRec = ParseDatabaseNRec
         ParseMaxWords = 1
         For IRec = 1 To ParseDatabaseNRec
             Rec = ParseRecordReadByFileUnitAndRecIndex(ParseDatabaseFile, IRec)
@@ -135,7 +137,7 @@ Partial Module PARSROUTX
         Dim Found As Boolean
         NHandl = 0
         UnknownTokensStr = String.Empty
-        If ParseDictionary Is Nothing Then ParseDictionaryLoad()
+        If ParseDictionary Is Nothing OrElse ParseDictionaryNRec <> ParseDatabaseNRec Then ParseDictionaryLoad()
         If WorkingString.Trim.Length = 0 Then Exit Sub
         Words = WorkingString.ToUpper.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
         I = 0

@@ -147,4 +147,107 @@ Module SNAPROUTX
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Turns every filter of a snapshot search off and empties its values.
+    ''' </summary>
+    Public Sub SnapSearchRecClear(ByRef SearchRec As CSDS1.SnapSearchRecord)
+        SearchRec = New CSDS1.SnapSearchRecord
+        SearchRec.Initialize()
+        SearchRec.FindStr = ""
+        SearchRec.FindHandleStr = ""
+        SearchRec.FindTagStr = ""
+        SearchRec.MinTlmStr = ""
+        SearchRec.MaxTlmStr = ""
+    End Sub
+
+    ''' <summary>
+    ''' Applies SQPROOF.UPG (the shared records, as SnapExportX.SnapCreateUpgradeFile writes them)
+    ''' when it is newer than SQPROOF.DB: its records replace the database's, and the user's
+    ''' private records (FlagMask 8) follow them. Runs before the database is opened; the upgrade
+    ''' file is then deleted.
+    ''' </summary>
+    Public Sub SnapshotDatabaseUpgrade()
+        Const LEN_SNAP_RECORD As Integer = 516
+        ' FlagMask follows three Int16s, two handle lists (count and 20 handles each), NPosition,
+        ' ten 16-byte arrays, three packed hex bytes and UnusedByte (see SnapDbRout).
+        Const FLAGMASK_OFFSET As Integer = 6 + 40 + 2 + 40 + 2 + 160 + 3 + 1
+        Dim Off As Integer
+        Try
+            Dim DbPath As String = FileRoutX.FolderAndFilename(CSDS1.SnapshotFolder, "SQPROOF.DB")
+            Dim UpgPath As String = FileRoutX.FolderAndFilename(CSDS1.SnapshotFolder, "SQPROOF.UPG")
+            If Not System.IO.File.Exists(UpgPath) Then Exit Sub
+            If System.IO.File.Exists(DbPath) AndAlso System.IO.File.GetLastWriteTime(DbPath) >= System.IO.File.GetLastWriteTime(UpgPath) Then Exit Sub
+            Dim Result As New System.IO.MemoryStream
+            Dim Upg() As Byte = System.IO.File.ReadAllBytes(UpgPath)
+            Result.Write(Upg, 0, (Upg.Length \ LEN_SNAP_RECORD) * LEN_SNAP_RECORD)
+            If System.IO.File.Exists(DbPath) Then
+                Dim Db() As Byte = System.IO.File.ReadAllBytes(DbPath)
+                For Off = 0 To Db.Length - LEN_SNAP_RECORD Step LEN_SNAP_RECORD
+                    If (BitConverter.ToInt16(Db, Off + FLAGMASK_OFFSET) And 8) <> 0 Then Result.Write(Db, Off, LEN_SNAP_RECORD)
+                Next Off
+            End If
+            System.IO.File.WriteAllBytes(DbPath, Result.ToArray)
+            System.IO.File.Delete(UpgPath)
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Gives a new master id, above the largest one in the database, to every snapshot record
+    ''' without one (0 or less) that is neither deleted (FlagMask 4) nor private (8). Unless
+    ''' AutomaticFlag, the number updated is shown.
+    ''' </summary>
+    Public Sub SnapUpdateMasterIDs(ByVal AutomaticFlag As Boolean)
+        Dim I, LastId, NUpdated As Integer
+        Dim Rec As DatabaseCsdsX.SnapshotRecord
+        Try
+            For I = 1 To SnapDbRout.SnapshotDatabaseNRec4
+                LastId = Math.Max(LastId, SnapDbRout.SnapshotRecordRead(SnapDbRout.SnapDbFile, I).MasterUniqueId)
+            Next I
+            For I = 1 To SnapDbRout.SnapshotDatabaseNRec4
+                Rec = SnapDbRout.SnapshotRecordRead(SnapDbRout.SnapDbFile, I)
+                If Rec.MasterUniqueId <= 0 AndAlso (Rec.FlagMask And (4 Or 8)) = 0 Then
+                    LastId += 1
+                    Rec.MasterUniqueId = LastId
+                    SnapDbRout.SnapshotRecordWrite(I, Rec, 0)
+                    NUpdated += 1
+                End If
+            Next I
+            If Not AutomaticFlag Then MyMsgBox2X.MyMsgBox2NoReturn(PluralX.Plural(NUpdated, "master id", 1) & " assigned.", MsgBoxStyle.Information, "Update Master IDs", MyMsgBox2X.MMB2.DATABASE)
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Replaces one handle by another in the handle lists (and mirror lists) of every snapshot
+    ''' record, after asking for both and confirming.
+    ''' </summary>
+    Public Sub SnapGlobalReplaceHandles()
+        Dim OldH, NewH, I, J, NChanged As Integer
+        Dim OkayFlag, Changed As Boolean
+        Dim Rec As DatabaseCsdsX.SnapshotRecord
+        Try
+            AskIntTwoValuesX.AskIntTwoValues("Replace Handle in All Snapshots", "Handle to replace", 1, 32767, OldH, "Replace with handle", 1, 32767, NewH, OkayFlag, 0)
+            If Not OkayFlag OrElse OldH = NewH Then Exit Sub
+            If MyMsgBox2X.MyMsgBox2("Replace " & CStr(OldH) & " " & Csds2X.ListDatabase.HandleToCallName(CShort(OldH)) & vbCrLf & "by " & CStr(NewH) & " " & Csds2X.ListDatabase.HandleToCallName(CShort(NewH)) & vbCrLf & "in every snapshot record?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Replace Handle", MyMsgBox2X.MMB2.REPLACE, 0, 0, 0, "", "", "") <> MsgBoxResult.Yes Then Exit Sub
+            For I = 1 To SnapDbRout.SnapshotDatabaseNRec4
+                Rec = SnapDbRout.SnapshotRecordRead(SnapDbRout.SnapDbFile, I)
+                Changed = False
+                For J = 1 To 20
+                    If Rec.HandleArray(J) = OldH AndAlso J <= Rec.NHandl Then Rec.HandleArray(J) = CShort(NewH) : Changed = True
+                    If Rec.MirHandleArray(J) = OldH AndAlso J <= Rec.NMirHandl Then Rec.MirHandleArray(J) = CShort(NewH) : Changed = True
+                Next J
+                If Changed Then
+                    SnapDbRout.SnapshotRecordWrite(I, Rec, 0)
+                    NChanged += 1
+                End If
+            Next I
+            MyMsgBox2X.MyMsgBox2NoReturn(PluralX.Plural(NChanged, "snapshot record", 1) & " changed.", MsgBoxStyle.Information, "Replace Handle", MyMsgBox2X.MMB2.REPLACE)
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
 End Module

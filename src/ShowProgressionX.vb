@@ -29,6 +29,36 @@ Module ShowProgressionX
     End Sub
 
     ''' <summary>
+    ''' Shows getin/getout record RecIndex4 of database DbName (opened if need be) executed from
+    ''' StartState; SwapHeadsSidesFlag swaps Heads and Sides in its text first.
+    ''' </summary>
+    Public Sub SqdbShowProgression(ByVal OwnerForm As System.Windows.Forms.Form, ByVal DbName As String, ByVal RecIndex4 As Integer, ByVal StartState As DatabaseCsdsX.StateDataRecord, ByVal SwapHeadsSidesFlag As Boolean)
+        Dim OpenError As Boolean
+        Dim Rec As DatabaseCsdsX.SquaredbRecord
+        Dim Lines() As String
+        Dim Handl(80) As Short
+        Dim NHandl, FailLine, I As Integer
+        Dim States() As DatabaseCsdsX.StateDataRecord = Nothing
+        Dim ErrorStr As String = ""
+        Try
+            SQDBRT2X.SqdbDatabaseOpen(DbName, 0, OpenError)
+            If OpenError Then Exit Sub
+            Rec = SQDBRT2X.SqdbRecordReadByRecIndex(RecIndex4)
+            Lines = SQDBROUTX.SqdbTextArrayFromSqdbRec(Rec, 0)
+            If SwapHeadsSidesFlag Then
+                For I = 1 To Lines.Length - 1
+                    MAKESTARX.SwapHeadsAndSides(Lines(I))
+                    MAKESTARX.SwapStar(Lines(I))
+                Next I
+            End If
+            PINDSEQX.SeqTextExecute(StartState, Lines, Lines.Length - 1, Handl, NHandl, States, FailLine, ErrorStr, False)
+            ProgressionShow(OwnerForm, "Progression - " & DbName & " #" & CStr(RecIndex4), StartState, Lines, States, FailLine, ErrorStr)
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The progression window: the start formation, then each line with the formation after it.
     ''' </summary>
     Public Sub ProgressionShow(ByVal OwnerForm As System.Windows.Forms.Form, ByVal Caption As String, ByRef Start As DatabaseCsdsX.StateDataRecord, ByRef Lines() As String, ByRef States() As DatabaseCsdsX.StateDataRecord, ByVal FailLine As Integer, ByVal ErrorStr As String)

@@ -69,4 +69,35 @@ Module SnapValidateAccess
         Rtb.Select(0, 0)
     End Sub
 
+    ''' <summary>
+    ''' Checks one record's handle list: 1 to 20 handles, each known to the list database (or a
+    ''' special handle from 32000 up), brackets in pairs, and a call in it. Each fault is added to
+    ''' FillErrors; IsOk is True when there is none.
+    ''' </summary>
+    Public Sub SnapValidateSingleHandleList(ByVal FillErrors As System.Text.StringBuilder, ByVal IRec4 As Integer, ByVal MasterId As Integer, ByRef Handl() As Short, ByVal NHandl As Integer, ByRef IsOk As Boolean)
+        Dim I, Depth As Integer
+        Dim Head As String = "Record " & CStr(IRec4) & " (master " & CStr(MasterId) & "): "
+        Dim N0 As Integer = FillErrors.Length
+        Try
+            If NHandl < 1 OrElse NHandl > 20 Then
+                FillErrors.AppendLine(Head & CStr(NHandl) & " handles (1 to 20 allowed)")
+            Else
+                For I = 1 To NHandl
+                    Select Case Handl(I)
+                        Case 32350 : Depth += 1
+                        Case 32351 : Depth -= 1
+                    End Select
+                    If Depth < 0 Then FillErrors.AppendLine(Head & "']' without '[' at handle " & CStr(I)) : Depth = 0
+                    If Handl(I) < 32000 AndAlso Not Csds2X.ListDatabase.HandleIsValid(Handl(I)) Then FillErrors.AppendLine(Head & "unknown handle " & CStr(Handl(I)) & " at position " & CStr(I))
+                Next I
+                If Depth > 0 Then FillErrors.AppendLine(Head & "'[' without ']'")
+                If Not CHKHLISTX.HandleListContainsACall(Handl, 1, NHandl) Then FillErrors.AppendLine(Head & "no call in the list")
+            End If
+            If FillErrors.Length > N0 Then FillErrors.AppendLine(PARSROUTX.HandleListToCallListFormatted(Handl, NHandl, 0, 1, -1))
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+        IsOk = (FillErrors.Length = N0)
+    End Sub
+
 End Module

@@ -37,17 +37,22 @@ Friend Class frmAskIntNew
             lblPrompt.Text = AmpersandX.Ampersand(PromptStr)
             W = Math.Max(0, lblPrompt.Width - W)
             H = Math.Max(0, lblPrompt.Height - H)
+            ' The check box, when shown, sits between the number and the buttons.
+            Dim C As Integer = 0
             If CheckBoxVisibleFlag Then
                 chkOption.Visible = True
                 chkOption.Text = AmpersandX.Ampersand(CheckBoxCaption)
                 chkOption.Checked = CheckBoxValue
-                H += chkOption.Height + 4
-                chkOption.Top += lblPrompt.Height - 13
+                C = chkOption.Height + 4
             End If
-            ' Controls below the prompt move down by the growth, those on the right move right.
-            For Each C As Control In New Control() {Text1, cmdMin, lblTo, cmdMax, cmdReset, cmdOK, cmdCancel}
-                C.Top += H
+            ' Controls below the prompt move down by its growth, those on the right move right.
+            For Each Ctl As Control In New Control() {Text1, cmdMin, lblTo, cmdMax, chkOption}
+                Ctl.Top += H
             Next
+            For Each Ctl As Control In New Control() {cmdReset, cmdOK, cmdCancel}
+                Ctl.Top += H + C
+            Next
+            H += C
             cmdOK.Left += W
             cmdCancel.Left += W
             Me.Height += H

@@ -37,13 +37,13 @@ Friend Class frmSnapGenerateGetouts
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdOK.Click
-        Dim S, E As Integer
-        If Not Integer.TryParse(txtStart.Text.Trim, S) OrElse Not Integer.TryParse(txtEnd.Text.Trim, E) OrElse S < 1 OrElse E > SnapDbRout.SnapshotDatabaseNRec4 OrElse S > E Then
+        Dim S, E2 As Integer
+        If Not Integer.TryParse(txtStart.Text.Trim, S) OrElse Not Integer.TryParse(txtEnd.Text.Trim, E2) OrElse S < 1 OrElse E2 > SnapDbRout.SnapshotDatabaseNRec4 OrElse S > E2 Then
             MyMsgBox2X.MyMsgBoxExclamation("Give a range within 1 to " & CStr(SnapDbRout.SnapshotDatabaseNRec4) & ".")
             Exit Sub
         End If
         GengoStartRec4 = S
-        GengoEndRec4 = E
+        GengoEndRec4 = E2
         GengoProcPreviousFlag = chkPrevious.Checked
         ReturnValue = MsgBoxResult.Ok
         Me.Close()

@@ -1,6 +1,62 @@
 Partial Public Class frmSpecialtySquares
 
     ''' <summary>
+    ''' Facing codes by direction as this form lays out its sets: east is +X, north is +Y;
+    ''' Ignored (the any-facing code) matches every facing in the move-on tests.
+    ''' </summary>
+    Private Enum Facing As Short
+        FACING_OUT_EAST = 0
+        FACING_IN_EAST = 0
+        FACING_OUT_SOUTH = 1
+        FACING_IN_SOUTH = 1
+        FACING_OUT_WEST = 2
+        FACING_IN_WEST = 2
+        FACING_OUT_NORTH = 3
+        FACING_IN_NORTH = 3
+        Ignored = 129
+    End Enum
+
+    ''' <summary>
+    ''' Sequence types by the names this form uses (DatabaseCsdsX: 7 progressive, 10 contra
+    ''' becket, 11 contra improper).
+    ''' </summary>
+    Private Const SEQ_TYPE_PROG_CLOVER As Short = DatabaseCsdsX.SEQ_TYPE_PROGRESSIVE
+    Private Const SEQ_TYPE_CONTRA_LINE As Short = DatabaseCsdsX.SEQ_TYPE_CONTRA_BECKET
+    Private Const SEQ_TYPE_CONTRA_LINE_BY_THREES As Short = DatabaseCsdsX.SEQ_TYPE_CONTRA_IMPROPER
+
+    ''' <summary>
+    ''' Layouts the form has cases for that are not sequence types of this program (those run
+    ''' 0 to 16); numbered from 101 so no sequence type takes their branches.
+    ''' </summary>
+    Private Enum SeqType As Short
+        Couples = 101
+        Twd
+        LinesBackToBack
+        GinoutBackToBack
+        CoupleInCenter
+        Trade
+        TradeEndsOnly
+        ExplodingFourFromLinesOneByOne
+        ExplodingFourFromLinesTwoByTwo
+        ExplodingFourFromLinesThreeByThree
+        ExplodingFourFromSquaredSetFourInside
+    End Enum
+
+    Private Enum EnumSpecialSeqTypes As Short
+        ECKERT_SINGLE_SQUARES = 121
+        SPIDER_SQUARES
+        CLASSIC_EXPLODING
+        COLUMNS
+        WAVES
+        BACK_TO_BACK_LINES
+        BACK_TO_BACK_COLUMNS
+        BACK_TO_BACK_WAVES
+        DIAMOND_CHAIN
+        MATRIX
+        TWO_LINES
+    End Enum
+
+    ''' <summary>
     ''' How the dancers move on to the next set in a progressive square.
     ''' </summary>
     Private Enum EnumMoveOnType As Integer

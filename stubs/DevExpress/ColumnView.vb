@@ -166,7 +166,7 @@ Namespace DevExpress.XtraGrid.Views.Base
                 If g IsNot Nothing Then
                     mSyncing = True
                     Try
-                        g.RowCount = mVisible.Count
+                        If g.Columns.Count > 0 Then g.RowCount = mVisible.Count
                     Finally
                         mSyncing = False
                     End Try
@@ -1006,11 +1006,6 @@ Namespace DevExpress.XtraGrid.Views.Base
             ShowFindPanel()
             GridControl.Find.Box.Focus()
         End Sub
-        Friend ReadOnly Property FindPanelHasFocus As Boolean
-            Get
-                Return GridControl IsNot Nothing AndAlso GridControl.Find.Box.Focused
-            End Get
-        End Property
 
         ' ---------------------------------------------------------------- editing
         Public Overrides Sub PostEditor()
@@ -1169,10 +1164,11 @@ Namespace DevExpress.XtraGrid.Views.Base
                 g.DefaultCellStyle.WrapMode = If(OptionsView.RowAutoHeight, DataGridViewTriState.True, DataGridViewTriState.False)
                 g.AutoSizeRowsMode = If(OptionsView.RowAutoHeight, DataGridViewAutoSizeRowsMode.DisplayedCellsExceptHeaders, DataGridViewAutoSizeRowsMode.None)
                 Dim rowH = If(RowHeight > 0, RowHeight, rf.Height + 6) + mPreviewHeight
-                If g.RowCount <> mVisible.Count OrElse g.RowTemplate.Height <> rowH Then
+                Dim shownRows = If(g.Columns.Count = 0, 0, mVisible.Count)
+                If g.RowCount <> shownRows OrElse g.RowTemplate.Height <> rowH Then
                     g.RowCount = 0
                     g.RowTemplate.Height = rowH
-                    g.RowCount = mVisible.Count
+                    g.RowCount = shownRows
                 End If
                 g.ColumnHeadersVisible = OptionsView.ShowColumnHeaders
                 g.RowHeadersVisible = OptionsView.ShowIndicator
@@ -1292,7 +1288,7 @@ Namespace DevExpress.XtraGrid.Views.Base
             mSyncing = True
             Try
                 If g.SelectionMode = DataGridViewSelectionMode.FullRowSelect Then
-                    For i = 0 To g.RowCount - 1
+                    For i = 0 To Math.Min(g.RowCount, mVisible.Count) - 1
                         Dim want = IsRowSelected(mVisible(i))
                         If ((g.Rows.GetRowState(i) And DataGridViewElementStates.Selected) <> 0) <> want Then g.Rows(i).Selected = want
                     Next
@@ -1378,7 +1374,7 @@ Namespace DevExpress.XtraGrid.Views.Base
             info.GroupText = String.Format(GroupFormat, gr.Column.GetCaption, CellText(gr.Column, gr.Value), "")
             Dim e As New RowObjectCustomDrawEventArgs With {.RowHandle = rowHandle, .Info = info, .Appearance = Appearance.GroupRow}
             RaiseEvent CustomDrawGroupRow(Me, e)
-            Return New String(" "c, gr.Level * 4) & If(info.GroupExpanded, "[-] ", "[+] ") & info.GroupText & "  (" & gr.DataCount & ")"
+            Return New String(" "c, gr.Level * 4) & If(info.GroupExpanded, "[-] ", "[+] ") & info.GroupText
         End Function
 
         Private Sub GridCellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs)

@@ -1,0 +1,94 @@
+''' <summary>
+''' Music values as text (times, tempo, pitch, beats per minute, balance), the lookup of a music
+''' file, and the openers of the music load window.
+''' </summary>
+Partial Module MusicX
+
+    ''' <summary>
+    ''' The file of a music record: the stored pathname if the file is there, else the same file
+    ''' name in the music folder, the program folder or the data folder (FindFileOrBust).
+    ''' FoundFlag is False when none exists; the pathname is then returned as stored.
+    ''' </summary>
+    Public Function GetMp3Pathname(ByVal MusicPathname As String, ByRef FoundFlag As Boolean) As String
+        Dim P As String = If(MusicPathname, "").Trim
+        FoundFlag = False
+        FindFileOrBust(P, FoundFlag, CSDS1.Mp3Folder)
+        Return P
+    End Function
+
+    ''' <summary>
+    ''' Seconds as "m:ss.hh": 83.456 gives "1:23.46"; a negative time gives "".
+    ''' </summary>
+    Public Function TimeInSecToStr(ByVal TimeInSec As Single, ByVal OptionMask As Short) As String
+        If TimeInSec < 0 Then Return ""
+        Dim Hundredths As Integer = CInt(Math.Round(TimeInSec * 100))
+        Return (Hundredths \ 6000) & ":" & ((Hundredths Mod 6000) / 100.0).ToString("00.00", Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    ''' <summary>
+    ''' The inverse of TimeInSecToStr: "1:23.46" or "83.46" gives 83.46 seconds; text that is no
+    ''' time gives 0.
+    ''' </summary>
+    Public Function StrToTimeInSec(ByVal TimeStr As String) As Single
+        Dim Total As Double = 0
+        For Each Part As String In If(TimeStr, "").Trim.Split(":"c)
+            Dim V As Double
+            If Double.TryParse(Part.Trim, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, V) = False Then Return 0
+            Total = Total * 60 + V
+        Next
+        Return CSng(Total)
+    End Function
+
+    ''' <summary>
+    ''' DeltaTempo (100 normal, 0.5% a step) as the percent of normal speed: 105 gives "102.5".
+    ''' </summary>
+    Public Function DeltaTempoToStr(ByVal DeltaTempo As Short) As String
+        Return (PercentTempoFromDeltaTempo(DeltaTempo) * 100).ToString("##0.0", Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    ''' <summary>
+    ''' The DeltaTempo of a play rate (1 normal): 1.025 gives 105.
+    ''' </summary>
+    Public Function MpSoundRateToTempo(ByVal SoundRate As Single) As Short
+        Return CShort(Math.Round(100 + (SoundRate - 1) / 0.005))
+    End Function
+
+    ''' <summary>
+    ''' Pitch in tenths of a half step: 35 gives "+3.5", -10 "-1.0", 0 "0.0".
+    ''' </summary>
+    Public Function PitchToStr(ByVal Pitch As Integer) As String
+        Return If(Pitch > 0, "+", "") & (Pitch / 10.0).ToString("0.0", Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    ''' <summary>
+    ''' Beats per minute in tenths: 1285 gives "128.5"; 0 (not set) gives "".
+    ''' </summary>
+    Public Function BpmToStr(ByVal Bpm As Integer) As String
+        If Bpm <= 0 Then Return ""
+        Return (Bpm / 10.0).ToString("##0.0", Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    ''' <summary>
+    ''' Balance 0 (left) to 100 (right), 50 the centre: 30 gives "Left 20", 50 "Center".
+    ''' </summary>
+    Public Function BalanceToStr(ByVal Balance As Integer) As String
+        If Balance < 50 Then Return "Left " & (50 - Balance)
+        If Balance > 50 Then Return "Right " & (Balance - 50)
+        Return "Center"
+    End Function
+
+    ''' <summary>
+    ''' Opens the window that loads music from the music database, or brings it to the front.
+    ''' </summary>
+    Public Sub MusicLoadFromDatabaseShow()
+        Try
+            If MusicLoadFromDbLoadedFlag = False OrElse FormMusicLoadFromDb Is Nothing OrElse FormMusicLoadFromDb.IsDisposed Then
+                FormMusicLoadFromDb = New frmMusicLoad
+            End If
+            FormSizeX.FormEnsureVisible(MusicLoadFromDbLoadedFlag, FormMusicLoadFromDb)
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+End Module

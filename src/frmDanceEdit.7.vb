@@ -1,0 +1,679 @@
+Partial Friend Class frmDanceEdit
+
+    Private Enum EnumFrameSortBy
+        SequenceIdAscending
+        Shuffle
+    End Enum
+
+    Private SetUpDownIpFlag As Boolean
+
+    '----------------------------------------------------------------------------------------
+    ' Control arrays: for each of the 20 frames a title label and box, a toolbar, a filter button
+    ' and label, a list label and the sequence list; the 15 problem check boxes.
+    '----------------------------------------------------------------------------------------
+    Private Sub InitializeControlArrays()
+        ReDim lblFrameTitle(19), txtFrameTitle(19), ToolbarFrame(19), cmdSeqFilter(19), lblSeqFilter(19), lblSequenceList(19), txtSequenceList(19)
+        ReDim FrameVisible(19), FrameBackgroundColor(19), DocTitle(12), DocPathname(12)
+        ReDim FlagArray(PT_MAX_INDEX), chkProblem(PT_MAX_INDEX)
+        ReDim LocalTipTimerRec(1)
+        ReDim TT(9), TB(13), TU(4), TSH(4), TS(5), TF(9), TDF(9), TD(2), TL(4), TG(4), TQ(2), TA(9)
+        PanelNotUsed.AutoScroll = True
+        For I As Integer = 0 To 19
+            FrameBackgroundColor(I) = Color.White
+            lblFrameTitle(I) = New Label With {.Name = PREFIX_LBL_FRAME_TITLE & I, .Text = DanceSelectX.DanceFrameHeaderFromFrameIndex(I) & ":",
+                .Location = New Point(8, 0), .Size = New Size(40, 20), .Visible = False}
+            txtFrameTitle(I) = New TextBox With {.Name = PREFIX_TXT_FRAME_TITLE & I, .Location = New Point(52, 0), .Size = New Size(260, 22), .Visible = False}
+            ToolbarFrame(I) = New ToolStrip With {.Name = PREFIX_TOOLBAR_FRAME & I, .Dock = DockStyle.None, .AutoSize = True, .Visible = False}
+            cmdSeqFilter(I) = New Button With {.Name = PREFIX_CMD_SEQ_FILTER & I, .Size = New Size(28, 24), .Visible = False}
+            lblSeqFilter(I) = New Label With {.Name = PREFIX_LBL_SEQ_FILTER & I, .AutoSize = True, .Visible = False}
+            lblSequenceList(I) = New Label With {.Name = PREFIX_LBL_SEQUENCE_LIST & I, .Text = "List:", .Location = New Point(8, 0), .Size = New Size(40, 20), .Visible = False}
+            txtSequenceList(I) = New TextBox With {.Name = PREFIX_TXT_SEQUENCE_LIST & I, .Multiline = True, .ScrollBars = ScrollBars.Vertical,
+                .AcceptsReturn = True, .Location = New Point(52, 0), .Size = New Size(600, 60), .Visible = False}
+            SetPictureRout.ButtonSetPicture(cmdSeqFilter(I), 72, 0)
+            AddHandler txtFrameTitle(I).TextChanged, AddressOf txtFrameTitleTextChanged
+            AddHandler txtFrameTitle(I).Enter, AddressOf txtFrameTitleEnter
+            AddHandler txtFrameTitle(I).KeyPress, AddressOf txtFrameTitleKeyPress
+            AddHandler txtSequenceList(I).TextChanged, AddressOf txtSequenceListTextChanged
+            AddHandler txtSequenceList(I).DoubleClick, AddressOf txtSequenceListDoubleClick
+            AddHandler txtSequenceList(I).Enter, AddressOf txtSequenceListEnter
+            AddHandler txtSequenceList(I).KeyDown, AddressOf txtSequenceListKeyDown
+            AddHandler ToolbarFrame(I).ItemClicked, AddressOf ToolbarFrameItemClick
+            AddHandler cmdSeqFilter(I).Click, AddressOf cmdSeqFilterClickEvent
+            AddHandler lblSeqFilter(I).DoubleClick, AddressOf lblSeqFilterDoubleClick
+            PanelNotUsed.Controls.AddRange(New Control() {lblFrameTitle(I), txtFrameTitle(I), ToolbarFrame(I), cmdSeqFilter(I),
+                                                          lblSeqFilter(I), lblSequenceList(I), txtSequenceList(I)})
+        Next
+        ' problem check boxes: 0-7 in the left column beside lblF1-lblF8, 8-14 on the right
+        For I As Integer = 0 To PT_MAX_INDEX
+            chkProblem(I) = New CheckBox With {.Name = PREFIX_CHK_PROBLEM & I, .AutoSize = False, .Size = New Size(280, 24),
+                .Location = If(I <= 7, New Point(56, 28 + I * 30), New Point(380, 28 + (I - 8) * 30))}
+            AddHandler chkProblem(I).CheckStateChanged, AddressOf chkProblemCheckStateChanged
+            GroupBoxProblemSeqs.Controls.Add(chkProblem(I))
+        Next
+    End Sub
+
+    ''' <summary>Problem check box Index (0...) stands for problem flag FlagValue.</summary>
+    Private Sub SetFlagData(ByVal Index As Integer, ByVal FlagValue As Short)
+        If Index < 0 OrElse Index > PT_MAX_INDEX Then Exit Sub
+        FlagArray(Index) = FlagValue
+        chkProblem(Index).Text = SeqProblem.SeqProblemText(FlagValue)
+    End Sub
+
+    Private Sub ToolbarInitialize()
+        Try
+            For I As Integer = 0 To 19
+                ToolbarRoutX.TbInit(ToolbarFrame(I), MainX.MasterImageList, TB)
+                ToolbarRoutX.TbAdd(ToolbarFrame(I), TB(0), 2, "Browse sequences to add")
+                ToolbarRoutX.TbAdd(ToolbarFrame(I), TB(1), 8, "Edit the sequences in a grid")
+                ToolbarRoutX.TbAdd(ToolbarFrame(I), TB(2), 9, "Edit the list text")
+                ToolbarRoutX.TbAdd(ToolbarFrame(I), TB(3), 98, "Clear the list")
+                ToolbarRoutX.TbAdd(ToolbarFrame(I), TB(4), 63, "Background color of frame")
+                ToolbarRoutX.TbAdd(ToolbarFrame(I), TB(5), 91, "Sort by sequence ID")
+                ToolbarRoutX.TbAdd(ToolbarFrame(I), TB(6), 92, "Shuffle")
+                ToolbarRoutX.TbAdd(ToolbarFrame(I), TB(7), 164, "Frequency count")
+                ToolbarRoutX.TbAdd(ToolbarFrame(I), TB(8), 25, "Move frame to top")
+                ToolbarRoutX.TbAdd(ToolbarFrame(I), TB(9), 26, "Move frame up")
+                ToolbarRoutX.TbAdd(ToolbarFrame(I), TB(10), 27, "Move frame down")
+                ToolbarRoutX.TbAdd(ToolbarFrame(I), TB(11), 28, "Move frame to bottom")
+                ToolbarRoutX.TbAdd(ToolbarFrame(I), TB(12), 139, "Add the sequences used on a date")
+                ToolbarRoutX.TbAdd(ToolbarFrame(I), TB(13), 46, "Add the sequences of a frame of another dance")
+            Next
+            ToolbarRoutX.TbInit(ToolbarDocuments, MainX.MasterImageList, TA)
+            ToolbarRoutX.TbAdd(ToolbarDocuments, TA(0), 70, "Add document")
+            ToolbarRoutX.TbAdd(ToolbarDocuments, TA(1), 9, "Edit title")
+            ToolbarRoutX.TbAdd(ToolbarDocuments, TA(2), 19, "Change document file")
+            ToolbarRoutX.TbAdd(ToolbarDocuments, TA(3), 10, "View document")
+            ToolbarRoutX.TbAdd(ToolbarDocuments, TA(4), 98, "Remove document")
+            ToolbarRoutX.TbAdd(ToolbarDocuments, TA(5), 75, "Remove all documents")
+            ToolbarRoutX.TbSep(ToolbarDocuments)
+            ToolbarRoutX.TbAdd(ToolbarDocuments, TA(6), 25, "Move to top")
+            ToolbarRoutX.TbAdd(ToolbarDocuments, TA(7), 26, "Move up")
+            ToolbarRoutX.TbAdd(ToolbarDocuments, TA(8), 27, "Move down")
+            ToolbarRoutX.TbAdd(ToolbarDocuments, TA(9), 28, "Move to bottom")
+            ToolbarRoutX.TbInit(ToolbarQuick, MainX.MasterImageList, TQ)
+            ToolbarRoutX.TbAdd(ToolbarQuick, TQ(0), 70, "New quick list")
+            ToolbarRoutX.TbAdd(ToolbarQuick, TQ(1), 98, "No quick list")
+            ToolbarRoutX.TbAdd(ToolbarQuick, TQ(2), 2, "Select quick list")
+            ToolbarRoutX.TbInit(ToolbarUsed, MainX.MasterImageList, TU)
+            ToolbarRoutX.TbAdd(ToolbarUsed, TU(0), 8, "Edit the used sequences in a grid")
+            ToolbarRoutX.TbAdd(ToolbarUsed, TU(1), 63, "Background color of the used sequences")
+            ToolbarRoutX.TbAdd(ToolbarUsed, TU(2), 200, "Validate the list")
+            ToolbarRoutX.TbAdd(ToolbarUsed, TU(3), 164, "Frequency count")
+            ToolbarRoutX.TbAdd(ToolbarUsed, TU(4), 98, "Clear the list")
+            ToolbarRoutX.TbInit(ToolbarDate, MainX.MasterImageList, TD)
+            ToolbarRoutX.TbAdd(ToolbarDate, TD(0), 139, "Edit date")
+            ToolbarRoutX.TbAdd(ToolbarDate, TD(1), 98, "Clear date")
+            ToolbarRoutX.TbAdd(ToolbarDate, TD(2), 58, "Today")
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    '----------------------------------------------------------------------------------------
+    ' State shown on the form
+    '----------------------------------------------------------------------------------------
+    ''' <summary>Marks the dance changed (or saved); the caption shows a star while it is changed.</summary>
+    Private Sub UpdateModified(ByVal NewModifiedFlag As Boolean)
+        ModifiedFlag = NewModifiedFlag
+        mnuSave.Enabled = NewModifiedFlag
+        If Not String.IsNullOrEmpty(FormCaption) Then Me.Text = FormCaption & If(NewModifiedFlag, " *", "")
+    End Sub
+
+    ''' <summary>Describes the filter of frame Index (-1 = all frames) beside its filter button.</summary>
+    Private Sub UpdateSeqFilter(ByVal Index As Integer)
+        For I As Integer = If(Index < 0, 0, Index) To If(Index < 0, 19, Index)
+            Dim Mask As Short = DanceInfoRec.Frame(I).SeqFilterMask
+            Dim Txt As String = ""
+            If (Mask And 1) <> 0 Then
+                Txt = "Used on a date"
+            ElseIf (Mask And 2) <> 0 Then
+                Txt = "Not used on a date"
+            End If
+            If (Mask And &H7C) <> &H7C Then
+                Dim D As String = ""
+                For Bit As Integer = 0 To 4
+                    If (Mask And (4 << Bit)) <> 0 Then D &= If(D.Length > 0, ",", "") & Bit
+                Next
+                Txt &= If(Txt.Length > 0, "; ", "") & "Difficulty " & If(D.Length > 0, D, "none")
+            End If
+            lblSeqFilter(I).Text = Txt
+        Next
+    End Sub
+
+    Private Sub RefreshBackgroundColors()
+        For I As Integer = 0 To 19
+            txtSequenceList(I).BackColor = FrameBackgroundColor(I)
+        Next
+        txtUsedList.BackColor = DanceViewSettings.UsedBackgroundColor
+        txtHeldList.BackColor = DanceViewSettings.HeldBackgroundColor
+    End Sub
+
+    ''' <summary>Puts the dance date into UpDownDateNew (OLE day number).</summary>
+    Private Sub SetUpDown()
+        If Not DateTimeRoutX.DateIsValid(DanceDate) Then Exit Sub
+        SetUpDownIpFlag = True
+        With UpDownDateNew
+            .Value = Math.Max(.Minimum, Math.Min(.Maximum, System.Convert.ToDecimal(DanceDate.ToOADate)))
+        End With
+        SetUpDownIpFlag = False
+    End Sub
+
+    Private Sub UpDownDateNew_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles UpDownDateNew.ValueChanged
+        If SetUpDownIpFlag OrElse Not LoadedFlag Then Exit Sub
+        DanceDate = Date.FromOADate(System.Convert.ToDouble(UpDownDateNew.Value)).Date
+        UpdateDate()
+        UpdateModified(True)
+    End Sub
+
+    Private Sub DateGridUpdateCount()
+        If DateFilterGridDataTable Is Nothing Then Exit Sub
+        lblDateGridNSelected.Text = PluralX.Plural(clsDataTable.AllRowsCountChecked(DateFilterGridDataTable, "Checked"), "date", 0) & " to exclude"
+    End Sub
+
+    Private Sub MeUpdateNYears()
+        lblNYears.Text = "Dates of the last " & PluralX.Plural(Csds2X.DatesDatabase.NYearsToIncludeDanceEdit, "year", 0)
+    End Sub
+
+    '----------------------------------------------------------------------------------------
+    ' Called by frmSeqSel2 while it adds sequences to a frame
+    '----------------------------------------------------------------------------------------
+    Public Sub ChangeAfterFrameIndex(ByVal Index As Integer)
+        If Index < 0 OrElse Index > 19 Then Exit Sub
+        ActiveFrameIndex = Index
+        UnhighlightAllUnusedHeaders()
+        lblFrameTitle(Index).ForeColor = Color.Blue
+        lblSequenceList(Index).ForeColor = Color.Blue
+        PanelNotUsed.ScrollControlIntoView(txtSequenceList(Index))
+    End Sub
+
+    Public Sub UpdateBgColor(ByVal Index As Integer, ByVal NewColor As Color)
+        If Index < 0 OrElse Index > 19 Then Exit Sub
+        FrameBackgroundColor(Index) = NewColor
+        RefreshBackgroundColors()
+        UpdateModified(True)
+    End Sub
+
+    Public Sub UnhighlightAllUnusedHeaders()
+        For I As Integer = 0 To 19
+            lblFrameTitle(I).ForeColor = SystemColors.ControlText
+            lblSequenceList(I).ForeColor = SystemColors.ControlText
+        Next
+    End Sub
+
+    '----------------------------------------------------------------------------------------
+    ' Frame toolbar commands
+    '----------------------------------------------------------------------------------------
+    Private Sub MeFrameBrowse(ByVal Index As Integer)
+        Dim F As New frmSeqSel2
+        F.OptionMask = 1
+        F.ParentIndex = Index
+        F.PassedFormDanceEdit = Me
+        F.MinLevelIndex = SeqSel2MinLevelIndex
+        F.MaxLevelIndex = SeqSel2MaxLevelIndex
+        F.SeqDb = SeqSel2SeqDb
+        F.ShowDialog()
+        SeqSel2MinLevelIndex = F.MinLevelIndex
+        SeqSel2MaxLevelIndex = F.MaxLevelIndex
+        SeqSel2SeqDb = F.SeqDb
+        F.Dispose()
+        UnhighlightAllUnusedHeaders()
+    End Sub
+
+    Private Sub MeFrameEditItem(ByVal Index As Integer)
+        Dim F As New frmSeqGridList
+        With F
+            .FormCaption = DanceSelectX.DanceFrameHeaderFromFrameIndex(Index) & " - " & txtFrameTitle(Index).Text.Trim
+            .FormIcon = MainX.MIL.EDIT_ITEM
+            .PopulateFromRangeStr(txtSequenceList(Index).Text)
+            .NameOfList = .FormCaption
+            .ShowAddToPrintListFlag = True
+            .ShowAddToDanceFlag = False
+            .ShowMoveToAnotherDbFlag = False
+            .ShowDialog()
+            If .ModifiedFlag Then txtSequenceList(Index).Text = .ContentsStr
+        End With
+    End Sub
+
+    ''' <summary>The list text in a larger editor.</summary>
+    Private Sub MeFrameEditText(ByVal Index As Integer)
+        Dim Txt As String = txtSequenceList(Index).Text
+        Dim Changed As Boolean
+        EditTextX.EditText(DanceSelectX.DanceFrameHeaderFromFrameIndex(Index) & " - " & txtFrameTitle(Index).Text.Trim,
+                           "Sequence list", Txt, -1, Changed, EditTextX.EnumEditTextIconIndex.NONE, "", 0)
+        If Changed Then txtSequenceList(Index).Text = Txt
+    End Sub
+
+    Private Sub MeFrameClear(ByVal Index As Integer)
+        If txtSequenceList(Index).Text.Trim.Length = 0 Then Exit Sub
+        If MyMsgBox2X.MyMsgBox2("Clear the list of " & DanceSelectX.DanceFrameHeaderFromFrameIndex(Index) & "?", MsgBoxStyle.Question Or MsgBoxStyle.OkCancel Or MsgBoxStyle.DefaultButton2,
+                                "Confirm Clear", MyMsgBox2X.MMB2.ME, 0, 0, 0, "", "", "") = MsgBoxResult.Ok Then
+            txtSequenceList(Index).Text = ""
+        End If
+    End Sub
+
+    Private Sub MeFrameBackcolor(ByVal Index As Integer)
+        Dim NewColor As Color = FrameBackgroundColor(Index)
+        If ColorDialogX.ColorDialog(NewColor, True) Then UpdateBgColor(Index, NewColor)
+    End Sub
+
+    Private Sub MeUsedBackcolor()
+        Dim NewColor As Color = DanceViewSettings.UsedBackgroundColor
+        If Not ColorDialogX.ColorDialog(NewColor, True) Then Exit Sub
+        DanceViewSettings.UsedBackgroundColor = NewColor
+        RegistryX.RegistryWriteColor(DanceViewX.REG_DV_USED_BG_COLOR, NewColor)
+        RefreshBackgroundColors()
+    End Sub
+
+    Private Sub MeFrameSortOrShuffle(ByVal Index As Integer, ByVal SortBy As EnumFrameSortBy)
+        Dim Dbs As List(Of String) = Nothing
+        Dim Indexes As List(Of Integer) = Nothing
+        Dim ValidFlag As Boolean
+        DanceRout3.SeqListItemsFromText(txtSequenceList(Index).Text, Dbs, Indexes, ValidFlag)
+        If Not ValidFlag Then
+            MyMsgBox2X.MyMsgBoxExclamation("The list of " & DanceSelectX.DanceFrameHeaderFromFrameIndex(Index) & " has errors; correct them first.")
+            Exit Sub
+        End If
+        Dim Order As New List(Of Integer)
+        For I As Integer = 0 To Dbs.Count - 1
+            Order.Add(I)
+        Next
+        If SortBy = EnumFrameSortBy.Shuffle Then
+            Dim Rnd As New Random
+            For I As Integer = Order.Count - 1 To 1 Step -1
+                Dim J As Integer = Rnd.Next(I + 1)
+                Dim T As Integer = Order(I) : Order(I) = Order(J) : Order(J) = T
+            Next
+        Else
+            Order.Sort(Function(A, B) If(Dbs(A) = Dbs(B), Indexes(A).CompareTo(Indexes(B)), String.CompareOrdinal(Dbs(A), Dbs(B))))
+        End If
+        txtSequenceList(Index).Text = DanceRout3.SeqListTextFromItems(Order.ConvertAll(Function(I) Dbs(I)), Order.ConvertAll(Function(I) Indexes(I)))
+    End Sub
+
+    ''' <summary>Frame 0-19, or 20 for the used list.</summary>
+    Private Sub MeFrameFreqCount(ByVal Index As Integer)
+        Dim Dbs As List(Of String) = Nothing
+        Dim Indexes As List(Of Integer) = Nothing
+        Dim ValidFlag As Boolean
+        DanceRout3.SeqListItemsFromText(If(Index = 20, txtUsedList.Text, txtSequenceList(Index).Text), Dbs, Indexes, ValidFlag)
+        If Dbs.Count = 0 Then Exit Sub
+        Dim SeqList As New clsPrintList
+        SeqList.Clear()
+        For I As Integer = 0 To Dbs.Count - 1
+            SeqList.AddItem(Dbs(I), Indexes(I), 1)
+        Next
+        SeqList.Sort()
+        SeqListFreqCountScanAndDisplay(Me, SeqList, "Frequency Count - " & DanceSelectX.DanceFrameHeaderFromFrameIndex(Index))
+    End Sub
+
+    ''' <summary>Adds the sequences used on a date the user picks to the end of the frame.</summary>
+    Private Sub MeFrameAddFromDate(ByVal Index As Integer)
+        Dim DateId As Integer
+        Csds2X.DatesDatabase.SelectDate(DateId, 512)
+        If DateId <= 0 Then Exit Sub
+        Dim DateUsedStr As String = "", LocationStr As String = "", GroupStr As String = ""
+        Dim DbNames() As String = Nothing, RangeStrs() As String = Nothing
+        Dim NDb As Integer
+        Csds2X.DatesDatabase.PrimaryDataRead(DateId, DateUsedStr, LocationStr, GroupStr, DbNames, RangeStrs, NDb)
+        Dim Txt As New System.Text.StringBuilder
+        For I As Integer = 1 To NDb
+            If RangeStrs(I).Trim.Length > 0 Then Txt.AppendLine(DbNames(I).Trim.ToUpper).AppendLine("   " & RangeStrs(I).Trim)
+        Next
+        MeFrameAppend(Index, Txt.ToString)
+    End Sub
+
+    ''' <summary>Adds the sequences of a frame of another dance to the end of the frame.</summary>
+    Private Sub MeFrameAddFromDance(ByVal Index As Integer)
+        Dim DanceName As String = ""
+        DanceSelectX.DanceSelect(DanceName, DanceSelectX.DanceSelectTypeEnum.EMPTY_DANCE_BLOCKED)
+        If DanceName.Length = 0 Then Exit Sub
+        Dim Rec As New DanceInfoRout.DanceInfoRecord
+        Dim Ok As Boolean
+        DanceInfoRout.DanceInfoRecRead(DanceName, Rec, Ok)
+        If Not Ok Then Exit Sub
+        Dim FrameArray() As DanceInfoRout.DanceFrameRecord = DanceInfoRout.DanceFrmRead(DanceName)
+        Dim Names(22) As String
+        For I As Integer = 0 To 21
+            Names(I + 1) = DanceSelectX.DanceFrameHeaderFromFrameIndex(I) & If(I <= 19, " " & Rec.Frame(I).Title.Trim, "")
+        Next
+        Dim Pick As String = Names(Index + 1)
+        Dim SelectedFlag As Boolean
+        CollectionSelectRoutX.CollectionSelectItemFromStringArray("Add from dance " & DanceName, Names, 1, 22, "Frame", Pick, SelectedFlag, MyMsgBox2X.MMB2.ME, 0, 0, "")
+        If Not SelectedFlag Then Exit Sub
+        Dim FromIndex As Integer = Array.IndexOf(Names, Pick) - 1
+        If FromIndex < 0 Then Exit Sub
+        MeFrameAppend(Index, DanceRout3.FrameSeqListFromFrameIndex(DanceName, Rec, FrameArray, FromIndex))
+    End Sub
+
+    Private Sub MeFrameAppend(ByVal Index As Integer, ByVal ListText As String)
+        If String.IsNullOrEmpty(ListText) OrElse ListText.Trim.Length = 0 Then Exit Sub
+        Dim Cur As String = txtSequenceList(Index).Text.TrimEnd
+        txtSequenceList(Index).Text = If(Cur.Length > 0, Cur & vbCrLf, "") & ListText.Trim
+    End Sub
+
+    '----------------------------------------------------------------------------------------
+    ' Call filter: how often each call occurs in the frames; selected calls remove or keep
+    ' sequences (CallFilterDoIt).
+    '----------------------------------------------------------------------------------------
+    Private Sub CallFilterGridInit()
+        Try
+            CallFilterGridInfo = New clsGridDataInformation
+            With CallFilterGridInfo
+                .ColumnAdd(CF_HANDLE, 0, -1, "", 129, "")
+                .ColumnAdd(CF_CALLNAME, 220, -1, "", 2, "")
+                .ColumnAdd(CF_LEVEL, 60, -1, "", 2, "")
+                .ColumnAdd(CF_COUNT, 60, -1, "", 129, "")
+                .ColumnAdd(CF_CALLTYPE, 80, -1, "", 2, "")
+            End With
+            XtraGridInitGridView(GridCallFilter, GRID_CALL_SAVE, 0, 0)
+            CallFilterGridDataTable = XtraGridCreateFromGridInfo(GridCallFilter, CallFilterGridInfo, MainX.GifImageList, CF_HANDLE)
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>One row for each call that occurs (CountArray is indexed by call handle).</summary>
+    Private Sub CallFilterLoadData(ByVal CountArray() As Integer)
+        Try
+            XtraGridPopulateBefore(GridCallFilter, CallFilterGridDataTable)
+            For Handle As Integer = 1 To CountArray.Length - 1
+                If CountArray(Handle) <= 0 Then Continue For
+                Dim Row As DataRow = CallFilterGridDataTable.NewRow
+                Row(CF_HANDLE) = Handle
+                Row(CF_CALLNAME) = ListDatabase.HandleToCallName(Handle)
+                Row(CF_LEVEL) = LevelIndToLevelStr(ListDatabase.HandleToLevelIndex(Handle), 0)
+                Row(CF_COUNT) = CountArray(Handle)
+                Row(CF_CALLTYPE) = ListDatabase.HandleToCallType(Handle)
+                CallFilterGridDataTable.Rows.Add(Row)
+            Next
+            XtraGridPopulateAfter(GridCallFilter, CallFilterGridDataTable)
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>Remove / keep need a selected call.</summary>
+    Private Sub CallFilterAfterNavigate()
+        Dim SelectedFlag As Boolean = GridCallFilter.Visible AndAlso Not XtraGridRout1X.XtraGridNothingIsSelected(GridCallFilter)
+        cmdRemoveFromDance.Enabled = SelectedFlag
+        cmdKeepInDance.Enabled = SelectedFlag
+    End Sub
+
+    '----------------------------------------------------------------------------------------
+    ' Sight call and getouts
+    '----------------------------------------------------------------------------------------
+    ''' <summary>Keeps the getout levels in order: Direction 1 the maximum changed, -1 the minimum.</summary>
+    Private Sub GetoutLevelFix(ByVal Direction As Integer)
+        Dim MinIndex As Integer = LevelIndexFromLevelStr(GetoutMinLevel)
+        Dim MaxIndex As Integer = LevelIndexFromLevelStr(GetoutMaxLevel)
+        If MinIndex < 0 OrElse MaxIndex < 0 OrElse MinIndex <= MaxIndex Then Exit Sub
+        Dim Found As Boolean
+        If Direction > 0 Then
+            GetoutMinLevel = GetoutMaxLevel
+            ComboBoxSetListIndexByItem(comboGetoutMinLevel, GetoutMinLevel, Found, 6)
+        Else
+            GetoutMaxLevel = GetoutMinLevel
+            ComboBoxSetListIndexByItem(comboGetoutMaxLevel, GetoutMaxLevel, Found, 6)
+        End If
+    End Sub
+
+    ''' <summary>New dance option: the sight call list named like the dance level (eg. "PLUS").</summary>
+    Private Sub MeLevelShortCut(ByVal LevelStr As String)
+        If String.IsNullOrEmpty(LevelStr) Then Exit Sub
+        For I As Integer = 0 To ComboSightList.Items.Count - 1
+            Dim ItemText As String = ComboSightList.Items(I).ToString.Trim
+            If String.Compare(ItemText, LevelStr, True) = 0 OrElse ItemText.StartsWith(LevelStr & " ", StringComparison.OrdinalIgnoreCase) Then
+                ComboSightList.SelectedIndex = I
+                Exit Sub
+            End If
+        Next
+    End Sub
+
+    '----------------------------------------------------------------------------------------
+    ' Quick list
+    '----------------------------------------------------------------------------------------
+    Private Sub MeQuickListNew()
+        Dim NewName As String = Csds2X.MusicQuick.ListNew()
+        If String.IsNullOrEmpty(NewName) Then Exit Sub
+        QuickListName = NewName
+        Csds2X.MusicQuick.ComboBoxFill(comboQuickList, QuickListName)
+        UpdateQuickList()
+        UpdateModified(True)
+    End Sub
+
+    Private Sub MeQuickListClear()
+        QuickListName = ""
+        Csds2X.MusicQuick.ComboBoxFill(comboQuickList, "")
+        UpdateQuickList()
+        UpdateModified(True)
+    End Sub
+
+    ''' <summary>The quick list buttons that need a list are enabled only when there is one.</summary>
+    Private Sub UpdateQuickList()
+        ToolbarRoutX.TbButtonEnable(ToolbarQuick, TQ(1), QuickListName.Length > 0)
+    End Sub
+
+    '----------------------------------------------------------------------------------------
+    ' Documents 1-12 (DocTitle, DocPathname) in GridDocuments
+    '----------------------------------------------------------------------------------------
+    Private Sub DocumentsGridInit()
+        Try
+            DocumentsGridInfo = New clsGridDataInformation
+            With DocumentsGridInfo
+                .ColumnAdd(DOC_INDEX, 40, -1, "", 1, "")
+                .ColumnAdd(DOC_TITLE, 200, -1, "", 2, "")
+                .ColumnAdd(DOC_PATHNAME, 400, -1, "", 2, "")
+            End With
+            XtraGridInitGridView(GridDocuments, "DanceEditDocuments", 0, 0)
+            DocumentsGridDataTable = XtraGridCreateFromGridInfo(GridDocuments, DocumentsGridInfo, MainX.GifImageList, DOC_INDEX)
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>The dates grid (PopulateDateSelGrid fills it): the checked dates are excluded.</summary>
+    Private Sub DateFilterGridInit()
+        Try
+            DateFilterGridInfo = New clsGridDataInformation
+            With DateFilterGridInfo
+                .ColumnAdd("Checked", 40, -1, "", 512, "")
+                .ColumnAdd("Date", 90, -1, "", 4, "")
+                .ColumnAdd("Location", 160, -1, "", 2, "")
+                .ColumnAdd("Group", 160, -1, "", 2, "")
+                .ColumnAdd("ID", 0, -1, "", 129, "")
+            End With
+            XtraGridInitGridView(GridDateFilter, GRID_DATE_SAVE, 0, 0)
+            DateFilterGridDataTable = XtraGridCreateFromGridInfo(GridDateFilter, DateFilterGridInfo, MainX.GifImageList, "ID")
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>Fills the grid from the document arrays and focuses FocusIndex (-1 = keep).</summary>
+    Private Sub DocumentsPopulate(ByVal FocusIndex As Integer)
+        Try
+            If DocumentsGridDataTable Is Nothing Then Exit Sub
+            If FocusIndex < 0 Then FocusIndex = XtraGridRout1X.XtraGridGetUniqueIdOfFocusedRow(GridDocuments)
+            XtraGridPopulateBefore(GridDocuments, DocumentsGridDataTable)
+            For I As Integer = 1 To 12
+                If (DocTitle(I) & DocPathname(I)).Trim.Length > 0 Then
+                    Dim Row As DataRow = DocumentsGridDataTable.NewRow
+                    Row(DOC_INDEX) = I
+                    Row(DOC_TITLE) = DocTitle(I)
+                    Row(DOC_PATHNAME) = DocPathname(I)
+                    DocumentsGridDataTable.Rows.Add(Row)
+                End If
+            Next
+            XtraGridPopulateAfter(GridDocuments, DocumentsGridDataTable)
+            If FocusIndex > 0 Then XtraGridRout1X.XtraGridSelectByUniqueId(GridDocuments, FocusIndex, 0)
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>The first free document slot (1-12), -1 (with a message) when all are used.</summary>
+    Private Function DocumentNextUnusedIndex() As Integer
+        For I As Integer = 1 To 12
+            If (DocTitle(I) & DocPathname(I)).Trim.Length = 0 Then Return I
+        Next
+        MyMsgBox2X.MyMsgBoxExclamation("A dance may include up to 12 documents.")
+        Return -1
+    End Function
+
+    Private Function DocumentFocusedIndex() As Integer
+        Dim I As Integer = XtraGridRout1X.XtraGridGetUniqueIdOfFocusedRow(GridDocuments)
+        Return If(I >= 1 AndAlso I <= 12, I, -1)
+    End Function
+
+    ''' <summary>Shows frmDanceDocumentSelect for slot Index; True when OK was pressed.</summary>
+    Private Function MeDocumentDialog(ByVal Index As Integer, ByVal Caption As String) As Boolean
+        Dim F As New frmDanceDocumentSelect
+        F.DocumentIndex = Index
+        F.FormCaption = Caption
+        F.DocumentTitle = If(DocTitle(Index), "")
+        F.DocumentPathname = If(DocPathname(Index), "")
+        F.ShowDialog()
+        If Not F.OkayPressedFlag Then Return False
+        DocTitle(Index) = F.DocumentTitle
+        DocPathname(Index) = F.DocumentPathname
+        UpdateModified(True)
+        DocumentsPopulate(Index)
+        Return True
+    End Function
+
+    Private Sub DocumentNew()
+        Dim I As Integer = DocumentNextUnusedIndex()
+        If I > 0 Then MeDocumentDialog(I, "Dance - Add Document")
+    End Sub
+
+    Private Sub DocumentBrowse()
+        Dim I As Integer = DocumentFocusedIndex()
+        If I > 0 Then MeDocumentDialog(I, "Dance - Change Document")
+    End Sub
+
+    Private Sub DocumentEditTitle()
+        Dim I As Integer = DocumentFocusedIndex()
+        If I <= 0 Then Exit Sub
+        Dim Title As String = DocTitle(I)
+        Dim Changed As Boolean
+        EditTextX.EditText("Edit document title", "Edit document title", Title, -1, Changed, EditTextX.EnumEditTextIconIndex.NONE, "", 2)
+        If Not Changed Then Exit Sub
+        DocTitle(I) = Title.Trim
+        UpdateModified(True)
+        DocumentsPopulate(I)
+    End Sub
+
+    Private Sub DocumentView()
+        Dim I As Integer = DocumentFocusedIndex()
+        If I > 0 AndAlso DocPathname(I).Length > 0 AndAlso NorleniaMisc.ExistFile(DocPathname(I)) Then Process.Start(DocPathname(I))
+    End Sub
+
+    Private Sub DocumentRemove()
+        Dim I As Integer = DocumentFocusedIndex()
+        If I <= 0 Then Exit Sub
+        For J As Integer = I To 11
+            DocTitle(J) = DocTitle(J + 1)
+            DocPathname(J) = DocPathname(J + 1)
+        Next
+        DocTitle(12) = ""
+        DocPathname(12) = ""
+        UpdateModified(True)
+        DocumentsPopulate(Math.Min(I, 12))
+    End Sub
+
+    Private Sub DocumentListClear()
+        If MyMsgBox2X.MyMsgBox2("Remove all documents from the dance?", MsgBoxStyle.Question Or MsgBoxStyle.OkCancel Or MsgBoxStyle.DefaultButton2,
+                                "Confirm Clear", MyMsgBox2X.MMB2.ME, 0, 0, 0, "", "", "") <> MsgBoxResult.Ok Then Exit Sub
+        For J As Integer = 1 To 12
+            DocTitle(J) = ""
+            DocPathname(J) = ""
+        Next
+        UpdateModified(True)
+        DocumentsPopulate(-1)
+    End Sub
+
+    ''' <summary>Moves the focused document to slot ToIndex, shifting those between.</summary>
+    Private Sub MeDocumentMove(ByVal ToIndex As Integer)
+        Dim I As Integer = DocumentFocusedIndex()
+        Dim Last As Integer = 0
+        For J As Integer = 1 To 12
+            If (DocTitle(J) & DocPathname(J)).Trim.Length > 0 Then Last = J
+        Next
+        ToIndex = Math.Max(1, Math.Min(Last, ToIndex))
+        If I <= 0 OrElse ToIndex = I Then Exit Sub
+        Dim T As String = DocTitle(I), P As String = DocPathname(I)
+        Dim StepValue As Integer = If(ToIndex > I, 1, -1)
+        For J As Integer = I To ToIndex - StepValue Step StepValue
+            DocTitle(J) = DocTitle(J + StepValue)
+            DocPathname(J) = DocPathname(J + StepValue)
+        Next
+        DocTitle(ToIndex) = T
+        DocPathname(ToIndex) = P
+        UpdateModified(True)
+        DocumentsPopulate(ToIndex)
+    End Sub
+
+    Private Sub DocumentMoveToTop()
+        MeDocumentMove(1)
+    End Sub
+
+    Private Sub DocumentMoveOneUp()
+        MeDocumentMove(DocumentFocusedIndex() - 1)
+    End Sub
+
+    Private Sub DocumentMoveOneDown()
+        MeDocumentMove(DocumentFocusedIndex() + 1)
+    End Sub
+
+    Private Sub DocumentMoveToBottom()
+        MeDocumentMove(12)
+    End Sub
+
+    '----------------------------------------------------------------------------------------
+    ' Templates
+    '----------------------------------------------------------------------------------------
+    ''' <summary>The template history as menu items after mnuTemplateHistoryPlaceHolder.</summary>
+    Private Sub TemplateHistoryMenuPopulate()
+        Try
+            If mnuTemplateHistory IsNot Nothing Then
+                For Each M As ToolStripMenuItem In mnuTemplateHistory
+                    If M IsNot Nothing Then
+                        mnuTemplate.DropDownItems.Remove(M)
+                        RemoveHandler M.Click, AddressOf mnuTemplateHistoryClick
+                    End If
+                Next
+            End If
+            mnuTemplateHistoryPlaceHolder.Visible = False
+            ReDim mnuTemplateHistory(TemplateHistory.NHistory)
+            Dim Pos As Integer = mnuTemplate.DropDownItems.IndexOf(mnuTemplateHistoryPlaceHolder)
+            For I As Integer = 1 To TemplateHistory.NHistory
+                mnuTemplateHistory(I) = New ToolStripMenuItem With {.Name = PREFIX_MNU_TEMPLATE_HISTORY & I,
+                    .Text = "&" & I & "  " & AmpersandX.Ampersand(TemplateHistory.GetFilename(I))}
+                AddHandler mnuTemplateHistory(I).Click, AddressOf mnuTemplateHistoryClick
+                mnuTemplate.DropDownItems.Insert(Pos + I, mnuTemplateHistory(I))
+            Next
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>Opens another dance: the current one is offered for saving first.</summary>
+    Private Sub MeOpen()
+        Dim DanceName As String = ""
+        DanceSelectX.DanceSelect(DanceName, DanceSelectX.DanceSelectTypeEnum.EMPTY_DANCE_BLOCKED)
+        If DanceName.Length = 0 OrElse String.Compare(DanceName, DanceEditDanceName, True) = 0 Then Exit Sub
+        If ModifiedFlag Then
+            Select Case MyMsgBox2X.MyMsgBox2("Save the changes to " & DanceEditDanceName & " first?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question,
+                                             "Open dance", MyMsgBox2X.MMB2.ME, 0, 0, 0, "", "", "")
+                Case MsgBoxResult.Cancel
+                    Exit Sub
+                Case MsgBoxResult.Yes
+                    Dim SavedFlag As Boolean
+                    SaveEdits(SavedFlag, False, 1, False, False, False)
+                    If Not SavedFlag Then Exit Sub
+            End Select
+        End If
+        DanceEditDanceName = DanceName
+        MeLoadDance()
+    End Sub
+
+End Class
