@@ -91,4 +91,52 @@ Partial Module MusicX
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A new, empty music record (arrays made, strings "").
+    ''' </summary>
+    Public Sub MusicInitializeMusicRec(ByRef MusicRec As DatabaseCsdsX.MusicRecord)
+        MusicRec = Nothing
+        MusicRec.Initialize()
+    End Sub
+
+    ''' <summary>
+    ''' The sound type (CSDS1.SOUND_MP3 to SOUND_M4A) of a file name by its extension; 0 when it
+    ''' is no known sound file.
+    ''' </summary>
+    Public Function MusicGetSoundTypeFromFileExtension(ByVal Filename As String, ByVal OptionMask As Short) As Integer
+        Dim Ext As String = IO.Path.GetExtension(If(Filename, "")).TrimStart("."c)
+        For I As Integer = 1 To CSDS1.SOUNDTYPE_MAX_INDEX
+            If StrComp(SoundFileType(I).Extension, Ext, CompareMethod.Text) = 0 Then Return I
+        Next
+        Return 0
+    End Function
+
+    ''' <summary>
+    ''' The open-file filter of the sound files: all of them first, then each type. Pathname is
+    ''' where the dialog starts (the sound folder when "" is passed).
+    ''' </summary>
+    Public Sub MusicInitGetInputPathname(ByVal PassedPathname As String, ByRef Pathname As String, ByRef Filter As String, ByRef FilterIndex As Integer)
+        Pathname = If(PassedPathname.Length > 0, PassedPathname, CSDS1.SoundFolder)
+        Dim All As New List(Of String)
+        Dim Each1 As New Text.StringBuilder
+        For I As Integer = 1 To CSDS1.SOUNDTYPE_MAX_INDEX
+            All.Add("*." & SoundFileType(I).Extension)
+            Each1.Append("|" & SoundFileType(I).ProseName & " (*." & SoundFileType(I).Extension & ")|*." & SoundFileType(I).Extension)
+        Next
+        Filter = "Sound Files|" & String.Join(";", All) & Each1.ToString & "|All Files (*.*)|*.*"
+        FilterIndex = 1
+    End Sub
+
+    ''' <summary>
+    ''' The cue sheet or lyrics reference stored in a music record, as the player shows it:
+    ''' "" when there is none.
+    ''' </summary>
+    Public Function GetCueSheetPathname(ByVal StoredPathname As String) As String
+        Return If(StoredPathname, "").Trim
+    End Function
+
+    Public Function GetLyricsPathname(ByVal StoredPathname As String) As String
+        Return If(StoredPathname, "").Trim
+    End Function
+
 End Module

@@ -96,4 +96,38 @@ Partial Module MusicX
         IpFlag = False
     End Sub
 
+    Public Const MUSIC_PLAYER_SHOW As Short = 1
+
+    ''' <summary>
+    ''' Makes sure the music player window is loaded; MUSIC_PLAYER_SHOW also brings it to the
+    ''' front.
+    ''' </summary>
+    Public Sub MusicPlayerLoad(ByVal OptionMask As Short)
+        Try
+            If MusicPlayerLoadedFlag = False OrElse FormMusicPlayer Is Nothing OrElse FormMusicPlayer.IsDisposed Then
+                FormMusicPlayer = New frmMusicPlayer
+                FormMusicPlayer.Show()
+            ElseIf (OptionMask And MUSIC_PLAYER_SHOW) <> 0 Then
+                FormSizeX.FormEnsureVisible(True, FormMusicPlayer)
+            End If
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Opens the player and lets the user pick a music file to load into it.
+    ''' </summary>
+    Public Sub MusicLoadFromFile()
+        MusicPlayerLoad(MUSIC_PLAYER_SHOW)
+        If MusicPlayerLoadedFlag Then FormMusicPlayer.LoadFromFile()
+    End Sub
+
+    ''' <summary>
+    ''' Brings the music player window, if loaded, in front of the other windows.
+    ''' </summary>
+    Public Sub MusicPlayerOnTop()
+        If MusicPlayerLoadedFlag Then FormSizeX.FormEnsureVisible(True, FormMusicPlayer)
+    End Sub
+
 End Module

@@ -1,6 +1,7 @@
 ''' <summary>
 ''' The round dance cue sheet database (RoundCue.mdb in the database folder): table RoundsTable,
-''' one row per round (RoundsId, Title, Type, Full, Phase, Choreo, CueSheet, LenCueSheet).
+''' one row per round (RoundsId, Title, Type, Full (-1: full cue sheet), Phase (a number), Choreo,
+''' CueSheet (the cue sheet text, a field added here), LenCueSheet).
 ''' </summary>
 Module RoundCueRoutX
 
@@ -19,7 +20,7 @@ Module RoundCueRoutX
   Sub RoundCueDatabaseShow()
     Try
       If Not MusicFoldersSpecified(1024 Or 2) Then Exit Sub
-      RoundCueDatabaseCreate()
+      RoundCueDatabaseVerify()
       If Not RoundCueDatabaseLoadedFlag OrElse FormRoundCueDatabase Is Nothing OrElse FormRoundCueDatabase.IsDisposed Then
         FormRoundCueDatabase = New frmRoundCueSheetDatabase
       End If
@@ -29,26 +30,22 @@ Module RoundCueRoutX
     End Try
   End Sub
 
-  ''' <summary>Creates an empty RoundCue.mdb when there is none.</summary>
-  Sub RoundCueDatabaseCreate()
+  ''' <summary>
+  ''' Opens RoundCue.mdb (made empty from its schema on a first start) and gives RoundsTable the
+  ''' CueSheet text field the cue sheets are kept in, when it lacks it.
+  ''' </summary>
+  Sub RoundCueDatabaseVerify()
     Dim FailedFlag As Boolean
     Dim Dbs As DAO.Database
     Try
-      If RoundCueDatabaseFound() Then Exit Sub
-      Dbs = MdbDatabaseCreate(RoundCueDatabasePathname(), FailedFlag, "")
+      Dbs = MdbDatabaseOpen(RoundCueDatabasePathname(), FailedFlag)
       If FailedFlag Then Exit Sub
-      MdbVersionTableCreate(Dbs, 1, "CSDS", "Round Dance Cue Sheet Database")
-      Dim TableCreator As New clsTableCreator
-      TableCreator.TableOpen(Dbs, TABLE_ROUNDS, False)
-      TableCreator.AddPrimaryKey("RoundsId", TcPrimaryKeyType.LongInteger)
-      TableCreator.AddField("Title", TcDataType.Text, 1, -1)
-      TableCreator.AddField("Type", TcDataType.Text, 1, -1)
-      TableCreator.AddField("Full", TcDataType.Text, 1, -1)
-      TableCreator.AddField("Phase", TcDataType.Text, 1, -1)
-      TableCreator.AddField("Choreo", TcDataType.Text, 1, -1)
-      TableCreator.AddField("CueSheet", TcDataType.Memo, 1, -1)
-      TableCreator.AddField("LenCueSheet", TcDataType.Long, 0, -1)
-      TableCreator.TableClose()
+      If TableExists(Dbs, TABLE_ROUNDS) Then
+        Dim TableCreator As New clsTableCreator
+        TableCreator.TableOpen(Dbs, TABLE_ROUNDS, False)
+        TableCreator.AddField("CueSheet", TcDataType.Memo, 1, -1)
+        TableCreator.TableClose()
+      End If
       MdbDatabaseClose(Dbs)
     Catch ex As Exception
       ExceptionMessage(ex, "")
@@ -100,6 +97,7 @@ Module RoundCueRoutX
     OkFlag = False
     CsText = ""
     Try
+      RoundCueDatabaseVerify()
       Rs = RoundCueOpenById(Dbs, RoundsId)
       If Rs IsNot Nothing Then
         If Rs.RecordCount > 0 Then

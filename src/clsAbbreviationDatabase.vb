@@ -81,6 +81,28 @@ Friend Class clsAbbreviationDatabase
         End If
     End Sub
 
+    ''' <summary>
+    ''' Shows all abbreviations with their expansions, ordered by abbreviation or, with
+    ''' ByExpansionFlag, by expansion.
+    ''' </summary>
+    Sub DatabaseDump(ByVal OwnerForm As Form, ByVal ByExpansionFlag As Boolean)
+        Try
+            Dim Lines As New List(Of String)
+            For I As Integer = 0 To AbbrevArray.Count - 1
+                If ByExpansionFlag Then
+                    Lines.Add(ExpansionArray(I) & "  =  " & AbbrevArray(I))
+                Else
+                    Lines.Add(AbbrevArray(I).PadRight(12) & " " & ExpansionArray(I))
+                End If
+            Next I
+            Lines.Sort(StringComparer.OrdinalIgnoreCase)
+            MyTextViewerOwner(OwnerForm, 0, 0, MyMsgBox2X.MMB2.ME, "Abbreviation database", _
+                If(ByExpansionFlag, "By expansion", "By abbreviation") & "  (" & CStr(Lines.Count) & ")", String.Join(vbCrLf, Lines), "", 512, 8, 0)
+        Catch ex As Exception
+            ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
     '------------------------------------------------------- RECORDS OF AN OPEN FILE
     ''' <summary>Reads record RecNum of a file opened for random access with 96-byte records.</summary>
     Function AbbreviationRecordRead(ByVal FileNumber As Integer, ByVal RecNum As Integer) As AbbreviationRecord

@@ -79,7 +79,7 @@ Friend Class clsDefinitionDatabase
     End Function
 
     Private Function MeRecFromRecordset(ByVal rs As DAO.Recordset) As DefinitionRecord
-        Dim Boxed As Object = New DefinitionRecord
+        Dim Boxed As ValueType = New DefinitionRecord ' a ValueType is not copied when passed, so SetValue fills it
         For Each F As FieldInfo In GetType(DefinitionRecord).GetFields()
             If F.FieldType Is GetType(Integer) Then
                 F.SetValue(Boxed, RsGet_Int32OrZero(rs, F.Name))

@@ -75,8 +75,8 @@ Friend Class clsEllavanChestDatabase
         Return TcDataType.Memo
     End Function
 
-    ''' <summary>Fills a record of RecType from the current record of the recordset.</summary>
-    Private Function MeRecFromRecordset(ByVal rs As DAO.Recordset, ByVal Rec As Object) As Object
+    ''' <summary>Fills the record (boxed; a ValueType is not copied when passed) from the current record of the recordset.</summary>
+    Private Function MeRecFromRecordset(ByVal rs As DAO.Recordset, ByVal Rec As ValueType) As ValueType
         For Each F As FieldInfo In Rec.GetType.GetFields()
             If F.FieldType Is GetType(Integer) Then
                 F.SetValue(Rec, RsGet_Int32OrZero(rs, F.Name))
@@ -100,7 +100,7 @@ Friend Class clsEllavanChestDatabase
     Function EllavanChestRecFromRecordset(ByVal rs As DAO.Recordset) As EllavanChestRecord
         Dim R As New EllavanChestRecord
         R.Initialize()
-        Dim Boxed As Object = R
+        Dim Boxed As ValueType = R
         MeRecFromRecordset(rs, Boxed)
         R = CType(Boxed, EllavanChestRecord)
         ReDim R.HandleArray(10)

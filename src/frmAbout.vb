@@ -143,7 +143,7 @@ Friend Class frmAbout
 
     Private Sub cmdAppDataFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
             Handles cmdAppDataFolder.Click
-        ShellOpenFolderWithExplorer(AppDataFolder(), 0)
+        ShellOpenFolderWithExplorer(AppDataFolder, 0)
     End Sub
 
 End Class

@@ -148,14 +148,33 @@ Partial Friend Class frmDanceEdit
         txtHeldList.BackColor = DanceViewSettings.HeldBackgroundColor
     End Sub
 
-    ''' <summary>Puts the dance date into UpDownDateNew (OLE day number).</summary>
+    ''' <summary>Puts the dance date (OLE day number) and the tip and break times into their up/down controls.</summary>
     Private Sub SetUpDown()
-        If Not DateTimeRoutX.DateIsValid(DanceDate) Then Exit Sub
         SetUpDownIpFlag = True
-        With UpDownDateNew
-            .Value = Math.Max(.Minimum, Math.Min(.Maximum, System.Convert.ToDecimal(DanceDate.ToOADate)))
-        End With
+        Try
+            If DateTimeRoutX.DateIsValid(DanceDate) Then
+                With UpDownDateNew
+                    .Value = Math.Max(.Minimum, Math.Min(.Maximum, System.Convert.ToDecimal(DanceDate.ToOADate)))
+                End With
+            End If
+            UpDownMinutesTip.Value = Math.Max(UpDownMinutesTip.Minimum, Math.Min(UpDownMinutesTip.Maximum, LocalTipTimerRec(0).Minutes))
+            UpDownSecondsTip.Value = Math.Max(UpDownSecondsTip.Minimum, Math.Min(UpDownSecondsTip.Maximum, LocalTipTimerRec(0).Seconds))
+            UpDownMinutesBreak.Value = Math.Max(UpDownMinutesBreak.Minimum, Math.Min(UpDownMinutesBreak.Maximum, LocalTipTimerRec(1).Minutes))
+            UpDownSecondsBreak.Value = Math.Max(UpDownSecondsBreak.Minimum, Math.Min(UpDownSecondsBreak.Maximum, LocalTipTimerRec(1).Seconds))
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
         SetUpDownIpFlag = False
+    End Sub
+
+    Private Sub UpDownTimer_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles UpDownMinutesTip.ValueChanged,
+            UpDownSecondsTip.ValueChanged, UpDownMinutesBreak.ValueChanged, UpDownSecondsBreak.ValueChanged
+        If SetUpDownIpFlag OrElse LocalTipTimerRec Is Nothing Then Exit Sub
+        LocalTipTimerRec(0).Minutes = CInt(UpDownMinutesTip.Value)
+        LocalTipTimerRec(0).Seconds = CInt(UpDownSecondsTip.Value)
+        LocalTipTimerRec(1).Minutes = CInt(UpDownMinutesBreak.Value)
+        LocalTipTimerRec(1).Seconds = CInt(UpDownSecondsBreak.Value)
+        UpdateModified(True)
     End Sub
 
     Private Sub UpDownDateNew_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles UpDownDateNew.ValueChanged

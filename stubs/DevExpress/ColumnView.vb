@@ -107,6 +107,9 @@ Namespace DevExpress.XtraGrid.Views.Base
         Public Event GotFocus As EventHandler
         Public Event LostFocus As EventHandler
 
+        Friend Sub RaiseRowStyle(ByVal e As RowStyleEventArgs)
+            RaiseEvent RowStyle(Me, e)
+        End Sub
         Friend Sub RaiseCustomDrawFilterPanel(ByVal e As CustomDrawObjectEventArgs)
             RaiseEvent CustomDrawFilterPanel(Me, e)
         End Sub

@@ -111,6 +111,95 @@ Namespace DevExpress.XtraGrid
         End Sub
     End Class
 
+    ''' <summary>The auto filter row: a text box over each shown column; text typed there filters that
+    ''' column (text columns: starts with; other columns: equals).</summary>
+    Friend Class AutoFilterStrip
+        Inherits Panel
+        Private ReadOnly mGrid As GridControl
+        Private ReadOnly mTimer As New Timer With {.Interval = 600}
+        Private mSyncing As Boolean
+        Friend Sub New(ByVal grid As GridControl)
+            mGrid = grid
+            Dock = DockStyle.Top : Visible = False
+            AddHandler mTimer.Tick, AddressOf ApplyFilters
+        End Sub
+        Private ReadOnly Property View As ColumnView
+            Get
+                Return TryCast(mGrid.MainView, ColumnView)
+            End Get
+        End Property
+        ''' <summary>One box per shown column, placed over it.</summary>
+        Friend Sub Arrange()
+            Dim v = View
+            If v Is Nothing OrElse Not Visible Then Return
+            Dim g = mGrid.Grid
+            mSyncing = True
+            Try
+                Dim boxes = Controls.OfType(Of TextBox).ToList
+                If boxes.Count <> g.Columns.Count OrElse boxes.Where(Function(b, i) b.Tag IsNot g.Columns(i).Tag).Any Then
+                    Controls.Clear()
+                    For Each dc As DataGridViewColumn In g.Columns
+                        Dim c = TryCast(dc.Tag, DevExpress.XtraGrid.Columns.GridColumn)
+                        Dim b As New TextBox With {.Tag = c, .BorderStyle = BorderStyle.FixedSingle, .Text = If(c Is Nothing, "", FilterText(c))}
+                        AddHandler b.TextChanged, Sub()
+                                                      If Not mSyncing Then mTimer.Stop() : mTimer.Start()
+                                                  End Sub
+                        Controls.Add(b)
+                    Next
+                    boxes = Controls.OfType(Of TextBox).ToList
+                End If
+                Dim h = If(v.RowHeight > 0, v.RowHeight, If(g.DefaultCellStyle.Font, g.Font).Height + 6) + 2
+                If Height <> h Then Height = h : mGrid.PerformLayout()
+                Dim ap As New DevExpress.Utils.AppearanceObject
+                v.RaiseRowStyle(New DevExpress.XtraGrid.Views.Grid.RowStyleEventArgs(GridControl.AutoFilterRowHandle, ap))
+                For i = 0 To boxes.Count - 1
+                    Dim r = g.GetColumnDisplayRectangle(i, False)
+                    boxes(i).Visible = r.Width > 0
+                    boxes(i).SetBounds(r.X + g.Left, 1, r.Width, Height - 2)
+                    boxes(i).BackColor = If(ap.BackColor.IsEmpty, SystemColors.Info, ap.BackColor)
+                    boxes(i).ForeColor = If(ap.ForeColor.IsEmpty, SystemColors.InfoText, ap.ForeColor)
+                    boxes(i).ReadOnly = boxes(i).Tag Is Nothing OrElse Not v.OptionsCustomization.AllowFilter
+                Next
+            Finally
+                mSyncing = False
+            End Try
+        End Sub
+        ''' <summary>The text a column's filter was made from ("" when it has none of this row's kind).</summary>
+        Private Function FilterText(ByVal c As DevExpress.XtraGrid.Columns.GridColumn) As String
+            Dim m = System.Text.RegularExpressions.Regex.Match(c.FilterInfo.FilterString, "^(?:StartsWith\(\[[^\]]+\], '(.*)'\)|\[[^\]]+\] = '?(.*?)'?)$")
+            If Not m.Success Then Return ""
+            Return (m.Groups(1).Value & m.Groups(2).Value).Replace("''", "'")
+        End Function
+        Private Sub ApplyFilters(ByVal sender As Object, ByVal e As EventArgs)
+            mTimer.Stop()
+            Dim v = View
+            If v Is Nothing Then Return
+            v.BeginUpdate()
+            Try
+                For Each b In Controls.OfType(Of TextBox)()
+                    Dim c = TryCast(b.Tag, DevExpress.XtraGrid.Columns.GridColumn)
+                    If c Is Nothing OrElse b.Text = FilterText(c) Then Continue For
+                    Dim t = b.Text
+                    If t = "" Then
+                        c.FilterInfo = DevExpress.XtraGrid.Columns.ColumnFilterInfo.Empty
+                    ElseIf c.ColumnType Is GetType(String) OrElse c.ColumnEdit IsNot Nothing Then
+                        c.FilterInfo = New DevExpress.XtraGrid.Columns.ColumnFilterInfo("StartsWith([" & c.FieldName & "], '" & t.Replace("'", "''") & "')", "[" & c.GetCaption & "] Like '" & t & "%'")
+                    Else
+                        Dim value As Object = Nothing
+                        Try
+                            value = Convert.ChangeType(t, c.ColumnType)
+                        Catch ex As Exception
+                            Continue For
+                        End Try
+                        c.FilterInfo = New DevExpress.XtraGrid.Columns.ColumnFilterInfo("[" & c.FieldName & "] = " & ColumnView.CriteriaValue(value), "[" & c.GetCaption & "] = '" & t & "'")
+                    End If
+                Next
+            Finally
+                v.EndUpdate()
+            End Try
+        End Sub
+    End Class
+
     ''' <summary>The filter panel under the rows: shows the active filter; a click clears it.</summary>
     Friend Class FilterPanel
         Inherits Control
@@ -170,6 +259,7 @@ Namespace DevExpress.XtraGrid
 
         Friend ReadOnly Grid As New InnerGrid
         Friend ReadOnly Find As FindPanel
+        Friend ReadOnly AutoFilter As AutoFilterStrip
         Friend ReadOnly CaptionBar As New Label With {.Dock = DockStyle.Top, .Visible = False, .BorderStyle = BorderStyle.FixedSingle}
         Friend ReadOnly GroupPanel As New Label With {.Dock = DockStyle.Top, .Visible = False, .TextAlign = ContentAlignment.MiddleLeft}
         Friend ReadOnly Filter As FilterPanel
@@ -179,6 +269,7 @@ Namespace DevExpress.XtraGrid
         Private mInit As Integer
 
         Public Sub New()
+            AutoFilter = New AutoFilterStrip(Me)
             Find = New FindPanel(Me) : Filter = New FilterPanel(Me) : mNavigator = New GridEmbeddedNavigator(Me)
             With Grid
                 .Dock = DockStyle.Fill
@@ -196,8 +287,12 @@ Namespace DevExpress.XtraGrid
                 .EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2
                 .ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
             End With
-            Controls.Add(Grid) : Controls.Add(Find) : Controls.Add(Filter) : Controls.Add(mNavigator) : Controls.Add(GroupPanel) : Controls.Add(CaptionBar)
+            Controls.Add(Grid) : Controls.Add(AutoFilter) : Controls.Add(Find) : Controls.Add(Filter) : Controls.Add(mNavigator) : Controls.Add(GroupPanel) : Controls.Add(CaptionBar)
             AddHandler GroupPanel.MouseUp, AddressOf GroupPanelMouseUp
+            AddHandler Grid.Scroll, Sub() AutoFilter.Arrange()
+            AddHandler Grid.ColumnWidthChanged, Sub() AutoFilter.Arrange()
+            AddHandler Grid.ColumnDisplayIndexChanged, Sub() AutoFilter.Arrange()
+            AddHandler Grid.SizeChanged, Sub() AutoFilter.Arrange()
             BorderStyle = BorderStyle.FixedSingle
             Size = New Size(400, 200)
             AddHandler Grid.Click, Sub(s, e) OnClick(e)
@@ -327,18 +422,22 @@ Namespace DevExpress.XtraGrid
                 Dim ap = v.Appearance.ViewCaption
                 CaptionBar.Text = v.ViewCaption
                 CaptionBar.Font = ap.Font
-                CaptionBar.Height = If(v.ViewCaptionHeight > 0, v.ViewCaptionHeight, ap.Font.Height + 8)
+                Dim h = If(v.ViewCaptionHeight > 0, v.ViewCaptionHeight, ap.Font.Height + 8)
+                If CaptionBar.Height <> h Then CaptionBar.Height = h : PerformLayout()
                 CaptionBar.BackColor = If(ap.BackColor.IsEmpty, SystemColors.Control, ap.BackColor)
                 CaptionBar.ForeColor = If(ap.ForeColor.IsEmpty, SystemColors.ControlText, ap.ForeColor)
                 CaptionBar.TextAlign = If(ap.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Near, ContentAlignment.MiddleLeft,
                     If(ap.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far, ContentAlignment.MiddleRight, ContentAlignment.MiddleCenter))
             End If
+            AutoFilter.Visible = vg.ShowAutoFilterRow
+            AutoFilter.Arrange()
             GroupPanel.Visible = vg.ShowGroupPanel
             If vg.ShowGroupPanel Then
                 Dim names = (From c In v.GroupedColumns Select c.GetCaption).ToArray
                 GroupPanel.Text = If(names.Length = 0, "  Right-click a column header to group by that column", "  Grouped by: " & String.Join("  >  ", names))
                 GroupPanel.Font = v.Appearance.GroupPanel.Font
-                GroupPanel.Height = Math.Max(GroupPanel.Font.Height + 14, 28)
+                Dim h = Math.Max(GroupPanel.Font.Height + 14, 28)
+                If GroupPanel.Height <> h Then GroupPanel.Height = h : PerformLayout()
                 GroupPanel.BackColor = If(v.Appearance.GroupPanel.BackColor.IsEmpty, SystemColors.ControlDark, v.Appearance.GroupPanel.BackColor)
                 GroupPanel.ForeColor = If(v.Appearance.GroupPanel.ForeColor.IsEmpty, SystemColors.ControlLightLight, v.Appearance.GroupPanel.ForeColor)
             End If
@@ -371,7 +470,7 @@ Namespace DevExpress.XtraGrid
             If Visible AndAlso TypeOf mMain Is ColumnView Then CType(mMain, ColumnView).SyncFocusToGrid()
         End Sub
 
-        ' The exports write the rows the main view shows (ExportX.vb).
+        ' The exports write the rows the main view shows (Export.vb).
         Public Sub ExportToText(ByVal filePath As String)
             GridExport.Write(Me, filePath, "txt")
         End Sub
