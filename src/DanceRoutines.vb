@@ -111,6 +111,29 @@ Module DanceRoutines
         If DanceName.Length > 0 Then DanceEdit(DanceName, EnumDanceEditCalledFrom.MAIN_MENU)
     End Sub
 
+    ''' <summary>
+    ''' Job "manage dance templates": pick a template (saved from frmDanceEdit) and delete it, until
+    ''' the user stops.
+    ''' </summary>
+    Public Sub DanceTemplateManager()
+        Try
+            Do
+                Dim TemplateName As String = ""
+                Dim SelectedFlag As Boolean
+                Csds2X.DanceManager.TemplateSelect("Dance templates - select a template to delete", TemplateName, SelectedFlag)
+                If Not SelectedFlag Then Exit Do
+                Dim TemplateId As Integer = Csds2X.DanceManager.TemplateNameToTemplateId(TemplateName)
+                If TemplateId < 0 Then Exit Do
+                If MyMsgBox2X.MyMsgBox2("Delete dance template '" & TemplateName & "'?", MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2,
+                                        "Dance templates", MyMsgBox2X.MMB2.ME, 0, 0, 0, "", "", "") = MsgBoxResult.Ok Then
+                    Csds2X.DanceManager.TemplateDeleteByTemplateId(TemplateId)
+                End If
+            Loop
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
     ''' <summary>The exclusion and problem masks a new dance starts with (DanceInfoRecInit).</summary>
     Public Sub DanceRegistryUpdateNewDanceDefaults(ByVal ExcludeMask As Integer, ByVal ProblemMask As Integer)
         RegistryX.RegistryWriteInt16("NewDanceDefaultFlagMask", CShort(ExcludeMask))

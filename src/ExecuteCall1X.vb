@@ -96,6 +96,10 @@ Module ExecuteCall1X
         HEX_NO_ADJUST = 16384
         NO_PARTS = 32768
         NO_DEGENERATIVE = 65536
+        NO_NTIMES = 131072
+        finalstuff = 262144
+        XEQ_NONE = CLEAR
+        DANCE = NO_PROMPT Or NO_LEVEL_TOO_HIGH_MESSAGES
     End Enum
 
     Public CallStack(MAX_CALL_STACK) As String

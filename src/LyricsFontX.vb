@@ -100,6 +100,9 @@ Module LyricsFontX
       Next I
       ColorTbl.Append("}")
       RtfContents = Regex.Replace(RtfContents, "\{\\colortbl[^}]*\}", ColorTbl.ToString.Replace("$", "$$"))
+      ' The font table is written one font a line; a reader that won't take spaces between its
+      ' entries (Mono's) gets it on one line.
+      RtfContents = Regex.Replace(RtfContents, "\{\\fonttbl\s*((?:\{[^}]*\}\s*)*)\}", Function(M As Match) "{\fonttbl" & Regex.Replace(M.Groups(1).Value, "\}\s+", "}") & "}")
       RtfContents = Regex.Replace(RtfContents, "\\f([0-3])\\fs(\d+)\\cf(\d)(\\b0?)?(\\i0?)?",
         Function(M As Match) As String
           Dim F As Integer = CInt(M.Groups(1).Value)

@@ -112,8 +112,8 @@ Partial Module MusicX
     End Function
 
     ''' <summary>
-    ''' The open-file filter of the sound files: all of them first, then each type. Pathname is
-    ''' where the dialog starts (the sound folder when "" is passed).
+    ''' The open-file filter of the sound files: each type (1 to 10), then all of them (11) and all
+    ''' files (12). Pathname is where the dialog starts (the sound folder when "" is passed).
     ''' </summary>
     Public Sub MusicInitGetInputPathname(ByVal PassedPathname As String, ByRef Pathname As String, ByRef Filter As String, ByRef FilterIndex As Integer)
         Pathname = If(PassedPathname.Length > 0, PassedPathname, CSDS1.SoundFolder)
@@ -121,10 +121,10 @@ Partial Module MusicX
         Dim Each1 As New Text.StringBuilder
         For I As Integer = 1 To CSDS1.SOUNDTYPE_MAX_INDEX
             All.Add("*." & SoundFileType(I).Extension)
-            Each1.Append("|" & SoundFileType(I).ProseName & " (*." & SoundFileType(I).Extension & ")|*." & SoundFileType(I).Extension)
+            Each1.Append(SoundFileType(I).ProseName & " (*." & SoundFileType(I).Extension & ")|*." & SoundFileType(I).Extension & "|")
         Next
-        Filter = "Sound Files|" & String.Join(";", All) & Each1.ToString & "|All Files (*.*)|*.*"
-        FilterIndex = 1
+        Filter = Each1.ToString & "Sound Files|" & String.Join(";", All) & "|All Files (*.*)|*.*"
+        FilterIndex = CSDS1.SOUNDTYPE_MAX_INDEX + 1
     End Sub
 
     ''' <summary>

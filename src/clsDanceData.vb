@@ -19,8 +19,8 @@ Friend Class clsDanceData
     Private OpenFlag As Boolean = False
 
     ''' <summary>
-    ''' ErrorFlag True means the dance could not be opened. With MustExistFlag False a missing
-    ''' dance database is created first.
+    ''' ErrorFlag True means the dance could not be opened (nothing is shown for a missing dance).
+    ''' With MustExistFlag False a missing dance database is created first.
     ''' </summary>
     Public Sub DatabaseOpen(ByVal DanceName As String, ByVal MustExistFlag As Boolean, ByRef ErrorFlag As Boolean)
         ErrorFlag = True
@@ -28,10 +28,7 @@ Friend Class clsDanceData
             If OpenFlag Then DatabaseClose()
             Dim Pathname As String = DanceRout3.DanMdbPathname(DanceName)
             If Not NorleniaMisc.ExistFile(Pathname) Then
-                If MustExistFlag Then
-                    MyMsgBox2X.MyMsgBoxExclamation("Dance '" & DanceName & "' not found.")
-                    Exit Sub
-                End If
+                If MustExistFlag Then Exit Sub      ' the callers advise
                 Dim ErrorNum As Integer
                 DanceRout3.DanMdbCreateDatabase(DanceName, ErrorNum)
                 If ErrorNum <> 0 Then Exit Sub

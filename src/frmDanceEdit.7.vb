@@ -100,6 +100,17 @@ Partial Friend Class frmDanceEdit
             ToolbarRoutX.TbAdd(ToolbarUsed, TU(2), 200, "Validate the list")
             ToolbarRoutX.TbAdd(ToolbarUsed, TU(3), 164, "Frequency count")
             ToolbarRoutX.TbAdd(ToolbarUsed, TU(4), 98, "Clear the list")
+            ToolbarRoutX.TbInit(ToolbarHeld, MainX.MasterImageList, TSH)
+            ToolbarRoutX.TbAdd(ToolbarHeld, TSH(0), 8, "Edit the held sequences in a grid")
+            ToolbarRoutX.TbAdd(ToolbarHeld, TSH(1), 98, "Clear the list")
+            ToolbarRoutX.TbInit(ToolbarSightCall, MainX.MasterImageList, TS)
+            ToolbarRoutX.TbAdd(ToolbarSightCall, TS(0), 10, "View the list")
+            ToolbarRoutX.TbAdd(ToolbarSightCall, TS(1), 8, "Edit the list")
+            ToolbarRoutX.TbAdd(ToolbarSightCall, TS(2), 2, "Select a list")
+            ToolbarRoutX.TbAdd(ToolbarSightCall, TS(3), 34, "Clear the use counts of the list")
+            ToolbarRoutX.TbAdd(ToolbarSightCall, TS(4), 46, "")
+            ToolbarRoutX.TbButtonSetVisible(ToolbarSightCall, TS(4), False)
+            ToolbarRoutX.TbAdd(ToolbarSightCall, TS(5), 98, "No sight call list")
             ToolbarRoutX.TbInit(ToolbarDate, MainX.MasterImageList, TD)
             ToolbarRoutX.TbAdd(ToolbarDate, TD(0), 139, "Edit date")
             ToolbarRoutX.TbAdd(ToolbarDate, TD(1), 98, "Clear date")
@@ -693,6 +704,238 @@ Partial Friend Class frmDanceEdit
         End If
         DanceEditDanceName = DanceName
         MeLoadDance()
+    End Sub
+
+
+    '----------------------------------------------------------------------------------------
+    ' Handlers
+    '----------------------------------------------------------------------------------------
+    Private Sub MeFieldChanged(ByVal sender As Object, ByVal e As EventArgs) Handles comboGroup.SelectedIndexChanged,
+            comboLocation.SelectedIndexChanged, comboLevel.SelectedIndexChanged, chkRating0.CheckedChanged, chkRating1.CheckedChanged,
+            chkRating2.CheckedChanged, chkRating3.CheckedChanged, chkRating4.CheckedChanged, chkRating5.CheckedChanged,
+            chkWithSpouse.CheckedChanged, txtIncome.TextChanged, txtLodgingCost.TextChanged, txtMileage.TextChanged, txtNotes.TextChanged,
+            txtNumberOfSquares.TextChanged, txtOtherExpenses.TextChanged, txtPerDiemDays.TextChanged, txtPerDiemLocation.TextChanged,
+            txtPlaneFare.TextChanged, txtSharedProgramWith.TextChanged
+        UpdateModified(True)
+    End Sub
+
+    Private Sub MeMoneyKeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtIncome.KeyPress, txtLodgingCost.KeyPress,
+            txtPlaneFare.KeyPress
+        KeyPressX.KeyPressForceNumericValue(e, 1)
+    End Sub
+
+    Private Sub MeIntegerKeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtMileage.KeyPress, txtNumberOfSquares.KeyPress
+        KeyPressX.KeyPressForceNumericValue(e, 0)
+    End Sub
+
+    Private Sub MeEditField(ByVal Box As TextBox, ByVal Caption As String)
+        Dim Txt As String = Box.Text
+        Dim Changed As Boolean
+        EditTextX.EditText(Caption, Caption, Txt, -1, Changed, EditTextX.EnumEditTextIconIndex.NONE, "", 0)
+        If Changed Then Box.Text = Txt
+    End Sub
+
+    Private Sub cmdNotesEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdNotesEdit.Click
+        MeEditField(txtNotes, "Notes")
+    End Sub
+
+    Private Sub cmdOtherExpensesEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdOtherExpensesEdit.Click
+        MeEditField(txtOtherExpenses, "Other expenses")
+    End Sub
+
+    Private Sub cmdSharedProgramWithEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdSharedProgramWithEdit.Click
+        MeEditField(txtSharedProgramWith, "Shared program with")
+    End Sub
+
+    ''' <summary>Edits the text of user defined problem Index (9-14).</summary>
+    Private Sub cmdEditUserDefinedProblem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdEditUserDefinedProblem9.Click,
+            cmdEditUserDefinedProblem10.Click, cmdEditUserDefinedProblem11.Click, cmdEditUserDefinedProblem12.Click,
+            cmdEditUserDefinedProblem13.Click, cmdEditUserDefinedProblem14.Click
+        Dim Index As Integer = NetMisc.ControlArrayIndex(sender, "cmdEditUserDefinedProblem")
+        If Index < 0 OrElse Index > PT_MAX_INDEX Then Exit Sub
+        Dim SuccessFlag As Boolean
+        SeqProblem.SeqProblemEditDescription(FlagArray(Index), SuccessFlag)
+        If SuccessFlag Then SetFlagData(Index, FlagArray(Index))
+    End Sub
+
+    ' call filter
+    Private Sub GridView1_Navigate(ByVal sender As Object, ByVal e As EventArgs) Handles GridView1.FocusedRowChanged, GridView1.RowCountChanged,
+            GridView1.SelectionChanged
+        CallFilterAfterNavigate()
+    End Sub
+
+    Private Sub cmdKeepInDance_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdKeepInDance.Click
+        CallFilterDoIt("K")
+    End Sub
+
+    ' dates to exclude
+    Private Sub GridView2_CellValueChanging(ByVal sender As Object, ByVal e As EventArgs) Handles GridView2.CellValueChanging
+        UpdateModified(True)
+        Me.BeginInvoke(New MethodInvoker(AddressOf DateGridUpdateCount))
+    End Sub
+
+    Private Sub GridView2_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles GridView2.DoubleClick
+        If XtraGridDoubleClickOkay(GridDateFilter) Then DateGridEditDate()
+    End Sub
+
+    ''' <summary>How many years of dates the grid shows.</summary>
+    Private Sub cmdDateFilterNYears_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdDateFilterNYears.Click
+        Dim Txt As String = CStr(Csds2X.DatesDatabase.NYearsToIncludeDanceEdit)
+        Dim Changed As Boolean
+        EditTextX.EditText("Dates to exclude", "Number of years of dates to show (0-99)", Txt, 2, Changed, EditTextX.EnumEditTextIconIndex.NONE, "", 2)
+        Dim N As Integer
+        If Not Changed OrElse Not Integer.TryParse(Txt.Trim, N) OrElse N < 0 OrElse N > 99 Then Exit Sub
+        Csds2X.DatesDatabase.NYearsToIncludeDanceEdit = N
+        MeUpdateNYears()
+        Csds2X.DatesDatabase.PopulateDateSelGrid(GridDateFilter, DateFilterGridDataTable, 4)
+        DateGridSelectionInit()
+    End Sub
+
+    ' documents
+    Private Sub GridView3_Navigate(ByVal sender As Object, ByVal e As EventArgs) Handles GridView3.FocusedRowChanged, GridView3.RowCountChanged,
+            GridView3.SelectionChanged
+        Dim SelectedFlag As Boolean = DocumentFocusedIndex() > 0
+        For I As Integer = 1 To 9
+            If I <> 5 Then ToolbarRoutX.TbButtonEnable(ToolbarDocuments, TA(I), SelectedFlag)
+        Next
+    End Sub
+
+    Private Sub PopupDocuments_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles PopupDocuments.Opening
+        Dim SelectedFlag As Boolean = DocumentFocusedIndex() > 0
+        mnuDocumentRemove2.Enabled = SelectedFlag
+        mnuDocumentTitleEdit2.Enabled = SelectedFlag
+        mnuDocumentView2.Enabled = SelectedFlag
+    End Sub
+
+    Private Sub mnuDocumentRemove2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuDocumentRemove2.Click
+        DocumentRemove()
+    End Sub
+
+    Private Sub mnuDocumentTitleEdit2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuDocumentTitleEdit2.Click
+        DocumentEditTitle()
+    End Sub
+
+    Private Sub mnuDocumentView2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuDocumentView2.Click
+        DocumentView()
+    End Sub
+
+    ' sight call
+    Private Sub cmdSightSelectByLevel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdSightSelectByLevel.Click
+        Dim LevelStr As String = comboLevel.Text.Trim
+        If LevelStr.Length = 0 OrElse LevelStr.StartsWith("-") Then
+            MyMsgBox2X.MyMsgBoxExclamation("Select the level of the dance first.")
+            Exit Sub
+        End If
+        MeLevelShortCut(LevelStr)
+    End Sub
+
+    Private Sub ToolbarSightCall_ItemClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs) Handles ToolbarSightCall.ItemClicked
+        Dim V As Integer = NetMisc.ValInt32(Convert.ToString(e.ClickedItem.Tag))
+        If V = TS(2) Then
+            Dim Name As String = LISTROUTX.ListSelect(32)
+            If Name.Length > 0 Then ComboSightList.Text = Name
+            Exit Sub
+        End If
+        If SightListName.Length = 0 Then Exit Sub
+        If V = TS(0) Then
+            ListViewList(SightListName)
+        ElseIf V = TS(1) Then
+            Dim Changed As Boolean
+            ListEdit(SightListName, False, Changed)
+        ElseIf V = TS(3) Then
+            LISTROUTX.ListUseCountsClear(SightListName, 0)
+        ElseIf V = TS(5) Then
+            ComboSightList.SelectedIndex = -1
+            ComboSightList.Text = ""
+            SightListName = ""
+            UpdateModified(True)
+        End If
+    End Sub
+
+    ' used and held lists
+    ''' <summary>Job "move the used sequences to a date": they are added to a date the user picks.</summary>
+    Private Sub cmdUsedSequencesExportToDate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdUsedSequencesExportToDate.Click
+        Try
+            Dim Dbs As List(Of String) = Nothing
+            Dim Indexes As List(Of Integer) = Nothing
+            Dim ValidFlag As Boolean
+            DanceRout3.SeqListItemsFromText(txtUsedList.Text, Dbs, Indexes, ValidFlag)
+            If Dbs.Count = 0 Then
+                MyMsgBox2X.MyMsgBoxExclamation("There are no used sequences.")
+                Exit Sub
+            End If
+            Dim DateId As Integer
+            Csds2X.DatesDatabase.SelectDate(DateId, 32)
+            If DateId <= 0 Then Exit Sub
+            Dim List As New clsPrintList
+            List.Clear()
+            For I As Integer = 0 To Dbs.Count - 1
+                List.AddItem(Dbs(I), Indexes(I), 1)
+            Next
+            List.Sort()
+            Dim SuccessFlag As Boolean
+            Csds2X.DatesDatabase.AddPrintListToDateId(List, DateId, SuccessFlag)
+            If Not SuccessFlag Then Exit Sub
+            If MyMsgBox2X.MyMsgBox2(PluralX.Plural(Dbs.Count, "used sequence", 0) & " added to the date." & vbCrLf & vbCrLf & "Clear the 'Used sequences' list?",
+                MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Used sequences", MyMsgBox2X.MMB2.CALENDAR, 0, 0, 0, "", "", "") = MsgBoxResult.Yes Then txtUsedList.Text = ""
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    Private Sub ToolbarHeld_ItemClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs) Handles ToolbarHeld.ItemClicked
+        Dim V As Integer = NetMisc.ValInt32(Convert.ToString(e.ClickedItem.Tag))
+        If V = TSH(0) Then
+            Dim F As New frmSeqGridList
+            With F
+                .FormCaption = "Held Sequences"
+                .FormIcon = MainX.MIL.EDIT_ITEM
+                .PopulateFromRangeStr(txtHeldList.Text)
+                .NameOfList = "Held Sequences"
+                .ShowAddToPrintListFlag = True
+                .ShowAddToDanceFlag = False
+                .ShowMoveToAnotherDbFlag = False
+                .ShowDialog()
+                If .ModifiedFlag Then txtHeldList.Text = .ContentsStr
+            End With
+        ElseIf V = TSH(1) Then
+            If MyMsgBox2X.MyMsgBox2("Clear the 'Held sequences' list?", MsgBoxStyle.Question Or MsgBoxStyle.OkCancel Or MsgBoxStyle.DefaultButton2,
+                                    "Confirm Clear", MyMsgBox2X.MMB2.MICROPHONE, 0, 0, 0, "", "", "") = MsgBoxResult.Ok Then txtHeldList.Text = ""
+        End If
+    End Sub
+
+    ' frames and templates
+    Private Sub mnuClearAllFrames_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuClearAllFrames.Click
+        If MyMsgBox2X.MyMsgBox2("Clear the lists of all 20 frames?", MsgBoxStyle.Question Or MsgBoxStyle.OkCancel Or MsgBoxStyle.DefaultButton2,
+                                "Confirm Clear", MyMsgBox2X.MMB2.ME, 0, 0, 0, "", "", "") <> MsgBoxResult.Ok Then Exit Sub
+        For I As Integer = 0 To 19
+            txtSequenceList(I).Text = ""
+        Next
+    End Sub
+
+    ''' <summary>Closes the gaps: frames with sequences or a title move up, keeping their order.</summary>
+    Private Sub mnuToolsFramesEnumerate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuToolsFramesEnumerate.Click
+        Dim Titles As New List(Of String), Lists As New List(Of String), Colors As New List(Of Color), Masks As New List(Of Short)
+        For I As Integer = 0 To 19
+            If txtSequenceList(I).Text.Trim.Length > 0 OrElse txtFrameTitle(I).Text.Trim.Length > 0 Then
+                Titles.Add(txtFrameTitle(I).Text) : Lists.Add(txtSequenceList(I).Text)
+                Colors.Add(FrameBackgroundColor(I)) : Masks.Add(DanceInfoRec.Frame(I).SeqFilterMask)
+            End If
+        Next
+        For I As Integer = 0 To 19
+            Dim Used As Boolean = I < Titles.Count
+            txtFrameTitle(I).Text = If(Used, Titles(I), "")
+            txtSequenceList(I).Text = If(Used, Lists(I), "")
+            FrameBackgroundColor(I) = If(Used, Colors(I), Color.White)
+            DanceInfoRec.Frame(I).SeqFilterMask = If(Used, Masks(I), CShort(FrameSeqFilt.SEL_NOT_SEL))
+        Next
+        RefreshBackgroundColors()
+        UpdateSeqFilter(-1)
+        UpdateModified(True)
+    End Sub
+
+    Private Sub mnuTemplateManager_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuTemplateManager.Click
+        DanceRoutines.DanceTemplateManager()
     End Sub
 
 End Class

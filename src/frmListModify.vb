@@ -49,27 +49,27 @@ Friend Class frmListModify
 	End Sub
 	Private Sub ToolbarInitialize()
 		Dim K As Integer
-		K = ToolbarRoutX.TbInit(ToolbarList, MainX.MasterImageList, TS)
+		ToolbarRoutX.TbInit(ToolbarList, MainX.MasterImageList, TS)
 		'call tbadd(toolbarname, index, image, tooltip)
 
-		K = ToolbarRoutX.TbAdd(Me.ToolbarList, TS(ISS.CLEAR), 32, "Clear list - set to <none>")
-		K = ToolbarRoutX.TbSep(Me.ToolbarList)
+		ToolbarRoutX.TbAdd(Me.ToolbarList, TS(ISS.CLEAR), 32, "Clear list - set to <none>")
+		ToolbarRoutX.TbSep(Me.ToolbarList)
 
-		K = ToolbarRoutX.TbAdd(Me.ToolbarList, TS(ISS.VIEW), 124, "View list")
-		K = ToolbarRoutX.TbSep(Me.ToolbarList)
+		ToolbarRoutX.TbAdd(Me.ToolbarList, TS(ISS.VIEW), 124, "View list")
+		ToolbarRoutX.TbSep(Me.ToolbarList)
 
-		K = ToolbarRoutX.TbAdd(Me.ToolbarList, TS(ISS.[NEW]), 70, "New list")
-		K = ToolbarRoutX.TbAdd(Me.ToolbarList, TS(ISS.DELETE), 56, "Delete list")
-		K = ToolbarRoutX.TbSep(Me.ToolbarList)
+		ToolbarRoutX.TbAdd(Me.ToolbarList, TS(ISS.[NEW]), 70, "New list")
+		ToolbarRoutX.TbAdd(Me.ToolbarList, TS(ISS.DELETE), 56, "Delete list")
+		ToolbarRoutX.TbSep(Me.ToolbarList)
 
-		K = ToolbarRoutX.TbAdd(Me.ToolbarList, TS(ISS.RESET_LIST), 190, "Clear use counts  (i.e, Reset list)")
-		K = ToolbarRoutX.TbSep(Me.ToolbarList)
+		ToolbarRoutX.TbAdd(Me.ToolbarList, TS(ISS.RESET_LIST), 190, "Clear use counts  (i.e, Reset list)")
+		ToolbarRoutX.TbSep(Me.ToolbarList)
 
-		K = ToolbarRoutX.TbAdd(Me.ToolbarList, TS(ISS.EDIT_USE), 266, "Edit use count range")
-		K = ToolbarRoutX.TbSep(Me.ToolbarList)
+		ToolbarRoutX.TbAdd(Me.ToolbarList, TS(ISS.EDIT_USE), 266, "Edit use count range")
+		ToolbarRoutX.TbSep(Me.ToolbarList)
 
-		K = ToolbarRoutX.TbAdd(Me.ToolbarList, TS(ISS.EDIT), 8, "Edit list")
-		K = ToolbarRoutX.TbMinimizeWidth(Me.ToolbarList, False)
+		ToolbarRoutX.TbAdd(Me.ToolbarList, TS(ISS.EDIT), 8, "Edit list")
+		ToolbarRoutX.TbMinimizeWidth(Me.ToolbarList, False)
 	End Sub
 	Private Sub ToolbarList_ButtonClick(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles ToolbarList.ItemClicked
 		Static AlreadyInThisProcedureFlag As Boolean

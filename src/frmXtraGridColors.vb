@@ -71,10 +71,10 @@ Public Class frmXtraGridColors
 			SaveFixedColumnsFore = ColorGridFixedColumnsFore()
 			SaveGroupingBack = ColorGridGroupingBack()
 			SaveGroupingFore = ColorGridGroupingFore()
-			SaveAutoFilterRowBack = ColorGridAutoFilterRowBack()
-			SaveAutoFilterRowFore = ColorGridAutoFilterRowFore()
-			SaveFilterPanelBack = ColorGridFilterPanelBack()
-			SaveFilterPanelFore = ColorGridFilterPanelFore()
+			SaveAutoFilterRowBack = ColorGridAutoFilterRowBack
+			SaveAutoFilterRowFore = ColorGridAutoFilterRowFore
+			SaveFilterPanelBack = ColorGridFilterPanelBack
+			SaveFilterPanelFore = ColorGridFilterPanelFore
 			
 			Call Me.MeColorValuesUpdate()
 			

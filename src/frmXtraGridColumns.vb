@@ -471,7 +471,7 @@ Friend Class frmXtraGridColumns
 	Private Sub cmdDefault_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdDefault.Click
 		Try
 			Dim uniqueid As Integer = XtraGridGetCellValueIntegerFromFocusedRow(Me.GridControl1, FIELDNAME_HIDDEN_ID, 0)
-			Dim defaultwidth As Integer = GridInfo.DefaultWidth(uniqueid)
+			Dim defaultwidth As Integer = GridInfo.DefaultWidthFromFieldId(uniqueid)
 			' A default width of zero or less means the field is hidden by default, and its width
 			' is stored as DBNull.
 			Dim visibleflag As Boolean = (defaultwidth > 0)
@@ -583,7 +583,7 @@ Friend Class frmXtraGridColumns
                             End If
                             dr(FIELDNAME_HIDDEN_FIELDNAME) = fieldname
                             dr(FIELDNAME_FIXED) = fixed
-                            dr(FIELDNAME_DEFAULT_WIDTH) = GridInfo.DefaultWidth(hiddenid)
+                            dr(FIELDNAME_DEFAULT_WIDTH) = GridInfo.DefaultWidthFromFieldId(hiddenid)
                             .Rows.Add(dr)
                         End With
                     End If
@@ -867,7 +867,7 @@ Friend Class frmXtraGridColumns
 				If hid > 0 Then
 					defaultwidth = SaveWidth(hid)
 				Else
-					defaultwidth = GridInfo.DefaultWidth(uniqueid)
+					defaultwidth = GridInfo.DefaultWidthFromFieldId(uniqueid)
 				End If
 			End If
 			With LocalGridDataTable.Rows.Find(uniqueid)
@@ -907,7 +907,7 @@ Friend Class frmXtraGridColumns
                         If hid > 0 Then
                             defaultwidth = SaveWidth(hid)
                         Else
-                            defaultwidth = GridInfo.DefaultWidth(uniqueid)
+                            defaultwidth = GridInfo.DefaultWidthFromFieldId(uniqueid)
                         End If
                     End If
                     If newvalue Then

@@ -120,7 +120,7 @@ Namespace DevExpress.XtraGrid
         Private mSyncing As Boolean
         Friend Sub New(ByVal grid As GridControl)
             mGrid = grid
-            Dock = DockStyle.Top : Visible = False
+            Height = 22 : Dock = DockStyle.Top : Visible = False
             AddHandler mTimer.Tick, AddressOf ApplyFilters
         End Sub
         Private ReadOnly Property View As ColumnView

@@ -1,0 +1,185 @@
+Imports csds2
+
+' Cue sheets and lyrics (jobs C1-C3): the square cue sheet database (SquareCue.mdb), the lyrics
+' database (Lyrics.mdb), the round cue sheet database (RoundCue.mdb), cue sheet sections, style
+' sheet and files, and the lyrics fonts; on new data folders.
+Public Class CueSheetsAndLyricsTests
+    Implements IDisposable
+
+    Private ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "cuetest-" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        For Each Sub1 As String In {"db", "cue", "tmp", "lyr"}
+            IO.Directory.CreateDirectory(IO.Path.Combine(Folder, Sub1))
+        Next
+        CSDS1.MdbFolder = IO.Path.Combine(Folder, "db")
+        CSDS1.CueSheetFolder = IO.Path.Combine(Folder, "cue")
+        CSDS1.TempFolder = IO.Path.Combine(Folder, "tmp")
+        CSDS1.LyricsFolder = IO.Path.Combine(Folder, "lyr")
+        If Csds2X.MusicLabels Is Nothing Then Csds2X.MusicLabels = New clsMusicLabels
+        Csds2X.CueSheetDatabase = New clsCueSheetDatabase
+        Csds2X.CueSheetDatabase.Init()
+        Csds2X.LyricsDatabase = New clsLyricsDatabase
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Csds2X.CueSheetDatabase.DatabaseClose()
+        Csds2X.LyricsDatabase.MyDispose()
+        IO.Directory.Delete(Folder, True)
+    End Sub
+
+    Private Shared Function NewCueSheet() As DatabaseCsdsX.CueSheetRecord
+        Dim R As New DatabaseCsdsX.CueSheetRecord
+        R.Title = "Blue Moon" : R.LabelId = 12 : R.LabelNumber = "0045" : R.ArtistsList = "Joe Caller"
+        R.WebRecordId = 777 : R.WebTypeId = DatabaseCsdsX.WebTypeEnum.Singer : R.LyricsId = 0
+        R.Text = "OPENER:" & vbCrLf & "<c>Circle left</c> walk around" & vbCrLf & "FIGURE:" & vbCrLf &
+                 "<c alt=""heads square thru four"">Heads square thru</c>" & vbCrLf & "CLOSER" & vbCrLf & "<c>promenade</c> home"
+        Return R
+    End Function
+
+    <Fact> Public Sub ACueSheetIsAddedFoundShownAndRemoved()
+        Dim Db As clsCueSheetDatabase = Csds2X.CueSheetDatabase
+        Dim R As DatabaseCsdsX.CueSheetRecord = NewCueSheet()
+        Db.PutRecByUniqueId(0, R)
+        Assert.Equal(1, R.UniqueId)
+        Assert.Equal(1, Db.NRec)
+        Dim Found As Boolean
+        Dim F As DatabaseCsdsX.CueSheetRecord = Db.RecFromPathname(MusicX.GetCueSheetPathname(12, "45", "Blue Moon"), Found)
+        Assert.True(Found)
+        Assert.Equal("Joe Caller", F.ArtistsList)
+        Assert.Equal(DatabaseCsdsX.WebTypeEnum.Singer, F.WebTypeId)
+        Dim Html As String = CueSheetsX.CueSheetTextFromRec(F, CueSheetsX.CUESHEET_TYPE_HTML, 0, 0)
+        Assert.Contains("HREF=""cuesheet2.css""", Html)
+        Assert.Contains("<SPAN CLASS=""call"">Circle left</SPAN>", Html)
+        Dim Pathname As String = "", Created As Boolean
+        CueSheetsX.CueSheetCreateFile(F, Created, CueSheetsX.CUESHEET_TYPE_RTF, Pathname, 1)
+        Assert.True(Created)
+        Using Rtf As New RichTextBox
+            Rtf.LoadFile(Pathname, RichTextBoxStreamType.RichText)
+            Assert.Contains("Heads square thru", Rtf.Text)
+        End Using
+        Db.DeleteByUniqueId(1)
+        Assert.Equal(-1, Db.RecFromUniqueId(1).UniqueId)
+        Assert.Equal(0, Db.NRec)
+    End Sub
+
+    <Fact> Public Sub CueSheetLookupsAndTheirMisses()
+        Dim Db As clsCueSheetDatabase = Csds2X.CueSheetDatabase
+        Dim R As DatabaseCsdsX.CueSheetRecord = NewCueSheet()
+        Db.PutRecByUniqueId(0, R)
+        Dim Found As Boolean, X As DatabaseCsdsX.CueSheetRecord = Nothing
+        Assert.Equal(R.UniqueId, Db.RecFromLabelIdAndNumber(12, "45", 0).UniqueId) ' leading zeros ignored
+        Assert.Equal(-1, Db.RecFromLabelIdAndNumber(12, "46", 0).UniqueId)
+        Db.RecFromUniqueIdStr(X, CStr(R.UniqueId), Found)
+        Assert.True(Found)
+        Db.RecFromUniqueIdStr(X, "99", Found)
+        Assert.False(Found)
+        Db.RecFromPathname("/music/cue/blue.txt", Found)
+        Assert.False(Found)
+        Db.DatabaseOpen() : Db.DatabaseOpen() : Db.DatabaseClose() ' nested: still open
+        Assert.Equal(1, Db.NRec)
+        Db.DatabaseClose()
+        Assert.Equal(1, Db.NRec) ' closed: a single call opens it again
+    End Sub
+
+    <Fact> Public Sub LevelsAndProgressionsForTheGrid()
+        Dim R As DatabaseCsdsX.CueSheetRecord = NewCueSheet()
+        R.Figure1Level = "MS" : R.Figure1Progression = 1 : R.Figure2Level = "PL" : R.Figure2Progression = 1
+        R.Omc1Level = "MS" : R.Omc1Progression = 3
+        Dim L As String = "", P As String = "", OL As String = "", OP As String = ""
+        Csds2X.CueSheetDatabase.LevelAndProgressionFromRecForGrid(R, L, P, OL, OP, 1)
+        Assert.Equal("MS/PL", L)
+        Assert.Equal("Corner/Corner=", P)
+        Assert.Equal("MS", OL)
+        Assert.Equal("Unknown", OP)
+    End Sub
+
+    <Fact> Public Sub SectionsOfACueSheet()
+        Dim N As Integer, Heads() As String = Nothing, Bodies() As String = Nothing
+        CueSheetsX.CueSheetExtractSections("Intro words" & vbCrLf & NewCueSheet().Text, N, Heads, Bodies)
+        Assert.Equal(4, N)
+        Assert.Equal({"", "", "OPENER", "FIGURE", "CLOSER"}, Heads)
+        Assert.Equal("Intro words", Bodies(1))
+        Assert.True(CueSheetsX.CsIsFigure(Heads(3)))
+        Assert.True(CueSheetsX.CsIsOMC(Heads(2)) AndAlso CueSheetsX.CsIsOMC(Heads(4)))
+        Assert.False(CueSheetsX.CsIsOMC(Heads(3)))
+        Assert.Equal("Heads square thru", CueSheetsX.CueSheetParsingCleanUp("<c>Heads</c> (8 beats) square, thru!"))
+        CueSheetsX.CueSheetExtractSections("", N, Heads, Bodies)
+        Assert.Equal(0, N)
+    End Sub
+
+    <Fact> Public Sub TheStyleSheetIsMadeAndRead()
+        Dim Style(8) As CueSheetsX.CueSheetStyleRecord
+        CueSheetsX.CueSheetCssFileRead(Style)
+        Assert.True(IO.File.Exists(IO.Path.Combine(CSDS1.CueSheetFolder, "cuesheet2.css")))
+        Assert.Equal(16.0F, Style(1).FontSize)
+        Assert.True(Style(1).FontBoldFlag)
+        IO.File.WriteAllText(IO.Path.Combine(CSDS1.CueSheetFolder, "cuesheet2.css"),
+            ".call { font-family: Tahoma; font-size: 13pt; font-weight: normal; font-style: italic; color: #FF0000; background-color: #FFFFFF; text-transform:uppercase; }")
+        CueSheetsX.CueSheetCssFileRead(Style)
+        Assert.Equal("Tahoma", Style(6).FontName)
+        Assert.True(Style(6).UppercaseFlag AndAlso Style(6).FontItalicFlag)
+        Assert.Equal(Color.Red.ToArgb, Style(6).ForeColor.ToArgb)
+        Assert.Equal("Arial", Style(1).FontName) ' no rule: the plain default
+    End Sub
+
+    <Fact> Public Sub ALyricIsAddedFoundShownAndRemoved()
+        Dim Ly As New DatabaseCsdsX.LyricsRecord
+        Ly.Title = "Blue Moon" : Ly.Text = "Blue moon" & vbCrLf & "you saw me standing alone" : Ly.RecordedBy = "Elvis"
+        Ly.LyricsYear = 1934 : Ly.Comments = "" : Ly.LyricsBy = "" : Ly.ComposedBy = "" : Ly.Links = "" : Ly.MusicIdList = ""
+        Csds2X.LyricsDatabase.PutRec(Ly)
+        Assert.Equal(1, Ly.LyricsId)
+        Assert.Equal(1, Csds2X.LyricsDatabase.NRec)
+        Dim G As DatabaseCsdsX.LyricsRecord = Csds2X.LyricsDatabase.GetRecByLyricsId(1)
+        Assert.Equal("Elvis", G.RecordedBy)
+        Dim Rtf As String = LyricsX.LyricsTextFromLyricsRec(G, 1, 10, 1)
+        LyricsFontX.LyricsRtfConvertContents(Rtf)
+        Using Box As New RichTextBox
+            Box.Rtf = Rtf
+            Assert.Contains("standing alone", Box.Text)
+        End Using
+        Csds2X.LyricsDatabase.DeleteByLyricsId(1)
+        Assert.Equal(-1, Csds2X.LyricsDatabase.GetRecByLyricsId(1).LyricsId)
+        Assert.Equal(0, Csds2X.LyricsDatabase.NRec)
+    End Sub
+
+    <Fact> Public Sub TheLyricsFontsReachTheRtfAndHtml()
+        LyricsFontX.LyricsRtfFontPut(1, "Courier New", 20, True, False, Color.Red)
+        Dim Rtf As String = "{\rtf1 {\fonttbl" & vbCrLf & "  {\f1\fswiss Arial;}" & vbCrLf & " }{\colortbl\red0\green0\blue255;\red0\green0\blue0;}\plain\f1\fs24\cf1\b0\i0 x}"
+        LyricsFontX.LyricsRtfConvertContents(Rtf)
+        Assert.Contains("{\fonttbl{\f1\fswiss Courier New;}}", Rtf)
+        Assert.Contains("\f1\fs40\cf1\b\i0", Rtf)
+        Assert.Contains("\red255\green0\blue0;", Rtf)
+        Assert.Contains("font-family:Courier New; font-size:20pt; color:#FF0000; font-weight:bold", LyricsFontX.LyricsRtfGetHtmlStyle(1))
+        Assert.Equal("", LyricsFontX.LyricsRtfGetHtmlStyle(9))
+        LyricsFontX.LyricsRtfFontPut(1, "Arial", 12, False, False, Color.Black)
+    End Sub
+
+    <Fact> Public Sub ARoundCueSheetIsAddedFoundShownAndRemoved()
+        RoundCueRoutX.RoundCueDatabaseVerify()
+        Assert.True(RoundCueRoutX.RoundCueDatabaseFound())
+        Dim Failed As Boolean
+        Dim Dbs As DAO.Database = DatabaseRout2X.MdbDatabaseOpen(RoundCueRoutX.RoundCueDatabasePathname(), Failed)
+        Dim Rs As DAO.Recordset = DatabaseRout2X.RecordsetOpenSql(Dbs, "SELECT * FROM RoundsTable", Failed)
+        Rs.AddNew()
+        DatabaseRoutX.RsUpdate_Text(Rs, "Title", "Waltz Away")
+        DatabaseRoutX.RsUpdate_Text(Rs, "CueSheet", "INTRO" & vbCrLf & "wait 2 meas")
+        Rs.Update()
+        DatabaseRout2X.RecordsetClose(Rs)
+        Dim Id As Integer = DatabaseRout2X.DbLastAutoIncrementValue(Dbs, "RoundsTable", "RoundsId")
+        DatabaseRout2X.MdbDatabaseClose(Dbs)
+        Dim Title As String = ""
+        RoundCueRoutX.RoundCueTitleFromUniqueId(Id, Title)
+        Assert.Equal("Waltz Away", Title)
+        Dim Ok As Boolean, Text As String = "", CsFolder As String = "", CsPathname As String = ""
+        RoundCueRoutX.RoundCueGenerateCueSheetStandalone(Id, Ok, Text, CsFolder, CsPathname, Title)
+        Assert.True(Ok)
+        Assert.Contains("wait 2 meas", IO.File.ReadAllText(CsPathname))
+        Dbs = DatabaseRout2X.MdbDatabaseOpen(RoundCueRoutX.RoundCueDatabasePathname(), Failed)
+        DatabaseRout2X.SqlExecute(Dbs, "DELETE FROM RoundsTable", 0)
+        DatabaseRout2X.MdbDatabaseClose(Dbs)
+        RoundCueRoutX.RoundCueTitleFromUniqueId(Id, Title)
+        Assert.Equal("", Title)
+    End Sub
+
+End Class

@@ -1,0 +1,185 @@
+Imports csds2
+
+' Dances: the dance database (clsDanceData), sequence list texts (DanceRout3), the dances on disk
+' (DanceSelectX), and the job "create a dance with frames and sequences, call it, mark one used".
+Public Class DanceTests
+    Implements IDisposable
+
+    Private ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "dancetest-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly SaveDanceFolder As String = CSDS1.DanceFolder
+
+    Public Sub New()
+        IO.Directory.CreateDirectory(Folder)
+        CSDS1.DanceFolder = Folder
+        If Csds2X.TipTimer Is Nothing Then Csds2X.TipTimer = New clsTipTimer
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CSDS1.DanceFolder = SaveDanceFolder
+        IO.Directory.Delete(Folder, True)
+    End Sub
+
+    Private Shared Function Items(ByVal ParamArray Pairs() As Object) As Tuple(Of List(Of String), List(Of Integer))
+        Dim Dbs As New List(Of String), Idx As New List(Of Integer)
+        For I As Integer = 0 To Pairs.Length - 1 Step 2
+            Dbs.Add(CStr(Pairs(I)))
+            Idx.Add(CInt(Pairs(I + 1)))
+        Next
+        Return Tuple.Create(Dbs, Idx)
+    End Function
+
+    <Fact> Public Sub ASequenceListKeepsItsOrderAndJoinsRuns()
+        Dim T = Items("PLUS", 1, "PLUS", 2, "PLUS", 3, "PLUS", 7, "MS", 4, "PLUS", 9)
+        Dim Text As String = DanceRout3.SeqListTextFromItems(T.Item1, T.Item2)
+        Assert.Equal("PLUS" & vbCrLf & "   1-3,7" & vbCrLf & "MS" & vbCrLf & "   4" & vbCrLf & "PLUS" & vbCrLf & "   9", Text)
+        Dim Dbs As List(Of String) = Nothing, Idx As List(Of Integer) = Nothing
+        Dim Valid As Boolean
+        DanceRout3.SeqListItemsFromText(Text, Dbs, Idx, Valid)
+        Assert.True(Valid)
+        Assert.Equal(T.Item1, Dbs)
+        Assert.Equal(T.Item2, Idx)
+    End Sub
+
+    <Fact> Public Sub ABadTokenIsReportedAndSkipped()
+        Dim Dbs As List(Of String) = Nothing, Idx As List(Of Integer) = Nothing
+        Dim Valid As Boolean
+        DanceRout3.SeqListItemsFromText("   5" & vbCrLf & "MS  (Mainstream)" & vbCrLf & "   2,x,6-4,8", Dbs, Idx, Valid)
+        Assert.False(Valid)
+        Assert.Equal(New List(Of String) From {"MS", "MS"}, Dbs)
+        Assert.Equal(New List(Of Integer) From {2, 8}, Idx)
+    End Sub
+
+    <Fact> Public Sub ADanceDatabaseKeepsWhatIsWritten()
+        Dim Db As New clsDanceData
+        Dim ErrorFlag As Boolean
+        Db.DatabaseOpen("SAT", True, ErrorFlag)
+        Assert.True(ErrorFlag)                        ' a missing dance is not made when it must exist
+        Db.DatabaseOpen("SAT", False, ErrorFlag)
+        Assert.False(ErrorFlag)
+        Dim Rec As New DanceInfoRout.DanceInfoRecord
+        DanceInfoRout.DanceInfoRecInit(Rec)
+        Rec.DanceDescription = "Saturday dance"
+        Rec.DanceDate = New Date(2026, 3, 7)
+        Rec.Location = "Town hall"
+        Rec.Frame(2).Title = "Openers"
+        Rec.Frame(2).BackgroundColor = Color.FromArgb(255, 10, 20, 30)
+        Rec.Frame(2).FirstPtr = 1
+        Rec.TipSeconds = 330
+        Dim ErrorCode As Integer
+        Db.InfoWrite(Rec, ErrorCode)
+        Assert.Equal(0, ErrorCode)
+        Dim Frames(2) As DanceInfoRout.DanceFrameRecord
+        Frames(1) = New DanceInfoRout.DanceFrameRecord With {.SeqDb = "PLUS", .SeqIndex = 5, .FrameIndex = 2, .Bptr = -1, .Fptr = 2}
+        Frames(2) = New DanceInfoRout.DanceFrameRecord With {.SeqDb = "PLUS", .SeqIndex = 6, .FrameIndex = 2, .Bptr = 1, .Fptr = -1, .IsUsedFlag = True}
+        Db.FrmWrite(2, Frames, ErrorCode)
+        Assert.Equal(0, ErrorCode)
+        Dim Titles(12) As String, Paths(12) As String
+        Titles(1) = "Program" : Paths(1) = "/tmp/program.txt"
+        Db.DocumentsWrite(Titles, Paths, ErrorCode)
+        Db.ExcludedDatesWrite(New Integer() {0, 11, 12}, 2, ErrorCode)
+        Db.MusicHistoryAdd(42, ErrorCode)
+        Db.MusicHistoryAdd(43, ErrorCode)
+        Db.DatabaseClose()
+
+        Db.DatabaseOpen("SAT", True, ErrorFlag)
+        Assert.False(ErrorFlag)
+        Dim Back As DanceInfoRout.DanceInfoRecord = Db.InfoRead()
+        Assert.Equal("Saturday dance", Back.DanceDescription)
+        Assert.Equal(New Date(2026, 3, 7), Back.DanceDate)
+        Assert.Equal("Town hall", Back.Location)
+        Assert.Equal("Openers", Back.Frame(2).Title)
+        Assert.Equal(Color.FromArgb(255, 10, 20, 30).ToArgb, Back.Frame(2).BackgroundColor.ToArgb)
+        Assert.Equal(1, Back.Frame(2).FirstPtr)
+        Assert.Equal(-1, Back.Frame(3).FirstPtr)
+        Assert.Equal(330, Back.TipSeconds)
+        Dim FrmBack() As DanceInfoRout.DanceFrameRecord = Db.FrmRead()
+        Assert.Equal(3, FrmBack.Length)
+        Assert.Equal(6, FrmBack(2).SeqIndex)
+        Assert.True(FrmBack(2).IsUsedFlag)
+        Assert.Equal(1, Db.UnusedCount())
+        Assert.Equal(1, Db.UsedCount())
+        Assert.Equal(0, Db.HeldCount())
+        ' a new record written by index is added
+        Db.FrameRecordWrite(New DanceInfoRout.DanceFrameRecord With {.SeqDb = "MS", .SeqIndex = 1, .FrameIndex = 21, .Bptr = -1, .Fptr = -1, .IsHeldFlag = True}, 3)
+        Assert.Equal("MS", Db.FrameRecordRead(3).SeqDb)
+        Assert.Equal(-1, Db.FrameRecordRead(9).FrameIndex)     ' no record 9
+        Assert.Equal(1, Db.HeldCount())
+        Dim T2(12) As String, P2(12) As String
+        Db.DocumentsRead(T2, P2, ErrorCode)
+        Assert.Equal("Program", T2(1))
+        Assert.Equal("/tmp/program.txt", P2(1))
+        Assert.Equal(New Integer() {0, 11, 12}, Db.ExcludedDatesRead(ErrorCode))
+        Assert.Equal(2, Db.MusicHistoryCount())
+        Dim Music() As DanceInfoRout.DanceMusicItem = Db.MusicHistoryRead()
+        Assert.Equal(42, Music(1).MusicId)
+        Db.MusicHistoryRemoveSeveralItems(New Integer() {Music(1).MusicHistoryId})
+        Assert.Equal(1, Db.MusicHistoryCount())
+        Db.DatabaseClose()
+    End Sub
+
+    <Fact> Public Sub TheDancesOnDiskAreListedAndDeleted()
+        Dim Rec As New DanceInfoRout.DanceInfoRecord
+        DanceInfoRout.DanceInfoRecInit(Rec)
+        Dim Ok As Boolean
+        DanceInfoRout.DanceInfoRecWrite("ZED", Rec, Ok)
+        Assert.True(Ok)
+        DanceInfoRout.DanceInfoRecWrite("ALPHA", Rec, Ok)
+        Assert.Equal(New String() {"", "ALPHA", "ZED"}, DanceSelectX.GetDanceNameArray())
+        Assert.True(DanceSelectX.DanceExists("ZED"))
+        Assert.True(DanceSelectX.DanceAtLeastOneExists(0))
+        DanceSelectX.DanceDelete("ZED")
+        Assert.False(DanceSelectX.DanceExists("ZED"))
+        Assert.Equal("F3", DanceSelectX.DanceFrameHeaderFromFrameIndex(2))
+    End Sub
+
+    ' Job: a dance is made with a frame of sequences; calling it uses one sequence, which moves to
+    ' the used list; the frame then lists the rest.
+    <Fact> Public Sub ADanceGetsSequencesAndOneIsMarkedUsed()
+        Dim Rec As New DanceInfoRout.DanceInfoRecord
+        DanceInfoRout.DanceInfoRecInit(Rec)
+        Rec.DanceDescription = "Club night"
+        Dim Ok As Boolean
+        DanceInfoRout.DanceInfoRecWrite("CLUB", Rec, Ok)
+        Assert.True(Ok)
+        Dim NAdded As Integer
+        DanceFileRoutX.DanceSequenceAdd("CLUB", 0, 4, True, 3, New String() {"", "PLUS", "PLUS", "PLUS"}, New Integer() {0, 1, 2, 3}, NAdded)
+        Assert.Equal(3, NAdded)
+        DanceInfoRout.DanceInfoRecRead("CLUB", Rec, Ok)
+        Dim Frm() As DanceInfoRout.DanceFrameRecord = DanceInfoRout.DanceFrmRead("CLUB")
+        Assert.Equal("PLUS" & vbCrLf & "   1-3", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, 0))
+
+        ' use the first sequence: unlink it from frame 0, link it as the used list
+        Dim P As Integer = Rec.Frame(0).FirstPtr
+        Rec.Frame(0).FirstPtr = Frm(P).Fptr
+        Frm(Frm(P).Fptr).Bptr = -1
+        Frm(P).IsUsedFlag = True
+        Frm(P).Fptr = -1
+        Rec.UsedFirstPtr = P
+        DanceInfoRout.DanceFrmWrite("CLUB", Frm.Length - 1, Frm, Ok)
+        DanceInfoRout.DanceInfoRecWrite("CLUB", Rec, Ok)
+
+        DanceInfoRout.DanceInfoRecRead("CLUB", Rec, Ok)
+        Frm = DanceInfoRout.DanceFrmRead("CLUB")
+        Assert.Equal(2, Rec.UnusedCount)
+        Assert.Equal(1, Rec.UsedCount)
+        Assert.Equal("PLUS" & vbCrLf & "   2-3", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, 0))
+        Assert.Equal("PLUS" & vbCrLf & "   1", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, 20))
+        Dim Counts(19) As Integer, Used, Held As Integer
+        DanceFileRoutX.DanceFileCountSeqsInEachFrame("CLUB", Counts, Used, Held)
+        Assert.Equal(2, Counts(0))
+        Assert.Equal(1, Used)
+    End Sub
+
+    <Fact> Public Sub ALoopInALinkedListEnds()
+        Dim Rec As New DanceInfoRout.DanceInfoRecord
+        DanceInfoRout.DanceInfoRecInit(Rec)
+        Rec.Frame(0).FirstPtr = 1
+        Dim Frm(2) As DanceInfoRout.DanceFrameRecord
+        Frm(1) = New DanceInfoRout.DanceFrameRecord With {.SeqDb = "A", .SeqIndex = 1, .Fptr = 2}
+        Frm(2) = New DanceInfoRout.DanceFrameRecord With {.SeqDb = "A", .SeqIndex = 2, .Fptr = 1}
+        Dim Text As String = DanceRout3.FrameSeqListFromFrameIndex("X", Rec, Frm, 0)
+        Assert.StartsWith("A" & vbCrLf & "   1-2,1", Text)
+        Assert.Equal("", DanceRout3.FrameSeqListFromFrameIndex("X", Rec, Frm, 30))
+    End Sub
+
+End Class
