@@ -6,5 +6,7 @@ Partial Module CSDS1
         Sequence = 1
         GetinOut = 2
         CueSheet = 3
+        ' The help database's DataType of an HTML page (HELP_DATATYPE_HTML).
+        BODY = 1
     End Enum
 End Module

@@ -28,19 +28,35 @@ Module CreateObjectX
         Throw New Exception("Cannot create ActiveX component.")
     End Function
 
-    ' The program's assembly and the assemblies it refers to, other than the framework's.
+    ' The program's assembly, the assemblies it refers to or has loaded, and those beside it,
+    ' other than the framework's.
     Private Function MeAssemblies() As List(Of Assembly)
         Dim Result As New List(Of Assembly)
         Dim Main As Assembly = Assembly.GetExecutingAssembly()
         Result.Add(Main)
         For Each Name As AssemblyName In Main.GetReferencedAssemblies()
-            If Name.Name = "mscorlib" OrElse Name.Name.StartsWith("System") OrElse Name.Name.StartsWith("Microsoft.") Then Continue For
+            If MeIsFramework(Name.Name) Then Continue For
             Try
                 Result.Add(Assembly.Load(Name))
             Catch ex As Exception
             End Try
         Next
+        For Each Asm As Assembly In AppDomain.CurrentDomain.GetAssemblies()
+            If Not MeIsFramework(Asm.GetName.Name) AndAlso Not Result.Contains(Asm) Then Result.Add(Asm)
+        Next
+        For Each Dll As String In IO.Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.dll")
+            If MeIsFramework(IO.Path.GetFileNameWithoutExtension(Dll)) Then Continue For
+            Try
+                Dim Asm As Assembly = Assembly.LoadFrom(Dll)
+                If Not Result.Contains(Asm) Then Result.Add(Asm)
+            Catch ex As Exception
+            End Try
+        Next
         Return Result
+    End Function
+
+    Private Function MeIsFramework(ByVal Name As String) As Boolean
+        Return Name = "mscorlib" OrElse Name = "System" OrElse Name.StartsWith("System.") OrElse Name.StartsWith("Microsoft.") OrElse Name.StartsWith("Mono.")
     End Function
 
 End Module

@@ -78,17 +78,17 @@ Module DanceRout3
                 Tokens.Add(If(K = J, CStr(Indexes(J)), Indexes(J) & "-" & Indexes(K)))
                 J = K + 1
             Loop
-            If Sb.Length > 0 Then Sb.AppendLine()
+            If Sb.Length > 0 Then Sb.Append(vbCrLf)
             Sb.Append(Dbs(I))
             Dim Line As String = ""
             For Each T As String In Tokens
                 If Line.Length > 0 AndAlso Line.Length + T.Length + 1 > 70 Then
-                    Sb.AppendLine().Append("   " & Line & ",")
+                    Sb.Append(vbCrLf & "   " & Line & ",")
                     Line = ""
                 End If
                 Line &= If(Line.Length > 0, ",", "") & T
             Next
-            Sb.AppendLine().Append("   " & Line)
+            Sb.Append(vbCrLf & "   " & Line)
             I = J
         Loop
         Return Sb.ToString

@@ -47,6 +47,14 @@ Module DanceRoutines
         Try
             If Csds2X.DanceViewLoadedFlag AndAlso Csds2X.FormDanceView IsNot Nothing AndAlso Not Csds2X.FormDanceView.IsDisposed Then
                 With Csds2X.FormDanceView
+                    ' a dance picked elsewhere (eg. the recent dances) replaces the one shown
+                    If (OptionMask And 1) <> 0 AndAlso DanceSelectX.DanceExists(CSDS1.DefaultDanceName) AndAlso
+                       String.Compare(CSDS1.DefaultDanceName, CSDS1.DvDanceName, True) <> 0 Then
+                        .DanceSaveData()
+                        CSDS1.DvDanceName = CSDS1.DefaultDanceName
+                        Csds2X.DanceHistory.AddDanceName(CSDS1.DvDanceName)
+                        .AfterDanceEdit()
+                    End If
                     If .WindowState = FormWindowState.Minimized Then .WindowState = FormWindowState.Normal
                     .BringToFront()
                     .Activate()
@@ -138,6 +146,16 @@ Module DanceRoutines
     Public Sub DanceRegistryUpdateNewDanceDefaults(ByVal ExcludeMask As Integer, ByVal ProblemMask As Integer)
         RegistryX.RegistryWriteInt16("NewDanceDefaultFlagMask", CShort(ExcludeMask))
         RegistryX.RegistryWriteInt16("NewDanceDefaultProblemType", CShort(ProblemMask))
+    End Sub
+
+    ''' <summary>
+    ''' Job "move the used sequences of a dance to a date": the dance opens in frmDanceEdit on its
+    ''' used sequences, where they are added to a date.
+    ''' </summary>
+    Public Sub DanceMoveUsedSeqsToDate()
+        Dim DanceName As String = CSDS1.DefaultDanceName
+        DanceSelectX.DanceSelect(DanceName, DanceSelectX.DanceSelectTypeEnum.EMPTY_DANCE_BLOCKED)
+        If DanceName.Length > 0 Then DanceEdit(DanceName, EnumDanceEditCalledFrom.DANCE_MOVE_USED_SEQS_TO_DATE)
     End Sub
 
     ''' <summary>The dance's description, or "" when it cannot be read.</summary>

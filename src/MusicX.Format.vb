@@ -139,4 +139,36 @@ Partial Module MusicX
         Return If(StoredPathname, "").Trim
     End Function
 
+    Private ReadOnly PropertiesFields() As String = {"Title", "Label", "LabelNum", "Artist", "Album", "Track", "OriginalPerformer", _
+        "Choreographer", "ReleaseDate", "Rating", "Rhythm", "Phase", "Key", "Flags", "Bpm", "Tempo", "Pitch", "Duration", _
+        "LoopStartTime", "LoopEndTime", "Markers", "VolumePreset", "BalancePreset", "Filename", "CueSheet", "Lyrics", _
+        "DateAdded", "LastPlayed", "Comments", "ID"}
+
+    ''' <summary>
+    ''' Shows every field of a music record ("Label #:  123" lines) in the text viewer, which is
+    ''' always modal, so the callers' TopFlag needs nothing more.
+    ''' </summary>
+    Public Sub MusicPropertiesShow(ByVal MusicRec As DatabaseCsdsX.MusicRecord, ByVal TopFlag As Boolean)
+        Try
+            Dim Sb As New System.Text.StringBuilder
+            For Each F As String In PropertiesFields
+                Dim V As String = MusicColText(F, MusicRec)
+                If V IsNot Nothing AndAlso V.Trim.Length > 0 Then Sb.AppendLine(MusicColHeader(F) & ":  " & V.Trim)
+            Next
+            MYMSGBOXX.MyTextViewer(-1, -1, MyMsgBox2X.MMB2.MUSIC, "Music Properties", MusicGetIdStr(MusicRec), Sb.ToString, "", 0, 0, 0)
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As MusicPropertiesShow; while the editor is open, an item only in its copy is found too.
+    ''' </summary>
+    Public Sub MusicPropertiesShowByUniqueId(ByVal UniqueId As Integer, ByVal TopFlag As Boolean)
+        Dim Found As Boolean
+        Dim Rec As DatabaseCsdsX.MusicRecord = MusicDatabase.RecordReadByUniqueId(UniqueId, Found, 0)
+        If Not Found AndAlso CSDS1.MusicEditDatabaseIsActiveFlag Then Rec = EditMusicDatabase.RecordReadByUniqueId(UniqueId, Found, 0)
+        If Found Then MusicPropertiesShow(Rec, TopFlag)
+    End Sub
+
 End Module

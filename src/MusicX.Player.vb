@@ -130,4 +130,47 @@ Partial Module MusicX
         If MusicPlayerLoadedFlag Then FormSizeX.FormEnsureVisible(True, FormMusicPlayer)
     End Sub
 
+    ''' <summary>
+    ''' The item of the music database editor last loaded into the player, and whether the
+    ''' editor's message about an unknown label is off for the current run of "add files".
+    ''' </summary>
+    Public MpEditDbCurrentUniqueId As Integer
+    Public MpEditDbDisableUnknownLabelMessageFlag As Boolean
+
+    ''' <summary>
+    ''' Opens the music database editor, or brings it to the front.
+    ''' </summary>
+    Public Sub MusicEditDatabaseShow()
+        Try
+            If MusicEditDbLoadedFlag = False OrElse FormMusicEditDb Is Nothing OrElse FormMusicEditDb.IsDisposed Then
+                FormMusicEditDb = New frmMusicEditDb
+            End If
+            FormSizeX.FormEnsureVisible(MusicEditDbLoadedFlag, FormMusicEditDb)
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Opens the music database window (music to load), or brings it to the front.
+    ''' </summary>
+    Public Sub MusicDatabaseSetFocus()
+        MusicLoadFromDatabaseShow()
+    End Sub
+
+    ''' <summary>
+    ''' After a music window closed: the focus goes back to the dance view, else to the player.
+    ''' </summary>
+    Public Sub MusicUnloadForm()
+        Try
+            If DanceViewLoadedFlag Then
+                FormDanceView.MeSetFocusToMe()
+            ElseIf MusicPlayerLoadedFlag Then
+                NorleniaMisc.FormSetFocus(FormMusicPlayer)
+            End If
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
 End Module

@@ -750,10 +750,10 @@ Module StateDataRoutinesX
                 ' Left and right rolls swap under the mirror, as do HexCcwRot 1 and 2, while 0
                 ' stays. Every swap here undoes itself, so mirroring twice restores the record.
                 Select Case StateData.Roll(I)
-                    Case DatabaseCsdsX.SCMD_ROLL_L
-                        StateData.Roll(I) = DatabaseCsdsX.SCMD_ROLL_R
-                    Case DatabaseCsdsX.SCMD_ROLL_R
-                        StateData.Roll(I) = DatabaseCsdsX.SCMD_ROLL_L
+                    Case csdsC.ROLLCCW
+                        StateData.Roll(I) = csdsC.ROLLCW
+                    Case csdsC.ROLLCW
+                        StateData.Roll(I) = csdsC.ROLLCCW
                 End Select
 
                 Select Case StateData.HexCcwRot(I)
@@ -911,8 +911,8 @@ Module StateDataRoutinesX
         End Try
     End Function
 
-    Public Function StateDataSquareUp(ByVal NDancer As Integer, ByVal InputArgument As Integer, ByVal HexFlag As Boolean, _
-            ByVal Six123Flag As Boolean, ByVal OptionMask As Short) As DatabaseCsdsX.StateDataRecord
+    Public Function StateDataSquareUp(ByVal NDancer As Integer, Optional ByVal InputArgument As Integer = 0, Optional ByVal HexFlag As Boolean = False, _
+            Optional ByVal Six123Flag As Boolean = False, Optional ByVal OptionMask As Short = 0) As DatabaseCsdsX.StateDataRecord
 
         Dim NewCurStateData As New DatabaseCsdsX.StateDataRecord
         NewCurStateData.Initialize()

@@ -56,6 +56,26 @@ Module SystemSettingsX
         End With
     End Sub
 
+    ' Font of the music player's preview (the PreviewText of the loaded song), set in Preferences.
+    Private Const REG_MUSIC_PREVIEW_FONT_NAME As String = "MusicPreviewFontName"
+    Private Const REG_MUSIC_PREVIEW_FONT_SIZE As String = "MusicPreviewFontSize"
+
+    Public Sub MusicPreviewFontGet(ByRef FontName As String, ByRef FontSize As Single)
+        FontName = RegistryX.RegistryReadString(REG_MUSIC_PREVIEW_FONT_NAME, "Microsoft Sans Serif")
+        FontSize = RegistryX.RegistryReadSingleWithRange(REG_MUSIC_PREVIEW_FONT_SIZE, 6, 36, 10)
+    End Sub
+
+    ' Lets the user pick the font; a loaded music player shows it at once.
+    Public Sub MusicPreviewFontChange()
+        Dim FontName As String = "", FontSize As Single, Modified As Boolean
+        MusicPreviewFontGet(FontName, FontSize)
+        FontDialogX.FontDialogBasic(FontName, FontSize, Modified, 0)
+        If Not Modified Then Exit Sub
+        RegistryX.RegistryWriteString(REG_MUSIC_PREVIEW_FONT_NAME, FontName)
+        RegistryX.RegistryWriteSingle(REG_MUSIC_PREVIEW_FONT_SIZE, FontSize)
+        If MusicPlayerLoadedFlag Then RtfRoutX.RtfSetFont(FormMusicPlayer.RtfPreview, FontName, FontSize, False, False)
+    End Sub
+
     Public Sub SdFormationRegistryWrite()
         With SdFormation
             RegistryX.RegistryWriteString(REG_SD_FORMATION_FONT_NAME, .FontName)

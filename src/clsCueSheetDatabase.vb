@@ -246,7 +246,7 @@ Public Class clsCueSheetDatabase
                 Next I
                 RsUpdate_Boolean(rst, CS_NEED_TO_UPDATE_TO_WEB, .NeedToUpdateToWebFlag)
                 RsUpdate_Boolean(rst, CS_GRAND_SQUARE_FLAG, .GrandSquareFlag)
-                RsUpdate_Date(rst, CS_LAST_MODIFIED, .LastModified, 0)
+                RsUpdate_Date(rst, CS_LAST_MODIFIED, .LastModified, 1)
                 RsUpdate_Text(rst, CS_COMMENTS, If(.Comments, ""))
             End With
             rst.Update()

@@ -213,10 +213,10 @@ Friend Class clsDanceDatabase
                             ' Only indexes 0 to 9 fit the frame arrays. Rows outside that range
                             ' are skipped rather than raising an out-of-range error.
                             If FrameIndex >= 0 AndAlso FrameIndex <= 9 Then
-                                TemplateRecFromRecordset.FrameColor(FrameIndex) = RsGet_ColorOrBlack(rstFrame, FRAME_COLOR)
-                                TemplateRecFromRecordset.FrameTitle(FrameIndex) = RsGet_TextOrEmpty(rstFrame, FRAME_TITLE)
-                                TemplateRecFromRecordset.FrameFilter(FrameIndex) = RsGet_Int32OrZero(rstFrame, FRAME_FILTER)
-                                TemplateRecFromRecordset.FrameSeqList(FrameIndex) = RsGet_TextOrEmpty(rstFrame, FRAME_SEQLIST)
+                                TemplateRecFromRecordset.Frame(FrameIndex).BgColor = RsGet_ColorOrBlack(rstFrame, FRAME_COLOR)
+                                TemplateRecFromRecordset.Frame(FrameIndex).Title = RsGet_TextOrEmpty(rstFrame, FRAME_TITLE)
+                                TemplateRecFromRecordset.Frame(FrameIndex).SeqFilterMask = RsGet_Int32OrZero(rstFrame, FRAME_FILTER)
+                                TemplateRecFromRecordset.Frame(FrameIndex).SeqList = RsGet_TextOrEmpty(rstFrame, FRAME_SEQLIST)
                             End If
                             .MoveNext()
                         Loop
@@ -295,10 +295,10 @@ Friend Class clsDanceDatabase
                     ' Template frames belong to no dance, so DanceId is always -1 here.
                     RsUpdate_Int32(rstFrame, FRAME_DANCE_ID, -1)
                     RsUpdate_Int32(rstFrame, TEMPLATE_TEMPLATE_ID, DanceTemplateRec.TemplateId)
-                    RsUpdate_Color(rstFrame, FRAME_COLOR, DanceTemplateRec.FrameColor(FrameIndex))
-                    RsUpdate_Text(rstFrame, FRAME_TITLE, DanceTemplateRec.FrameTitle(FrameIndex))
-                    RsUpdate_Int32(rstFrame, FRAME_FILTER, DanceTemplateRec.FrameFilter(FrameIndex))
-                    RsUpdate_Text(rstFrame, FRAME_SEQLIST, DanceTemplateRec.FrameSeqList(FrameIndex))
+                    RsUpdate_Color(rstFrame, FRAME_COLOR, DanceTemplateRec.Frame(FrameIndex).BgColor)
+                    RsUpdate_Text(rstFrame, FRAME_TITLE, DanceTemplateRec.Frame(FrameIndex).Title)
+                    RsUpdate_Int32(rstFrame, FRAME_FILTER, DanceTemplateRec.Frame(FrameIndex).SeqFilterMask)
+                    RsUpdate_Text(rstFrame, FRAME_SEQLIST, DanceTemplateRec.Frame(FrameIndex).SeqList)
                     .Update(, False)
                 End With
             Next

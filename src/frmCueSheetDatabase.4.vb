@@ -604,6 +604,26 @@ Partial Friend Class frmCueSheetDatabase
         LoadDataBegin()
     End Sub
 
+    ''' <summary>Selects the cue sheets with an OMC whose progression is unknown (validated as 3).</summary>
+    Private Sub MeSelectBadOmcs()
+        Dim Found As New List(Of Integer)
+        Dim rst As DAO.Recordset = CueSheetDatabase.GetAllRecords(1)
+        If rst Is Nothing Then Exit Sub
+        Do While Not rst.EOF
+            Dim R As DatabaseCsdsX.CueSheetRecord = CueSheetDatabase.CueSheetRecFromRecordset(rst, 0)
+            If {R.Omc1Progression, R.Omc2Progression, R.Omc3Progression, R.Omc4Progression, R.Omc5Progression}.Contains(3) Then Found.Add(R.UniqueId)
+            rst.MoveNext()
+        Loop
+        RecordsetClose(rst)
+        If Found.Count = 0 Then
+            MyMsgBox2X.MyMsgBoxExclamation("No OMC has a bad progression.")
+            Exit Sub
+        End If
+        XtraGridSelectByArrayUniqueId(GridControl1, Found.ToArray, 0, 0, Found.Count - 1)
+        XtraGridSetRowFocusByUniqueId(GridControl1, Found(0))
+        MyMsgBox2NoReturn(Plural(Found.Count, "cue sheet", 1) & " with a bad OMC progression selected.", MsgBoxStyle.OkOnly, Text)
+    End Sub
+
     ''' <summary>Shows the C-tag calls of the focused cue sheet and what they parse to.</summary>
     Private Sub MeParseCTags()
         Dim UnknownStr As String = ""
@@ -819,6 +839,25 @@ Partial Friend Class frmCueSheetDatabase
     End Sub
     Private Sub mnuValidateAllFigures_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuValidateAllFigures.Click
         MeValidateAll(0)
+    End Sub
+    Private Sub mnuValidateAllThisItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuValidateAllThisItem.Click
+        MeValidateItem(0)
+        MeValidateItem(64)
+    End Sub
+    Private Sub mnuNorleniaCheckAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNorleniaCheckAll.Click
+        MeValidateAll(0)
+        MeValidateAll(64)
+    End Sub
+    Private Sub mnuBadOmcs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBadOmcs.Click
+        MeSelectBadOmcs()
+    End Sub
+    Private Sub mnuToolsTreeviewOmcs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsTreeviewOmcs.Click
+        Dim Frm As New frmCueSheetTreeView With {.FiguresFlag = False}
+        Frm.Show()
+    End Sub
+    Private Sub mnuToolsTreeviewFigures_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsTreeviewFigures.Click
+        Dim Frm As New frmCueSheetTreeView With {.FiguresFlag = True}
+        Frm.Show()
     End Sub
     Private Sub mnuParseCTags_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuParseCTags.Click, mnuParseCTags2.Click
         MeParseCTags()

@@ -351,9 +351,9 @@ Partial Friend Class frmDanceEdit
                     MsgBox("Unable to get data for Date ID " & DateId)
                 Else
                     'Write the new values into the table
-                    clsDataTable.CellPutByUniqueId_Date(DateFilterGridDataTable, DateId, "Date", ValidDate)
-                    clsDataTable.CellPutByUniqueId_String(DateFilterGridDataTable, DateId, "Location", ValidLocation)
-                    clsDataTable.CellPutByUniqueId_String(DateFilterGridDataTable, DateId, "Group", ValidGroup)
+                    clsDataTable.CellPutByUniqueId_Date(DateFilterGridDataTable, DateId, "Date", ValidDate, 0)
+                    clsDataTable.CellPutByUniqueId_String(DateFilterGridDataTable, DateId, "Location", ValidLocation, 0)
+                    clsDataTable.CellPutByUniqueId_String(DateFilterGridDataTable, DateId, "Group", ValidGroup, 0)
                 End If
             End If
 

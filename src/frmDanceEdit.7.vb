@@ -111,6 +111,22 @@ Partial Friend Class frmDanceEdit
             ToolbarRoutX.TbAdd(ToolbarSightCall, TS(4), 46, "")
             ToolbarRoutX.TbButtonSetVisible(ToolbarSightCall, TS(4), False)
             ToolbarRoutX.TbAdd(ToolbarSightCall, TS(5), 98, "No sight call list")
+            ToolbarRoutX.TbInit(ToolbarTop, MainX.MasterImageList, TT)
+            ToolbarRoutX.TbAddWithMenu(ToolbarTop, TT(0), 18, "Save  (Ctrl+S)", mnuSave)
+            ToolbarRoutX.TbAddWithMenu(ToolbarTop, TT(1), 117, "Close", mnuClose)
+            ToolbarRoutX.TbInit(ToolbarCallFilter, MainX.MasterImageList, TF)
+            ToolbarRoutX.TbAdd(ToolbarCallFilter, TF(0), 97, "Count the calls again")
+            ToolbarRoutX.TbAdd(ToolbarCallFilter, TF(1), 98, "Remove the sequences with the selected calls")
+            ToolbarRoutX.TbAdd(ToolbarCallFilter, TF(2), 73, "Keep only the sequences with the selected calls")
+            ToolbarRoutX.TbInit(ToolbarDateFilter, MainX.MasterImageList, TDF)
+            ToolbarRoutX.TbAdd(ToolbarDateFilter, TDF(0), 73, "Exclude all dates")
+            ToolbarRoutX.TbAdd(ToolbarDateFilter, TDF(1), 75, "Exclude no date")
+            ToolbarRoutX.TbAdd(ToolbarDateFilter, TDF(2), 76, "Invert")
+            ToolbarRoutX.TbAdd(ToolbarDateFilter, TDF(3), 8, "Edit the date")
+            ToolbarRoutX.TbInit(ToolbarLocation, MainX.MasterImageList, TL)
+            ToolbarRoutX.TbAdd(ToolbarLocation, TL(0), 8, "Edit the location table")
+            ToolbarRoutX.TbInit(ToolbarGroup, MainX.MasterImageList, TG)
+            ToolbarRoutX.TbAdd(ToolbarGroup, TG(0), 8, "Edit the group table")
             ToolbarRoutX.TbInit(ToolbarDate, MainX.MasterImageList, TD)
             ToolbarRoutX.TbAdd(ToolbarDate, TD(0), 139, "Edit date")
             ToolbarRoutX.TbAdd(ToolbarDate, TD(1), 98, "Clear date")
@@ -346,7 +362,7 @@ Partial Friend Class frmDanceEdit
         Csds2X.DatesDatabase.PrimaryDataRead(DateId, DateUsedStr, LocationStr, GroupStr, DbNames, RangeStrs, NDb)
         Dim Txt As New System.Text.StringBuilder
         For I As Integer = 1 To NDb
-            If RangeStrs(I).Trim.Length > 0 Then Txt.AppendLine(DbNames(I).Trim.ToUpper).AppendLine("   " & RangeStrs(I).Trim)
+            If RangeStrs(I).Trim.Length > 0 Then Txt.Append(DbNames(I).Trim.ToUpper & vbCrLf & "   " & RangeStrs(I).Trim & vbCrLf)
         Next
         MeFrameAppend(Index, Txt.ToString)
     End Sub
@@ -932,6 +948,65 @@ Partial Friend Class frmDanceEdit
         RefreshBackgroundColors()
         UpdateSeqFilter(-1)
         UpdateModified(True)
+    End Sub
+
+    Private Sub ToolbarTop_ItemClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs) Handles ToolbarTop.ItemClicked
+        Dim V As Integer = NetMisc.ValInt32(Convert.ToString(e.ClickedItem.Tag))
+        If V = TT(0) Then
+            MeSave()
+        ElseIf V = TT(1) Then
+            Me.Close()
+        End If
+    End Sub
+
+    Private Sub ToolbarCallFilter_ItemClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs) Handles ToolbarCallFilter.ItemClicked
+        Dim V As Integer = NetMisc.ValInt32(Convert.ToString(e.ClickedItem.Tag))
+        If V = TF(0) Then
+            CallFilterStartScan("")
+        ElseIf V = TF(1) Then
+            CallFilterDoIt("R")
+        ElseIf V = TF(2) Then
+            CallFilterDoIt("K")
+        End If
+    End Sub
+
+    Private Sub ToolbarDateFilter_ItemClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs) Handles ToolbarDateFilter.ItemClicked
+        Dim V As Integer = NetMisc.ValInt32(Convert.ToString(e.ClickedItem.Tag))
+        If V = TDF(0) Then
+            cmdDateSetAll.PerformClick()
+        ElseIf V = TDF(1) Then
+            cmdDateClearAll.PerformClick()
+        ElseIf V = TDF(2) Then
+            cmdDateInvert.PerformClick()
+        ElseIf V = TDF(3) Then
+            DateGridEditDate()
+        End If
+    End Sub
+
+    ''' <summary>Edits the location or group table of the dates database; the combo keeps its text.</summary>
+    Private Sub ToolbarLocationGroup_ItemClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs) Handles ToolbarLocation.ItemClicked,
+            ToolbarGroup.ItemClicked
+        Dim Id As Integer, Changed As Boolean
+        Dim LocationFlag As Boolean = (sender Is ToolbarLocation)
+        Dim Combo As ComboBox = If(LocationFlag, comboLocation, comboGroup)
+        Dim Txt As String = Combo.Text
+        If LocationFlag Then
+            Csds2X.DatesDatabase.ViewLocationTable(Id, Changed, Txt)
+        Else
+            Csds2X.DatesDatabase.ViewGroupTable(Id, Changed, Txt)
+        End If
+        If Not Changed Then Exit Sub
+        Dim Keep As String = Combo.Text
+        LocationGroupListTerm(GroupList, LocationList)
+        LocationGroupListInit(GroupList, LocationList)
+        LocationList.ComboBoxRefresh(comboLocation, True)
+        GroupList.ComboBoxRefresh(comboGroup, True)
+        Combo.Text = Keep
+    End Sub
+
+    ''' <summary>Opened to move the used sequences to a date: the used sequences are shown first.</summary>
+    Private Sub Me_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
+        If DanceEditCalledFrom = DanceRoutines.EnumDanceEditCalledFrom.DANCE_MOVE_USED_SEQS_TO_DATE Then SSTab1.SelectedIndex = TAB_USED
     End Sub
 
     Private Sub mnuTemplateManager_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuTemplateManager.Click

@@ -66,7 +66,7 @@ Partial Public Class frmDanceView
             NewDanceName = String.Empty
 
             ' An empty name on return means nothing was selected.
-            DanceSelectX.DanceSelect(NewDanceName, Csds2X.DanceSelect.DanceSelectTypeEnum.EMPTY_DANCE_BLOCKED)
+            DanceSelectX.DanceSelect(NewDanceName, DanceSelectX.DanceSelectTypeEnum.EMPTY_DANCE_BLOCKED)
 
             If NewDanceName.Length > 0 Then
                 ' Picking the dance that is already open does not reinitialize the view.

@@ -88,6 +88,23 @@ Partial Friend Class frmDateEditItem
         FormPropertiesSaveNew(Me, Me.Name)
     End Sub
 
+    Private Sub SSTab1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles SSTab1.SelectedIndexChanged
+        MeResize()
+    End Sub
+
+    Private Sub mnuUsedSequences_DropDownOpened(ByVal sender As Object, ByVal e As EventArgs) Handles mnuUsedSequences.DropDownOpened
+        Dim AnyFlag As Boolean = RichTextBox1.Text.Trim.Length > 0
+        mnuUsedSequencesClear.Enabled = AnyFlag
+        mnuEditSort.Enabled = AnyFlag
+        mnuFreqCount.Enabled = AnyFlag
+    End Sub
+
+    Private Sub ContextMenuGrid_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuGrid.Opening
+        Dim RowFlag As Boolean = XtraGridGetUniqueIdOfFocusedRow(GridControl1) > 0
+        mnuPopupRemove.Enabled = RowFlag
+        mnuPopupQuickListAdd.Enabled = RowFlag
+    End Sub
+
     Private Sub mnuClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuClose.Click
         Me.Close()
     End Sub
@@ -112,8 +129,8 @@ Partial Friend Class frmDateEditItem
             Csds2X.DatesDatabase.PrimaryDataRead(DateId, DateUsedStr, LocationStr, GroupStr, DbNames, RangeStrs, NDb)
             Dim Sb As New System.Text.StringBuilder
             For I As Integer = 1 To NDb
-                If Sb.Length > 0 Then Sb.AppendLine()
-                Sb.AppendLine(DbNames(I).Trim.ToUpper)
+                If Sb.Length > 0 Then Sb.Append(vbCrLf)
+                Sb.Append(DbNames(I).Trim.ToUpper & vbCrLf)
                 Sb.Append("   " & RangeStrs(I).Trim)
             Next
             RichTextBox1.Text = Sb.ToString

@@ -100,11 +100,11 @@ Friend Class frmListModify
 			Dim Enabled As Boolean
 			Enabled = (ComboListName.SelectedIndex > 0)
 			Dim ReturnCode As Boolean
-			ReturnCode = ToolbarRoutX.TbButtonEnable(Me.ToolbarList, TS(ISS.VIEW), Enabled)
-			ReturnCode = ToolbarRoutX.TbButtonEnable(Me.ToolbarList, TS(ISS.DELETE), Enabled)
-			ReturnCode = ToolbarRoutX.TbButtonEnable(Me.ToolbarList, TS(ISS.RESET_LIST), Enabled)
-			ReturnCode = ToolbarRoutX.TbButtonEnable(Me.ToolbarList, TS(ISS.EDIT_USE), Enabled)
-			ReturnCode = ToolbarRoutX.TbButtonEnable(Me.ToolbarList, TS(ISS.EDIT), Enabled)
+			ToolbarRoutX.TbButtonEnable(Me.ToolbarList, TS(ISS.VIEW), Enabled)
+			ToolbarRoutX.TbButtonEnable(Me.ToolbarList, TS(ISS.DELETE), Enabled)
+			ToolbarRoutX.TbButtonEnable(Me.ToolbarList, TS(ISS.RESET_LIST), Enabled)
+			ToolbarRoutX.TbButtonEnable(Me.ToolbarList, TS(ISS.EDIT_USE), Enabled)
+			ToolbarRoutX.TbButtonEnable(Me.ToolbarList, TS(ISS.EDIT), Enabled)
 		Catch ex As System.Exception
 			Call ExceptionRout.ExceptionMessage(ex, "")
 		End Try
@@ -113,7 +113,7 @@ Friend Class frmListModify
 		Dim ReturnCode As Boolean
 		Call MeUpdateCaller()
 		' Clear is disabled when none is already selected.
-		ReturnCode = ToolbarRoutX.TbButtonEnable(Me.ToolbarList, TS(ISS.CLEAR), (ComboListName.SelectedIndex <> 0))
+		ToolbarRoutX.TbButtonEnable(Me.ToolbarList, TS(ISS.CLEAR), (ComboListName.SelectedIndex <> 0))
 	End Sub
 	Private Sub MeUpdateCaller()
 		Try

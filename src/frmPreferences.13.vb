@@ -323,6 +323,10 @@ Partial Friend Class frmPreferences
         Combo.DroppedDown = True
     End Sub
 
+    Private Sub cmdMusicPreviewFont_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdMusicPreviewFont.Click
+        SystemSettingsX.MusicPreviewFontChange()
+    End Sub
+
     Private Sub txtWinampPathname_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtWinampPathname.TextChanged
         txtWinampPathname.ForeColor = If(ExistFile(txtWinampPathname.Text.Trim), SystemColors.WindowText, Color.Red)
     End Sub

@@ -1,11 +1,11 @@
 Partial Class frmSqdbRangeDisplay
     Inherits System.Windows.Forms.Form
 
-    Private PrSeqLevelStr As String = String.Empty
-    Private PrPreviousCall As String = String.Empty
-    Private ExtraCallName As String = String.Empty
-    Private AltDisplayFlag As Boolean = False
-    Private AltDisplayStateData As DatabaseCsdsX.StateDataRecord = Nothing
+    Public PrSeqLevelStr As String = String.Empty
+    Public PrPreviousCall As String = String.Empty
+    Public ExtraCallName As String = String.Empty
+    Public AltDisplayFlag As Boolean = False
+    Public AltDisplayStateData As DatabaseCsdsX.StateDataRecord = Nothing
     Private ThisFormFtt As Boolean = True
     Private ExtraAftStateData As DatabaseCsdsX.StateDataRecord = Nothing
     Private AfterStateData As DatabaseCsdsX.StateDataRecord = Nothing

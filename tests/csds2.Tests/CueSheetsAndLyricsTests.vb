@@ -1,4 +1,7 @@
 Imports csds2
+Imports System.Drawing
+Imports System.Windows.Forms
+Imports System.Linq
 
 ' Cue sheets and lyrics (jobs C1-C3): the square cue sheet database (SquareCue.mdb), the lyrics
 ' database (Lyrics.mdb), the round cue sheet database (RoundCue.mdb), cue sheet sections, style
@@ -180,6 +183,95 @@ Public Class CueSheetsAndLyricsTests
         DatabaseRout2X.MdbDatabaseClose(Dbs)
         RoundCueRoutX.RoundCueTitleFromUniqueId(Id, Title)
         Assert.Equal("", Title)
+    End Sub
+
+    ' Runs Work on an STA thread with a message loop of its own (the windows' timers need one).
+    Private Shared Sub RunSta(ByVal Work As Action)
+        Dim Failure As Exception = Nothing
+        Dim Worker As New Threading.Thread(Sub()
+                                               Try
+                                                   Work()
+                                               Catch ex As Exception
+                                                   Failure = ex
+                                               End Try
+                                           End Sub)
+        Worker.SetApartmentState(Threading.ApartmentState.STA)
+        Worker.IsBackground = True
+        Worker.Start()
+        Assert.True(Worker.Join(60000), "the work did not return")
+        Assert.Null(Failure)
+    End Sub
+
+    Private Shared Sub PumpUntil(ByVal Done As Func(Of Boolean))
+        Dim Until As Date = Now.AddSeconds(20)
+        Do While Not Done() AndAlso Now < Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    <Fact> Public Sub TheSquareCueSheetWindowListsAndPreviewsTheDatabase()
+        Dim R As DatabaseCsdsX.CueSheetRecord = NewCueSheet()
+        Csds2X.CueSheetDatabase.PutRecByUniqueId(0, R)
+        RunSta(Sub()
+                   CueSheetsX.CueSheetDatabaseShow()
+                   Assert.True(Csds2X.SquareCueDatabaseLoadedFlag)
+                   Dim Frm As frmCueSheetDatabase = Csds2X.FormSquareCueDatabase
+                   PumpUntil(Function() XtraGridDataTableRowCount(Frm.GridControl1) > 0)
+                   Assert.Equal(1, XtraGridDataTableRowCount(Frm.GridControl1))
+                   Frm.RefreshPreview(1)
+                   Dim Preview As String = IO.File.ReadAllText(IO.Path.Combine(CSDS1.TempFolder, "preview_cuesheet.html"))
+                   Assert.Contains("Blue Moon", Preview)
+                   Assert.Contains("<SPAN CLASS=""call"">promenade</SPAN>", Preview)
+                   Frm.Close()
+                   PumpUntil(Function() Not Csds2X.SquareCueDatabaseLoadedFlag)
+                   Assert.False(Csds2X.SquareCueDatabaseLoadedFlag)
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub TheLyricsWindowListsFindsAndPreviews()
+        For Each T As String In {"Zebra", "Apple"}
+            Dim Ly As New DatabaseCsdsX.LyricsRecord
+            Ly.Title = T : Ly.Text = "la la " & T.ToLower : Ly.RecordedBy = "" : Ly.Comments = "" : Ly.LyricsBy = "" : Ly.ComposedBy = ""
+            Csds2X.LyricsDatabase.PutRec(Ly)
+        Next
+        RunSta(Sub()
+                   LyricsX.LyricsDatabaseShow()
+                   Dim Frm As frmLyricsDatabase = Csds2X.FormLyricsDatabase
+                   Assert.True(Csds2X.LyricsDatabaseLoadedFlag)
+                   Assert.Equal(2, Frm.ListView1.Items.Count)
+                   Assert.Equal(2, Frm.SelectedLyricsId) ' Apple, first by title
+                   Assert.Contains("la la apple", Frm.rtfPreview.Text)
+                   Frm.LoadData(Frm.FindText("ZEBRA", Frm.SelectedLyricsId))
+                   Assert.Contains("la la zebra", Frm.rtfPreview.Text)
+                   Assert.Equal(-1, Frm.FindText("no such words", -1))
+                   Frm.Close()
+                   PumpUntil(Function() Not Csds2X.LyricsDatabaseLoadedFlag)
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub ALyricIsAddedThroughTheWindowsDialog()
+        RunSta(Sub()
+                   LyricsX.LyricsDatabaseShow()
+                   Dim Frm As frmLyricsDatabase = Csds2X.FormLyricsDatabase
+                   Dim Answer As New Timer With {.Interval = 100}
+                   AddHandler Answer.Tick, Sub()
+                                               For Each Dlg As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                                   If Dlg.Text <> "New Lyrics" Then Continue For
+                                                   Answer.Stop()
+                                                   Dlg.Controls("txtField1").Text = "Danke Schoen"
+                                                   Dlg.Controls("txtField2").Text = "1963"
+                                                   Dlg.Controls("txtField6").Text = "Danke schoen darling" & vbCrLf & "danke schoen"
+                                                   CType(Dlg.AcceptButton, Button).PerformClick()
+                                               Next
+                                           End Sub
+                   Answer.Start()
+                   Assert.Equal(1, Frm.MeItemEdit(0))
+                   Assert.Equal(1963, Csds2X.LyricsDatabase.GetRecByLyricsId(1).LyricsYear)
+                   Assert.Contains("darling", Frm.rtfPreview.Text)
+                   Frm.Close()
+                   PumpUntil(Function() Not Csds2X.LyricsDatabaseLoadedFlag)
+               End Sub)
     End Sub
 
 End Class

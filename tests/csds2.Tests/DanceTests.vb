@@ -146,7 +146,8 @@ Public Class DanceTests
         Assert.Equal(3, NAdded)
         DanceInfoRout.DanceInfoRecRead("CLUB", Rec, Ok)
         Dim Frm() As DanceInfoRout.DanceFrameRecord = DanceInfoRout.DanceFrmRead("CLUB")
-        Assert.Equal("PLUS" & vbCrLf & "   1-3", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, 0))
+        ' an empty frame takes each new sequence first (DanceSequenceAdd), so the batch ends reversed
+        Assert.Equal("PLUS" & vbCrLf & "   3,2,1", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, 0))
 
         ' use the first sequence: unlink it from frame 0, link it as the used list
         Dim P As Integer = Rec.Frame(0).FirstPtr
@@ -162,12 +163,44 @@ Public Class DanceTests
         Frm = DanceInfoRout.DanceFrmRead("CLUB")
         Assert.Equal(2, Rec.UnusedCount)
         Assert.Equal(1, Rec.UsedCount)
-        Assert.Equal("PLUS" & vbCrLf & "   2-3", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, 0))
-        Assert.Equal("PLUS" & vbCrLf & "   1", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, 20))
+        Assert.Equal("PLUS" & vbCrLf & "   2,1", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, 0))
+        Assert.Equal("PLUS" & vbCrLf & "   3", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, 20))
         Dim Counts(19) As Integer, Used, Held As Integer
         DanceFileRoutX.DanceFileCountSeqsInEachFrame("CLUB", Counts, Used, Held)
         Assert.Equal(2, Counts(0))
         Assert.Equal(1, Used)
+    End Sub
+
+    ' Job: a date is added with its group and location, and a used sequence is recorded on it.
+    <Fact> Public Sub ADateKeepsItsGroupLocationAndSequences()
+        Dim SaveMdbFolder As String = CSDS1.MdbFolder
+        CSDS1.MdbFolder = Folder
+        Dim Dates As New clsDatesDatabase
+        Try
+            Dim Id As Integer = -1
+            Dates.AddDate2(New Date(2026, 3, 7), "Town hall", "Squares", Id)
+            Assert.True(Id > 0)
+            Dim D As Date, L As String = "", G As String = "", Got As Boolean
+            Dates.ReadHeaderByDateId(Id, D, L, G, Got)
+            Assert.True(Got)
+            Assert.Equal(New Date(2026, 3, 7), D.Date)
+            Assert.Equal("Town hall", L)
+            Assert.Equal("Squares", G)
+            Dim Ok As Boolean
+            Dates.AddSeqToDateId("PLUS", 5, Id, Ok)
+            Assert.True(Ok)
+            Dim Info() As clsDatesDatabase.DateInfoRecord = Nothing
+            Dim N As Integer
+            Dates.GetInfoForSeq("PLUS", 5, Info, N, 0)
+            Assert.Equal(1, N)
+            Assert.Equal(Id, Info(1).Id)
+            Assert.Equal("Squares", Info(1).Group)
+            Dates.GetInfoForSeq("PLUS", 6, Info, N, 0)
+            Assert.Equal(0, N)
+        Finally
+            Dates.MyDispose()
+            CSDS1.MdbFolder = SaveMdbFolder
+        End Try
     End Sub
 
     <Fact> Public Sub ALoopInALinkedListEnds()
