@@ -171,4 +171,83 @@ Partial Module MusicX
         If Found Then MusicPropertiesShow(Rec, TopFlag)
     End Sub
 
+    ''' <summary>
+    ''' Opens the item editor for a music item (in the editor's copy while the music database
+    ''' editor is open). FoundFlag is False when there is no such item.
+    ''' </summary>
+    Public Sub MusicEditItemByUniqueId(ByVal UniqueId As Integer, ByRef FoundFlag As Boolean, ByVal OptionMask As Integer)
+        FoundFlag = False
+        Try
+            Dim ViaEditDb As Boolean = CSDS1.MusicEditDatabaseIsActiveFlag
+            FoundFlag = If(ViaEditDb, EditMusicDatabase, MusicDatabase).UniqueIdIsValid(UniqueId)
+            If FoundFlag = False Then Exit Sub
+            Dim F As New frmMusicItemEdit
+            F.UniqueId = UniqueId
+            F.ViaEditDbFlag = ViaEditDb
+            F.OptionMask = CShort(OptionMask)
+            F.ShowDialog()
+            ' Writing the record refreshes the windows that show it (clsMusicDatabase), but the
+            ' editor's grid reads its own copy.
+            If F.ModifiedFlag AndAlso ViaEditDb AndAlso MusicEditDbLoadedFlag Then FormMusicEditDb.LoadData()
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows a cue sheet, lyrics or other document. Pathname is a file, or a record of the
+    ''' program's databases: "SD: id" a square dance cue sheet, "LY: id" lyrics, "RD: id" a round
+    ''' dance cue sheet; such a record is first written to a file. The file opens in its viewer.
+    ''' </summary>
+    Public Sub MusicDocumentView(ByVal Pathname As String, ByVal Title As String, ByVal ViewType As EnumDocViewType, ByVal OptionMask As Short)
+        Try
+            Dim P As String = If(Pathname, "").Trim
+            If P.Length = 0 Then Exit Sub
+            Dim IdStr As String = RemoveParenX.RemoveParentheses(Mid(P, 4), RemoveParenX.ParenType.NORMAL).Trim
+            If P.StartsWith("SD:", StringComparison.OrdinalIgnoreCase) Then
+                Dim Found As Boolean
+                Dim CsRec As DatabaseCsdsX.CueSheetRecord = CueSheetDatabase.RecFromPathname(P, Found)
+                If Not Found Then
+                    MyMsgBox2X.MyMsgBoxExclamation("Unable to find cue sheet " & P & " in the Square Dance Cue Sheet Database.")
+                    Exit Sub
+                End If
+                Dim Ok As Boolean
+                CueSheetsX.CueSheetCreateFile(CsRec, Ok, If(CSDS1.CueSheetsUseRtfFlag, CueSheetsX.CUESHEET_TYPE_RTF, CueSheetsX.CUESHEET_TYPE_HTML), P, 1)
+                If Not Ok Then Exit Sub
+            ElseIf P.StartsWith("LY:", StringComparison.OrdinalIgnoreCase) Then
+                LyricsX.LyricsViewByLyricsId(CInt(Val(IdStr)), 1)
+                Exit Sub
+            ElseIf P.StartsWith("RD:", StringComparison.OrdinalIgnoreCase) Then
+                Dim Ok As Boolean, CsText As String = "", CsFolder As String = ""
+                RoundCueRoutX.RoundCueGenerateCueSheetStandalone(CInt(Val(IdStr)), Ok, CsText, CsFolder, P, Title)
+                If Not Ok Then Exit Sub
+            End If
+            LaunchFileViewerX.LaunchFileViewer(P, If(Title, "").Trim, "", 3)
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows the cue sheet of the music loaded in the player.
+    ''' </summary>
+    Public Sub MusicCueSheetLoad()
+        If MusicPlayerLoadedFlag AndAlso MpSound.UniqueId > 0 Then
+            CueSheetsX.CueSheetViewByUniqueId(MpSound.UniqueId)
+        ElseIf If(MpSound.CueSheetPathname, "").Length > 0 Then
+            MusicDocumentView(MpSound.CueSheetPathname, MpSound.Title, EnumDocViewType.SquareCue, 0)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Shows the lyrics of the music loaded in the player.
+    ''' </summary>
+    Public Sub MusicLyricsLoad()
+        If MusicPlayerLoadedFlag AndAlso MpSound.UniqueId > 0 Then
+            LyricsX.LyricsViewByUniqueId(MpSound.UniqueId)
+        ElseIf If(MpSound.LyricsPathname, "").Length > 0 Then
+            MusicDocumentView(MpSound.LyricsPathname, MpSound.Title, EnumDocViewType.Lyrics, 0)
+        End If
+    End Sub
+
 End Module

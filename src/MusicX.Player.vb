@@ -99,6 +99,14 @@ Partial Module MusicX
     Public Const MUSIC_PLAYER_SHOW As Short = 1
 
     ''' <summary>
+    ''' OptionMask of MusicLoadFromUniqueId naming where the load comes from (a music list, as
+    ''' the other list windows pass 128).
+    ''' </summary>
+    Public Enum MLM As Short
+        MUSIC_COMPOSITE_HISTORY = 128
+    End Enum
+
+    ''' <summary>
     ''' Makes sure the music player window is loaded; MUSIC_PLAYER_SHOW also brings it to the
     ''' front.
     ''' </summary>

@@ -214,7 +214,7 @@ Module UpdateProgram
                 'Restart the program
                 PromptForExitProgramFlag = False
                 CloseAllFormsExcept(Nothing, 2)
-                ShellProgram(sCurPathname)
+                ShellProgram(sCurPathname, "", 0)
                 Application.Exit()
             Else
                 ApplicationSetFocus("")

@@ -15,7 +15,7 @@ Module WebGetImageFromUrlX
             If Not HasProtocol(Url, 8) Then Exit Try
 
             Dim WebReq As System.Net.HttpWebRequest
-            WebReq = System.Net.HttpWebRequest.Create(Url)
+            WebReq = System.Net.HttpWebRequest.Create(WebUrlMap(Url))
             With WebReq
                 .CachePolicy = New System.Net.Cache.RequestCachePolicy(System.Net.Cache.RequestCacheLevel.NoCacheNoStore)
                 .Proxy.Credentials = System.Net.CredentialCache.DefaultCredentials

@@ -5,6 +5,41 @@ Imports System.Net 'HttpWebResponse
 Public Module WebMiscRout
     Public Const FILE_PROTOCOL As String = "file://"
 
+    ''' <summary>
+    ''' Registry setting naming a stand-in server on this machine as host:port (e.g. 127.0.0.1:8018).
+    ''' Empty (the default) leaves every address as written.
+    ''' </summary>
+    Public Const REG_WEB_STAND_IN As String = "WebStandInServer"
+
+    ''' <summary>
+    ''' Maps a web or FTP address to the stand-in server when REG_WEB_STAND_IN is set: the original
+    ''' host becomes the first folder, https becomes http, and FTP goes to the next port up.
+    ''' https://www.a.example/x/y.php?Id=1 gives http://127.0.0.1:8018/www.a.example/x/y.php?Id=1.
+    ''' </summary>
+    Public Function WebUrlMap(ByVal Url As String) As String
+        Dim StandIn As String = RegistryX.RegistryReadString(REG_WEB_STAND_IN, "").Trim.TrimEnd("/"c)
+        If StandIn.Length = 0 OrElse String.IsNullOrEmpty(Url) Then Return Url
+        Dim U As Uri = Nothing
+        If Not Uri.TryCreate(Url.Trim, UriKind.Absolute, U) Then Return Url
+        Dim Rest As String = "/" & U.Host & U.PathAndQuery
+        Select Case U.Scheme.ToLower
+            Case "http", "https"
+                Return "http://" & StandIn & Rest
+            Case "ftp"
+                Dim I As Integer = StandIn.LastIndexOf(":"c)
+                If I < 0 Then Return "ftp://" & StandIn & Rest
+                Return "ftp://" & StandIn.Substring(0, I) & ":" & (ValInt32(StandIn.Substring(I + 1)) + 1) & Rest
+        End Select
+        Return Url
+    End Function
+
+    ''' <summary>
+    ''' True when REG_WEB_STAND_IN points the program at a stand-in server.
+    ''' </summary>
+    Public Function WebStandInActive() As Boolean
+        Return RegistryX.RegistryReadString(REG_WEB_STAND_IN, "").Trim.Length > 0
+    End Function
+
     Private Enum EnumFailure
         SUCCESS = 0
         NETWORK_NOT_AVAILABLE = 1
@@ -46,11 +81,11 @@ Public Module WebMiscRout
                 SwitchOnErrorCode = EnumFailure.SUCCESS
 
                 ' ---- Check connection status
-                If My.Computer.Network.IsAvailable = False Then
+                If Not WebStandInActive() AndAlso My.Computer.Network.IsAvailable = False Then
                     SwitchOnErrorCode = EnumFailure.NETWORK_NOT_AVAILABLE
                 Else
                     Const PING_IP_GOOGLE As String = "8.8.8.8"  ' www.google.com
-                    If My.Computer.Network.Ping(PING_IP_GOOGLE) Then
+                    If Not WebStandInActive() AndAlso My.Computer.Network.Ping(PING_IP_GOOGLE) Then
                         Return True
                     End If
 
@@ -59,7 +94,7 @@ Public Module WebMiscRout
                     Dim UrlGoogle As String = "https://www.google.com"
                     Dim WebReq As System.Net.WebRequest
                     Dim WebRespGoogle As System.Net.WebResponse
-                    WebReq = System.Net.WebRequest.Create(New System.Uri(UrlGoogle))
+                    WebReq = System.Net.WebRequest.Create(New System.Uri(WebUrlMap(UrlGoogle)))
                     With WebReq
                         .Proxy.Credentials = System.Net.CredentialCache.DefaultCredentials
                         ' 20 s × 1000 = 20000 ms for the whole request.
@@ -78,7 +113,7 @@ Public Module WebMiscRout
                     ' request.
                     If SwitchOnErrorCode <> 0 Then
                         ' ---- Try another ping.
-                        If My.Computer.Network.Ping("www.google.com") Then
+                        If Not WebStandInActive() AndAlso My.Computer.Network.Ping("www.google.com") Then
                             SwitchOnErrorCode = EnumFailure.SUCCESS
                         End If
                     End If
@@ -142,6 +177,7 @@ Public Module WebMiscRout
             ' found.
             If Not HasProtocol(Url, 9) Then Exit Try
 
+            Url = WebUrlMap(Url)
             Dim WebReq As WebRequest = WebRequest.Create(Url)
             If Username.Length > 0 Then
                 ' ---- Look at https://stackoverflow.com/questions/27632179/how-to-get-any-web-page-with-http-web-request-using-password-protection-in-vb-n
@@ -217,7 +253,7 @@ Public Module WebMiscRout
             MyWebClient = New System.Net.WebClient
             MyWebClient.Proxy.Credentials = System.Net.CredentialCache.DefaultCredentials
 
-            Dim ByteArr As Byte() = MyWebClient.DownloadData(Url)
+            Dim ByteArr As Byte() = MyWebClient.DownloadData(WebUrlMap(Url))
             MyWebClient = Nothing
 
             ErrorFlag = False

@@ -119,7 +119,7 @@ Public Class clsFtpUploadWithProgressBar
                     Call .BeginForm()
                 End With
                 ' Upload file asynchronously
-                myWebClient.UploadFileAsync(New [Uri](MeTargetUrl), MeSourcePathname)
+                myWebClient.UploadFileAsync(New [Uri](WebMiscRout.WebUrlMap(MeTargetUrl)), MeSourcePathname)
             Catch Ex As Exception
                 ' Clearing the flag lets a new upload start and ends WaitForCompletion.
                 Dim MsgStr As String = "Target URL = " & MeTargetUrl & vbCrLf & _
@@ -309,7 +309,7 @@ DoneSection:
         Dim fSize As Long
 
         Try
-            ftpRequest = DirectCast(WebRequest.Create(AbsoluteURI(URI)), FtpWebRequest)
+            ftpRequest = DirectCast(WebRequest.Create(WebMiscRout.WebUrlMap(AbsoluteURI(URI))), FtpWebRequest)
             With ftpRequest
                 .Credentials = New NetworkCredential(MeUserName, MePassword)
                 'specify the proxy for WebRequest object.
@@ -371,7 +371,7 @@ DoneSection:
             fSize = GetRemoteFileSize(URI)
             ' The size comes from a separate request made just before. If it is -1, progress goes
             ' to the console instead of the gauge.
-            ftpRequest = DirectCast(WebRequest.Create(AbsoluteURI(URI)), FtpWebRequest)
+            ftpRequest = DirectCast(WebRequest.Create(WebMiscRout.WebUrlMap(AbsoluteURI(URI))), FtpWebRequest)
             With ftpRequest
                 .Credentials = New NetworkCredential(MeUserName, MePassword)
                 'specify the proxy for WebRequest object.
@@ -498,7 +498,7 @@ DoneSection:
             ' Local size in bytes. It sets ContentLength and bounds the loop.
             fSize = FileLen(SourceFilePathname)
             ' create the ftprequest object with the host ftp link
-            ftpRequest = DirectCast((FtpWebRequest.Create(AbsoluteURI(URI))), FtpWebRequest)
+            ftpRequest = DirectCast((FtpWebRequest.Create(WebMiscRout.WebUrlMap(AbsoluteURI(URI)))), FtpWebRequest)
             With ftpRequest
                 .Credentials = New System.Net.NetworkCredential(MeUserName, MePassword)
                 'specify the proxy for WebRequest object.

@@ -80,4 +80,140 @@ Partial Friend Class clsMusicDatabase
             MsgBoxStyle.Information, "Filter Buttons", MyMsgBox2X.MMB2.MUSIC, 0, 0, 0, "", "", "")
     End Sub
 
+    ''' <summary>
+    ''' The names of the stored lists of ListType (the quick lists), in slots 1 and up, sorted.
+    ''' </summary>
+    Public Function ListGetListing(ByVal ListType As MusicX.EnumMusicListType) As String()
+        Dim Names As New List(Of String)
+        Try
+            Dim Failed As Boolean
+            Dim Rs As DAO.Recordset = DatabaseRout2X.RecordsetOpenTable(dbs, "ListTable", Failed)
+            If Failed = False Then
+                If Rs.RecordCount > 0 Then
+                    Rs.MoveFirst()
+                    Do Until Rs.EOF
+                        If DatabaseRoutX.RsGet_Int16OrZero(Rs, LIST_LIST_TYPE) = ListType Then Names.Add(DatabaseRoutX.RsGet_TextOrEmpty(Rs, "Name").Trim)
+                        Rs.MoveNext()
+                    Loop
+                End If
+                DatabaseRout2X.RecordsetClose(Rs)
+            End If
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+        Names.Sort(StringComparer.OrdinalIgnoreCase)
+        Names.Insert(0, "")
+        Return Names.ToArray
+    End Function
+
+    '---------------------------------------------------------------- composite history
+    ' The plays of music items at dances (table NewHistory: id, MusicId, LastPlayed, DanceName).
+
+    Public Function MusicCompositeHistoryScanBegin() As DAO.Recordset
+        Dim Failed As Boolean
+        Dim Rs As DAO.Recordset = DatabaseRout2X.RecordsetOpenTable(dbs, TABLE_COMPOSITE_HISTORY, Failed)
+        If Failed Then Return Nothing
+        If Rs.RecordCount > 0 Then Rs.MoveFirst()
+        Return Rs
+    End Function
+
+    Public Sub MusicCompositeHistoryScanEnd(ByRef Rs As DAO.Recordset)
+        If Rs IsNot Nothing Then DatabaseRout2X.RecordsetClose(Rs)
+    End Sub
+
+    ''' <summary>
+    ''' The play at the current row, with the title, label and number of its music item.
+    ''' </summary>
+    Friend Function MusicCompositeHistoryRecordsetRead(ByRef Rs As DAO.Recordset) As DatabaseCsdsX.MusicCompositeHistoryRecord
+        Dim R As New DatabaseCsdsX.MusicCompositeHistoryRecord
+        R.Initialize()
+        R.CompositeHistoryId = DatabaseRoutX.RsGet_Int32OrNegOne(Rs, COMPOSITE_HISTORY_COMPOSITE_HISTORY_ID)
+        R.MusicUniqueId = DatabaseRoutX.RsGet_Int32OrNegOne(Rs, COMPOSITE_HISTORY_MUSIC_UNIQUE_ID)
+        R.TimeLastPlayed = DatabaseRoutX.RsGet_Date(Rs, COMPOSITE_HISTORY_LAST_PLAYED)
+        R.DanceName = DatabaseRoutX.RsGet_TextOrEmpty(Rs, COMPOSITE_HISTORY_DANCE_NAME)
+        Dim Found As Boolean
+        Dim M As DatabaseCsdsX.MusicRecord = RecordReadByUniqueId(R.MusicUniqueId, Found, 0)
+        If Found Then
+            R.Title = M.Title
+            R.LabelId = M.LabelId
+            R.LabelNumber = M.LabelNumber
+        End If
+        Return R
+    End Function
+
+    Public Function MusicCompositeHistoryGetNRec() As Integer
+        Return DatabaseRout2X.DbTableRecordCount(dbs, TABLE_COMPOSITE_HISTORY, COMPOSITE_HISTORY_COMPOSITE_HISTORY_ID, "")
+    End Function
+
+    Public Sub MusicCompositeHistoryClear()
+        DatabaseRout2X.TableClearContents(dbs, TABLE_COMPOSITE_HISTORY)
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the plays whose row id is in the array (slots 1 and up); Keep decides for the
+    ''' others by their (MusicId, DanceName) key. Returns how many were deleted.
+    ''' </summary>
+    Private Function MeCompositeHistoryDelete(ByVal Ids As HashSet(Of Integer), ByVal ByDanceFlag As Boolean, ByVal DuplicatesFlag As Boolean) As Integer
+        Dim N As Integer = 0
+        Try
+            ' With DuplicatesFlag the most recent play per key is found first, and every other
+            ' play of that key goes.
+            Dim Newest As New Dictionary(Of String, Integer)
+            If DuplicatesFlag Then
+                Dim NewestDate As New Dictionary(Of String, Date)
+                Dim R0 As DAO.Recordset = MusicCompositeHistoryScanBegin()
+                If R0 Is Nothing Then Return 0
+                Do Until R0.EOF
+                    Dim Key As String = MeCompositeKey(R0, ByDanceFlag)
+                    Dim D As Date = DatabaseRoutX.RsGet_Date(R0, COMPOSITE_HISTORY_LAST_PLAYED)
+                    If Not NewestDate.ContainsKey(Key) OrElse D > NewestDate(Key) Then
+                        NewestDate(Key) = D
+                        Newest(Key) = DatabaseRoutX.RsGet_Int32OrNegOne(R0, COMPOSITE_HISTORY_COMPOSITE_HISTORY_ID)
+                    End If
+                    R0.MoveNext()
+                Loop
+                MusicCompositeHistoryScanEnd(R0)
+            End If
+            Dim Rs As DAO.Recordset = MusicCompositeHistoryScanBegin()
+            If Rs Is Nothing Then Return 0
+            Do Until Rs.EOF
+                Dim Id As Integer = DatabaseRoutX.RsGet_Int32OrNegOne(Rs, COMPOSITE_HISTORY_COMPOSITE_HISTORY_ID)
+                Dim Gone As Boolean = If(DuplicatesFlag, Newest(MeCompositeKey(Rs, ByDanceFlag)) <> Id, Ids.Contains(Id))
+                If Gone Then
+                    Rs.Delete()
+                    N += 1
+                End If
+                Rs.MoveNext()
+            Loop
+            MusicCompositeHistoryScanEnd(Rs)
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+        Return N
+    End Function
+
+    Private Function MeCompositeKey(ByVal Rs As DAO.Recordset, ByVal ByDanceFlag As Boolean) As String
+        Return DatabaseRoutX.RsGet_Int32OrNegOne(Rs, COMPOSITE_HISTORY_MUSIC_UNIQUE_ID) & _
+            If(ByDanceFlag, vbTab & DatabaseRoutX.RsGet_TextOrEmpty(Rs, COMPOSITE_HISTORY_DANCE_NAME).ToUpper, "")
+    End Function
+
+    Public Sub MusicCompositeHistoryRemoveSeveralItems(ByVal ArrayId() As Integer)
+        If ArrayId Is Nothing Then Exit Sub
+        MeCompositeHistoryDelete(New HashSet(Of Integer)(ArrayId.Skip(1)), False, False)
+    End Sub
+
+    ''' <summary>
+    ''' Keeps only the most recent play of each item at each dance.
+    ''' </summary>
+    Public Sub MusicCompositeHistoryRemoveDuplicates(ByRef RemovedCount As Integer)
+        RemovedCount = MeCompositeHistoryDelete(Nothing, True, True)
+    End Sub
+
+    ''' <summary>
+    ''' Keeps only the most recent play of each item, at whatever dance.
+    ''' </summary>
+    Public Sub MusicCompositeHistoryRemoveAllButMostRecent(ByRef RemovedCount As Integer)
+        RemovedCount = MeCompositeHistoryDelete(Nothing, False, True)
+    End Sub
+
 End Class

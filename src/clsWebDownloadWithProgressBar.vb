@@ -149,7 +149,7 @@ Cleanup:
                 Call .BeginForm()
             End With
 
-            myUri = New Uri(MeSource)
+            myUri = New Uri(WebMiscRout.WebUrlMap(MeSource))
 
             Call myWebClient.DownloadFileAsync(myUri, MeDestination)
 

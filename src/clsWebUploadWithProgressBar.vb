@@ -25,7 +25,7 @@ Friend Class clsWebUploadWithProgressBar
                 .BeginForm()
             End With
             Client = New Net.WebClient
-            Client.UploadFileAsync(New Uri(Url), "POST", PathnameToUpload)
+            Client.UploadFileAsync(New Uri(WebMiscRout.WebUrlMap(Url)), "POST", PathnameToUpload)
         Catch ex As Exception
             ExceptionMessage(ex, Url)
             DoneFlag = True

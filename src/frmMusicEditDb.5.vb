@@ -1,4 +1,3 @@
-Imports csds2.Csds2X
 ''' <summary>
 ''' The music database editor works on a copy of the music database (EditMusicDatabase, file
 ''' MUSIC_TEMP.MDB): MeOpen makes the copy, SaveChanges puts it in place of the real one.
@@ -490,6 +489,18 @@ Partial Friend Class frmMusicEditDb
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Edits the focused item of the editor's copy.
+    ''' </summary>
+    Public Sub MeEditItem()
+        Dim Rec As DatabaseCsdsX.MusicRecord = MusicRecFromCurrentRow()
+        If Rec.UniqueId <= 0 Then Exit Sub
+        Dim Found As Boolean
+        MusicX.MusicEditItemByUniqueId(Rec.UniqueId, Found, 0)
+        If Rec.UniqueId = MpEditDbCurrentUniqueId Then UpdateMusicPlayer()
+        RowFocus()
     End Sub
 
 End Class

@@ -728,7 +728,7 @@ Partial Friend Class frmMusicPlayer
 
     ''' <summary>
     ''' Loads CSDS1.MusicToLoadRec (an item of the music database) into the player with its
-    ''' tempo, pitch, loop and markers.
+    ''' tempo, pitch, loop and markers. OptionMask 64: play it at once.
     ''' </summary>
     Public Sub LoadFromMusicToLoadRec(ByVal OptionMask As Short)
         Try
@@ -765,6 +765,7 @@ Partial Friend Class frmMusicPlayer
             UpdateButtonStatus(False)
             ClearModifiedFlags()
             UpdateLoopAll()
+            If (OptionMask And 64) <> 0 Then ControlPlay(MpControl.NORMAL, False)
         Catch ex As Exception
             MusicX.LoadFromMusicRecIpFlag = False
             ExceptionRout.ExceptionMessage(ex, "")

@@ -200,7 +200,7 @@ Partial Public Class frmSpecialtySquares
 			If PassedSeqDbName.Length > 0 AndAlso PassedSeqIndex > 0 Then
 				SeqEditCreateNewSequence(PassedSeqDbName, PassedSeqIndex, ErrorFlag)
 				If ErrorFlag Then Exit Sub
-				UpdateModified(DatabaseCsdsX.UpdateModifiedReasonEnum.SAVE_CHANGES)
+				UpdateModified(1)
 			End If
 		Catch ex As System.Exception
 			ExceptionMessage(ex, "")
@@ -260,7 +260,7 @@ Partial Public Class frmSpecialtySquares
 			If SuccessFlag Then
 				' Updated only after a successful save, and stored trimmed.
 				LastSavedText = GetAllText.Trim
-				UpdateModified(DatabaseCsdsX.UpdateModifiedReasonEnum.SAVE_AS)
+				UpdateModified(8)
 				CancelFlag = False
 			End If
 		Catch ex As System.Exception

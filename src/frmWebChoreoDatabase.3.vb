@@ -214,7 +214,7 @@ Partial Public Class frmWebChoreoDatabase
                     If ME_errormsg <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then GoTo Done
                     ZxMdbRec = ZzDbHdl.FirstRecGet(0, ME_errormsg)
                     If ME_errormsg <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then GoTo Done
-                    SeqImportX.SeqImportFromTextFile(SeqImportX.EnumSeqImportFormType.ON_THE_WEB, Me, ZzDbHdl, 1, CuTempFile, "", CuErrorFlag)
+                    SeqImportX.SeqImportFromTextFile(SeqImportX.EnumSeqImportFormType.WebChoreoDb, Me, ZzDbHdl, 1, CuTempFile, "", CuErrorFlag)
                     ZzDbHdl.DatabaseClose()
 
                     ' The temp download is removed once imported. The file uploaded is the

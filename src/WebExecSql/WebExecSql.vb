@@ -97,7 +97,7 @@ Public Module WebExecSql
                             NameValColl.Add("PIN", PasswordStr)
 
                             Dim ResultByteArray As Byte() = AsWebClient.UploadValues(
-                                                            "https://www.database-host.example/admin2/web_exec_sql.php",
+                                                            WebMiscRout.WebUrlMap("https://www.database-host.example/admin2/web_exec_sql.php"),
                                                             "POST",
                                                             NameValColl)     ' Will receive a string from this function
 
@@ -183,7 +183,7 @@ Public Module WebExecSql
                                   vbCrLf &
                                   vbCrLf &
                                   "Try again?"
-                            Answer = MyMsgBox2X.MyMsgBox2Owner(OwnerForm, Msg, vbOKCancel, MessageCaption, MyMsgBox2X.MMB2.NONE, MsgBoxStyle.Information, 0, 0, "", "", "")
+                            Answer = MyMsgBox2X.MyMsgBox2Owner(OwnerForm, Msg, vbOKCancel Or MsgBoxStyle.Information, MessageCaption, MyMsgBox2X.MMB2.NONE, 0, 0, 0, "", "", "")
                             If Answer = MsgBoxResult.Ok Then
                                 Again = True
                             Else

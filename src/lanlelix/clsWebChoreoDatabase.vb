@@ -53,6 +53,7 @@ Friend Class clsWebChoreoDatabase
     Dim dbs As dao.Database
 
     ' AutoUpdateFromWeb ...
+    Delegate Sub MyNextIteration()
     Dim MeInProgress As clsInProgress
     Dim AufwLastId As Integer ' last record id
     Dim AufwISpot As Integer ' where in the RecordAndDateList()
@@ -857,6 +858,8 @@ Friend Class clsWebChoreoDatabase
 
             MeUpdateIpFlag = True
             AufwClassRefresh = New clsRefresh
+            ' The work is queued on this (never shown) form, which needs a window handle for that.
+            If Not IsHandleCreated Then CreateHandle()
 
             ' SEC_IGNORE drops lines until the first #BEGIN#. Zero capacities make each section
             ' reallocate its array at 40 slots on its first line.
