@@ -217,5 +217,6 @@ Friend Module EditTextX
     REPLACE = 6
     NAME = 7
     TAG = 8
+    TEMPLATE = 9
   End Enum
 End Module

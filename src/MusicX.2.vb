@@ -51,7 +51,7 @@ Partial Module MusicX
     ''' RemoveMusicFileExtension reads entries 1 to 10, so this array must hold at least 11 elements
     ''' by then. A shorter or unset array throws, and the error is reported by its handler.
     ''' </summary>
-    Dim SoundFileType() As SoundFileTypeRecord
+    Dim SoundFileType(SOUNDTYPE_MAX_INDEX) As SoundFileTypeRecord
 
     '****************************************************************************************************
     'Load Music into the Music Player

@@ -99,6 +99,26 @@ Partial Module MusicX
     Public Const MUSIC_PLAYER_SHOW As Short = 1
 
     ''' <summary>
+    ''' The lowest "-2000 - label id" of the labels read (clsMusicLabels.RefreshData): the
+    ''' label filters end there.
+    ''' </summary>
+    Public FLTR_END_LABEL As Integer = -1999
+
+    ''' <summary>
+    ''' Help topic of the music history window (CSDS1.HELP_MUSIC_HISTORY).
+    ''' </summary>
+    Public Enum IndexHelp
+        MUSIC_PLAYER_HISTORY = HELP_MUSIC_HISTORY
+    End Enum
+    ''' <summary>
+    ''' Icon of the "copy music files to a folder" prompt of the history window, the same one the
+    ''' music database editor uses (161).
+    ''' </summary>
+    Public Enum FolderNameID
+        MUSIC_HISTORY_COPY = 161
+    End Enum
+
+    ''' <summary>
     ''' OptionMask of MusicLoadFromUniqueId naming where the load comes from (a music list, as
     ''' the other list windows pass 128).
     ''' </summary>
@@ -180,5 +200,14 @@ Partial Module MusicX
             ExceptionRout.ExceptionMessage(ex, "")
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Lets the user pick a dance (for the music played at it); "" when cancelled.
+    ''' </summary>
+    Public Function DanceSelectMinimal(ByVal DanceName As String) As String
+        Dim Name As String = If(DanceName, "")
+        DanceSelectX.DanceSelect(Name, 0)
+        Return If(Name, "").Trim
+    End Function
 
 End Module

@@ -49,6 +49,9 @@ Module SQDBFINDX
         Dim ProofFlag As Boolean
         Dim SearchByPrivateFlag As Boolean
         Dim PrivateFlag As Boolean
+        Dim SearchByDateFlag As Boolean
+        Dim StartDate As Date
+        Dim EndDate As Date
     End Structure
 
     Public SqdbSearchRec As SqdbSearchRecord
@@ -96,12 +99,54 @@ Module SQDBFINDX
     End Sub
 
     ''' <summary>
-    ''' Record index of the current found record, 0 when none.
+    ''' Asks for what to find (frmSqdbFindRec: a perm, or the generalized search's tests), which
+    ''' it stores in SqdbSearchRec. Response is Ok or Cancel.
     ''' </summary>
-    Public Sub SqdbFindRecGetParam(ByRef RecIndex4 As Integer)
-        If NFoundIndices4 <= 0 Then RecIndex4 = 0 : Exit Sub
-        If FoundCurrent < 1 OrElse FoundCurrent > NFoundIndices4 Then FoundCurrent = 1
-        RecIndex4 = FoundIndices4(FoundCurrent)
+    Public Sub SqdbFindRecGetParam(ByRef Response As MsgBoxResult)
+        Response = MsgBoxResult.Cancel
+        Try
+            Using Frm As New frmSqdbFindRec
+                Frm.ShowDialog()
+                Response = Frm.ReturnValue
+            End Using
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Finds several getin/getout records and shows them (job G3): a database is chosen, the
+    ''' search asked for, every match collected and shown in frmSqdbRangeDisplay.
+    ''' </summary>
+    Public Sub SqdbFindRecords(ByVal OwnerForm As Form)
+        Try
+            Dim ProcessAll, OpenError As Boolean
+            Dim First, Last As Integer
+            SQDBRT2X.SqdbDatabasePromptForThenOpen(256, 65, ProcessAll, First, Last, OpenError)
+            If OpenError Then Exit Sub
+            SqdbSearchRecRegistryRead()
+            Dim Response As MsgBoxResult
+            SqdbFindRecGetParam(Response)
+            If Response = MsgBoxResult.Ok Then
+                Dim IRec4 As Integer = 0
+                Dim MatchFlag, AbortedFlag As Boolean
+                SqdbDisplayRecordX.SqdbFindNextRec(OwnerForm, 6, "Search " & SQDBRT2X.SqdbDatabaseName & " Database", True, IRec4, MatchFlag, AbortedFlag)
+                If Not AbortedFlag Then
+                    If NFoundIndices4 <= 0 Then
+                        MyMsgBox2X.MyMsgBox2NoReturn("No records match search criteria.", MsgBoxStyle.Information, "Find " & SQDBRT2X.SqdbDatabaseName & " records", MyMsgBox2X.MMB2.ME)
+                    Else
+                        Using Frm As New frmSqdbRangeDisplay
+                            Frm.FromWhere = EnumSqdbFindType.FromSqdbFindRecords
+                            Frm.ShowDialog(OwnerForm)
+                        End Using
+                    End If
+                End If
+            End If
+            SqdbFindRecordsEnd()
+            SQDBRT2X.SqdbDatabaseClose()
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
     End Sub
 
     ''' <summary>
@@ -135,6 +180,11 @@ Module SQDBFINDX
             If .SearchByUserIdFlag AndAlso Rec.UserId <> .UserId Then Return False
             If .SearchByProofFlag AndAlso ((Rec.FlagMask And DatabaseCsdsX.SQDB_PROOFREAD_BIT) <> 0) <> .ProofFlag Then Return False
             If .SearchByPrivateFlag AndAlso ((Rec.FlagMask And DatabaseCsdsX.SQDB_PRIVATE_BIT) <> 0) <> .PrivateFlag Then Return False
+            If .SearchByDateFlag Then
+                If Rec.YearUsed <= 0 Then Return False
+                Dim Used As Date = DateSerial(Rec.YearUsed, Math.Max(1, CInt(Rec.MonthUsed)), Math.Max(1, CInt(Rec.DayUsed)))
+                If Used < .StartDate.Date OrElse Used > .EndDate.Date Then Return False
+            End If
         End With
         Return True
     End Function

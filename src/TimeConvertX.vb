@@ -25,4 +25,19 @@ Module TimeConvertX
         Return D.ToLongDateString
     End Function
 
+    ''' <summary>
+    ''' The date of a stored year, month and day; Date.MinValue (unset) where they make no date.
+    ''' </summary>
+    Public Function YearMonthDayToDate(ByVal TheYear As Integer, ByVal TheMonth As Integer, ByVal TheDay As Integer) As Date
+        If TheYear < 1 OrElse TheYear > 9999 OrElse TheMonth < 1 OrElse TheMonth > 12 Then Return Date.MinValue
+        If TheDay < 1 OrElse TheDay > Date.DaysInMonth(TheYear, TheMonth) Then Return Date.MinValue
+        Return New Date(TheYear, TheMonth, TheDay)
+    End Function
+    ''' <summary>
+    ''' "2024-03-07" for year 2024, month 3, day 7: a key that sorts in date order.
+    ''' </summary>
+    Public Function YearMonthDayToYMD(ByVal TheYear As Integer, ByVal TheMonth As Integer, ByVal TheDay As Integer) As String
+        Return Format(TheYear, "0000") & "-" & Format(TheMonth, "00") & "-" & Format(TheDay, "00")
+    End Function
+
 End Module

@@ -20,7 +20,7 @@ Public Module WebMiscRout
         Dim StandIn As String = RegistryX.RegistryReadString(REG_WEB_STAND_IN, "").Trim.TrimEnd("/"c)
         If StandIn.Length = 0 OrElse String.IsNullOrEmpty(Url) Then Return Url
         Dim U As Uri = Nothing
-        If Not Uri.TryCreate(Url.Trim, UriKind.Absolute, U) Then Return Url
+        If Not Uri.TryCreate(Url.Trim, UriKind.Absolute, U) OrElse U.Authority = StandIn Then Return Url
         Dim Rest As String = "/" & U.Host & U.PathAndQuery
         Select Case U.Scheme.ToLower
             Case "http", "https"

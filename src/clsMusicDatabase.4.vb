@@ -14,6 +14,10 @@ Partial Friend Class clsMusicDatabase
     ''' and show help; 4 to 13 are the user's filter buttons F1 to F10 (FilterButtonNthItemGet).
     ''' </summary>
     Private Const N_FIXED_FILTER_BUTTON As Integer = 3
+    ''' <summary>
+    ''' Private labels have ids 20000 up to this.
+    ''' </summary>
+    Private Const Limit2LabelId As Integer = 29999
     Private Const N_USER_FILTER_BUTTON As Integer = 10
 
     ''' <summary>
@@ -105,6 +109,28 @@ Partial Friend Class clsMusicDatabase
         Names.Insert(0, "")
         Return Names.ToArray
     End Function
+
+    ''' <summary>
+    ''' The label table is empty: the labels are fetched from the web (web update window).
+    ''' </summary>
+    Private Sub MusicLabelsAutoUpdate()
+        WebJobsX.WebUpdateShow(Form.ActiveForm)
+    End Sub
+
+    ''' <summary>
+    ''' The tables of the music database were made for MUSIC_DATABASE_VERSION; a file of another
+    ''' version is reported (there are no older layouts to convert from).
+    ''' </summary>
+    Private Sub UpgradeDatabaseToCurrentVersion()
+        Try
+            Dim VersionNo As Integer = DatabaseRoutVersionTable.MdbVersionTableGetVersion(dbs)
+            If VersionNo <> MUSIC_DATABASE_VERSION Then
+                DatabaseVersionMessageX.DatabaseIncorrectVersionMessage(DatabasePathname, "Music Database", VersionNo, MUSIC_DATABASE_VERSION, 0)
+            End If
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
 
     '---------------------------------------------------------------- composite history
     ' The plays of music items at dances (table NewHistory: id, MusicId, LastPlayed, DanceName).

@@ -145,11 +145,9 @@ Friend Class clsMusicHistory
         End Get
     End Property
     Private Sub MeReload()
-        With Csds2X
-            If .MusicHistoryLoadedFlag Then
-                .FormMusicHistory.LoadData(-1, 0)
-            End If
-        End With
+        If Csds2X.MusicHistoryLoadedFlag Then
+            Csds2X.FormMusicHistory.LoadData(-1, 0)
+        End If
     End Sub
     Public Sub AfterAddSeveralItems()
         MeWrite()

@@ -893,8 +893,9 @@ Friend Class clsMusicQuick
                 InputPathname = ""
             End If
             Dim CancelledFlag, SuccessFlag As Boolean
-            GetPathX.GetInputPathname("Input file", InputPathname, "", GetPathX.CONFIRM_FILE_EXISTS, _
-                                      CancelledFlag, SuccessFlag)
+            Dim TemplateIndex As Integer = 1
+            GetPathX.GetInputPathname("Input file", InputPathname, "", TemplateIndex, _
+                                      CancelledFlag, SuccessFlag, 0)
             If CancelledFlag = False Then Exit Sub
 
             MousePointerX.MousePushOld()

@@ -851,7 +851,7 @@ Partial Friend Class frmDanceEdit
             ' The menu index is used directly as the history index. This relies on the menu having
             ' been built from TemplateHistory in the same order.
             Dim i As Int32 = MenuArrayIndex(sender, PREFIX_MNU_TEMPLATE_HISTORY)
-            Dim template_title As String = TemplateHistory.Item(i)
+            Dim template_title As String = TemplateHistory.ItemText(i)
             MeTemplateImport2(template_title)
         Catch ex As Exception
             ExceptionMessage(ex, "")

@@ -51,8 +51,11 @@ Partial Friend Class frmHelpDatabaseView
             TreeView1.DrawMode = TreeViewDrawMode.Normal
             TreeView1.LabelEdit = False
             WebBrowser1.ContextMenuStrip = ContextMenuStrip1
-            WebBrowser1.IsWebBrowserContextMenuEnabled = False
-            WebBrowser1.AllowWebBrowserDrop = False
+            Try
+                WebBrowser1.IsWebBrowserContextMenuEnabled = False
+                WebBrowser1.AllowWebBrowserDrop = False
+            Catch ex1 As Exception ' a browser without an engine may not have these
+            End Try
 
             ' The menu items whose handlers carry no Handles clause.
             AddHandler mnuZoom100.Click, AddressOf mnuZoom100_Click
@@ -115,7 +118,10 @@ Partial Friend Class frmHelpDatabaseView
                 TreeViewPopulate()
             End If
             Dim Id As Integer = InitialUniqueId
-            If Id <= 0 Then Id = RegistryReadInt32(REG_LAST_UNIQUE_ID, -1)
+            If Id <= 0 Then
+                Id = RegistryReadInt32(REG_LAST_UNIQUE_ID, -1)
+                If TreeView1.Nodes.Find(KEY_CHILD & Id, True).Length = 0 Then Id = -1
+            End If
             If Id > 0 Then
                 ShowUniqueId(Id)
             Else

@@ -3,11 +3,11 @@
 ''' CheckValue holds the user's choices and ReturnValue is Ok.
 ''' </summary>
 Friend Class frmMultipleCheckbox
-    Public NBox As Integer
+    Public Property NBox As Integer
     Public NCol As Integer = 1
     Public FormCaption As String = String.Empty
-    Public CheckText() As String
-    Public CheckValue() As Boolean
+    Public Property CheckText As String()
+    Public Property CheckValue As Boolean()
     Public ReturnValue As MsgBoxResult = MsgBoxResult.Cancel
     Private Boxes() As CheckBox
 

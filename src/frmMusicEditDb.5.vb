@@ -503,4 +503,89 @@ Partial Friend Class frmMusicEditDb
         RowFocus()
     End Sub
 
+    ''' <summary>
+    ''' Reads a dump written by "Export database" (MeDatabaseExport) back into the editor's copy:
+    ''' each item is a line with its id and then its fields, one indented line each, in the order
+    ''' of the export. Items whose music file is already in the database are skipped.
+    ''' </summary>
+    Private Sub MeDatabaseImport()
+        Try
+            Dim Pathname As String = ""
+            Dim Selected, RO As Boolean
+            Dim FilterIndex As Integer = 1
+            GetPathX.GetInputPathname("music database export", Pathname, ".TXT", FilterIndex, Selected, RO, 0)
+            If Not Selected Then Exit Sub
+            Dim Blocks As New List(Of List(Of String))
+            Dim Cur As List(Of String) = Nothing
+            For Each Line As String In IO.File.ReadAllLines(Pathname)
+                If Line.StartsWith("   ") AndAlso Cur IsNot Nothing Then
+                    Cur.Add(Line.Substring(3))
+                ElseIf Line.Trim.Length > 0 AndAlso Not Line.StartsWith(" ") AndAlso IsNumeric(Line.Trim) Then
+                    Cur = New List(Of String)
+                    Blocks.Add(Cur)
+                ElseIf Line.Trim.Length > 0 AndAlso Cur IsNot Nothing AndAlso Cur.Count > 0 Then
+                    Cur(Cur.Count - 1) &= vbCrLf & Line
+                Else
+                    If Line.Trim.Length = 0 Then Cur = Nothing
+                End If
+            Next
+            MeEnable(False)
+            Dim NAdded, NSkipped As Integer
+            For Each B As List(Of String) In Blocks
+                If B.Count < 33 Then Continue For
+                If EditMusicDatabase.UniqueIdFromMusicPathname(B(1)) > 0 Then
+                    NSkipped += 1
+                    Continue For
+                End If
+                Dim Rec As DatabaseCsdsX.MusicRecord = Nothing
+                MusicX.MusicInitializeMusicRec(Rec)
+                With Rec
+                    .MusicPathname = B(1)
+                    .Title = B(2)
+                    .LabelId = CShort(Math.Max(0, MusicLabels.NameToLabelId(B(3), B(1), 0)))
+                    .LabelNumber = B(4)
+                    .Rating = CShort(Val(B(5)))
+                    Dim ErrStr As String = ""
+                    MusicFlags.MusicRecSetFlagsByAbbreviationList(Rec, B(6), ErrStr)
+                    .LoopStartTimeSec = MusicX.StrToTimeInSec(B(7))
+                    .LoopEndTimeSec = MusicX.StrToTimeInSec(B(8))
+                    .DurationSec = MusicX.StrToTimeInSec(B(9))
+                    .Bpm = CShort(Math.Round(Val(B(10)) * 10))
+                    .DeltaTempo = If(Val(B(12)) > 0, MusicX.MpSoundRateToTempo(CSng(Val(B(12)) / 100)), 100S)
+                    .Pitch = CShort(Math.Round(Val(B(13)) * 10))
+                    .Artist = B(14)
+                    .CueSheetPathname = B(15)
+                    .LyricsPathname = B(16)
+                    .Comments = B(17)
+                    .PreviewText = B(18)
+                    .Rhythm = CShort(Val(B(19)))
+                    .Phase = CShort(Val(B(20)))
+                    .KeyOf = CShort(Val(B(21)))
+                    Dim D As Date
+                    If Date.TryParse(B(22), Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, D) Then .DateAdded = D
+                    .Choreographer = B(25)
+                    If Date.TryParse(B(26), Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, D) Then .ReleaseDate = D
+                    .Album = B(27)
+                    .Track = CShort(Val(B(28)))
+                    .UseVolumePreset = B(29).Trim.Length > 0
+                    .VolumePreset = CShort(Val(B(29)))
+                    .UseBalancePreset = B(30).Trim.Length > 0
+                    .BalancePreset = CShort(Val(B(30)))
+                    .OriginalPerformer = B(31)
+                    .GrandSquareFlag = B.Count > 32 AndAlso B(32).Trim.Length > 0
+                End With
+                MusicEditDbAddRecord(Rec, 0)
+                NAdded += 1
+            Next
+            If NAdded > 0 Then SetChangesMadeFlag(True)
+            LoadData()
+            MeEnable(True)
+            MyMsgBox2X.MyMsgBox2NoReturn(PluralX.Plural(NAdded, "item", 512) & "added." & vbCrLf & PluralX.Plural(NSkipped, "item", 512) & "already in the database.", _
+                                         MsgBoxStyle.Information, "Import Music Database", MyMsgBox2X.MMB2.MUSIC, 0, 0, 0, "", "", "")
+        Catch ex As Exception
+            MeEnable(True)
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
 End Class

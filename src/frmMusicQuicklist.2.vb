@@ -274,7 +274,7 @@ Partial Friend Class frmMusicQuicklist
 	
 	Public Sub UpdateUniqueId(ByVal UniqueId As Integer)
 		Try
-            Dim musicRec As DatabaseCsdsX.MusicRecord
+            Dim musicRec As Integer
             ' MusicQuick is indexed here by uid, not by list position.
             musicRec = MusicQuick(UniqueId)
             ' Refreshes just this one grid row from the list's current record.

@@ -150,10 +150,6 @@ Partial Friend Class frmMusicQuicklist
         End Try
     End Sub
 
-    Private Sub GridView1_FocusedRowChanged_Q(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles GridView1.FocusedRowChanged
-        AfterNavigate()
-    End Sub
-
     Public Sub PositionNowPlaying()
         With MusicControl1
             NowPlayingControl1.SetBounds(Math.Max(16, .Left + (.Width - NowPlayingControl1.Width) \ 2), .Top + .Height, 0, 0, BoundsSpecified.Location)

@@ -310,6 +310,28 @@ Partial Friend Class frmSnapViewRec
                 Dim Tlm As Date
                 If Not Date.TryParse(If(Rec.TLM, ""), Tlm) OrElse Tlm < .MinTlm OrElse Tlm > .MaxTlm Then Return False
             End If
+            If .SearchOnPrivateFlag AndAlso ((Rec.FlagMask And FLAG_PRIVATE) <> 0) <> .PrivateValueFlag Then Return False
+            If .SearchOnProtectedFlag AndAlso ((Rec.FlagMask And FLAG_PROTECTED) <> 0) <> .ProtectedValueFlag Then Return False
+            If .SearchOnNoFuzzyFlag AndAlso ((Rec.FlagMask And FLAG_NO_FUZZY) <> 0) <> .NoFuzzyValueFlag Then Return False
+            If .SearchOnNonStandardFlag AndAlso ((Rec.FlagMask And FLAG_NON_STANDARD) <> 0) <> .NonStandardValueFlag Then Return False
+            If .SearchOnDeletedFlag AndAlso ((Rec.FlagMask And FLAG_DELETED) <> 0) <> .DeletedValueFlag Then Return False
+            If .SearchOnGetoutGenFlag AndAlso ((Rec.FlagMask And FLAG_GETOUT_GENERATED) <> 0) <> .GetoutGenValueFlag Then Return False
+            If .SearchOnHexFlag AndAlso ((Rec.FlagMask And 1024) <> 0) <> .HexValueFlag Then Return False
+            If .SearchOnMirrorSameFlag AndAlso ((Rec.FlagMask And FLAG_MIRROR_SAME) <> 0) <> .MirrorSameValueFlag Then Return False
+            If .SearchOnResolveFlag AndAlso ((Rec.FlagMask And 64) <> 0) <> .ResolveValueFlag Then Return False
+            If .SearchOnSexDepFlag AndAlso ((Rec.FlagMask And FLAG_SEX_DEPENDENT) <> 0) <> .SexDepValueFlag Then Return False
+            If .SearchOnAsymmetricFlag AndAlso ((Rec.FlagMask And (2 Or 256)) <> 0) <> .AsymmetricValueFlag Then Return False
+            If .SearchOnMasterIdFlag AndAlso (Rec.MasterUniqueId > 0) <> .MasterIdValueFlag Then Return False
+            If .SearchOnBefCircularFlag AndAlso SNAPROUTX.SnapRecToStateData(Rec, SNAPROUTX.EnumBeforeAfter.BEFORE).CircularFlag <> .BefCircularValueFlag Then Return False
+            If .SearchOnAftCircularFlag AndAlso SNAPROUTX.SnapRecToStateData(Rec, SNAPROUTX.EnumBeforeAfter.AFTER).CircularFlag <> .AftCircularValueFlag Then Return False
+            If .SearchOnLevelFlag Then
+                ' The record's level is the highest level of its calls.
+                Dim Lev As Integer = 0
+                For K As Integer = 1 To Rec.NHandl
+                    Lev = Math.Max(Lev, Csds2X.ListDatabase.HandleToLevelIndex(Rec.HandleArray(K)))
+                Next K
+                If (.MinLevelIndex > 0 AndAlso Lev < .MinLevelIndex) OrElse (.MaxLevelIndex > 0 AndAlso Lev > .MaxLevelIndex) Then Return False
+            End If
             If .AllActiveAtEndFlag Then
                 For K As Integer = 1 To Rec.NPosition
                     If Rec.AftAct(K) = 0 Then Return False

@@ -7,7 +7,6 @@ Imports System.Text
 ''' </summary>
 Partial Public Class frmWebChoreoDatabase
 
-    Const URL_VIEW_ITEM As String = "https://www.dance-site.example/choreodb/viewsingle.php?RecordId="
     Const URL_EDIT_ITEM As String = "https://www.choreodata.example/choreodb/csds_edit.php?RecordId="
     Const URL_GET_RECORD As String = "https://www.choreodata.example/choreodb/csds_update_get_record.php?RecordId="
     Const URL_ADMIN_PAGE As String = "https://www.choreodata.example/choreodb/admin.php"
@@ -404,8 +403,7 @@ Partial Public Class frmWebChoreoDatabase
         If Lines Is Nothing Then Exit Sub
         Try
             Dim TempFile As String = FileRoutX.FolderAndFilename(CSDS1.HtmlTempFolder, SEQ_DB_NAME & ".tmp")
-            FileRoutX.FileContentsWriteString(TempFile, "@" & vbCrLf & "Web Choreo ID " & Rec.RecordId & vbCrLf & _
-                String.Join(vbCrLf, Lines, 1, Lines.Length - 1) & vbCrLf & "@" & vbCrLf, ErrorFlag)
+            FileRoutX.FileContentsWriteString(TempFile, String.Join(vbCrLf, Lines, 1, Lines.Length - 1) & vbCrLf & "@" & vbCrLf, ErrorFlag)
             If ErrorFlag Then Exit Sub
             If Not ExistFile(SeqIoRoutX.SeqDatabasePathnameFromSeqDbName(SEQ_DB_NAME)) Then
                 SeqMdbRout.SeqMdbCreateDatabase(SEQ_DB_NAME, Ier)
@@ -535,7 +533,7 @@ Partial Public Class frmWebChoreoDatabase
 
     Private Sub MeViewOnWeb()
         Dim Id As Integer = MeFocusedId()
-        If Id > 0 Then ShellOpenUrl(WebMiscRout.WebUrlMap(URL_VIEW_ITEM & Id))
+        If Id > 0 Then CsdsMisc2X.ViewWebChoreoId(Id)
     End Sub
 
     Private Sub MeEditWeb()

@@ -2,6 +2,7 @@ Option Strict Off
 Option Explicit On
 
 Imports csds2
+Imports csds2.clsDataTable
 Imports System.ComponentModel
 Imports DevExpress.Data
 Imports DevExpress.XtraGrid.Views.Base

@@ -1,0 +1,155 @@
+''' <summary>
+''' The Sequence - Tools jobs that work through whole databases: consistent capitalization (Q16),
+''' duplicate sequences (Q17) and sequences above their database's level (Q19).
+''' </summary>
+Module SeqToolsX
+
+    ''' <summary>
+    ''' Asks for a database; False when cancelled or it has no sequences.
+    ''' </summary>
+    Private Function MeSelectDatabase(ByVal CaptionStr As String, ByRef SeqDbName As String, ByRef StartIndex As Integer, ByRef EndIndex As Integer) As Boolean
+        Dim OkFlag As Boolean
+        SeqDbName = String.Empty
+        SeqRout2X.SeqDatabaseSelect(CaptionStr, SeqDbName, StartIndex, EndIndex, OkFlag, 512)
+        If OkFlag AndAlso EndIndex < StartIndex Then
+            MyMsgBox2X.MyMsgBoxOk("Database " & SeqDbName & " has no sequences.")
+            OkFlag = False
+        End If
+        Return OkFlag
+    End Function
+
+    ''' <summary>
+    ''' Shows the sequences of SeqList in the sequence grid, or Msg when there are none.
+    ''' </summary>
+    Private Sub MeShowList(ByVal OwnerForm As Form, ByVal SeqList As clsPrintList, ByVal Caption As String, ByVal Msg As String)
+        If SeqList.GetNEntry <= 0 Then
+            MyMsgBox2X.MyMsgBoxOk(Msg)
+            Exit Sub
+        End If
+        Using Frm As New frmSeqGridList
+            Frm.FormCaption = Caption
+            Frm.NameOfList = Caption
+            Frm.ShowMoveToAnotherDbFlag = True
+            Frm.PopulateFromList(SeqList)
+            Frm.ShowDialog(OwnerForm)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Makes every line of every sequence of a database consistent (ConsistentLine), with
+    ''' capitalization on whatever the preference says. SD-formatted sequences are left as they are.
+    ''' </summary>
+    Public Sub SeqConsistentCapitalization(ByVal OwnerForm As Form)
+        Dim Db As New clsSeqDatabase
+        Dim KeepCapFlag As Boolean = ConsistentCapitalizationFlag
+        Try
+            Dim SeqDbName As String = String.Empty
+            Dim StartIndex, EndIndex As Integer
+            If Not MeSelectDatabase("Consistent Capitalization", SeqDbName, StartIndex, EndIndex) Then Exit Sub
+            Dim Msg As String = "Make the capitalization of every sequence in " & SeqDbName & " consistent with the call list?"
+            If MyMsgBox2X.MyMsgBox2(Msg, MsgBoxStyle.Question Or MsgBoxStyle.OkCancel, "Consistent Capitalization", MyMsgBox2X.MMB2.DATABASE, 0, 0, 0, "", "", "") <> MsgBoxResult.Ok Then Exit Sub
+            Dim Ier As SeqIoRoutX.EnumSeqIoError
+            Db.DatabaseOpen(SeqDbName, 1, Ier)
+            If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then Exit Sub
+            MousePush(OwnerForm, True)
+            ConsistentCapitalizationFlag = True
+            Dim NChanged As Integer = 0
+            For SeqIndex As Integer = StartIndex To EndIndex
+                Dim R As SeqRecord = Db.DataRecGet(SeqIndex, Ier, 1)
+                If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS OrElse R.LenText <= 0 OrElse (R.FlagMask And &H40S) <> 0 Then Continue For
+                Dim Lines() As String = SeqRecordRoutX.SeqTextArrayFromSeqRec(R, 0)
+                Dim ChangedFlag As Boolean = False
+                For I As Integer = 1 To Lines.Length - 1
+                    Dim L As String = Lines(I)
+                    ConsistentLine(L)
+                    If L <> Lines(I) Then Lines(I) = L : ChangedFlag = True
+                Next
+                If Not ChangedFlag Then Continue For
+                SeqRecordRoutX.SeqRecordInsertText(R, SeqRout2X.SequenceTextFromArray(Lines.Length - 1, Lines, 0))
+                Db.DataRecPut(R, SeqIndex, Ier)
+                NChanged += 1
+            Next
+            MousePop(OwnerForm)
+            MyMsgBox2X.MyMsgBoxOk(PluralX.Plural(NChanged, "sequence", 0) & " changed in " & SeqDbName & ".")
+        Catch ex As Exception
+            ExceptionMessage(ex, "")
+        End Try
+        ConsistentCapitalizationFlag = KeepCapFlag
+        Db.DatabaseClose()
+    End Sub
+
+    ''' <summary>
+    ''' Lists the sequences of a database whose text (ignoring case and spacing) is the same as
+    ''' another's there.
+    ''' </summary>
+    Public Sub SeqFindDuplicates(ByVal OwnerForm As Form)
+        Dim Db As New clsSeqDatabase
+        Try
+            Dim SeqDbName As String = String.Empty
+            Dim StartIndex, EndIndex As Integer
+            If Not MeSelectDatabase("Find Duplicates", SeqDbName, StartIndex, EndIndex) Then Exit Sub
+            Dim Ier As SeqIoRoutX.EnumSeqIoError
+            Db.DatabaseOpen(SeqDbName, 0, Ier)
+            If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then Exit Sub
+            Dim ByText As New Dictionary(Of String, List(Of Integer))
+            For SeqIndex As Integer = StartIndex To EndIndex
+                Dim R As SeqRecord = Db.DataRecGet(SeqIndex, Ier, 1)
+                If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS OrElse R.LenText <= 0 Then Continue For
+                Dim Key As String = Text.RegularExpressions.Regex.Replace(SeqRecordRoutX.SeqRecordToSeqText(R), "\s+", " ").Trim.ToUpper
+                If Key.Length = 0 Then Continue For
+                If Not ByText.ContainsKey(Key) Then ByText.Add(Key, New List(Of Integer))
+                ByText(Key).Add(SeqIndex)
+            Next
+            Dim Found As New clsPrintList
+            Found.Init(8)
+            For Each Indexes As List(Of Integer) In ByText.Values
+                If Indexes.Count > 1 Then
+                    For Each I As Integer In Indexes
+                        Found.AddItem(SeqDbName, I, 1)
+                    Next
+                End If
+            Next
+            Db.DatabaseClose()
+            MeShowList(OwnerForm, Found, "Duplicate sequences in " & SeqDbName, "No duplicate sequences in " & SeqDbName & ".")
+        Catch ex As Exception
+            ExceptionMessage(ex, "")
+        End Try
+        Db.DatabaseClose()
+    End Sub
+
+    ''' <summary>
+    ''' Lists, over every database not marked to be ignored, the sequences with a call above the
+    ''' database's level.
+    ''' </summary>
+    Public Sub SeqFindOutsideDatabaseLevel(ByVal OwnerForm As Form)
+        Try
+            Dim Found As New clsPrintList
+            Found.Init(8)
+            Dim Ier As SeqIoRoutX.EnumSeqIoError
+            MousePush(OwnerForm, True)
+            For DbIndex As Integer = 1 To Csds2X.SeqDatabaseList.NDatabase
+                Dim SeqDbName As String = Csds2X.SeqDatabaseList.DatabaseNameFromIndex(DbIndex)
+                Dim F As SeqFirstRecord = Csds2X.SeqDatabaseList.FirstRecGet(SeqDbName, Ier)
+                If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS OrElse F.IgnoreThisDbFlag Then Continue For
+                Dim MaxLevelStr As String = String.Empty
+                Dim MaxLevelIndex As Integer
+                SeqIoRoutX.SeqDbMaxLevelGet(SeqDbName, MaxLevelStr, MaxLevelIndex, 0)
+                Dim Db As New clsSeqDatabase
+                Db.DatabaseOpen(SeqDbName, 0, Ier)
+                If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then Continue For
+                For SeqIndex As Integer = F.StartSeqIndex To F.EndSeqIndex
+                    Dim R As SeqRecord = Db.DataRecGet(SeqIndex, Ier, 1)
+                    If Ier = SeqIoRoutX.EnumSeqIoError.SUCCESS AndAlso R.LenText > 0 AndAlso SeqRecordRoutX.SeqRecordToLevelIndex(R) > MaxLevelIndex Then
+                        Found.AddItem(SeqDbName, SeqIndex, 1)
+                    End If
+                Next
+                Db.DatabaseClose()
+            Next
+            MousePop(OwnerForm)
+            MeShowList(OwnerForm, Found, "Sequences outside their database's level", "Every sequence is within its database's level.")
+        Catch ex As Exception
+            ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+End Module

@@ -1,0 +1,240 @@
+#!/usr/bin/python3
+"""Stand-in for the program's web servers (update site, data-file site, web databases, upload pages,
+web SQL) on this machine's loopback. The program reaches it when its registry setting
+WebStandInServer holds host:port (WebMiscRout.WebUrlMap); each address then comes as
+/<original host>/<path>. The host is dropped: the vendor's sites share one store folder, laid out
+by path (csds2/, choreodb/, faqdb/, helpdb/, admin2/, ...).
+
+  python3 webserver.py STORE [PORT]     (default port 8018; FTP on PORT+1 when pyftpdlib is there)
+
+Store files: any file is served as is; <dir>/records/<id>.txt are the records of a web database
+(choreodb, faqdb, helpdb, ideas); contacts.txt holds "UserId<TAB>UserKey<TAB>Name" lines;
+admin2/pin.txt the web-SQL PIN, admin2/web.sqlite its database; ftpusers.txt "user<TAB>password".
+userinfo.mdb (the licence file) is never served or stored.
+"""
+import cgi, datetime, html, os, re, sqlite3, sys, threading
+from http.server import BaseHTTPRequestHandler, ThreadingHTTPServer
+from urllib.parse import urlsplit, parse_qs, unquote
+
+STORE = os.path.abspath(sys.argv[1] if len(sys.argv) > 1 else 'store')
+PORT = int(sys.argv[2]) if len(sys.argv) > 2 else 8018
+LOCK = threading.Lock()
+# Upload pages and the folder (under the store) that keeps what they receive.
+UPLOAD_DIRS = {'csds2upload.php': 'csds2', 'web_seqmdb_upload.php': 'csds2',
+               'recorddbupload.php': 'recorddb/clips', 'helpdbupload.php': 'helpdb/uploads'}
+
+
+def store_path(rel):
+    p = os.path.normpath(os.path.join(STORE, rel))
+    if p != STORE and not p.startswith(STORE + os.sep):
+        raise PermissionError(rel)
+    return p
+
+
+def read(rel, default=None):
+    p = store_path(rel)
+    if not os.path.isfile(p):
+        return default
+    with open(p, 'r', encoding='utf-8', errors='replace') as f:
+        return f.read()
+
+
+def records(app):
+    """Ids and files of the records of one web database, ascending."""
+    d = store_path(os.path.join(app, 'records'))
+    ids = sorted(int(n[:-4]) for n in os.listdir(d) if re.fullmatch(r'\d+\.txt', n)) if os.path.isdir(d) else []
+    return [(i, os.path.join(d, '%d.txt' % i)) for i in ids]
+
+
+def stamp(path):
+    return datetime.datetime.fromtimestamp(os.path.getmtime(path)).strftime('%Y-%m-%d %H:%M:%S')
+
+
+def contacts():
+    out = {}
+    for line in (read('contacts.txt', '') or '').splitlines():
+        f = line.split('\t')
+        if len(f) >= 2 and f[0].strip().isdigit():
+            out[int(f[0])] = (f[1].strip(), f[2].strip() if len(f) > 2 else '')
+    return out
+
+
+def record_field(text, name):
+    m = re.search('#' + name + r':([^#\r\n]*)', text)
+    return m.group(1).strip() if m else ''
+
+
+def record_lines(text):
+    """The #TEXT# section of a stored record."""
+    m = re.search(r'#TEXT#\r?\n(.*?)(?:\r?\n#(?:COMMENTS|EXTERNALCOMMENTS|END)#)', text, re.S)
+    return m.group(1).splitlines() if m else []
+
+
+def hex_text(h):
+    return bytes.fromhex(h).decode('utf-8', 'replace') if h else ''
+
+
+def choreo_upload(q):
+    """csds_upload.php: a new record of the web choreography database, checked against contacts."""
+    uid, key = int(q.get('UserId', '0') or 0), q.get('UserKey', '')
+    who = contacts().get(uid)
+    if who is None:
+        return 'FAIL - ID'
+    if who[0] != key:
+        return 'FAIL - KEY'
+    text = hex_text(q.get('Text', '')).replace("\\'", "'").strip()
+    if not text:
+        return 'FAIL - TEXT'
+    with LOCK:
+        ids = [i for i, _ in records('choreodb')]
+        new = (ids[-1] if ids else 0) + 1
+        now = datetime.datetime.now().strftime('%Y-%m-%d %H:%M:%S')
+        lines = text.replace('\r\n', '\n').split('\n')
+        body = ['#BEGIN#', '#RECORDID:%d#' % new, '#SUBMITTEDBY:%d#' % (0 if q.get('Anon') == '1' else uid),
+                '#SEQTYPEIND:%s#' % q.get('SeqTypeInd', '0'), '#LEVELIND:%s#' % q.get('LevelInd', '0'),
+                '#DIFFICULTYIND:%s#' % q.get('DifficultyInd', '0'), '#NTEXTLINE:%d#' % len(lines),
+                '#MODDATETIME:%s#' % now, '#CREATEDATETIME:%s#' % now, '#TEXT#'] + lines + ['#END#']
+        p = store_path('choreodb/records/%d.txt' % new)
+        os.makedirs(os.path.dirname(p), exist_ok=True)
+        with open(p, 'w', encoding='utf-8') as f:
+            f.write('\n'.join(body) + '\n')
+    return 'SUCCESS %d' % new
+
+
+def make_seq_database(q):
+    """makeseqdatabase2.php: the stored choreography of one type and level as an at-sign text file."""
+    out = []
+    for i, p in records('choreodb'):
+        t = read(os.path.relpath(p, STORE))
+        if record_field(t, 'SEQTYPEIND') == q.get('SeqType') and record_field(t, 'LEVELIND') == q.get('SeqLevel'):
+            out += record_lines(t) + ['@']
+    return '\r\n'.join(out) + '\r\n' if out else ''
+
+
+def web_exec_sql(form):
+    """web_exec_sql.php: runs the hex-coded SQL on admin2/web.sqlite when the PIN matches."""
+    pin = (read('admin2/pin.txt', '') or '').strip()
+    if not pin or form.get('PIN', '') != pin:
+        return 'FAIL - PIN'
+    try:
+        sql = hex_text(form.get('sql', ''))
+        with LOCK, sqlite3.connect(store_path('admin2/web.sqlite')) as db:
+            cur = db.execute(sql)
+            rows = cur.fetchall()
+            if cur.description is None:
+                return 'SUCCESS'
+            head = '\t'.join(c[0] for c in cur.description)
+            return '\r\n'.join([head] + ['\t'.join('' if v is None else str(v) for v in r) for r in rows])
+    except (sqlite3.Error, ValueError) as e:
+        sys.stderr.write('web_exec_sql: %s\n' % e)
+        return 'FAIL - SQL'
+
+
+def php(rel, q):
+    """Answers a PHP page from what the store holds; None when the page is unknown."""
+    d, page = os.path.split(rel)
+    app = d or page.split('_')[0]
+    if page.endswith('get_info.php'):
+        recs = records(app)
+        if page.startswith('ideas_'):
+            return ';'.join([str(len(recs))] + [str(i) for i, _ in recs]) + ';'
+        return ';'.join([str(recs[-1][0] if recs else 0)] + ['%d,%s' % (i, stamp(p)) for i, p in recs]) + ';'
+    if 'get_record' in page or page == 'csds_update_item.php':
+        ids = [v for k, v in q.items() if k.lower().endswith('id')]
+        t = read('%s/records/%s.txt' % (app, int(ids[0]))) if ids and ids[0].isdigit() else None
+        if t is None:
+            return 'FAIL - NOT FOUND'
+        return t if page.startswith('ideas_') else '===' + '<crlf>'.join(t.splitlines())
+    if page == 'viewsingle.php' and d == 'choreodb':
+        t = read('choreodb/records/%d.txt' % int(q.get('RecordId', '0') or 0))
+        return '<html><body><pre>%s</pre></body></html>' % html.escape('\n'.join(record_lines(t))) if t else 'FAIL - NOT FOUND'
+    if page == 'viewsingle.php' and d == 'callerdb':
+        who = contacts().get(int(q.get('RecordId', '0') or 0))
+        return '<html><body>Caller and Cuer Database -- %s</body></html>' % (who[1] if who else '')
+    if page == 'csds_upload.php':
+        return choreo_upload(q)
+    if page == 'makeseqdatabase2.php':
+        return make_seq_database(q)
+    if page.endswith('update_user_and_version.php'):
+        with LOCK, open(store_path('csds2/user_versions.txt'), 'a') as f:
+            f.write('%s\t%s\t%s\n' % (datetime.datetime.now().isoformat(' ', 'seconds'), q.get('UserId', ''), q.get('Version', '')))
+        return 'SUCCESS'
+    return None
+
+
+class Handler(BaseHTTPRequestHandler):
+    def rel(self):
+        parts = unquote(urlsplit(self.path).path).strip('/').split('/', 1)
+        return parts[1] if len(parts) > 1 else ''
+
+    def reply(self, code, body, ctype='text/plain; charset=utf-8'):
+        data = body.encode('utf-8') if isinstance(body, str) else body
+        self.send_response(code)
+        self.send_header('Content-Type', ctype)
+        self.send_header('Content-Length', str(len(data)))
+        self.end_headers()
+        self.wfile.write(data)
+
+    def do_GET(self):
+        try:
+            rel = self.rel()
+            q = {k: v[0] for k, v in parse_qs(urlsplit(self.path).query).items()}
+            if os.path.basename(rel).lower() == 'userinfo.mdb':
+                return self.reply(403, 'Forbidden')
+            if rel == '':
+                return self.reply(200, 'CSDS web stand-in\n')
+            if rel.endswith('.php'):
+                body = php(rel, q)
+                return self.reply(404, 'Not Found') if body is None else self.reply(200, body)
+            p = store_path(rel)
+            if not os.path.isfile(p):
+                return self.reply(404, 'Not Found')
+            with open(p, 'rb') as f:
+                self.reply(200, f.read(), 'application/octet-stream')
+        except PermissionError:
+            self.reply(403, 'Forbidden')
+
+    def do_POST(self):
+        try:
+            rel = self.rel()
+            form = cgi.FieldStorage(fp=self.rfile, headers=self.headers, environ={'REQUEST_METHOD': 'POST'})
+            page = os.path.basename(rel)
+            if page == 'web_exec_sql.php':
+                return self.reply(200, web_exec_sql({k: form.getfirst(k, '') for k in form.keys()}))
+            if 'file' in form and form['file'].filename:
+                name = os.path.basename(form['file'].filename.replace('\\', '/'))
+                if name.lower() == 'userinfo.mdb':
+                    return self.reply(403, 'Forbidden')
+                d = UPLOAD_DIRS.get(page, os.path.join(os.path.dirname(rel), 'uploads'))
+                p = store_path(os.path.join(d, name))
+                os.makedirs(os.path.dirname(p), exist_ok=True)
+                with LOCK, open(p, 'wb') as f:
+                    f.write(form['file'].file.read())
+                return self.reply(200, 'SUCCESS')
+            self.reply(404, 'Not Found')
+        except PermissionError:
+            self.reply(403, 'Forbidden')
+
+
+def ftp():
+    """FTP (clsFtpUploadWithProgressBar) goes to Debian's pyftpdlib, rooted at STORE/ftp."""
+    try:
+        from pyftpdlib.authorizers import DummyAuthorizer
+        from pyftpdlib.handlers import FTPHandler
+        from pyftpdlib.servers import FTPServer
+    except ImportError:
+        return
+    auth, root = DummyAuthorizer(), store_path('ftp')
+    os.makedirs(root, exist_ok=True)
+    for line in (read('ftpusers.txt', '') or '').splitlines():
+        f = line.split('\t')
+        if len(f) == 2:
+            auth.add_user(f[0], f[1], root, perm='elradfmw')
+    FTPHandler.authorizer = auth
+    threading.Thread(target=FTPServer(('127.0.0.1', PORT + 1), FTPHandler).serve_forever, daemon=True).start()
+
+
+if __name__ == '__main__':
+    os.makedirs(store_path('csds2'), exist_ok=True)
+    ftp()
+    ThreadingHTTPServer(('127.0.0.1', PORT), Handler).serve_forever()
