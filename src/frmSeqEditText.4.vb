@@ -341,13 +341,14 @@ Partial Friend Class frmSeqEditText
         EndCount = 0
     End Sub
 
-    Private Sub RichTextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles RichTextBox1.KeyPress
-        ' Enter ends the line, so it is tidied before the new line starts.
-        If e.KeyChar = ChrW(13) Then ChangeTextLine(Keys.LineFeed)
-    End Sub
-
+    ''' <summary>
+    ''' After Enter the line just ended is tidied (CsdsRtfChangeTextLine takes it as LineFeed, with
+    ''' the caret at the start of the new line); after Left or Right the line the caret came from.
+    ''' </summary>
     Private Sub RichTextBox1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles RichTextBox1.KeyUp
         Select Case e.KeyCode
+            Case Keys.Return
+                ChangeTextLine(Keys.LineFeed)
             Case Keys.Left, Keys.Right
                 ChangeTextLine(e.KeyCode)
         End Select

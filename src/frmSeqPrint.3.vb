@@ -477,11 +477,6 @@ Partial Friend Class frmSeqPrint
         If e.KeyChar = ChrW(1) Then e.Handled = True
     End Sub
 
-    Private Sub txtPrintList_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrintList.TextChanged
-        ' The count is brought up to date when the list is taken in (RefreshPrintList).
-        lblNItem.ForeColor = If(txtPrintList.Focused, SystemColors.GrayText, SystemColors.ControlText)
-    End Sub
-
 #End Region
 
 #Region "Printing"
