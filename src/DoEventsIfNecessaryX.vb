@@ -18,6 +18,8 @@ Friend Module DoEventsIfNecessaryX
       If NativeMethods.GetQueueStatus(QS_PAINT Or QS_MOUSEBUTTON Or QS_HOTKEY Or QS_KEY) <> 0 Then
         Call NetMisc.DoEvents()
       End If
+    Catch ex As Exception When TypeOf ex Is DllNotFoundException OrElse TypeOf ex Is EntryPointNotFoundException
+      Call NetMisc.DoEvents() ' no user32 here: pump every time
     Catch ex As Exception
       Call ExceptionRout.ExceptionMessage(ex, "")
     End Try

@@ -151,4 +151,51 @@ Module PALLSEQX
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Parses several getin/getout records (job P7, PINDSQDBX.ParseIndivSqdb): a database and a
+    ''' range of records (or all of them) are chosen; the records whose handles or level changed
+    ''' are written back. Ends with a summary and the records that failed.
+    ''' </summary>
+    Public Sub ParseAllSqdb()
+        Dim InProgressForm As New clsInProgress
+        Try
+            Dim ProcessAll, OpenError As Boolean
+            Dim First, Last As Integer
+            SQDBRT2X.SqdbDatabasePromptForThenOpen(512 Or 1024 Or 2048 Or 256, 65, ProcessAll, First, Last, OpenError)
+            If OpenError Then Exit Sub
+            If ProcessAll OrElse First <= 0 Then First = 1 : Last = SQDBRT2X.SqdbDatabaseNRec4
+            Last = Math.Min(Last, SQDBRT2X.SqdbDatabaseNRec4)
+            Dim Title As String = "Parse " & SQDBRT2X.SqdbDatabaseName & " records"
+            Dim NOk, NFail, NChanged As Integer
+            Dim Failures As New System.Text.StringBuilder
+            With InProgressForm
+                .SetCallingForm(Form.ActiveForm)
+                .IpMessage = Title
+                .CancelButtonVisible = True
+                .GaugeMaxValue = Math.Max(1, Last - First + 1)
+                .GaugeVisible = True
+                .BeginForm()
+            End With
+            PARSROUTX.ParseAllBegin()
+            For IRec4 As Integer = First To Last
+                InProgressForm.CounterValue = IRec4 - First + 1
+                If InProgressForm.IsCancelled Then Exit For
+                If SQDBRT2X.SqdbRecordIsDeleted(SQDBRT2X.SqdbRecordReadByRecIndex(IRec4)) Then Continue For
+                Dim Msg As String = ""
+                Dim Changed, Ok As Boolean
+                PINDSQDBX.ParseIndivSqdb(IRec4, Msg, Changed, Ok, 0)
+                If Ok Then NOk += 1 Else NFail += 1 : Failures.AppendLine("# " & IRec4 & ":  " & Msg.Trim)
+                If Changed Then NChanged += 1
+            Next IRec4
+            InProgressForm.EndForm()
+            Dim Summary As String = NOk & " record(s) parsed (" & NChanged & " changed), " & NFail & " failed."
+            If NFail > 0 Then Summary &= vbCrLf & vbCrLf & Failures.ToString
+            MyMsgBox2X.MyMsgBox2NoReturn(Summary, If(NFail > 0, MsgBoxStyle.Exclamation, MsgBoxStyle.Information), Title, MyMsgBox2X.MMB2.ME)
+            SQDBRT2X.SqdbDatabaseClose()
+        Catch ex As Exception
+            InProgressForm.EndForm()
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
 End Module

@@ -204,7 +204,13 @@ Module SeqRout2X
   Public Sub RtfPopulateWithSequence(ByVal RichTextBox1 As RichTextBox, ByVal SeqDbName As String, ByVal SeqIndex As Integer, _
       ByVal SeqRec As SeqRecord, ByVal SeqToRtfStyle As SEQLINE1X.SeqToRtfStyleRecord, ByVal OptionMask As Short)
     Try
-      RichTextBox1.Rtf = SEQLINE1X.SeqToRtf(SeqDbName, SeqIndex, SeqRec, SeqToRtfStyle, OptionMask)
+      Dim Rtf As String = SEQLINE1X.SeqToRtf(SeqDbName, SeqIndex, SeqRec, SeqToRtfStyle, OptionMask)
+      ' Mono's RichTextBox reads no colour table with a space after its first ";" and makes no font
+      ' under 1 point (\fs0, \fs1): it would show nothing.
+      If Type.GetType("Mono.Runtime") IsNot Nothing Then
+        Rtf = Text.RegularExpressions.Regex.Replace(Rtf.Replace("{\colortbl; ", "{\colortbl;"), "\\fs[01](?![0-9])", "\fs2")
+      End If
+      RichTextBox1.Rtf = Rtf
       If (SeqRec.FlagMask And SEQ_SD_STYLE_BIT) <> 0 Then RtfSdFormatting(RichTextBox1, SeqToRtfStyle.SdFormatFontSize)
     Catch ex As Exception
       ExceptionMessage(ex, "")

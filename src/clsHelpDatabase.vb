@@ -226,7 +226,7 @@ Public Class clsHelpDatabase
             tc.TableOpen(dbs, DUMMY_PROGRAM_NAME, False)
 
             ' UniqueId is unique, which the sorted merge in AutoUpdateFromWeb relies on.
-            tc.AddPrimaryKey("UniqueId", 0)
+            tc.AddPrimaryKey("UniqueId", 1)
             tc.AddField("Title", TcDataType.Text, 1, -1)
             tc.AddField("DataBlob", TcDataType.Memo, 1, -1)
             tc.AddField("DataType", TcDataType.Long, 0, -1)

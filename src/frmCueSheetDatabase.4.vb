@@ -61,7 +61,8 @@ Partial Friend Class frmCueSheetDatabase
         End Try
     End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    ' Shown as well: a window that never gets the focus (no window manager) is never activated.
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
         If ThisFormFtt Then
             ThisFormFtt = False
             MeResize()
@@ -140,7 +141,7 @@ Partial Friend Class frmCueSheetDatabase
             GridHeight = Math.Max(ButtonTop - 4 - GridTop, 40)
             GridWidth = ScaleWidth
             If ShowPreviewPaneFlag Then
-                Dim PanelWidth As Integer = Math.Min(panelContainer.Width, Math.Max(ScaleWidth - 100, 67))
+                Dim PanelWidth As Integer = Math.Max(Math.Min(panelContainer.Width, ScaleWidth \ 2), 67)
                 panelContainer.SetBounds(ScaleWidth - PanelWidth, GridTop, PanelWidth, GridHeight)
                 WebBrowserPreview.SetBounds(0, 0, panelContainer.ClientSize.Width, panelContainer.ClientSize.Height)
                 GridWidth = ScaleWidth - PanelWidth - 2
@@ -190,7 +191,7 @@ Partial Friend Class frmCueSheetDatabase
             FIELDINDEX_UNIQUE_ID = 0 : FIELDINDEX_TITLE = 1 : FIELDINDEX_LABEL = 2 : FIELDINDEX_LABEL_NUMBER = 3
             FIELDINDEX_ARTISTS = 4 : FIELDINDEX_TYPE = 5 : FIELDINDEX_WEB_RECORD_ID = 6 : FIELDINDEX_LYRICS_ID = 7
             FIELDINDEX_LYRICS_YEAR = 8 : FIELDINDEX_OLD_CALLS = 9 : FIELDINDEX_GOT_MUSIC = 10 : FIELDINDEX_GRAND_SQUARE_FLAG = 11 : FIELDINDEX_TLM = 12
-            XtraGridInitGridView(GridControl1, GRID_SAVE, 1 Or 64, 3)
+            XtraGridInitGridView(GridControl1, GRID_SAVE, 64, 3)
             GridDataTable = XtraGridCreateFromGridInfo(GridControl1, MeGridInfo, MainX.GifImageList, FIELDNAME_UNIQUE_ID)
             XtraGridRegistryReadSettings(GridControl1, GRID_SAVE, FIELDNAME_TITLE, XtraGridSort.Ascending)
         Catch ex As Exception

@@ -290,6 +290,9 @@ Partial Class frmCurrentPosition ' part 6
                CurrentStartPos += 1
                If CurrentStartPos >= TextBuffer.Length Then
                   InBufferPos = 0
+               ElseIf CurrentStartPos <= 1 Then
+                  ' From the start (nothing danced), Next goes to the end of the first line.
+                  InBufferPos = ZeroOrGreaterInt32(Lf(1) - 1)
                Else
                   InBufferPos = ZeroOrGreaterInt32(Lf(LfInd(CurrentStartPos) + 1) - 1)
                End If

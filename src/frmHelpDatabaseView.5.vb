@@ -104,10 +104,11 @@ Partial Friend Class frmHelpDatabaseView
     End Sub
 
     ''' <summary>
-    ''' On first activation: the update from the web when the caller asked for it, then the item the
-    ''' caller named, or else the last one seen.
+    ''' On first activation (or first showing, where no window manager activates the form): the
+    ''' update from the web when the caller asked for it, then the item the caller named, or else the
+    ''' last one seen.
     ''' </summary>
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated, Me.Shown
         If Not ThisFormFtt Then Exit Sub
         ThisFormFtt = False
         Try

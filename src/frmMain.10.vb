@@ -27,16 +27,13 @@ Partial Friend Class frmMain
     ' what its menu item does.
     Private Sub MeToolbarsInit()
         ToolbarRoutX.TbInit(Toolbar1, imageMasterImageList, TB1)
-        Dim M1() As ToolStripMenuItem = {mnuDanceView, mnuDanceEdit, mnuSeqEditGraphics, mnuSeqEdit, mnuSeqView, mnuSeqPrint, _
-            mnuSeqFindGeneral, mnuSeqSearch, mnuSqdbFindRec, mnuSnapViewRec, mnuListManager, mnuDatesEdit, mnuDefDatabase, _
-            mnuHelpDatabase, mnuFaqDatabase, mnuPreferences}
-        Dim C1() As String = {"CFS", "Dance", "Graphics", "Text", "View", "Print", "Find", "Search", "Getouts", "Snapshot", _
-            "Lists", "Dates", "Definitions", "Help", "FAQ", "Preferences"}
+        Dim M1() As ToolStripMenuItem = {mnuDanceView, mnuDanceEdit, mnuSeqEditGraphics, mnuSeqEdit, mnuSeqView, _
+            mnuListManager, mnuDatesEdit, mnuPreferences}
+        Dim C1() As String = {"CFS", "Dance", "Graphics", "Text", "View", "Lists", "Dates", "Prefs"}
         MeToolbarFill(Toolbar1, TB1, Tb1Menu, M1, C1, 9)
         ToolbarRoutX.TbInit(Toolbar2, imageMasterImageList, TB2)
-        Dim M2() As ToolStripMenuItem = {mnuMusicPlayer, mnuMusicLoadFromDatabase, mnuMusicLoadFromQuickList, mnuMusicLoadFromHistoryList, _
-            mnuMusicQueue, mnuMusicSpecialEvents, mnuMusicDatabaseEdit, mnuSquareCueSheetDatabase, mnuLyricsDatabase}
-        Dim C2() As String = {"Player", "Music", "Quick", "History", "Queue", "Events", "Music DB", "Cue Sheets", "Lyrics"}
+        Dim M2() As ToolStripMenuItem = {mnuMusicPlayer, mnuMusicLoadFromQuickList, mnuMusicLoadFromHistoryList, mnuMusicQueue}
+        Dim C2() As String = {"Player", "Quick", "History", "Queue"}
         MeToolbarFill(Toolbar2, TB2, Tb2Menu, M2, C2, 45)
     End Sub
 

@@ -66,13 +66,14 @@ Partial Friend Class frmPreferences
         Try
             Const Gap As Integer = 6, TreeWidth As Integer = 190
             Dim HeaderHeight As Integer = cmdHelp.Height + 6
+            ' The size first: controls anchored to nothing move when the form is resized.
+            Me.ClientSize = New Size(Gap + TreeWidth + Gap + OUTER_WIDTH + Gap, Gap + HeaderHeight + OUTER_HEIGHT + Gap)
             PanelSectionHeader.SetBounds(Gap + TreeWidth + Gap, Gap, OUTER_WIDTH, HeaderHeight)
             PanelOuter.SetBounds(PanelSectionHeader.Left, PanelSectionHeader.Bottom, OUTER_WIDTH, OUTER_HEIGHT)
             TreeView1.SetBounds(Gap, Gap, TreeWidth, PanelOuter.Bottom - Gap - cmdClose.Height - Gap)
             cmdClose.SetBounds(Gap, TreeView1.Bottom + Gap, TreeWidth, cmdClose.Height)
             cmdHelp.Top = (HeaderHeight - cmdHelp.Height) \ 2
             lblSectionHeader.Top = (HeaderHeight - lblSectionHeader.Height) \ 2
-            Me.ClientSize = New Size(PanelOuter.Right + Gap, Math.Max(PanelOuter.Bottom, cmdClose.Bottom) + Gap)
         Catch ex As Exception
             ExceptionMessage(ex, "")
         End Try

@@ -19,6 +19,7 @@ Partial Friend Class frmSeqView
     Private ShowDatesFlag As Boolean
     ' Set while the attribute controls are filled, so their change events write nothing.
     Private UpdateAttributesIpFlag As Boolean
+    Private ShownSeqIndex As Integer
 
 #Region "Form"
 
@@ -44,11 +45,22 @@ Partial Friend Class frmSeqView
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Shows the sequence asked for: at the first activation, and when SeqViewX gives this open
+    ''' window another one. A first sequence that can not be read closes the window.
+    ''' </summary>
     Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
-        If Not ThisFormFtt Then Exit Sub
+        If Not ThisFormFtt AndAlso String.Compare(SeqViewDatabaseName & "-" & CStr(SeqViewSeqIndex), MeSeqIdStr, True) = 0 Then Exit Sub
+        Dim FirstFlag As Boolean = ThisFormFtt
         ThisFormFtt = False
-        MeChangeSequence(SeqViewDatabaseName, SeqViewSeqIndex)
-        PositionNowPlaying()
+        If MeChangeSequence(SeqViewDatabaseName, SeqViewSeqIndex) Then
+            PositionNowPlaying()
+        ElseIf FirstFlag Then
+            Me.Close()
+        Else
+            SeqViewDatabaseName = LocalSeqDatabase.DatabaseName
+            SeqViewSeqIndex = ShownSeqIndex
+        End If
     End Sub
 
     Private Sub Me_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
@@ -124,7 +136,7 @@ Partial Friend Class frmSeqView
     ''' Shows sequence SeqIndex of SeqDbName (the database is opened when it changes). A database
     ''' that can not be opened leaves the current sequence shown.
     ''' </summary>
-    Private Sub MeChangeSequence(ByVal SeqDbName As String, ByVal SeqIndex As Integer)
+    Private Function MeChangeSequence(ByVal SeqDbName As String, ByVal SeqIndex As Integer) As Boolean
         Try
             Dim Ier As SeqIoRoutX.EnumSeqIoError
             If Not LocalSeqDatabase.IsOpen OrElse String.Compare(SeqDbName, LocalSeqDatabase.DatabaseName, True) <> 0 Then
@@ -132,20 +144,22 @@ Partial Friend Class frmSeqView
                 NewDb.DatabaseOpen(SeqDbName, 0, Ier)
                 If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then
                     MyMsgBox2X.MyMsgBoxExclamation(SeqIoRoutX.SeqReadErrorText(Ier, SeqDbName & "-" & CStr(SeqIndex)))
-                    Exit Sub
+                    Return False
                 End If
                 LocalSeqDatabase.DatabaseClose()
                 LocalSeqDatabase = NewDb
             End If
             SeqViewFirstRec = LocalSeqDatabase.FirstRecGet(0, Ier)
-            SeqViewDatabaseName = SeqDbName
+            SeqViewDatabaseName = LocalSeqDatabase.DatabaseName
             SeqViewSeqIndex = Math.Max(SeqViewFirstRec.StartSeqIndex, Math.Min(SeqIndex, SeqViewFirstRec.EndSeqIndex))
             DatesUpdatedFlag = False
             UpdateDisplay()
+            Return True
         Catch ex As Exception
             ExceptionMessage(ex, "")
         End Try
-    End Sub
+        Return False
+    End Function
 
     ''' <summary>
     ''' Reads the current sequence again and shows its text, dates, parse state and attributes.
@@ -156,6 +170,7 @@ Partial Friend Class frmSeqView
         Try
             Dim Ier As SeqIoRoutX.EnumSeqIoError
             MeSeqIdStr = SeqViewDatabaseName & "-" & CStr(SeqViewSeqIndex)
+            ShownSeqIndex = SeqViewSeqIndex
             SeqViewSeqRec = LocalSeqDatabase.DataRecGet(SeqViewSeqIndex, Ier, 1)
             If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then
                 RichTextBox1.Text = SeqIoRoutX.SeqReadErrorText(Ier, MeSeqIdStr)

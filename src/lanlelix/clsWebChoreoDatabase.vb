@@ -332,7 +332,8 @@ Friend Class clsWebChoreoDatabase
             TableCreator = New clsTableCreator
             TableCreator.TableOpen(dbs, TABLE_CHOREO, False)
 
-            TableCreator.AddPrimaryKey(CHOREO_CHOREO_ID, 0)
+            ' The key is the web record id, which PutRec writes, so it is no AutoNumber.
+            TableCreator.AddPrimaryKey(CHOREO_CHOREO_ID, TcPrimaryKeyType.LongInteger)
 
             TableCreator.AddField(CHOREO_TEXT, TcDataType.Memo, 0, -1)
             TableCreator.AddField(CHOREO_COMMENTS, TcDataType.Memo, 1, -1)

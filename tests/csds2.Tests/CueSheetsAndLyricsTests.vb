@@ -186,20 +186,35 @@ Public Class CueSheetsAndLyricsTests
     End Sub
 
     ' Runs Work on an STA thread with a message loop of its own (the windows' timers need one).
+    ' A message box that opens meanwhile is closed, as a user would; none may report an exception.
     Private Shared Sub RunSta(ByVal Work As Action)
         Dim Failure As Exception = Nothing
-        Dim Worker As New Threading.Thread(Sub()
-                                               Try
-                                                   Work()
-                                               Catch ex As Exception
-                                                   Failure = ex
-                                               End Try
-                                           End Sub)
+        Dim Seen As New List(Of String)
+        Dim Worker As New Threading.Thread(
+            Sub()
+                Try
+                    Dim Watch As New Timer With {.Interval = 200}
+                    AddHandler Watch.Tick,
+                        Sub()
+                            For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                If F.GetType.Name <> "MessageBoxForm" Then Continue For
+                                Seen.Add(F.Text)
+                                F.Close()
+                            Next
+                        End Sub
+                    Watch.Start()
+                    Work()
+                    Watch.Stop()
+                Catch ex As Exception
+                    Failure = ex
+                End Try
+            End Sub)
         Worker.SetApartmentState(Threading.ApartmentState.STA)
         Worker.IsBackground = True
         Worker.Start()
         Assert.True(Worker.Join(60000), "the work did not return")
         Assert.Null(Failure)
+        Assert.DoesNotContain(Seen, Function(Caption) Caption.StartsWith("Exception"))
     End Sub
 
     Private Shared Sub PumpUntil(ByVal Done As Func(Of Boolean))
@@ -271,6 +286,27 @@ Public Class CueSheetsAndLyricsTests
                    Assert.Contains("darling", Frm.rtfPreview.Text)
                    Frm.Close()
                    PumpUntil(Function() Not Csds2X.LyricsDatabaseLoadedFlag)
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub TheRoundCueSheetWindowListsFindsAndPreviews()
+        RoundCueRoutX.RoundCueDatabaseVerify()
+        Dim Failed As Boolean
+        Dim Dbs As DAO.Database = DatabaseRout2X.MdbDatabaseOpen(RoundCueRoutX.RoundCueDatabasePathname(), Failed)
+        DatabaseRout2X.SqlExecute(Dbs, "INSERT INTO RoundsTable (Title, Phase, Full, CueSheet) VALUES ('Waltz Away', 3, -1, 'INTRO wait 2 meas')", 0)
+        DatabaseRout2X.SqlExecute(Dbs, "INSERT INTO RoundsTable (Title, Phase, Full, CueSheet) VALUES ('Cha Cha Time', 4, 0, 'PART A fwd lock')", 0)
+        DatabaseRout2X.MdbDatabaseClose(Dbs)
+        RunSta(Sub()
+                   RoundCueRoutX.RoundCueDatabaseShow()
+                   Dim Frm As frmRoundCueSheetDatabase = Csds2X.FormRoundCueDatabase
+                   Assert.True(Csds2X.RoundCueDatabaseLoadedFlag)
+                   Assert.Equal(2, Frm.ListView1.Items.Count)
+                   Assert.Equal("Cha Cha Time", Frm.ListView1.Items(0).SubItems(1).Text)
+                   Assert.Contains("fwd lock", Frm.rtfPreview.Text)
+                   Frm.LoadData(Frm.FindText("WAIT 2", Frm.SelectedRoundsId))
+                   Assert.Contains("INTRO wait 2 meas", Frm.rtfPreview.Text)
+                   Frm.Close()
+                   PumpUntil(Function() Not Csds2X.RoundCueDatabaseLoadedFlag)
                End Sub)
     End Sub
 

@@ -9,6 +9,8 @@ Public Class HelpAndChestViewTests
 
     Private ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "helptest-" & Guid.NewGuid().ToString("N"))
 
+    Private ReadOnly SaveHtmlTempFolder As String = CSDS1.HtmlTempFolder
+
     Public Sub New()
         IO.Directory.CreateDirectory(Folder)
         CSDS1.MdbFolder = Folder
@@ -16,6 +18,7 @@ Public Class HelpAndChestViewTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        CSDS1.HtmlTempFolder = SaveHtmlTempFolder
         IO.Directory.Delete(Folder, True)
     End Sub
 
@@ -74,7 +77,7 @@ Public Class HelpAndChestViewTests
                    VF.dbs = Dbs
                    VF.InitialUniqueId = 42
                    VF.Show()
-                   PumpUntil(Function() VF.TreeView1.SelectedNode IsNot Nothing)
+                   PumpUntil(Function() VF.TreeView1.SelectedNode IsNot Nothing AndAlso VF.TreeView1.SelectedNode.Name = "Child42")
                    Assert.Equal("Child42", VF.TreeView1.SelectedNode.Name)
                    Dim Root As TreeNode = VF.TreeView1.Nodes("html")
                    Assert.Equal(2, Root.Nodes.Count)
@@ -151,5 +154,34 @@ Public Class HelpAndChestViewTests
                    F2.ShowDialog()
                    Assert.Equal(XgExportType.NONE, F2.ExportType)
                End Sub)
+    End Sub
+
+    <Fact> Public Sub TheChestDefinitionsWindowShowsALevelIndexAndSearches()
+        CSDS1.AbbrevFolder = Folder
+        Csds2X.ListDatabase = New clsListDatabase
+        Csds2X.ListDatabase.DatabaseOpen(0)
+        Dim Cc As New clsEllavanChestDatabase
+        For Each P As String() In {New String() {"index_plus.php", "- Plus Index", "<P>Plus calls</P>"}, New String() {"swing_thru.php", "Swing Thru", "<P>Turn half by the right</P>"}}
+            Dim R As New EllavanChestDefX.EllavanChestRecord
+            R.Initialize()
+            R.PhpFilename = P(0) : R.CallName = P(1) : R.EnglishText = P(2)
+            Assert.True(Cc.WriteRec(R) > 0)
+        Next
+        Cc.MyDispose()
+        RunSta(Sub()
+                   EllavanChestDefX.EllavanChestDefNewWindow(-1, 0)
+                   Dim F As frmEllavanChestDefinitions = Application.OpenForms.OfType(Of frmEllavanChestDefinitions)().Single()
+                   Assert.Equal("Ellavan Chest Definitions", F.Text) ' nothing chosen yet: the index links
+                   F.comboLevel.SelectedIndex = 0 ' Mainstream: no index page here
+                   Assert.Equal(0, F.comboCallConcept.Items.Count)
+                   F.comboLevel.SelectedIndex = 1
+                   Assert.Equal("Plus Index", F.comboCallConcept.Text)
+                   Assert.Equal("Ellavan Chest Definitions  -  Plus Index", F.Text)
+                   F.txtFind.Text = "by the RIGHT"
+                   F.cmdFindGo.PerformClick()
+                   Assert.Equal("Ellavan Chest Definitions  -  Search: by the RIGHT", F.Text)
+                   F.Close()
+               End Sub)
+        Csds2X.ListDatabase.DatabaseClose()
     End Sub
 End Class

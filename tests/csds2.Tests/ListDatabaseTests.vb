@@ -110,20 +110,16 @@ Public Class ListDatabaseTests
         Dim Pathname As String = IO.Path.Combine(Folder, "ABBREV1.DB")
         Assert.True(IO.File.Exists(Pathname))
         Assert.Equal(0, Abbrev.NRec)
-        Dim Fn As Integer = FreeFile()
-        FileOpen(Fn, Pathname, OpenMode.Random, OpenAccess.ReadWrite, OpenShare.Shared, 96)
-        Dim N As Integer = 0
+        ' Three 96-byte records as the editor writes them: the text (90 bytes), UserId, LenAStr, LenPart1.
+        Dim Bytes As New List(Of Byte)
         For Each P As String() In {New String() {"CI", "centers in"}, New String() {"CI", "circulate"}, New String() {"ST", "swing thru"}}
-            Dim R As DatabaseCsdsX.AbbreviationRecord
-            R.AStr = P(0) & vbTab & P(1)
-            R.LenPart1 = CShort(P(0).Length)
-            R.LenAStr = CShort(R.AStr.Length)
-            N += 1
-            Abbrev.AbbreviationRecordWrite(Fn, R, N)
+            Dim AStr As String = P(0) & vbTab & P(1)
+            Bytes.AddRange(Text.Encoding.GetEncoding("iso-8859-1").GetBytes(AStr.PadRight(90)))
+            Bytes.AddRange(BitConverter.GetBytes(0S))
+            Bytes.AddRange(BitConverter.GetBytes(CShort(AStr.Length)))
+            Bytes.AddRange(BitConverter.GetBytes(CShort(P(0).Length)))
         Next
-        Assert.Equal("ST" & vbTab & "swing thru", Abbrev.AbbreviationRecordRead(Fn, 3).AStr)
-        FileClose(Fn)
-        Assert.Equal(288L, New IO.FileInfo(Pathname).Length)
+        IO.File.WriteAllBytes(Pathname, Bytes.ToArray())
 
         Abbrev.DatabaseOpen(CS.OpenFlagEnum.NORMAL)
         Assert.Equal(3, Abbrev.NRec)

@@ -1,14 +1,17 @@
 Imports System.Windows.Forms
 Imports csds2
 
-' Sequences: the kinds of sequence database, the call-type names, and the job "type a sequence
-' into a new database and print the print list to a text file" (jobs Q3, Q12).
+' Sequences: the kinds of sequence database, the call-type names, and the jobs "type a sequence
+' into a new database in the text editor" (Q3/Q4), "view it and the next one" (Q6) and "print the
+' print list to a text file" (Q12).
 Public Class SequenceTests
     Implements IDisposable
 
     Private ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "seqtest-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly SaveSeqFolder As String = CSDS1.SeqFolder
     Private ReadOnly SaveAppDataFolder As String = AppDataFolderX.AppDataFolder
+    Private ReadOnly SaveMdbFolder As String = CSDS1.MdbFolder
+    Private ReadOnly SaveAbbrevFolder As String = CSDS1.AbbrevFolder
 
     Public Sub New()
         IO.Directory.CreateDirectory(Folder)
@@ -19,6 +22,8 @@ Public Class SequenceTests
     Public Sub Dispose() Implements IDisposable.Dispose
         CSDS1.SeqFolder = SaveSeqFolder
         AppDataFolderX.AppDataFolder = SaveAppDataFolder
+        CSDS1.MdbFolder = SaveMdbFolder
+        CSDS1.AbbrevFolder = SaveAbbrevFolder
         Try
             IO.Directory.Delete(Folder, True)
         Catch ex As IO.IOException
@@ -41,65 +46,188 @@ Public Class SequenceTests
     End Sub
 
     <Fact> Public Sub ATypedSequenceIsSavedAndPrintedToATextFile()
-        Dim Failure As Exception = Nothing
         Dim OutFile As String = IO.Path.Combine(Folder, "out.txt")
+        Dim Seen As List(Of String) = RunJob(
+            Sub(Keep)
+                MakeDatabase("Heads square thru 4" & vbCrLf & "Swing thru")
+                Dim Ier As SeqIoRoutX.EnumSeqIoError
+                Assert.Equal("Heads square thru 4" & vbCrLf & "Swing thru",
+                             SeqRecordRoutX.SeqRecordToSeqText(SeqIoRoutX.SeqDbDataRecGet("QTEST", 1, 1, Ier)))
+                ' A new sequence goes into the print list.
+                Assert.True(Csds2X.SeqPrintList.ItemIsInList("QTEST", 1))
+                Dim Frm As New frmSeqPrint
+                Keep(Frm)
+                Frm.Show()
+                Frm.optFormatOneTextFile.Checked = True
+                CheckBoxRoutX.CheckBoxSetValue(Frm.chkDoubleSpace, False)
+                CheckBoxRoutX.CheckBoxSetValue(Frm.chkOnlyProofed, False)
+                Frm.txtOutputPathname.Text = OutFile
+                Frm.cmdPrint.PerformClick()
+                Frm.Close()
+            End Sub)
+        Assert.Equal(New String() {"QTEST-1", "Heads square thru 4", "Swing thru", ""}, IO.File.ReadAllLines(OutFile))
+        ' The program offered to open the file it wrote.
+        Assert.Contains("frmMyMsgBox2", Seen)
+    End Sub
+
+    ' A new database QTEST with sequence 1 holding Text (on the thread that runs the job).
+    Private Sub MakeDatabase(ByVal Text As String)
+        Csds2X.SeqDatabaseList = New clsSeqDatabaseList
+        Csds2X.SeqPrintList = New clsPrintList
+        Csds2X.SeqPrintList.Init(8)
+        Csds2X.SeqPrintList.OpenIt(IO.Path.Combine(Folder, "PrintList.dat"))
+        Dim Ier As SeqIoRoutX.EnumSeqIoError
+        SeqDbRoutX.SeqDatabaseCreate2("qtest", "Test sequences", Ier, 1)
+        Assert.Equal(SeqIoRoutX.EnumSeqIoError.SUCCESS, Ier)
+        Csds2X.SeqDatabaseList.Refresh()
+        Dim SeqIndex As Integer
+        Dim ErrorFlag As Boolean
+        SEQEDITX.SeqEditCreateNewSequence("QTEST", SeqIndex, ErrorFlag)
+        Assert.False(ErrorFlag)
+        Assert.Equal(1, SeqIndex)
+        Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet("QTEST", SeqIndex, 1, Ier)
+        SeqRecordRoutX.SeqRecordInsertText(R, Text)
+        SeqIoRoutX.SeqDbDataRecPut("QTEST", SeqIndex, R)
+    End Sub
+
+    ' Runs Job on an STA thread whose timer closes every other window (answering its question
+    ' with No or Cancel), and returns the names of the windows closed.
+    Private Function RunJob(ByVal Job As Action(Of Func(Of Form, Boolean))) As List(Of String)
         Dim Seen As New List(Of String)
+        Dim Failure As Exception = Nothing
         Dim Worker As New Threading.Thread(
             Sub()
+                Dim Mine As Form = Nothing
+                Dim Watch As New Timer With {.Interval = 100}
+                AddHandler Watch.Tick,
+                    Sub()
+                        For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+                            If F Is Mine Then Continue For
+                            Seen.Add(F.Name)
+                            F.Close()
+                        Next
+                    End Sub
+                Watch.Start()
                 Try
-                    Csds2X.SeqDatabaseList = New clsSeqDatabaseList
-                    Csds2X.SeqPrintList = New clsPrintList
-                    Csds2X.SeqPrintList.Init(8)
-                    Csds2X.SeqPrintList.OpenIt(IO.Path.Combine(Folder, "PrintList.dat"))
-                    Dim Ier As SeqIoRoutX.EnumSeqIoError
-                    SeqDbRoutX.SeqDatabaseCreate2("qtest", "Test sequences", Ier, 1)
-                    Assert.Equal(SeqIoRoutX.EnumSeqIoError.SUCCESS, Ier)
-                    Csds2X.SeqDatabaseList.Refresh()
-
-                    ' A new sequence goes one past the end, then its text is stored.
-                    Dim SeqIndex As Integer
-                    Dim ErrorFlag As Boolean
-                    SEQEDITX.SeqEditCreateNewSequence("QTEST", SeqIndex, ErrorFlag)
-                    Assert.False(ErrorFlag)
-                    Assert.Equal(1, SeqIndex)
-                    Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet("QTEST", SeqIndex, 1, Ier)
-                    SeqRecordRoutX.SeqRecordInsertText(R, "Heads square thru 4" & vbCrLf & "Swing thru")
-                    SeqIoRoutX.SeqDbDataRecPut("QTEST", SeqIndex, R)
-                    Assert.Equal("Heads square thru 4" & vbCrLf & "Swing thru",
-                                 SeqRecordRoutX.SeqRecordToSeqText(SeqIoRoutX.SeqDbDataRecGet("QTEST", 1, 1, Ier)))
-                    Assert.True(Csds2X.SeqPrintList.ItemIsInList("QTEST", 1))
-
-                    ' Print the print list to one text file; the "open the file?" question is declined.
-                    Dim Frm As New frmSeqPrint
-                    Dim Watch As New Timer With {.Interval = 100}
-                    AddHandler Watch.Tick,
-                        Sub()
-                            For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                If F Is Frm Then Continue For
-                                Seen.Add(F.Name)
-                                F.Close()
-                            Next
-                        End Sub
-                    Frm.Show()
-                    Frm.optFormatOneTextFile.Checked = True
-                    CheckBoxRoutX.CheckBoxSetValue(Frm.chkDoubleSpace, False)
-                    CheckBoxRoutX.CheckBoxSetValue(Frm.chkOnlyProofed, False)
-                    Frm.txtOutputPathname.Text = OutFile
-                    Watch.Start()
-                    Frm.cmdPrint.PerformClick()
-                    Watch.Stop()
-                    Frm.Close()
+                    Job(Function(F As Form)
+                            Mine = F
+                            Return True
+                        End Function)
                 Catch ex As Exception
                     Failure = ex
                 End Try
+                Watch.Stop()
+                Watch.Dispose()
+                ' Windows left undisposed must be finalized while the display is still open.
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
             End Sub)
         Worker.SetApartmentState(Threading.ApartmentState.STA)
         Worker.IsBackground = True
         Worker.Start()
-        Assert.True(Worker.Join(120000), "printing did not return")
+        Assert.True(Worker.Join(120000), "the job did not return")
         Assert.Null(Failure)
-        Dim Lines() As String = IO.File.ReadAllLines(OutFile)
-        Assert.Equal(New String() {"QTEST-1", "Heads square thru 4", "Swing thru", ""}, Lines)
+        Return Seen
+    End Function
+
+    <Fact> Public Sub ASequenceTypedInTheTextEditorIsSaved()
+        Dim Shown As String = String.Empty
+        CSDS1.MdbFolder = Folder
+        CSDS1.AbbrevFolder = Folder
+        Dim KeepCapFlag As Boolean = CSDS1.ConsistentCapitalizationFlag
+        Dim KeepFormatFlag As Boolean = CSDS1.ConsistentFormatFlag
+        CSDS1.ConsistentCapitalizationFlag = False
+        CSDS1.ConsistentFormatFlag = True
+        Try
+            RunJob(Sub(Keep)
+                       Csds2X.ListDatabase = New clsListDatabase
+                       Csds2X.ListDatabase.DatabaseOpen(0)
+                       If Csds2X.AbbreviationDatabase Is Nothing Then Csds2X.AbbreviationDatabase = New clsAbbreviationDatabase
+                       If Csds2X.SeqHistory Is Nothing Then Csds2X.SeqHistory = New clsHistory
+                       MakeDatabase("Heads square thru 4" & vbCrLf & "Swing thru")
+                       Dim Frm As New frmSeqEditText With {.SeqDbName = "QTEST", .SeqIndex = 1, .OptionMask = 7}
+                       Keep(Frm)
+                       Dim Stage As Integer = 0
+                       Dim Act As New Timer With {.Interval = 300}
+                       AddHandler Act.Tick,
+                           Sub()
+                               If Not Frm.Visible Then Exit Sub
+                               Stage += 1
+                               If Stage = 1 Then
+                                   ' A display with no window manager activates no window, so the
+                                   ' first activation is raised here.
+                                   Frm.GetType().GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Frm, New Object() {EventArgs.Empty})
+                                   Shown = Frm.RichTextBox1.Text
+                                   Frm.RichTextBox1.Text = "Heads  square thru 4" & vbCrLf & "Swing thru" & vbCrLf & "Allemande left"
+                                   Frm.mnuEditSaveChanges.PerformClick()
+                               Else
+                                   Frm.Close()
+                               End If
+                           End Sub
+                       Act.Start()
+                       Frm.ShowDialog()
+                       Act.Stop()
+                       Act.Dispose()
+                       Frm.Dispose()
+                       Csds2X.ListDatabase.DatabaseClose()
+                   End Sub)
+        Finally
+            CSDS1.ConsistentCapitalizationFlag = KeepCapFlag
+            CSDS1.ConsistentFormatFlag = KeepFormatFlag
+        End Try
+        Assert.Equal("Heads square thru 4" & vbLf & "Swing thru", Shown.Replace(vbCrLf, vbLf))
+        Dim Ier As SeqIoRoutX.EnumSeqIoError
+        ' Saved as typed, with the doubled space made single (consistent formatting).
+        Assert.Equal("Heads square thru 4" & vbCrLf & "Swing thru" & vbCrLf & "Allemande left",
+                     SeqRecordRoutX.SeqRecordToSeqText(SeqIoRoutX.SeqDbDataRecGet("QTEST", 1, 1, Ier)))
+    End Sub
+
+    <Fact> Public Sub ASequenceIsViewedAndTheNextOneShown()
+        Dim Shown As New List(Of String)
+        CSDS1.MdbFolder = Folder
+        CSDS1.AbbrevFolder = Folder
+        ' No dates database here, so the viewer shows no dates.
+        RegistryX.RegistryWriteBoolean("SeqViewDisplayDates", False)
+        RunJob(Sub(Keep)
+                   Csds2X.ListDatabase = New clsListDatabase
+                   Csds2X.ListDatabase.DatabaseOpen(0)
+                   If Csds2X.SeqHistory Is Nothing Then Csds2X.SeqHistory = New clsHistory
+                   MakeDatabase("Heads square thru 4" & vbCrLf & "Swing thru")
+                   Dim SeqIndex As Integer, ErrorFlag As Boolean, Ier As SeqIoRoutX.EnumSeqIoError
+                   SEQEDITX.SeqEditCreateNewSequence("QTEST", SeqIndex, ErrorFlag)
+                   Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet("QTEST", SeqIndex, 1, Ier)
+                   SeqRecordRoutX.SeqRecordInsertText(R, "Sides pass the ocean")
+                   SeqIoRoutX.SeqDbDataRecPut("QTEST", SeqIndex, R)
+                   Dim Frm As New frmSeqView With {.SeqViewDatabaseName = "QTEST", .SeqViewSeqIndex = 1}
+                   Keep(Frm)
+                   Dim Stage As Integer = 0
+                   Dim Act As New Timer With {.Interval = 300}
+                   AddHandler Act.Tick,
+                       Sub()
+                           If Not Frm.Visible Then Exit Sub
+                           Stage += 1
+                           If Stage = 1 Then
+                               Frm.GetType().GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Frm, New Object() {EventArgs.Empty})
+                               Shown.Add(Frm.Text & vbLf & Frm.RichTextBox1.Text)
+                               Frm.mnuNextSeq.PerformClick()
+                               Shown.Add(Frm.Text & vbLf & Frm.RichTextBox1.Text)
+                           Else
+                               Frm.Close()
+                           End If
+                       End Sub
+                   Act.Start()
+                   Frm.ShowDialog()
+                   Act.Stop()
+                   Act.Dispose()
+                   Frm.Dispose()
+                   Csds2X.ListDatabase.DatabaseClose()
+               End Sub)
+        Assert.Equal(2, Shown.Count)
+        Assert.StartsWith("QTEST-1", Shown(0))
+        Assert.Contains("Heads square thru 4", Shown(0))
+        Assert.Contains("Swing thru", Shown(0))
+        Assert.StartsWith("QTEST-2", Shown(1))
+        Assert.Contains("Sides pass the ocean", Shown(1))
     End Sub
 
 End Class

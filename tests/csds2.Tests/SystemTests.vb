@@ -17,7 +17,7 @@ Public Class SystemTests
                     AddHandler Watch.Tick,
                         Sub()
                             For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                If F Is csds2.My.MyProject.Forms.frmMain Then Continue For
+                                If TypeOf F Is frmMain Then Continue For
                                 Seen.Add(F.Name)
                                 F.Close()
                             Next

@@ -21,7 +21,14 @@ Public Class WebTests
         L.Start()
         Port = CType(L.LocalEndpoint, Net.IPEndPoint).Port
         L.Stop()
-        Dim Script As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", "WebServer", "webserver.py"))
+        Dim Script As String = ""
+        For Each Start As String In {AppDomain.CurrentDomain.BaseDirectory, IO.Path.GetDirectoryName(SourcePath())}
+            Dim D As IO.DirectoryInfo = New IO.DirectoryInfo(Start)
+            Do While D IsNot Nothing AndAlso Script.Length = 0
+                If IO.File.Exists(IO.Path.Combine(D.FullName, "stubs", "WebServer", "webserver.py")) Then Script = IO.Path.Combine(D.FullName, "stubs", "WebServer", "webserver.py")
+                D = D.Parent
+            Loop
+        Next Start
         Server = Process.Start(New ProcessStartInfo("/usr/bin/python3", """" & Script & """ """ & Store & """ " & Port) With {.UseShellExecute = False, .RedirectStandardError = True})
         Dim Until As Date = Now.AddSeconds(10)
         Do
@@ -30,12 +37,17 @@ Public Class WebTests
                 End Using
                 Exit Do
             Catch ex As Net.Sockets.SocketException
+                If Server.HasExited Then Throw New Exception("stand-in server: " & Server.StandardError.ReadToEnd)
                 If Now > Until Then Throw
                 Threading.Thread.Sleep(100)
             End Try
         Loop
         RegistryX.RegistryWriteString(WebMiscRout.REG_WEB_STAND_IN, "127.0.0.1:" & Port)
     End Sub
+
+    Private Shared Function SourcePath(<Runtime.CompilerServices.CallerFilePath> Optional ByVal Path As String = "") As String
+        Return Path
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         RegistryX.RegistryWriteString(WebMiscRout.REG_WEB_STAND_IN, "")
