@@ -72,7 +72,13 @@ Partial Class frmCurrentPosition
                 Dim Rec As DatabaseCsdsX.SeqRecord = SeqIoRoutX.SeqDbDataRecGet(SeqDbName, SeqIndex, 5, Ier)
                 If Ier = SeqIoRoutX.EnumSeqIoError.SUCCESS Then
                     SdFormatFlag = (Rec.FlagMask And SEQ_SD_STYLE_BIT) <> 0
-                    Dim All() As String = MeCopySeqTextIntoArray(SeqRecordToSeqText(Rec))
+                    ' As the display shows it: no formatting characters, formation markers drawn as pictures.
+                    Dim RecLines As New List(Of String)
+                    For Each L As String In SeqRecordToSeqText(Rec).Replace(vbCr, "").Split(CChar(vbLf))
+                        SeqLineRemoveFormatting(L)
+                        If L.Trim <> "(#formation#)" Then RecLines.Add(L)
+                    Next
+                    Dim All() As String = MeCopySeqTextIntoArray(String.Join(vbLf, RecLines))
                     ' The record is shown when the clicked text is its beginning (it was not edited since).
                     Dim Fits As Boolean = All.Length >= Clicked.Length
                     For I As Integer = 1 To Clicked.Length - 1

@@ -18,8 +18,8 @@ Partial Friend Class frmMain
         End Try
     End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
-        ' The start waits for the first activation, so the window is on the screen while it runs.
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
+        ' The start waits for the window to show (Shown; Activated where a window manager gives focus), so the window is on the screen while it runs.
         If ThisFormFtt Then
             ThisFormFtt = False
             TimerLoadWaitedTime = 0

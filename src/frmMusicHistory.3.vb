@@ -9,6 +9,7 @@ Partial Friend Class frmMusicHistory
             FormLoadIpFlag = True
             SetPictureRout.FormSetIcon(Me, 44)
             MusicControl1.Initialize()
+            ToolbarInitialize()
             NowPlayingControl1.Visible = False
             InProgressControl1.ViaFormLoad()
             panelCheckboxes.BackColor = Color.Transparent

@@ -150,4 +150,62 @@ Public Class SystemTests
         Assert.Equal(NImages, IO.Directory.GetFiles(IO.Path.Combine(CSDS1.OutputFolder, "Icons"), "Icon_*.ico").Length)
         Assert.NotEmpty(Seen)
     End Sub
+    ' The Preferences job (S1) from the Music menu, with what the start sets up behind the licence
+    ' check: the window opens on Music (1), and a changed option is used and stored on close.
+    <Fact> Public Sub MusicPreferencesStoreAChangedSetting()
+        Dim Folder As String = NewFolder()
+        Dim SaveMdb As String = CSDS1.MdbFolder, SaveSeq As String = CSDS1.SeqFolder
+        CSDS1.MdbFolder = Folder : CSDS1.SeqFolder = Folder
+        AppDataFolderX.AppDataFolder = Folder & "\"
+        Dim TabShown As Integer = -1
+        Dim Before As Boolean
+        Try
+            DatabaseSchemaX.DatabaseSchemaCreateMissing(Folder)
+            Csds2X.DatesDatabase = New clsDatesDatabase
+            Csds2X.MusicDatabase = New clsMusicDatabase
+            Csds2X.MusicDatabase.Init(True)
+            Csds2X.SeqDatabaseList = New clsSeqDatabaseList
+            Csds2X.TipTimer = New clsTipTimer
+            Before = CSDS1.MusicSettings.DisplayOnMainFlag
+            Dim Seen As New List(Of String)
+            Dim Failure As Exception = Nothing
+            Dim Worker As New Threading.Thread(
+                Sub()
+                    Try
+                        Dim Watch As New Timer With {.Interval = 200}
+                        AddHandler Watch.Tick,
+                            Sub()
+                                For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                    If TypeOf F Is frmMain Then Continue For
+                                    Seen.Add(F.Name)
+                                    Dim P As frmPreferences = TryCast(F, frmPreferences)
+                                    If P IsNot Nothing Then
+                                        ' Xvfb has no window manager to activate the window.
+                                        P.GetType().GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(P, New Object() {EventArgs.Empty})
+                                        TabShown = P.TabControl1.SelectedIndex
+                                        P.chkMusicMain.Checked = Not P.chkMusicMain.Checked
+                                    End If
+                                    F.Close()
+                                Next
+                            End Sub
+                        Watch.Start()
+                        csds2.My.MyProject.Forms.frmMain.mnuMusicPreferences.PerformClick()
+                        Watch.Stop()
+                    Catch ex As Exception
+                        Failure = ex
+                    End Try
+                End Sub)
+            Worker.SetApartmentState(Threading.ApartmentState.STA)
+            Worker.IsBackground = True
+            Worker.Start()
+            Assert.True(Worker.Join(60000), "Preferences did not close")
+            Assert.Null(Failure)
+            Assert.Equal(New List(Of String) From {"frmPreferences"}, Seen)
+            Assert.Equal(10, TabShown)
+            Assert.Equal(Not Before, CSDS1.MusicSettings.DisplayOnMainFlag)
+            Assert.Equal(Not Before, RegistryX.RegistryReadBoolean(IniFileX.REG_MUSIC_MAIN_FLAG, Before))
+        Finally
+            CSDS1.MdbFolder = SaveMdb : CSDS1.SeqFolder = SaveSeq
+        End Try
+    End Sub
 End Class
