@@ -6,6 +6,8 @@ Module MixerRout2X
 
     Private MixerOpenFlag As Boolean
     Private MixerMuteFlag As Boolean
+    ' The master volume as the player's mixer slider sets it.
+    Public MyMixerVolume As Integer
 
     Public Sub MyMixerOpen()
         MixerOpenFlag = True

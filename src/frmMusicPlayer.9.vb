@@ -393,6 +393,7 @@ Partial Friend Class frmMusicPlayer
         Try
             txtLoopStartTime.Text = MeLoopTimeToMask(SoundLoopStartTimeSec)
             txtLoopEndTime.Text = MeLoopTimeToMask(SoundLoopEndTimeSec)
+            MeLoopSpinShowAll()
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
         End Try

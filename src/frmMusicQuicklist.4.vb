@@ -10,6 +10,8 @@ Partial Friend Class frmMusicQuicklist
             ThisFormFtt = True
             SetPictureRout.FormSetIcon(Me, 41)
             MusicControl1.Initialize()
+            MeJoinHandlers()
+            ToolbarInitialize()
             FilterButtonInitializeControlArrays()
             NowPlayingControl1.Visible = False
             lblFilter.Text = "All"

@@ -15,8 +15,9 @@ Public Class StartTests
                     Dim Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "csdsT" & Environment.TickCount Mod 100000)
                     IO.Directory.CreateDirectory(Folder)
                     RegistryX.RegistryWriteString(AppDataFolderX.REG_APP_DATA_FOLDER, Folder)
+                    ' frmMain is made but not shown: shown, its timerLoad would run the same start and end
+                    ' the program (CsdsAbort) when the key is refused.
                     Dim Main As frmMain = csds2.My.MyProject.Forms.frmMain
-                    Main.Show()
                     Dim Watch As New Timer With {.Interval = 100}
                     AddHandler Watch.Tick,
                         Sub()
