@@ -178,6 +178,7 @@ Module CSDSINITX
         MeStep(W, Sub() MusicX.MusicInitSoundFileType())
         MeStep(W, Sub() MyMsgBox2X.InitializeMmb2Me(frmMain.PictureCsds32.Image))
         MeStep(W, Sub() LISTVIEWX.ListViewColorRegistryRead())
+        MeStep(W, Sub() SystemSettingsX.SdFormationRegistryRead())
     End Sub
 
     ' Run from a portable (USB) drive: the drive letter of the program replaces the one stored in

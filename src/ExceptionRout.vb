@@ -14,6 +14,7 @@ Module ExceptionRout
                 Msg &= vbCrLf & vbCrLf & "Routine: " & ex.TargetSite.DeclaringType.Name & "." & ex.TargetSite.Name
             End If
             If Not String.IsNullOrEmpty(ex.StackTrace) Then Msg &= vbCrLf & vbCrLf & ex.StackTrace
+            SystemToolsX.ErrorLogAppend(Msg)
             NetMisc.SplashScreenClose()
             MsgBox(Msg, MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "Exception - " & ex.GetType.Name)
         Catch

@@ -81,6 +81,8 @@ Module MYMSGBOXX
                     .MessageStr = If(MessageStr, "")
                     .PromptStr = If(PromptStr, "")
                     .RegistryHeader = If(RegistryHeader, "")
+                    ' A message in RTF (the status report) is shown as RTF: frmMyMsgBox's bit &H4000.
+                    If .MessageStr.StartsWith("{\rtf") Then OptionMaskOne = OptionMaskOne Or &H4000
                     .OptionMaskOne = MeShort(OptionMaskOne)
                     .OptionMaskTwo = MeShort(OptionMaskTwo)
                     .OptionMaskThree = MeShort(OptionMaskThree)

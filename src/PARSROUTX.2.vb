@@ -231,6 +231,9 @@ Partial Module PARSROUTX
             Dim DFileSpec As String
             DFileSpec = FileRoutX.FolderAndFilename(CSDS1.ParseFolder, "SQPARSE.DAT")
 
+            '**** A new data folder gets the plainest parse database (see ParseDatabaseCreate)
+            ParseDatabaseCreate(DFileSpec)
+
             '**** Check that it's downloaded and updated
             Dim DownloadOptionMask As Short
             Dim CompletionCode As DownloadIfRequiredX.EnumDlir

@@ -51,6 +51,30 @@ Partial Module PARSROUTX
     End Sub
 
     ''' <summary>
+    ''' A missing or empty parse database becomes the plainest one ParseDatabaseOpen takes: the
+    ''' SIZE_OF_TT records its search tree needs, blank (no text, no handles), for the parse
+    ''' database editor to fill.
+    ''' </summary>
+    Private Sub ParseDatabaseCreate(ByVal DFileSpec As String)
+        Try
+            If System.IO.File.Exists(DFileSpec) AndAlso New System.IO.FileInfo(DFileSpec).Length > 0 Then Exit Sub
+            Dim FileUnit As Integer
+            Dim FileErrorFlag As Boolean
+            FileRoutX.OpenFile(DFileSpec, FileUnit, 1, LEN_PARSE_RECORD, FileErrorFlag, 0)
+            If FileErrorFlag Then Exit Sub
+            Dim Rec As New ParseRecord
+            Rec.Initialize()
+            Rec.Text = "" : Rec.Unused = ""
+            For IRec As Integer = 1 To SIZE_OF_TT
+                ParseRecordWriteByFileUnitAndRecIndex(FileUnit, Rec, IRec)
+            Next IRec
+            FileClose(FileUnit)
+        Catch ex As Exception
+            Call ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' An upgrade file SQPARSE.UPG beside the parse database that is newer than it replaces it,
     ''' and is then deleted. Runs before the database is opened.
     ''' </summary>

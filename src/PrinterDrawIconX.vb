@@ -27,8 +27,14 @@ Module PrinterDrawIconX
     Dim Fill() As Color = {Color.White, Color.Red, Color.LimeGreen, Color.RoyalBlue, Color.Gold, _
                            Color.Orange, Color.MediumPurple, Color.Cyan, Color.HotPink}
     For i As Integer = 1 To 8
-      If Scheme = 1 Then
+      ' Schemes as Preferences names its buttons: 0 pastel A, 1 standard, 2 pastel B, 3 black and white.
+      If Scheme = 3 Then
         PdfFillColor(i) = Color.White
+        PdfTextColor(i) = Color.Black
+      ElseIf Scheme = 0 OrElse Scheme = 2 Then
+        Dim Keep As Integer = If(Scheme = 0, 50, 30) ' percent of the standard colour kept
+        Dim C As Color = Fill(i)
+        PdfFillColor(i) = Color.FromArgb(255 - (255 - C.R) * Keep \ 100, 255 - (255 - C.G) * Keep \ 100, 255 - (255 - C.B) * Keep \ 100)
         PdfTextColor(i) = Color.Black
       Else
         PdfFillColor(i) = Fill(i)

@@ -1,6 +1,7 @@
 ''' <summary>
 ''' The Sequence - Tools jobs that work through whole databases: consistent capitalization (Q16),
-''' duplicate sequences (Q17) and sequences above their database's level (Q19).
+''' duplicate sequences (Q17), optimizing (Q18), sequences above their database's level (Q19) and
+''' moving them (Q14).
 ''' </summary>
 Module SeqToolsX
 
@@ -118,6 +119,28 @@ Module SeqToolsX
     End Sub
 
     ''' <summary>
+    ''' Adds to Found the sequences of SeqDbName with a call above the database's level.
+    ''' </summary>
+    Private Sub MeAddOutsideLevel(ByVal SeqDbName As String, ByVal Found As clsPrintList)
+        Dim Ier As SeqIoRoutX.EnumSeqIoError
+        Dim F As SeqFirstRecord = Csds2X.SeqDatabaseList.FirstRecGet(SeqDbName, Ier)
+        If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then Exit Sub
+        Dim MaxLevelStr As String = String.Empty
+        Dim MaxLevelIndex As Integer
+        SeqIoRoutX.SeqDbMaxLevelGet(SeqDbName, MaxLevelStr, MaxLevelIndex, 0)
+        Dim Db As New clsSeqDatabase
+        Db.DatabaseOpen(SeqDbName, 0, Ier)
+        If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then Exit Sub
+        For SeqIndex As Integer = F.StartSeqIndex To F.EndSeqIndex
+            Dim R As SeqRecord = Db.DataRecGet(SeqIndex, Ier, 1)
+            If Ier = SeqIoRoutX.EnumSeqIoError.SUCCESS AndAlso R.LenText > 0 AndAlso SeqRecordRoutX.SeqRecordToLevelIndex(R) > MaxLevelIndex Then
+                Found.AddItem(SeqDbName, SeqIndex, 1)
+            End If
+        Next
+        Db.DatabaseClose()
+    End Sub
+
+    ''' <summary>
     ''' Lists, over every database not marked to be ignored, the sequences with a call above the
     ''' database's level.
     ''' </summary>
@@ -129,24 +152,47 @@ Module SeqToolsX
             MousePush(OwnerForm, True)
             For DbIndex As Integer = 1 To Csds2X.SeqDatabaseList.NDatabase
                 Dim SeqDbName As String = Csds2X.SeqDatabaseList.DatabaseNameFromIndex(DbIndex)
-                Dim F As SeqFirstRecord = Csds2X.SeqDatabaseList.FirstRecGet(SeqDbName, Ier)
-                If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS OrElse F.IgnoreThisDbFlag Then Continue For
-                Dim MaxLevelStr As String = String.Empty
-                Dim MaxLevelIndex As Integer
-                SeqIoRoutX.SeqDbMaxLevelGet(SeqDbName, MaxLevelStr, MaxLevelIndex, 0)
-                Dim Db As New clsSeqDatabase
-                Db.DatabaseOpen(SeqDbName, 0, Ier)
-                If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then Continue For
-                For SeqIndex As Integer = F.StartSeqIndex To F.EndSeqIndex
-                    Dim R As SeqRecord = Db.DataRecGet(SeqIndex, Ier, 1)
-                    If Ier = SeqIoRoutX.EnumSeqIoError.SUCCESS AndAlso R.LenText > 0 AndAlso SeqRecordRoutX.SeqRecordToLevelIndex(R) > MaxLevelIndex Then
-                        Found.AddItem(SeqDbName, SeqIndex, 1)
-                    End If
-                Next
-                Db.DatabaseClose()
+                If Not Csds2X.SeqDatabaseList.FirstRecGet(SeqDbName, Ier).IgnoreThisDbFlag Then MeAddOutsideLevel(SeqDbName, Found)
             Next
             MousePop(OwnerForm)
             MeShowList(OwnerForm, Found, "Sequences outside their database's level", "Every sequence is within its database's level.")
+        Catch ex As Exception
+            ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The sequences of one database above its level, in the sequence grid, where they are moved
+    ''' to another database.
+    ''' </summary>
+    Public Sub SeqMoveOutOfRange(ByVal OwnerForm As Form)
+        Try
+            Dim SeqDbName As String = String.Empty
+            Dim StartIndex, EndIndex As Integer
+            If Not MeSelectDatabase("Move Out-of-range Sequences", SeqDbName, StartIndex, EndIndex) Then Exit Sub
+            Dim Found As New clsPrintList
+            Found.Init(8)
+            MeAddOutsideLevel(SeqDbName, Found)
+            MeShowList(OwnerForm, Found, "Out-of-range sequences in " & SeqDbName, "Every sequence of " & SeqDbName & " is within its level.")
+        Catch ex As Exception
+            ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Compacts every sequence database (DatabaseCompactAndRepair, keeping no backup).
+    ''' </summary>
+    Public Sub SeqOptimizeDatabases(ByVal OwnerForm As Form)
+        Try
+            Dim N As Integer = Csds2X.SeqDatabaseList.NDatabase
+            If N <= 0 Then MyMsgBox2X.MyMsgBoxOk("There are no sequence databases.") : Exit Sub
+            Dim Msg As String = "Compact all " & PluralX.Plural(N, "sequence database", 0) & "?"
+            If MyMsgBox2X.MyMsgBox2(Msg, MsgBoxStyle.Question Or MsgBoxStyle.OkCancel, "Optimize Databases", MyMsgBox2X.MMB2.DATABASE, 0, 0, 0, "", "", "") <> MsgBoxResult.Ok Then Exit Sub
+            For DbIndex As Integer = 1 To N
+                Dim Pathname As String = SeqIoRoutX.SeqDatabasePathnameFromSeqDbName(Csds2X.SeqDatabaseList.DatabaseNameFromIndex(DbIndex))
+                DatabaseCompactAndRepairX.DatabaseCompactAndRepair(OwnerForm, Pathname, 3)
+            Next
+            MyMsgBox2X.MyMsgBoxOk(PluralX.Plural(N, "sequence database", 0) & " compacted.")
         Catch ex As Exception
             ExceptionMessage(ex, "")
         End Try

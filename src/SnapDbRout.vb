@@ -51,6 +51,7 @@ Module SnapDbRout
             End If
 
             SnapshotDatabaseUpgrade()
+            SnapDatabaseCreate()
             Dim Ex As Boolean
             OpenFile(SnapDatabasePathname, SnapDbFile, 1, 516, Ex, 0)
             If Ex Then Exit Sub
@@ -165,6 +166,34 @@ Module SnapDbRout
         End Try
 
     End Sub
+    ''' <summary>
+    ''' A missing or empty SQPROOF.DB (which the open would refuse as too small) becomes the
+    ''' plainest one it takes: one record of version 2 whose first record gives the file's version
+    ''' word, with one handle (1469, nobody) so that it reads as valid, not deleted so that a sort
+    ''' keeps it, and no dancers so that no call ever matches it.
+    ''' </summary>
+    Private Sub SnapDatabaseCreate()
+        Try
+            If System.IO.File.Exists(SnapDatabasePathname) AndAlso New System.IO.FileInfo(SnapDatabasePathname).Length >= 516 Then Exit Sub
+            Dim Rec As New DatabaseCsdsX.SnapshotRecord
+            Rec.Initialize()
+            Rec.Version = -510S
+            Rec.NHandl = 1S
+            Rec.HandleArray(1) = 1469S
+            Rec.NMirHandl = -1S
+            Rec.UnusedOne = "" : Rec.Tag = ""
+            Rec.TLM = Format(Now, "yyyy-MM-dd")
+            Dim FileUnit As Integer
+            Dim Ex As Boolean
+            OpenFile(SnapDatabasePathname, FileUnit, 1 Or &H400, 516, Ex, 0)
+            If Ex Then Exit Sub
+            WriteSnapshotRecord(FileUnit, Rec, 1)
+            FileClose(FileUnit)
+        Catch Ex As Exception
+            ExceptionMessage(Ex, "")
+        End Try
+    End Sub
+
     Public Sub SnapDatabaseClose()
 
         ' Closes the SnapDatabase  and releases all resources

@@ -8,7 +8,7 @@ Imports csds2.LDFROUTX
 ''' TableLevel the levels. DatabaseOpen reads the calls into MasterListData(1..NRec), in call name
 ''' order, and the levels into LEVROUTX.LevelsArray.
 ''' </summary>
-Friend Class clsListDatabase
+Partial Friend Class clsListDatabase
 
     Private Const LIST_DATABASE_VERSION As Integer = 1
 

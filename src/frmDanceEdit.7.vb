@@ -406,7 +406,7 @@ Partial Friend Class frmDanceEdit
             With CallFilterGridInfo
                 .ColumnAdd(CF_HANDLE, 0, -1, "", 129, "")
                 .ColumnAdd(CF_CALLNAME, 220, -1, "", 2, "")
-                .ColumnAdd(CF_LEVEL, 60, -1, "", 2, "")
+                .ColumnAdd(CF_LEVEL, 60, -1, "", GridRoutX.WIRTYP.LEVEL_NAME, "")
                 .ColumnAdd(CF_COUNT, 60, -1, "", 129, "")
                 .ColumnAdd(CF_CALLTYPE, 80, -1, "", 2, "")
             End With
@@ -426,7 +426,7 @@ Partial Friend Class frmDanceEdit
                 Dim Row As DataRow = CallFilterGridDataTable.NewRow
                 Row(CF_HANDLE) = Handle
                 Row(CF_CALLNAME) = ListDatabase.HandleToCallName(Handle)
-                Row(CF_LEVEL) = LevelIndToLevelStr(ListDatabase.HandleToLevelIndex(Handle), 0)
+                Row(CF_LEVEL) = ListDatabase.HandleToLevelIndex(Handle)
                 Row(CF_COUNT) = CountArray(Handle)
                 Row(CF_CALLTYPE) = ListDatabase.HandleToCallType(Handle)
                 CallFilterGridDataTable.Rows.Add(Row)

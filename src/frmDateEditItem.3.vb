@@ -92,7 +92,7 @@ Partial Friend Class frmDateEditItem
         MeResize()
     End Sub
 
-    Private Sub mnuUsedSequences_DropDownOpened(ByVal sender As Object, ByVal e As EventArgs) Handles mnuUsedSequences.DropDownOpened
+    Private Sub mnuUsedSequences_DropDownOpened(ByVal sender As Object, ByVal e As EventArgs) Handles mnuUsedSequences.DropDownOpened, mnuUsedSequences.Click
         Dim AnyFlag As Boolean = RichTextBox1.Text.Trim.Length > 0
         mnuUsedSequencesClear.Enabled = AnyFlag
         mnuEditSort.Enabled = AnyFlag

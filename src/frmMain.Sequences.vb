@@ -1,6 +1,6 @@
 ''' <summary>
 ''' frmMain's Sequence menu items not in frmMain.11.vb: move within via grid, move all, proofread
-''' all databases and the tools of SeqToolsX (jobs Q14-Q19).
+''' all databases and the tools of SeqToolsX (jobs Q14-Q19), out-of-range moves and optimizing.
 ''' </summary>
 Partial Friend Class frmMain
 
@@ -63,6 +63,14 @@ Partial Friend Class frmMain
 
     Private Sub mnuSeqFindSequencesNotAtLevelOfDatabase_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSeqFindSequencesNotAtLevelOfDatabase.Click
         SeqToolsX.SeqFindOutsideDatabaseLevel(Me)
+    End Sub
+
+    Private Sub OutofrangeSequencseFromOneDatabaseToAnotherToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OutofrangeSequencseFromOneDatabaseToAnotherToolStripMenuItem.Click
+        SeqToolsX.SeqMoveOutOfRange(Me)
+    End Sub
+
+    Private Sub mnuSeqToolsOptimizeDatabases_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSeqToolsOptimizeDatabases.Click
+        SeqToolsX.SeqOptimizeDatabases(Me)
     End Sub
 
 End Class

@@ -427,7 +427,8 @@ Partial Friend Class frmPreferences
 
 #Region "save"
     ' Stores every setting shown (globals and registry). Nothing is stored when the window closes
-    ' before its settings were shown. Cancel is True when a value is not accepted.
+    ' before its settings were shown. Cancel is True when a number is out of range (an empty box
+    ' keeps its setting).
     Private Sub MeSave(ByRef Cancel As Boolean)
         Cancel = False
         If FormInitIpFlag Then Exit Sub
@@ -436,7 +437,7 @@ Partial Friend Class frmPreferences
                 Dim MinVal As Integer = If(Txt Is txtPrintedLineWidth, 1, 0)
                 Dim MaxVal As Integer = If(Txt Is txtPrintedLineWidth, MAX_PEN_WIDTH, 99)
                 Dim V As Integer = ValInt32(Txt.Text)
-                If Txt.Text.Trim.Length = 0 OrElse V < MinVal OrElse V > MaxVal Then
+                If Txt.Text.Trim.Length > 0 AndAlso (V < MinVal OrElse V > MaxVal) Then
                     MeShowTab(If(Txt Is txtPrintedLineWidth, TAB_FOLDERS, TAB_DATES))
                     MyMsgBox2X.MyMsgBox2NoReturn("Enter a number from " & MinVal & " to " & MaxVal & ".", MsgBoxStyle.Exclamation, _
                         "Preferences", MyMsgBox2X.MMB2.NONE, 0, 0, 0, "", "", "")
@@ -564,15 +565,15 @@ Partial Friend Class frmPreferences
             RegistryWriteString(REG_MP3_FOLDER, Mp3Folder) : RegistryWriteString(REG_CUE_SHEET_FOLDER, CueSheetFolder)
             RegistryWriteString(REG_LYRICS_FOLDER, LyricsFolder) : RegistryWriteString(REG_DOCUMENT_FOLDER, DocumentFolder)
 
-            DatesDatabase.NYearsToIncludeSeq = ValInt32(txtNYearsSeq.Text)
-            DatesDatabase.NYearsToIncludeDanceEdit = ValInt32(txtNYearsDanceEdit.Text)
+            If txtNYearsSeq.Text.Trim.Length > 0 Then DatesDatabase.NYearsToIncludeSeq = ValInt32(txtNYearsSeq.Text)
+            If txtNYearsDanceEdit.Text.Trim.Length > 0 Then DatesDatabase.NYearsToIncludeDanceEdit = ValInt32(txtNYearsDanceEdit.Text)
             DateGridMask = CShort(If(CheckBoxIsChecked(chkDateFormatDate), 1, 0) Or If(CheckBoxIsChecked(chkDateFormatLocation), 2, 0) _
                 Or If(CheckBoxIsChecked(chkDateFormatGroup), 4, 0))
             If DateGridMask = 0 Then DateGridMask = 1
             RegistryWriteInt16(REG_DATE_GRID_MASK, DateGridMask)
             If comboFormatDate.Text.Length > 0 Then DateFormatGrid = comboFormatDate.Text
             RegistryWriteString(REG_DATE_FORMAT_GRID, DateFormatGrid)
-            SettingsPrinterPenWidth = ValInt32(txtPrintedLineWidth.Text)
+            If txtPrintedLineWidth.Text.Trim.Length > 0 Then SettingsPrinterPenWidth = ValInt32(txtPrintedLineWidth.Text)
             RegistryWriteInt16(REG_SETTINGS_PRINTER_PEN_WIDTH, CShort(SettingsPrinterPenWidth))
 
             If ComboBoxCheckForUpdates.SelectedIndex >= 0 Then CheckForUpdatesIndicator = ComboBoxGetSelectedItemId(ComboBoxCheckForUpdates)

@@ -138,6 +138,14 @@ Partial Friend Class frmSeqEditText
 
 #End Region
 
+    ''' <summary>
+    ''' Load, Activated, Shown is the usual order; on a display with no window manager no window is
+    ''' activated, so the first activation's setup runs here instead.
+    ''' </summary>
+    Private Sub Me_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        If ThisFormFtt Then Me_Activated(Me, EventArgs.Empty)
+    End Sub
+
 #Region "Menus, toolbars and dependents"
 
     Private Sub ToolbarInitialize()

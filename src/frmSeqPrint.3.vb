@@ -21,6 +21,8 @@ Partial Friend Class frmSeqPrint
     Private Sub Me_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             SetPictureRout.FormSetIcon(Me, 20)
+            ' Me_KeyPress closes the form on Escape.
+            Me.KeyPreview = True
             BlueOrBlackX.BlueOrBlackInitAll(Me, 1)
             ' The font of Normal printing: a button and the font's name, in the font group.
             ReDim cmdFont(0), lblFontName(0), txtName(1)

@@ -63,6 +63,14 @@ Partial Friend Class frmSeqView
         End If
     End Sub
 
+    ''' <summary>
+    ''' On a display with no window manager no window is activated; the first sequence is shown here
+    ''' then.
+    ''' </summary>
+    Private Sub Me_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        If ThisFormFtt Then Me_Activated(Me, EventArgs.Empty)
+    End Sub
+
     Private Sub Me_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Try
             LocalSeqDatabase.DatabaseClose()

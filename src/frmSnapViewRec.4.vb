@@ -84,7 +84,6 @@ Partial Friend Class frmSnapViewRec
 
     Private Sub Me_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         Select Case e.KeyCode
-            Case Keys.Escape : e.Handled = True : Close()
             Case Keys.PageDown : e.Handled = True : MeChangeRec(MenuEnum.NEXT_REC)
             Case Keys.PageUp : e.Handled = True : MeChangeRec(MenuEnum.PREV_REC)
             Case Keys.F3

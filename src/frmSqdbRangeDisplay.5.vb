@@ -284,6 +284,7 @@ Partial Friend Class frmSqdbRangeDisplay
                 Exit Sub
             End If
             ExtraCallName = CallName
+            LastSnapshotRecIndex = Found.FoundSnapshotRecIndex
             ExtraAftStateData = CopyOfStateDataRecord(NewSD)
             SqdbFindInitFindByPerm(Perm4)
             MePerformSearch(1)

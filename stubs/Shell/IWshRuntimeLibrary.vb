@@ -1,7 +1,7 @@
 ' Stands in for IWshRuntimeLibrary, the Windows Script Host object model (wshom.ocx): the
 ' WshShellClass.CreateShortcut and IWshShortcut members CreateShortcutX.vb calls. Save writes the
-' shortcut as a small text file of "Name=Value" lines (an [InternetShortcut]-like layout) at the
-' given pathname, since Windows .lnk files cannot be made here.
+' shortcut as a freedesktop.org launcher ([Desktop Entry] lines) at the given pathname, since
+' Windows .lnk files cannot be made here.
 
 Namespace IWshRuntimeLibrary
 
@@ -44,12 +44,12 @@ Namespace IWshRuntimeLibrary
                 If Eq <= 0 Then Continue For
                 Dim Value As String = Line.Substring(Eq + 1)
                 Select Case Line.Substring(0, Eq)
-                    Case "TargetPath" : TargetPath = Value
-                    Case "Arguments" : Arguments = Value
-                    Case "Description" : Description = Value
-                    Case "WorkingDirectory" : WorkingDirectory = Value
-                    Case "IconLocation" : IconLocation = Value
-                    Case "WindowStyle" : WindowStyle = CInt(Val(Value))
+                    Case "X-TargetPath" : TargetPath = Value
+                    Case "X-Arguments" : Arguments = Value
+                    Case "Comment" : Description = Value
+                    Case "Path" : WorkingDirectory = Value
+                    Case "Icon" : IconLocation = Value
+                    Case "X-WindowStyle" : WindowStyle = CInt(Val(Value))
                 End Select
             Next
         End Sub
@@ -63,8 +63,12 @@ Namespace IWshRuntimeLibrary
         Public Sub Save() Implements IWshShortcut.Save
             Dim Folder As String = IO.Path.GetDirectoryName(Pathname)
             If Not String.IsNullOrEmpty(Folder) AndAlso Not IO.Directory.Exists(Folder) Then Throw New IO.DirectoryNotFoundException(Folder)
-            IO.File.WriteAllLines(Pathname, {"[Shortcut]", "TargetPath=" & TargetPath, "Arguments=" & Arguments, "Description=" & Description,
-                                             "WorkingDirectory=" & WorkingDirectory, "IconLocation=" & IconLocation, "WindowStyle=" & WindowStyle})
+            ' A freedesktop.org launcher: Exec runs the target (a .exe under mono); the X- keys keep what Exec joins.
+            Dim ExecStr As String = """" & TargetPath & """" & If(Arguments.Length > 0, " " & Arguments, "")
+            If TargetPath.EndsWith(".exe", StringComparison.OrdinalIgnoreCase) Then ExecStr = "mono " & ExecStr
+            IO.File.WriteAllLines(Pathname, {"[Desktop Entry]", "Type=Application", "Name=" & IO.Path.GetFileNameWithoutExtension(Pathname),
+                                             "Comment=" & Description, "Exec=" & ExecStr, "Path=" & WorkingDirectory, "Icon=" & IconLocation,
+                                             "X-TargetPath=" & TargetPath, "X-Arguments=" & Arguments, "X-WindowStyle=" & WindowStyle})
         End Sub
     End Class
 

@@ -154,9 +154,6 @@ Public Class SequenceTests
                                If Not Frm.Visible Then Exit Sub
                                Stage += 1
                                If Stage = 1 Then
-                                   ' A display with no window manager activates no window, so the
-                                   ' first activation is raised here.
-                                   Frm.GetType().GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Frm, New Object() {EventArgs.Empty})
                                    Shown = Frm.RichTextBox1.Text
                                    Frm.RichTextBox1.Text = "Heads  square thru 4" & vbCrLf & "Swing thru" & vbCrLf & "Allemande left"
                                    Frm.mnuEditSaveChanges.PerformClick()
@@ -207,7 +204,6 @@ Public Class SequenceTests
                            If Not Frm.Visible Then Exit Sub
                            Stage += 1
                            If Stage = 1 Then
-                               Frm.GetType().GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Frm, New Object() {EventArgs.Empty})
                                Shown.Add(Frm.Text & vbLf & Frm.RichTextBox1.Text)
                                Frm.mnuNextSeq.PerformClick()
                                Shown.Add(Frm.Text & vbLf & Frm.RichTextBox1.Text)

@@ -166,6 +166,8 @@ Public Class SystemTests
             Csds2X.MusicDatabase.Init(True)
             Csds2X.SeqDatabaseList = New clsSeqDatabaseList
             Csds2X.TipTimer = New clsTipTimer
+            ' Values the start reads (IniFileX.CsdsRegistryRead defaults).
+            CSDS1.GlobSmallDancerSize = 24 : CSDS1.GlobLargeDancerSize = 32 : CSDS1.SettingsPrinterPenWidth = 2
             Before = CSDS1.MusicSettings.DisplayOnMainFlag
             Dim Seen As New List(Of String)
             Dim Failure As Exception = Nothing

@@ -125,6 +125,11 @@ Public Class WebTests
         IO.File.WriteAllBytes(Source, {1, 2, 3, 4, 5})
         RunSta(Sub()
                    Dim Ok As Boolean
+                   ' The transfers report their end through the thread's synchronization context. Mono's
+                   ' WinForms context posts to the first thread that made one (an earlier test's), so
+                   ' this thread takes a plain one: the ends then come on pool threads.
+                   WindowsFormsSynchronizationContext.AutoInstall = False
+                   Threading.SynchronizationContext.SetSynchronizationContext(New Threading.SynchronizationContext)
                    Using Owner As New Form
                        Owner.Show()
                        UploadRoutHttp.HttpUploadAndWait(Owner, "Upload", "https://www.ellavan.example/csdsupload/csds2upload.php", Source, "", Ok, 4)
@@ -133,6 +138,7 @@ Public Class WebTests
                        Dl.StartDownload("https://www.datafiles.example/csds2/SQPROOF.UPG", Dest, 1)
                        Assert.True(Dl.WaitForCompletion)
                    End Using
+                   WindowsFormsSynchronizationContext.AutoInstall = True
                End Sub)
         Assert.Equal({1, 2, 3, 4, 5}, IO.File.ReadAllBytes(IO.Path.Combine(Store, "csds2", "SQPROOF.UPG")))
         Assert.Equal({1, 2, 3, 4, 5}, IO.File.ReadAllBytes(Dest))
