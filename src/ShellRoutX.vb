@@ -188,6 +188,7 @@ Module ShellRoutX
             If (String.IsNullOrEmpty(Url)) Then Exit Sub
             ' The URL is started through the shell, so the default handler for its scheme opens
             ' it.
+            Url = WebMiscRout.WebUrlMap(Url)
             Process.Start(Url)
         Catch EX As Exception
             ExceptionRout.ExceptionMessage(EX, "")

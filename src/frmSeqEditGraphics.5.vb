@@ -760,6 +760,13 @@ Partial Friend Class frmSeqEditGraphics
         End Try
     End Sub
 
+    ''' <summary>
+    ''' With no window manager no window is activated; the first activation's work is done here then.
+    ''' </summary>
+    Private Sub Me_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        If ThisFormFtt Then Me_Activated(Me, EventArgs.Empty)
+    End Sub
+
     Private Sub Me_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         MeResize()
     End Sub
