@@ -179,7 +179,7 @@ Friend Class frmParseStr
 
     End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, Me.Shown
         Try
 
             ' Activated fires on every activation, so this flag limits the setup to the first one

@@ -187,8 +187,8 @@ Partial Module MusicX
             F.OptionMask = CShort(OptionMask)
             F.ShowDialog()
             ' Writing the record refreshes the windows that show it (clsMusicDatabase), but the
-            ' editor's grid reads its own copy.
-            If F.ModifiedFlag AndAlso ViaEditDb AndAlso MusicEditDbLoadedFlag Then FormMusicEditDb.LoadData()
+            ' editor's grid reads its own copy, whose changes are saved when the editor closes.
+            If F.ModifiedFlag AndAlso ViaEditDb AndAlso MusicEditDbLoadedFlag Then FormMusicEditDb.ItemEdited()
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
         End Try

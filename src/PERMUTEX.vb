@@ -104,8 +104,9 @@ Module PERMUTEX
             '   First download it if any updates available
             Dim PermuteDL As EnumDlir
             DownloadIfRequired("Permute Database", "", PermuteFName, "PERMUTE.DAT", PermuteDL, 0)
-            ' A negative download result aborts before the file is touched.
-            If PermuteDL < 0 Then
+            ' A negative download result aborts before the file is touched; a cancelled download
+            ' goes on to the offer to create an empty database.
+            If PermuteDL < 0 AndAlso PermuteDL <> EnumDlir.ERROR_CANCELLED_BY_USER Then
                 ErrorFlag = True
                 Exit Sub
             End If

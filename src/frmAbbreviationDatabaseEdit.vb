@@ -857,7 +857,7 @@ Public Class frmAbbreviationDatabaseEdit
     ''' Data is loaded on the first activation, not in Load, so the window is shown while the
     ''' database is copied. ThisFormFtt stops later activations from reloading.
     ''' </summary>
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.Shown
 
         Try
 

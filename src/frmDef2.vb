@@ -84,7 +84,7 @@ Friend Class frmDef2
     Private PreviewPathname As String
     Private SkipAfterNavigateFlag As Boolean
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         Try
 
             ' Cleared before loading so that later activations neither resize nor reload.

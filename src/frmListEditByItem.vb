@@ -187,7 +187,7 @@ Friend Class frmListEditByItem
         UpdateUseCountInGrid()
     End Sub
 
-	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         Try
             ' The grid gets focus only on the first activation. The item details are refreshed on
             ' every activation.

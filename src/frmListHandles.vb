@@ -32,7 +32,7 @@ Friend Class frmListHandles
 		Me.Close()
 	End Sub
 	
-	Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+	Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
 		
 		' Activated fires every time the window regains focus, so navigation, focus and layout run
 		' only on the first activation after Load.

@@ -26,6 +26,7 @@ Partial Friend Class frmMusicEditDb
             SetChangesMadeFlag(False)
             mnuFileSaveChanges.Enabled = False
             LoadData()
+            MeResize()
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
         End Try
@@ -162,6 +163,7 @@ Partial Friend Class frmMusicEditDb
                     Dim ErrStr As String = ""
                     MusicFlags.MusicRecSetFlagsByAbbreviationList(Rec, Value, ErrStr)
                 Case "Rating" : Rec.Rating = CShort(Val(Value))
+                Case "DateAdded" : Rec.DateAdded = CDate(Value)
                 Case "Tempo" : Rec.DeltaTempo = MusicX.MpSoundRateToTempo(CSng(Val(Value)) / 100)
                 Case "Pitch" : Rec.Pitch = CShort(Math.Round(Val(Value) * 10))
                 Case "BalancePreset" : Rec.BalancePreset = CShort(If(Value.StartsWith("Left"), 50 - Val(Mid(Value, 5)), If(Value.StartsWith("Right"), 50 + Val(Mid(Value, 6)), 50)))
@@ -409,9 +411,10 @@ Partial Friend Class frmMusicEditDb
             panelFilterButton.SetBounds(0, Top, W, panelFilterButton.Height)
             lblFilter.Top = panelFilterButton.Bottom + 2
             Top = lblFilter.Bottom + 4
-            Dim H As Integer = Me.ClientSize.Height - Top - MusicControl1.Height - 16
+            ' The window has no music controls of its own (MusicControl1 is not made).
+            Dim H As Integer = Me.ClientSize.Height - Top - If(MusicControl1 Is Nothing, 0, MusicControl1.Height + 8) - 8
             GridControl1.SetBounds(8, Top, W - 16, Math.Max(40, H))
-            MusicControl1.Top = GridControl1.Bottom + 8
+            If MusicControl1 IsNot Nothing Then MusicControl1.Top = GridControl1.Bottom + 8
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
         End Try
@@ -489,6 +492,13 @@ Partial Friend Class frmMusicEditDb
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
         End Try
+    End Sub
+
+    ' An item of the editor's copy was changed (the item editor): the grid shows it and the
+    ' copy has changes to save.
+    Public Sub ItemEdited()
+        LoadData()
+        SetChangesMadeFlag(True)
     End Sub
 
     ''' <summary>

@@ -248,6 +248,7 @@ Partial Friend Class frmMusicItemEdit
                     .BalancePreset = CShort(NumericUpDownBalancePreset.Value)
                     .DateAdded = DateAdded
                     .ReleaseDate = ReleaseDate
+                    .TimeLastPlayed = LastPlayed
                 End With
                 MeDatabase().RecordWriteByUniqueId(MusicRecToEdit, 0)
                 ModifiedFlag = True

@@ -49,3 +49,85 @@ Partial Friend Class frmMusicLoad
         End Try
     End Sub
 End Class
+
+Partial Friend Class frmMusicLoad
+
+    ''' <summary>
+    ''' Sets (SetFlag) or clears the genre flags picked in frmMusicItemFlags in the selected items
+    ''' (AllFlag: every item in the grid).
+    ''' </summary>
+    Private Sub MeGenreFlagsSetOrClear(ByVal SetFlag As Boolean, ByVal AllFlag As Boolean)
+        Try
+            Dim Ids() As Integer = If(AllFlag, XtraGridGetArrayUniqueId(GridControl1, 0, "ID"), XtraGridGetSelectedArrayUniqueId(GridControl1, "ID"))
+            If Ids.Length <= 1 Then Exit Sub
+            Dim FF As New frmMusicItemFlags
+            FF.ItemTitle = "Select genre flags to " & If(SetFlag, "SET", "CLEAR") & " in " & PluralX.Plural(Ids.Length - 1, "item", 0)
+            FF.ShowDialog()
+            If FF.ReturnValue <> MsgBoxResult.Ok Then Exit Sub
+            Dim N As Integer = 0
+            For K As Integer = 1 To Ids.Length - 1
+                Dim Found As Boolean
+                Dim Rec As DatabaseCsdsX.MusicRecord = MusicDatabase.RecordReadByUniqueId(Ids(K), Found, 64)
+                If Not Found Then Continue For
+                If Rec.FlagMask Is Nothing Then ReDim Rec.FlagMask(6)
+                Dim Changed As Boolean = False
+                For I As Integer = 1 To 6
+                    Dim M As Short = If(SetFlag, Rec.FlagMask(I) Or FF.FlagMask(I), Rec.FlagMask(I) And Not FF.FlagMask(I))
+                    If M <> Rec.FlagMask(I) Then Rec.FlagMask(I) = M : Changed = True
+                Next
+                If Changed Then MusicDatabase.RecordWriteByUniqueId(Rec, 2) : N += 1
+            Next
+            If N > 0 Then LoadData(0, 0)
+        Catch ex As Exception
+            ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    Private Sub mnuSetGenreFlags2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSetGenreFlags2.Click
+        MeGenreFlagsSetOrClear(True, False)
+    End Sub
+
+    Private Sub mnuClearGenreFlags2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuClearGenreFlags2.Click
+        MeGenreFlagsSetOrClear(False, False)
+    End Sub
+
+    Private Sub mnuToolsSetGenreFlags_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsSetGenreFlags.Click
+        MeGenreFlagsSetOrClear(True, True)
+    End Sub
+
+    Private Sub mnuToolsClearGenreFlags_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsClearGenreFlags.Click
+        MeGenreFlagsSetOrClear(False, True)
+    End Sub
+
+    ''' <summary>
+    ''' The balance preset (0 left, 50 centre, 100 right) of the selected items, used when they load.
+    ''' </summary>
+    Private Sub mnuToolsSetBalance_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsSetBalance.Click
+        Try
+            Dim Ids() As Integer = XtraGridGetSelectedArrayUniqueId(GridControl1, "ID")
+            If Ids.Length <= 1 Then Exit Sub
+            Dim S As String = InputBox("Balance preset of " & PluralX.Plural(Ids.Length - 1, "item", 0) & " (0 = left, 50 = center, 100 = right)", "Set Balance", "50").Trim
+            If S.Length = 0 OrElse Not IsNumeric(S) OrElse Val(S) < 0 OrElse Val(S) > 100 Then Exit Sub
+            For K As Integer = 1 To Ids.Length - 1
+                Dim Found As Boolean
+                Dim Rec As DatabaseCsdsX.MusicRecord = MusicDatabase.RecordReadByUniqueId(Ids(K), Found, 64)
+                If Not Found Then Continue For
+                Rec.UseBalancePreset = True
+                Rec.BalancePreset = CShort(Val(S))
+                MusicDatabase.RecordWriteByUniqueId(Rec, 2)
+            Next
+            LoadData(0, 0)
+        Catch ex As Exception
+            ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    Private Sub mnuGridReport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuGridReport.Click
+        XtraGridQuicKReportX.XtraGridQuicKReport(Me, GridControl1, MusicGridX.MusicGridInfo, Text, "Title,Label,LabelNum", CSDS1.OutputFolder)
+    End Sub
+
+    Private Sub mnuPopupCopyMusicFiles_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPopupCopyMusicFiles.Click
+        MusicGridFilesCopyToFolder(Me, GridControl1, 40, "ID")
+    End Sub
+
+End Class

@@ -89,7 +89,9 @@ Partial Friend Class frmMusicPlayer
     ' A loop time takes effect as soon as all its digits are typed (else when the box is left).
     Private Sub txtLoopTime_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtLoopStartTime.TextChanged, txtLoopEndTime.TextChanged
         If UpdateLoopTextIpFlag OrElse Not Me.Created Then Exit Sub
-        If DirectCast(sender, MaskedTextBox).MaskCompleted Then txtLoopTime_Leave(sender, e)
+        If Not DirectCast(sender, MaskedTextBox).MaskCompleted Then Exit Sub
+        txtLoopTime_Leave(sender, e)
+        MeLoopSpinShowAll()
     End Sub
 
     ' After play or pause the player has settled: its state and buttons are shown anew.
@@ -142,6 +144,44 @@ Partial Friend Class frmMusicPlayer
             "State = " & CSDS1.MusicPlayerState.ToString & vbCrLf & "File = " & MusicX.MpSound.Pathname & vbCrLf & _
             "Position = " & GetPositionSec() & vbCrLf & "Duration = " & TrackDurationSec & vbCrLf & _
             "Loop = " & SoundLoopStartTimeSec & " - " & SoundLoopEndTimeSec & "   Auto loop = " & MusicX.MpSound.AutoLoopOnFlag, "", 0, 0, 0)
+    End Sub
+
+End Class
+
+Partial Friend Class frmMusicPlayer
+
+    ''' <summary>
+    ''' A small mark under a slider where its normal value lies (tempo 100%, no pitch change,
+    ''' centre balance, no overall tempo change), so the user sees how far it was moved.
+    ''' </summary>
+    Private Sub MePaintDefaultMark(ByVal G As Graphics, ByVal Bar As ScrollBar, ByVal DefaultValue As Integer)
+        Try
+            If Not Bar.Visible Then Exit Sub
+            Dim Arrow As Integer = SystemInformation.HorizontalScrollBarArrowWidth
+            Dim Span As Integer = Math.Max(1, Bar.Maximum - Bar.LargeChange + 1 - Bar.Minimum)
+            Dim V As Integer = Math.Max(Bar.Minimum, Math.Min(Bar.Maximum - Bar.LargeChange + 1, DefaultValue))
+            Dim X As Integer = Bar.Left + Arrow + CInt((V - Bar.Minimum) / Span * Math.Max(0, Bar.Width - 2 * Arrow))
+            Dim Y As Integer = Bar.Bottom + 1
+            G.FillPolygon(Brushes.DimGray, New Point() {New Point(X, Y), New Point(X - 4, Y + 5), New Point(X + 4, Y + 5)})
+        Catch ex As Exception
+            ' A mark that cannot be drawn is left out.
+        End Try
+    End Sub
+
+    Private Sub PanelSubControlTempo_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles PanelSubControlTempo.Paint
+        MePaintDefaultMark(e.Graphics, hscrlTempo, 100)
+    End Sub
+
+    Private Sub PanelSubControlPitch_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles PanelSubControlPitch.Paint
+        MePaintDefaultMark(e.Graphics, hscrlPitch, 0)
+    End Sub
+
+    Private Sub PanelSubControlBalance_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles PanelSubControlBalance.Paint
+        MePaintDefaultMark(e.Graphics, hscrlBalance, (hscrlBalance.Minimum + hscrlBalance.Maximum - hscrlBalance.LargeChange + 1) \ 2)
+    End Sub
+
+    Private Sub GroupBoxOverallTempo_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles GroupBoxOverallTempo.Paint
+        MePaintDefaultMark(e.Graphics, hscrlOverallTempo, 0)
     End Sub
 
 End Class

@@ -438,7 +438,7 @@ Friend Class frmParseSingleRecord
     ''' Loading runs on the first activation only, after Me_Load has set the bounds and toolbar; the
     ''' update routine re-enables the controls.
     ''' </summary>
-    Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, Me.Shown
         If (Me.ThisFormFtt) Then
             ThisFormFtt = False
             DisableControls()

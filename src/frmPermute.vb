@@ -30,13 +30,14 @@ Friend Class frmPermute
     End Sub
 
     ''' <summary>
-    ''' Lists the live records; each item keeps its record number.
+    ''' Lists the live records (record 1 is the database's blank first record); each item keeps
+    ''' its record number.
     ''' </summary>
     Private Sub MeLoadList()
         Dim I As Integer
         Dim R As PERMUTEX.PermuteRecord
         lstCalls.Items.Clear()
-        For I = 1 To PERMUTEX.PermuteGetNRec()
+        For I = 2 To PERMUTEX.PermuteGetNRec()
             R = PERMUTEX.ReadPermuteRec(I)
             If R.DeletedInd <> -21846 Then lstCalls.Items.Add(New clsTextAndId(R.CallName.Trim, I))
         Next I

@@ -340,7 +340,7 @@ Friend Class frmPermuteEdit
 
     End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
 
         ' Runs only on the first activation. Later activations keep the user's current selection
         ' instead of reloading it from PermuteSpot.

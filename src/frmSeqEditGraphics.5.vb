@@ -462,7 +462,7 @@ Partial Friend Class frmSeqEditGraphics
                 lblBefore.Text = If(PrNText > 1, "Before " & PrText(PrNText), "Squared set")
             End If
             Dim Perm As Integer = -1
-            If PrCurStateData.NDancer = 8 Then Perm = SQDBROUTX.StateDataToPermNumberWithError(PrCurStateData, 0)
+            If PrCurStateData.NDancer = 8 Then Perm = SQDBROUTX.StateDataToPermNumberWithError(PrCurStateData, 1)
             lblFasr.Text = If(Perm > 0, DAVISX.PermNumberToFasrStr(Perm), "")
             If PrResolveToHomeFlag Then
                 Dim HomeFlag As Boolean = StateDataRoutinesX.StateDataTwoRecordsMatch(PrCurStateData, PrSaveStateData(0))

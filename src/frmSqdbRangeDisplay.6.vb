@@ -4,8 +4,13 @@ Partial Friend Class frmSqdbRangeDisplay
 
     Private LastSnapshotRecIndex As Integer
 
+    ''' <summary>As the form's legend says: bold = private, red = deleted, italic = not proofread.</summary>
     Private Sub GridView1_CustomDrawCell(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowCellCustomDrawEventArgs) Handles GridView1.CustomDrawCell
         Try
+            Dim PrivateFlag As Boolean = XtraGridGetCellValueBooleanByRowHandle(GridControl1, e.RowHandle, FIELDNAME_PRIVATE)
+            Dim ProofFlag As Boolean = XtraGridGetCellValueBooleanByRowHandle(GridControl1, e.RowHandle, FIELDNAME_PROOFREAD)
+            If PrivateFlag OrElse Not ProofFlag Then e.Appearance.Font = FontChangeBoldItalic(e.Appearance.Font, PrivateFlag, Not ProofFlag)
+            If XtraGridGetCellValueBooleanByRowHandle(GridControl1, e.RowHandle, FIELDNAME_DELETED) Then e.Appearance.ForeColor = Color.Red
             LevelCustomDrawCell(sender, e, FIELDNAME_LEVEL)
         Catch ex As Exception
             ExceptionMessage(ex, "")

@@ -610,7 +610,7 @@ Friend Class frmListDatabaseEdit
         End Try
     End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
 
         ' Activated fires on every activation. The flag makes MeInit run only on the first one,
         ' after Load has set it.

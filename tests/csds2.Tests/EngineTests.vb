@@ -1,7 +1,9 @@
+Imports System.Windows.Forms
 Imports csds2
 
 ' The call engine's own rules that need no database: the mirror image of a call, the attributes
-' of a handle list, the hex layers, and the start of a squared set.
+' of a handle list, the hex layers, and the start of a squared set. Then its databases on a new
+' data folder: the snapshot database viewed (N1), a getout typed in (G1).
 Public Class EngineTests
 
     Private Shared Function List(ByVal ParamArray H() As Short) As Short()
@@ -100,5 +102,99 @@ Public Class EngineTests
             Assert.Equal(S.X(I), Again.X(I))
             Assert.Equal(S.Y(I), Again.Y(I))
         Next I
+    End Sub
+
+    ' Runs Job on an STA thread whose timer answers the windows: Answer(F) True when it handled F,
+    ' else F is closed (a message box is answered with OK). The closed windows' names are returned.
+    Private Shared Function RunOnNewFolder(ByVal Job As Action(Of String), ByVal Answer As Func(Of Form, Boolean)) As List(Of String)
+        Dim Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "engtest-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(Folder)
+        CSDS1.SnapshotFolder = Folder : CSDS1.ParseFolder = Folder : CSDS1.GetoutFolder = Folder
+        CSDS1.MdbFolder = Folder : CSDS1.AbbrevFolder = Folder : AppDataFolderX.AppDataFolder = Folder
+        Dim Closed As New List(Of String)
+        Dim Failure As Exception = Nothing
+        Dim Worker As New Threading.Thread(
+            Sub()
+                Dim Watch As New Timer With {.Interval = 150}
+                AddHandler Watch.Tick, Sub()
+                                           For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                               If Not Answer(F) Then Closed.Add(F.Name) : F.Close()
+                                           Next
+                                       End Sub
+                Watch.Start()
+                Try
+                    Csds2X.ListDatabase = New clsListDatabase
+                    Csds2X.ListDatabase.DatabaseOpen(0)
+                    Job(Folder)
+                Catch ex As Exception
+                    Failure = ex
+                End Try
+                Watch.Stop()
+            End Sub)
+        Worker.SetApartmentState(Threading.ApartmentState.STA)
+        Worker.IsBackground = True
+        Worker.Start()
+        Assert.True(Worker.Join(60000), "the job did not return")
+        Assert.Null(Failure)
+        Return Closed
+    End Function
+
+    ' Xvfb has no window manager to activate a window; the timer does it once, after Load.
+    Private Shared Sub Activate(ByVal F As Form)
+        F.BeginInvoke(New Action(Sub() GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F, New Object() {EventArgs.Empty})))
+    End Sub
+
+    <Fact> Public Sub ANewDataFolderOpensItsSnapshotDatabaseAndShowsItsRecord()
+        Dim Shown As String = ""
+        Dim Ticks As Integer = 0
+        ' An empty SQPROOF.DB, as a refused earlier start leaves it, is made the plainest database.
+        Dim Closed = RunOnNewFolder(Sub(Folder)
+                                        IO.File.WriteAllBytes(IO.Path.Combine(Folder, "SQPROOF.DB"), New Byte() {})
+                                        SnapDbRout.SnapDatabaseOpen()
+                                        Assert.Equal(1, SnapDbRout.SnapshotDatabaseNRec4)
+                                        Assert.False(CSDS1.MainAbortProgramFlag)
+                                        SNAPVIEWX.SnapshotDatabaseView(0, 0)
+                                        SnapDbRout.SnapDatabaseClose()
+                                    End Sub,
+                                    Function(F)
+                                        If F.Name <> "frmSnapViewRec" Then Return False
+                                        Ticks += 1
+                                        If Ticks = 2 Then Activate(F)
+                                        If Ticks = 6 Then Shown = F.Text : F.Close()
+                                        Return True
+                                    End Function)
+        Assert.Empty(Closed)
+        Assert.Equal("Snapshot record # 1 of 1", Shown)
+    End Sub
+
+    <Fact> Public Sub AGetoutTypedInIsStoredInANewDataFolder()
+        Dim Ticks As Integer = 0
+        Dim Closed = RunOnNewFolder(Sub(Folder)
+                                        PARSROUTX.ParseDatabaseOpen(0S)
+                                        Assert.Equal(15, PARSROUTX.ParseDatabaseGetNRec())
+                                        IO.File.WriteAllBytes(IO.Path.Combine(Folder, "GETOUT.DAT"), New Byte() {})
+                                        Dim Er As Boolean
+                                        SQDBRT2X.SqdbDatabaseOpen("GETOUT", 0S, Er)
+                                        Assert.False(Er)
+                                        Dim Modified As Boolean
+                                        SQDBEDITX.SqdbAddRecord(0, "", 1S Or 2S, Modified)
+                                        Assert.True(Modified)
+                                        Assert.Equal(1, SQDBRT2X.SqdbDatabaseNRec4)
+                                        Dim Lines() As String = SQDBROUTX.SqdbTextArrayFromSqdbRec(SQDBRT2X.SqdbRecordReadByRecIndex(1), 0)
+                                        Assert.Equal("Right and left grand", Lines(1))
+                                        SQDBRT2X.SqdbDatabaseClose()
+                                        PARSROUTX.ParseDatabaseClose()
+                                    End Sub,
+                                    Function(F)
+                                        If F.Name <> "frmSqdbEditRec" Then Return False
+                                        Ticks += 1
+                                        If Ticks = 3 Then
+                                            CType(F, frmSqdbEditRec).txtText.Text = "Right and left grand"
+                                            CType(F, frmSqdbEditRec).cmdOK.PerformClick()
+                                        End If
+                                        Return True
+                                    End Function)
+        ' The new parse database knows no calls yet, so the proofreading of the record says so.
+        Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
     End Sub
 End Class
