@@ -31,8 +31,10 @@ Module CSDSINITX
             If Not LicenseOkay Then Exit Try
             If StartupDebugFlag Then CsdsX.StartupDebug(1)
 
-            MeStep("Reading settings", Sub() IniFileX.CsdsRegistryRead())
+            ' The global objects come first: CsdsRegistryRead hands settings to some of them
+            ' (MusicQuick, HelpDatabase).
             MeDatabasesOpen()
+            MeStep("Reading settings", Sub() IniFileX.CsdsRegistryRead())
             MeHistoriesInit()
             If StartupDebugFlag Then CsdsX.StartupDebug(2)
             MeStep("Opening parse database", Sub() PARSROUTX.ParseDatabaseOpen(0S))
@@ -179,6 +181,8 @@ Module CSDSINITX
         MeStep(W, Sub() MyMsgBox2X.InitializeMmb2Me(frmMain.PictureCsds32.Image))
         MeStep(W, Sub() LISTVIEWX.ListViewColorRegistryRead())
         MeStep(W, Sub() SystemSettingsX.SdFormationRegistryRead())
+        MeStep(W, Sub() MusicGridX.MusicGridInfoInitialize())
+        MeStep(W, Sub() MusicX.MpSound.Initialize())
     End Sub
 
     ' Run from a portable (USB) drive: the drive letter of the program replaces the one stored in

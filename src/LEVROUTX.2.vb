@@ -63,7 +63,7 @@ Partial Module LEVROUTX
             Next LevelIndex
             wrkStr = sb.ToString
             Do
-                BigEditX.BigEditString("Edit levels", wrkStr, -1, BigEditX.EnumBigEditIconIndex.TEXT, ModifiedFlag, 0, _
+                BigEditX.BigEditString("Edit levels", wrkStr, -1, BigEditX.EnumBigEditIconIndex.TEXT, ModifiedFlag, EnumBigEditOptionMask.SHOW_ALL_BUTTONS, _
                     "One level a line (at most " & MAXLEN_LEVEL & " characters), lowest first")
                 If Not ModifiedFlag Then Exit Sub
                 Dim NewLevels As List(Of String) = LevelsFromText(wrkStr, ErrorStr)

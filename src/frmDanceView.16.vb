@@ -370,6 +370,7 @@ Partial Public Class frmDanceView
         Dim RowFlag As Boolean = XtraGridGetUniqueIdOfFocusedRow(GridGetout) > 0
         ToolbarRoutX.TbButtonEnable(ToolbarGetout, TG(0), RowFlag)
         ToolbarRoutX.TbButtonEnable(ToolbarGetout, TG(2), RowFlag)
+        If cmdGetoutType Is Nothing Then Exit Sub ' the grid navigates before the buttons are made
         For Index As Integer = 0 To cmdGetoutType.Length - 1
             cmdGetoutType(Index).BackColor = If(Index = GetoutScIndex, SystemColors.Highlight, SystemColors.Control)
             cmdGetoutType(Index).ForeColor = If(Index = GetoutScIndex, SystemColors.HighlightText, SystemColors.ControlText)

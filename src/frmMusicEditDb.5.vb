@@ -21,6 +21,11 @@ Partial Friend Class frmMusicEditDb
             XtraGridInitGridView(GridControl1, GRID_SAVE, XtraGridOptionMask1X.GRD_PRF_OPT1_OPV_MULTI_SELECT, 0)
             GridDataTable = XtraGridCreateFromGridInfo(GridControl1, MusicEditGridInfo, MainX.GifImageList, "ID")
             ToolbarInitialize()
+            ' The editor's music controls (declared without the designer): Play plays the focused item.
+            MusicControl1 = New MusicControl
+            Me.Controls.Add(MusicControl1)
+            MusicControl1.Initialize()
+            AddHandler MusicControl1.Play, AddressOf MePlay
             MusicEditDbLoadedFlag = True
             CSDS1.MusicEditDatabaseIsActiveFlag = True
             SetChangesMadeFlag(False)
@@ -411,10 +416,9 @@ Partial Friend Class frmMusicEditDb
             panelFilterButton.SetBounds(0, Top, W, panelFilterButton.Height)
             lblFilter.Top = panelFilterButton.Bottom + 2
             Top = lblFilter.Bottom + 4
-            ' The window has no music controls of its own (MusicControl1 is not made).
-            Dim H As Integer = Me.ClientSize.Height - Top - If(MusicControl1 Is Nothing, 0, MusicControl1.Height + 8) - 8
+            Dim H As Integer = Me.ClientSize.Height - Top - MusicControl1.Height - 16
             GridControl1.SetBounds(8, Top, W - 16, Math.Max(40, H))
-            If MusicControl1 IsNot Nothing Then MusicControl1.Top = GridControl1.Bottom + 8
+            MusicControl1.SetBounds((W - MusicControl1.Width) \ 2, GridControl1.Bottom + 8, 0, 0, BoundsSpecified.Location)
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
         End Try

@@ -132,4 +132,35 @@ Public Class ListDatabaseTests
         Abbrev.AbbreviationsExpandInsideString(S, 0, 0)
         Assert.Equal("circulate", S)
     End Sub
+
+    ' Job L5: a call's level is changed, and the levels edited; a list keeps its levels by code.
+    <Fact> Public Sub LevelsOfCallsAreChangedAndTheLevelsEdited()
+        AddCalls({"20001", "Swing Thru", "PL", "N", "0"}, {"20002", "Circulate", "MS", "N", "0"})
+        Csds2X.ListDatabase.HandleLevelStrPut(20002, "a1")
+        Assert.Equal("A1  ", Csds2X.ListDatabase.HandleToListDbRecord(20002).LevelStr)
+        Dim Ldf As New LDFROUTX.LdfFirstRecord
+        LDFROUTX.LdfFirstRecInit(Ldf, "Plus", "")
+        Csds2X.ListDatabase.LdfFirstRecordWrite(Ldf)
+        Dim Status(LEVROUTX.LevelsMaxLevelIndex()) As Short
+        Status(LEVROUTX.LevelIndexFromLevelStr("PL")) = LDFROUTX.LDFSTATUS_PRIMARY
+        Csds2X.ListDatabase.LdfLevelStatusPut(Ldf.LdfId, Status)
+
+        Dim ErrorStr As String = ""
+        LEVROUTX.LevelsFromText("PL" & vbLf & "C5", ErrorStr)
+        Assert.Contains("'A1'", ErrorStr) ' Circulate's level can't be left out
+        LEVROUTX.LevelsFromText("PL" & vbLf & "A1" & vbLf & "pl", ErrorStr)
+        Assert.Contains("twice", ErrorStr)
+        LEVROUTX.LevelsFromText("PLUSX" & vbLf & "A1", ErrorStr)
+        Assert.Contains("longer", ErrorStr)
+        Dim Levels As List(Of String) = LEVROUTX.LevelsFromText("a1" & vbCrLf & vbCrLf & " PL " & vbCrLf & "C5", ErrorStr)
+        Assert.Equal("", ErrorStr)
+        Csds2X.ListDatabase.LevelsPut(Levels)
+        Csds2X.ListDatabase.DatabaseClose()
+        Csds2X.ListDatabase.DatabaseOpen(0)
+        Assert.Equal(3, LEVROUTX.LevelsMaxLevelIndex())
+        Assert.Equal("C5  ", LEVROUTX.LevelIndToLevelStr(3, 0))
+        Assert.Equal(2, Csds2X.ListDatabase.HandleToLevelIndex(20001))
+        Assert.Equal("A1  ", Csds2X.ListDatabase.HandleToListDbRecord(20002).LevelStr)
+        Assert.Equal(New Short() {0, 0, LDFROUTX.LDFSTATUS_PRIMARY, 0}, Csds2X.ListDatabase.LdfLevelStatusGet(Ldf.LdfId))
+    End Sub
 End Class
