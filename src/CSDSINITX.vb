@@ -71,7 +71,10 @@ Module CSDSINITX
         AbbrevFolder = DataFolder
         CallerlabFolder = DataFolder
         DanceFolder = DataFolder
-        GetoutFolder = DataFolder
+        ' The getin/getout databases are every .DAT file of their folder: a folder of their own keeps
+        ' the data folder's other .DAT files (SQPARSE.DAT, PrintList.dat) out of that list.
+        GetoutFolder = FileRoutX.FolderAndFilename(DataFolder, "Getout")
+        If Not NorleniaMisc.ExistFolder(GetoutFolder) Then System.IO.Directory.CreateDirectory(GetoutFolder)
         LabelsFolder = DataFolder
         ParseFolder = DataFolder
         PermuteFolder = DataFolder

@@ -100,9 +100,10 @@ Module CsdsX
             Dim S, SDrive As String
             S = System.IO.Directory.GetCurrentDirectory()
             Dim V As Integer
-            ' The current directory must contain a drive colon, for example C:\Work gives drive C.
+            ' The drive comes from the colon of the current directory, for example C:\Work gives drive
+            ' C; a folder with no drive (Linux) gives none.
             V = InStr(S, ":")
-            SDrive = Mid(S, 1, V - 1)
+            SDrive = If(V > 0, Mid(S, 1, V - 1), "")
 
             If String.IsNullOrEmpty(CSDS1.OutputFolder) Then
                 CSDS1.OutputFolder = SDrive & ":\"

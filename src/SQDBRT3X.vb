@@ -36,7 +36,7 @@ Module SQDBRT3X
         SqdbGetDatabaseList()
         Combo.Items.Clear()
         For I = 1 To GlobSqdbNDatabase
-            Combo.Items.Add(GlobSqdbDatabaseName(I))
+            ComboBoxRoutX.ComboBoxAddItem(Combo, GlobSqdbDatabaseName(I), I)
         Next I
     End Sub
 
@@ -48,6 +48,7 @@ Module SQDBRT3X
         Dim F As New frmSqdbSelectDb
         Try
             F.OptionMask = OptionMask
+            F.SelectedDbName = If(SQDBRT2X.SqdbDatabaseName, "")
             F.ShowDialog()
             If F.ReturnValue <> MsgBoxResult.Ok Then Return ""
             ProcessAllFlag = F.ProcessAllFlag

@@ -35,6 +35,12 @@ Module SnapExportX
                 StartRec = 1
                 EndRec = SnapDbRout.SnapshotDatabaseNRec4
             Else
+                If CSDS1.SnapExportRec.MaxTlm = Date.MinValue Then
+                    ' Not yet set this session: the search record starts cleared, dated today.
+                    SNAPROUTX.SnapSearchRecClear(CSDS1.SnapExportRec)
+                    CSDS1.SnapExportRec.MinTlm = Today
+                    CSDS1.SnapExportRec.MaxTlm = Today
+                End If
                 frm = New frmSnapExport
                 frm.ShowDialog()
                 Result = frm.ReturnValue

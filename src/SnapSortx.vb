@@ -359,6 +359,7 @@ SnapDatabaseSortx_Exit:
 			
 			Fptr(INum4) = 0
 			Bptr(0) = INum4
+			If INum4 < 2 Then L = 0 ' one record: nothing to sort
 			
 			
 			'Set up the percent complete thermometer indicator.

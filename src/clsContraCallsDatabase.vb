@@ -63,9 +63,10 @@ Friend Class clsContraCallsDatabase
                     .ShowDialog()
                     SelectedIndex = .SelectedIndex
                 End With
+            Else
+                FormEnsureVisible(Csds2X.ContraCallsDatabaseLoadedFlag,
+                                  Csds2X.FormContraCallsDatabase)
             End If
-            FormEnsureVisible(Csds2X.ContraCallsDatabaseLoadedFlag,
-                              Csds2X.FormContraCallsDatabase)
         Catch ex As Exception
             ExceptionMessage(ex, "")
             SelectedIndex = -1
