@@ -128,7 +128,7 @@ LExitSub:
     ''' Activated fires every time the form regains focus. The static lock stops a nested activation
     ''' from running this handler twice at once.
     ''' </summary>
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
 
         Static SemaLockFlag As Boolean = False
         If SemaLockFlag Then Exit Sub

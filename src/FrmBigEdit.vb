@@ -134,7 +134,7 @@ Friend Class frmBigEdit
     ''' Activated fires every time the form regains focus; ThisFormFtt limits this setup to the
     ''' first time, after Load has created the labels and set the text.
     ''' </summary>
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         If ThisFormFtt Then
             ThisFormFtt = False
             Try

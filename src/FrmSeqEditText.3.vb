@@ -338,7 +338,7 @@ FinishHere:
 
 	End Sub
 
-	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
 		'Try not to EVER add code here, MUST be executed once and once only
 
 		Dim LocalEnabled As Boolean

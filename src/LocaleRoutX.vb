@@ -63,6 +63,9 @@ Module LocaleRoutX
             ' L includes the terminating null, so L = 5 keeps "0407". If L is 0 the call failed,
             ' Substring throws, and LanguageIdStr stays empty.
             LanguageIdStr = LanguageIdStrTemp.Substring(0, L - 1)
+        Catch EX As Exception When TypeOf EX Is DllNotFoundException OrElse TypeOf EX Is EntryPointNotFoundException
+            ' No kernel32 here (Mono): the same language id, from the current culture.
+            LanguageIdStr = Globalization.CultureInfo.CurrentCulture.LCID.ToString("X4")
         Catch EX As Exception
             ExceptionMessage(EX, "")
         End Try

@@ -50,7 +50,15 @@ Module SeqIoRoutX
     If SeqDbName Is Nothing Then SeqDbName = String.Empty
     If SeqDbName.Contains("\") OrElse SeqDbName.Contains("/") OrElse _
         SeqDbName.ToUpper.EndsWith(".SEQMDB") Then Return SeqDbName
-    Return FileRoutX.FolderAndFilename(CSDS1.SeqFolder, SeqDbName & ".SeqMdb")
+    Dim Pathname As String = FileRoutX.FolderAndFilename(CSDS1.SeqFolder, SeqDbName & ".SeqMdb")
+    ' Database names are not case-sensitive: where the file system is, the file of the name in
+    ' another case is the one meant.
+    If Not IO.File.Exists(Pathname) AndAlso IO.Directory.Exists(CSDS1.SeqFolder) Then
+      For Each F As String In IO.Directory.GetFiles(CSDS1.SeqFolder)
+        If String.Compare(IO.Path.GetFileName(F), SeqDbName & ".SeqMdb", True) = 0 Then Return F
+      Next
+    End If
+    Return Pathname
   End Function
 
   Public Function SeqDbFirstRecGet(ByVal SeqDbName As String, ByVal OptionMask As Short, _

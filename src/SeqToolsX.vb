@@ -198,4 +198,34 @@ Module SeqToolsX
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Moves every sequence with text of SourceDb to the end of DestDb, in order (frmSeqMoveAll
+    ''' asks which and confirms); dates, dances and the print list follow.
+    ''' </summary>
+    Public Sub SeqMoveAll(ByVal SourceDb As String, ByVal DestDb As String)
+        Try
+            Dim Ier As SeqIoRoutX.EnumSeqIoError
+            Dim F As SeqFirstRecord = Csds2X.SeqDatabaseList.FirstRecGet(SourceDb, Ier)
+            If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then Exit Sub
+            Dim NMoved, NDance, NDate As Integer
+            Dim Copied, PrintListFlag As Boolean
+            For I As Integer = F.StartSeqIndex To F.EndSeqIndex
+                Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet(SourceDb, I, 1, Ier)
+                If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS OrElse SeqRecordRoutX.SeqRecordToSeqText(R).Trim.Length = 0 Then Continue For
+                Dim D As SeqFirstRecord = Csds2X.SeqDatabaseList.FirstRecGet(DestDb, Ier)
+                If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then Exit For
+                Dim DanceCount, DateCount As Integer
+                SeqRout2X.SeqMoveOneSequenceBetween(SourceDb, I, DestDb, D.EndSeqIndex + 1, Copied, DanceCount, DateCount, PrintListFlag)
+                If Not Copied Then Exit For
+                Csds2X.SeqDatabaseList.UpdateValuesForDatabase(DestDb)
+                NMoved += 1 : NDance += DanceCount : NDate += DateCount
+            Next
+            Csds2X.SeqDatabaseList.Refresh()
+            MyMsgBox2X.MyMsgBoxOk(PluralX.Plural(NMoved, "sequence", 0) & " moved from " & SourceDb & " to " & DestDb & "." & vbCrLf & vbCrLf & _
+                NDate & " dates updated." & vbCrLf & NDance & " dances updated.")
+        Catch ex As Exception
+            ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
 End Module

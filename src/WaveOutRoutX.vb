@@ -46,6 +46,8 @@ Friend Module WaveOutRoutX
       ' The same device is used as in WaveOutVolumeGet, so a get followed by a put acts on one
       ' device.
       ErrorCD = NativeMethods.waveOutSetVolume(IntPtr.Zero, HiDWord)
+    Catch ex As Exception When TypeOf ex Is DllNotFoundException OrElse TypeOf ex Is EntryPointNotFoundException
+      ' no winmm here: no wave-out device, the players' own volume serves
     Catch ex As Exception
       ExceptionRout.ExceptionMessage(ex, "")
     End Try

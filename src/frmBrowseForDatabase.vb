@@ -73,7 +73,7 @@ Friend Class frmBrowseForDatabase
         Me.Close()
     End Sub
 
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.Shown
         ' Activated fires every time the form regains focus; the flag limits this to the first
         ' time.
         If ThisFormFtt Then

@@ -72,7 +72,7 @@ Friend Class frmCollectionSelectItem
     Public Sub Init(ByRef PassedCollection As Collection)
         LocalCollection = PassedCollection
     End Sub
-    Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Activated, MyBase.Shown
         Try
             If ThisFormFtt Then
                 ThisFormFtt = False

@@ -355,7 +355,7 @@ Friend Class frmCueSheetCssEdit
 	''' Runs only on the first activation. UpdateChanged changes cmdReset only when the flag flips,
 	''' so the button's starting state is set here.
 	''' </summary>
-	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
 		If ThisFormFtt Then
 			ThisFormFtt = False
 			cmdReset.Enabled = ChangedFlag

@@ -33,7 +33,7 @@ Public Class frmCueSheetTreeView
     ''' The tree is built here rather than in Load so that this form is already shown when the modal
     ''' progress form opens over it.
     ''' </summary>
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.Shown
         If ThisFormFtt Then
             ThisFormFtt = False
             Call MeDoIt(DesiredIRec)

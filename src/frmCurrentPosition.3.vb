@@ -131,7 +131,7 @@ Partial Class frmCurrentPosition
         TbAdd(ToolbarNavigate, TN(INN.LAST), ImgV.Arrow_Right_Top, "Last")
     End Sub
 
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated, Me.Shown
         If Not ThisFormFtt Then Exit Sub
         ThisFormFtt = False
         MakeLineTable()

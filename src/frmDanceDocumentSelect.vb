@@ -99,7 +99,7 @@ Friend Class frmDanceDocumentSelect
     '==========================================================================================
     '   Form
     '==========================================================================================
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         ' Activated runs each time the dialog regains focus, for example after a list dialog
         ' closes, so the button state is refreshed each time. The title box gets focus only the
         ' first time.

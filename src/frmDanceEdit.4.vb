@@ -607,7 +607,7 @@ Cleanup:
 
     End Sub
 	
-    Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
         ' Activated fires every time the form regains focus. ThisFormFtt limits loading to the
         ' first activation.
         If ThisFormFtt Then

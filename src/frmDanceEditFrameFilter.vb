@@ -447,7 +447,7 @@ Friend Class frmDanceEditFrameFilter
 	'************************************************************************************************
 	'
 	'************************************************************************************************
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         If ThisFormFtt Then
             ThisFormFtt = False
             Try

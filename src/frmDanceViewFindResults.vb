@@ -229,7 +229,7 @@ EarlyExit:
      End Try
    End Sub
 
-   Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+   Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
      '
      ' make form active
      '

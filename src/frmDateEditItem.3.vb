@@ -33,7 +33,7 @@ Partial Friend Class frmDateEditItem
         MeResize()
     End Sub
 
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated, Me.Shown
         If Not ThisFormFtt Then Exit Sub
         ThisFormFtt = False
         Misc.SetFocusTo(RichTextBox1)

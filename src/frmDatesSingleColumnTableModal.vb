@@ -83,7 +83,7 @@ Friend Class frmDatesSingleColumnTableModal
         Me.Close()
     End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         ' Only the first activation moves focus to the grid; later reactivations keep the user's
         ' focus.
         If ThisFormFtt Then

@@ -31,7 +31,7 @@ Friend Class frmFontSizeChange
         Me.Close()
     End Sub
 
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.Shown
         If ThisFormFtt Then
             ThisFormFtt = False
             Call Misc.SetFocusTo(ListBox1)

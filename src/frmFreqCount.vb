@@ -82,7 +82,7 @@ Friend Class frmFreqCount
     '                 point the form is loaded, so we know that the form is big
     '                 enough to display everything.
     '>
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
         ' Activated fires each time the form regains focus, so only the first activation loads
         ' data. The flag is cleared before the work starts, so a failure is not retried on the
         ' next activation.

@@ -250,7 +250,7 @@ Friend Class frmGetTwoPathnames
 		End Try
 	End Sub
 
-	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
 
 		' Runs only on the first activation, once Load has measured the labels into MaxWidth.
 		If ThisFormFtt Then

@@ -38,7 +38,7 @@ Friend Class frmInsertedFormationSize
 		MeReset()
 		UpdatePicture()
 	End Sub
-	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
 		' Activated fires each time the form regains focus; the preview is redrawn only on the
 		' first one.
 		If ThisFormFtt Then

@@ -158,7 +158,7 @@ Friend Class frmLookup
     Private Sub Me_Activated( _
             ByVal eventSender As System.Object, _
             ByVal eventArgs As System.EventArgs _
-            ) Handles MyBase.Activated
+            ) Handles MyBase.Activated, MyBase.Shown
         ' Focus moves to the grid on the first activation only, not each time the dialog becomes
         ' active again.
         If ThisFormFtt Then

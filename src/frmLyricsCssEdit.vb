@@ -161,7 +161,7 @@ Friend Class frmLyricsCssEdit
         CALL MeResetData
 
     End Sub
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         If ThisFormFtt Then
             ThisFormFtt = False
             ' UpdateChanged only touches the button when the flag flips. The reset in Me_Load

@@ -41,6 +41,9 @@ Partial Friend Class frmMain
             SnapEditRecX.SnapEditingRec = New DatabaseCsdsX.SnapshotRecord
             SnapEditRecX.SnapEditingRec.Initialize()
             SnapEditRecX.SnapEditingRec.UserId = USERROUTX.CurrentUserId
+            SnapEditRecX.SnapEditingRec.Tag = ""
+            SnapEditRecX.SnapEditingRec.UnusedOne = ""
+            SnapEditRecX.SnapEditingRec.TLM = ""
             XYZTOXYZX.SnapRecInsertFields(SnapEditRecX.SnapEditingRec, TempSnap)
             SNAPROUTX.SnapRecUpdateDependentFields(SnapEditRecX.SnapEditingRec)
             Using Frm As New frmSnapEditRec

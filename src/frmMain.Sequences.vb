@@ -27,6 +27,8 @@ Partial Friend Class frmMain
     Private Sub mnuSeqMoveAll_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSeqMoveAll.Click
         Using Frm As New frmSeqMoveAll
             Frm.ShowDialog(Me)
+            ' The dialog only asks and confirms; the move is the caller's.
+            If Frm.ReturnValue = MsgBoxResult.Ok Then SeqToolsX.SeqMoveAll(Frm.SourceSeqDb, Frm.DestSeqDb)
         End Using
     End Sub
 

@@ -48,7 +48,7 @@ Partial Public Class frmMusicDanceHistory
         Return XtraGridGetSelectedArrayUniqueId(GridControl1, FIELDNAME_MUSIC_UNIQUE_ID)
     End Function
 
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.Shown
         If ThisFormFtt Then
             ThisFormFtt = False
             FormPropertiesRestoreNew(Me, Me.Name, 0)

@@ -380,7 +380,7 @@ Friend Class frmMusicDbCompare
         End Try
     End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         ' ThisFormFtt limits the focus move to the first activation, so returning to the form
         ' later keeps the user's current field.
         If (ThisFormFtt = True) Then

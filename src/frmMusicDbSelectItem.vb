@@ -112,7 +112,7 @@ Friend Class frmMusicDbSelectItem
 	''' behind the progress control. ThisFormFtt is cleared before LoadData, so a reactivation
 	''' during its event pumping does not start a second load.
 	''' </summary>
-	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
 		Try
 			If ThisFormFtt Then
 				ThisFormFtt = False

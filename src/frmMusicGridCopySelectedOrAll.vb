@@ -21,7 +21,7 @@ Friend Class frmMusicGridCopySelectedOrAll
     Private ThisFormFtt As Boolean = True
     Private DestFolderHistory As clsHistory
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
         If ThisFormFtt Then
             ThisFormFtt = False
             SetFocusTo(comboDestFolder)

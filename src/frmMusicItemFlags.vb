@@ -89,7 +89,7 @@ Friend Class frmMusicItemFlags
         MePopulateCheckBoxes(FlagMask)
     End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
         ' Focus moves to Cancel only on the first activation, not each time the user returns to
         ' the dialog.
         If ThisFormFtt Then

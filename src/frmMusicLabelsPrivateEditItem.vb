@@ -32,7 +32,7 @@ Public Class frmMusicLabelsPrivateEditItem
     Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCancel.Click
         Me.Close()
     End Sub
-    Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Me.Activated, Me.Shown
         ' Activated fires each time the form regains focus, so focus is set only on the first.
         If ThisFormFtt Then                 'after being first loaded, this form is docilely inactive
             ThisFormFtt = False             'only set focus first time Activated

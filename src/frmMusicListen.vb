@@ -104,7 +104,7 @@ Friend Class frmMusicListen
 	''' Playback starts on the first activation, once the form is shown, rather than in Me_Load.
 	''' Later activations, such as returning from an edit dialog, do nothing here.
 	''' </summary>
-	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
 		Try
             ' Set when loading failed or the form is closing; playback must not start then.
             If AbortFlag Then Return

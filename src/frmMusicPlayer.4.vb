@@ -173,7 +173,7 @@ Partial Friend Class frmMusicPlayer
 	End Sub
 
 #Region "MeActivated"
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
 
         ' Activation is ignored while Me_Load runs or while the form is closing.
         If MeLoadIpFlag Then Exit Sub

@@ -82,7 +82,7 @@ Partial Friend Class frmMusicPlayer
                 Exit Sub
             End If
 
-            NotAddedToHistoryListFlag = False '..Allow file opened to be added to History List
+            NotAddedToHistoryListFlag = True : NotAddedToHistoryListMsPlayed = 0 '..Allow file opened to be added to History List
 
             '-  Initialize
             MusicLoopSetTime(0, TrackDurationSec)

@@ -98,7 +98,7 @@ Friend Class frmMusicQuickNew
 		End Try
 	End Sub
 	
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         Try
 
             '---------------------------------------------

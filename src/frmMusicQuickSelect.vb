@@ -262,7 +262,7 @@ Friend Class frmMusicQuickSelect
 		MeOk()
 	End Sub
 	
-	Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Activated
+	Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Activated, MyBase.Shown
 		' Runs once, on first activation, after Me_Load has built the grid. SelectedListName is
 		' highlighted at that point.
 		If ThisFormFtt Then

@@ -89,7 +89,7 @@ Partial Friend Class frmMusicQuicklist
         End Select
     End Sub
 
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.Shown
         If ThisFormFtt Then
             ThisFormFtt = False
             FormPropertiesRestoreNew(Me, Me.Name, 0)

@@ -92,7 +92,7 @@ Partial Friend Class frmMyMsgBox
   End Sub
 
 
-  Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Me.Activated
+  Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Me.Activated, Me.Shown
     Try
       ' Captured before ThisFormFtt is cleared so the focus block further down still knows this is
       ' the first activation.

@@ -119,7 +119,7 @@ Friend Class frmMyWebBrowser
     ''' or HTML is loaded, the browser is sized and focused, and the menus and toolbar are brought
     ''' up to date.
     ''' </summary>
-    Private Sub Me_Activated(eventSender As Object, eventArgs As EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(eventSender As Object, eventArgs As EventArgs) Handles MyBase.Activated, MyBase.Shown
         Dim Cancel As Boolean
         Try
 

@@ -80,7 +80,7 @@ Friend Class frmParseAll
 		
 	End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
 		
 		' Activated fires each time the form regains focus, so this flag limits the setup to the
 		' first activation.

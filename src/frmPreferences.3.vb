@@ -110,7 +110,7 @@ Partial Friend Class frmPreferences
     ''' Every activation ends with TreeViewAfterSelect. The long fill runs only on the first one, so
     ''' the first activation calls TreeViewAfterSelect twice.
     ''' </summary>
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
 		If ThisFormFtt Then
 			' The flag is cleared before the fill. A later activation never repeats it, even if it
 			' threw partway.

@@ -91,7 +91,7 @@ Friend Class frmPreviousVersionSelect
 
     End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Me.Activated, Me.Shown
 
         Try
 

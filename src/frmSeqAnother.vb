@@ -64,7 +64,7 @@ Friend Class frmSeqAnother
         RatingInd = ComboBoxGetSelectedItemId(comboRating)
     End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         Try
             If ThisFormFtt Then
                 ThisFormFtt = False

@@ -131,7 +131,7 @@ Private Sub  cmdReset_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 	End Sub
 
 	'UPGRADE_WARNING: Event Me.Activated may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-Private Sub  Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+Private Sub  Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
 
 		' Activated fires each time the form regains focus. The flag limits this setup to the
 		' first activation.

@@ -29,6 +29,7 @@ Partial Friend Class frmSeqEditGraphics
     Private DisplayGridFlag As Boolean
     Private DebugFlag As Boolean
     Private NoExpandFlag, NoExtrapolateFlag, NoSplitFlag, NoFuzzyFlag As Boolean
+    Private EditHelpShownFlag As Boolean = True
 
 #Region "Sequence in and out"
 
@@ -443,7 +444,9 @@ Partial Friend Class frmSeqEditGraphics
             rtfProcessed.ScrollToCaret()
             lblNLines.Text = PluralX.Plural(PrNText, "line", 0)
             lblEditBuffer.Text = "Edit Buffer" & If(PrNText > 0, "   (after line " & CStr(PrNText) & ")", "")
+            lblEditBuffer.Width = lblEditBuffer.PreferredWidth
             UpdatePictures()
+            UpdateEditHelp()
         Catch ex As Exception
             ExceptionMessage(ex, "")
         End Try
@@ -542,10 +545,18 @@ Partial Friend Class frmSeqEditGraphics
             Dim HalfH As Integer = PanelLeft.ClientSize.Height \ 2
             panelUpperLeft.SetBounds(0, 0, W, HalfH)
             panelEditBuffer.SetBounds(0, HalfH, W, PanelLeft.ClientSize.Height - HalfH)
+            lblSeqType.Left = lblSeqId.Left + lblSeqId.PreferredWidth + 8
+            lblSeqType.Width = lblSeqType.PreferredWidth
+            lblNLines.Left = Math.Max(lblSeqType.Right + 8, W - lblNLines.Width)
             rtfProcessed.SetBounds(0, lblSeqId.Top + lblSeqId.Height + 4, W, Math.Max(panelUpperLeft.ClientSize.Height - lblSeqId.Top - lblSeqId.Height - 4, 20))
+            ToolbarEditTop.Visible = ToolbarEditTop.Items.Count > 0
             Dim EditTop As Integer = ToolbarEditBottom.Top + ToolbarEditBottom.Height + 4
-            rtfEditBuffer.SetBounds(0, EditTop, W, Math.Max(panelEditBuffer.ClientSize.Height - EditTop - If(panelEditHelp.Visible, panelEditHelp.Height, 0), 20))
-            If panelEditHelp.Visible Then panelEditHelp.SetBounds(0, rtfEditBuffer.Top + rtfEditBuffer.Height, W, panelEditHelp.Height)
+            Dim HelpHeight As Integer = If(panelEditHelp.Visible, Math.Min(111, panelEditBuffer.ClientSize.Height \ 3), 0)
+            rtfEditBuffer.SetBounds(0, EditTop, W, Math.Max(panelEditBuffer.ClientSize.Height - EditTop - HelpHeight, 20))
+            If panelEditHelp.Visible Then
+                panelEditHelp.SetBounds(0, rtfEditBuffer.Top + rtfEditBuffer.Height, W, HelpHeight)
+                lblCurrentItem.SetBounds(4, 3, Math.Max(W - 8, 20), Math.Max(HelpHeight - 6, 10))
+            End If
             SplitContainer2.SetBounds(0, 0, SplitContainer1.Panel2.ClientSize.Width, SplitContainer1.Panel2.ClientSize.Height)
             SplitContainer2.Panel2Collapsed = Not ListPanelSetVisibleFlag
             PanelMain.SetBounds(0, 0, SplitContainer2.Panel1.ClientSize.Width, SplitContainer2.Panel1.ClientSize.Height)
@@ -743,7 +754,7 @@ Partial Friend Class frmSeqEditGraphics
         End Try
     End Sub
 
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.Shown
         If Not ThisFormFtt Then Exit Sub
         ThisFormFtt = False
         Try
@@ -873,8 +884,19 @@ Partial Friend Class frmSeqEditGraphics
         End Select
     End Sub
 
+    ''' <summary>
+    ''' The help under the edit buffer shows while nothing is typed yet, or when asked for (Help menu).
+    ''' </summary>
+    Private Sub UpdateEditHelp()
+        Dim HelpFlag As Boolean = EditHelpVisibleFlag OrElse (PrNText = 0 AndAlso rtfEditBuffer.TextLength = 0)
+        If HelpFlag = EditHelpShownFlag Then Exit Sub
+        EditHelpShownFlag = HelpFlag
+        panelEditHelp.Visible = HelpFlag
+        MeResize()
+    End Sub
+
     Private Sub rtfEditBuffer_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rtfEditBuffer.TextChanged
-        panelEditHelp.Visible = EditHelpVisibleFlag OrElse (PrNText = 0 AndAlso rtfEditBuffer.TextLength = 0)
+        UpdateEditHelp()
         ToolbarRoutX.TbButtonEnable(ToolbarEditBottom, TBB(TBB_EXECUTE), rtfEditBuffer.Text.Trim.Length > 0)
         ToolbarRoutX.TbButtonEnable(ToolbarEditBottom, TBB(TBB_CLEAR), rtfEditBuffer.TextLength > 0)
     End Sub

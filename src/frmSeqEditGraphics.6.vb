@@ -989,8 +989,7 @@ Partial Friend Class frmSeqEditGraphics
 
     Private Sub mnuPopupHelpEditSeq_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPopupHelpEditSeq.Click
         EditHelpVisibleFlag = Not EditHelpVisibleFlag
-        panelEditHelp.Visible = True
-        MeResize()
+        UpdateEditHelp()
     End Sub
 
     Private Sub cmdHelpFasr_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdHelpFasr.Click

@@ -70,7 +70,7 @@ Friend Class frmSeqFindById
     End Sub
 
     '^ ////////////////////////////////////////////////////////////////
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
         ' FormMakeVisible runs only on the first activation of this instance.
         If ThisFormFtt Then
             ThisFormFtt = False

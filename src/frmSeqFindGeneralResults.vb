@@ -143,7 +143,7 @@ Friend Class frmSeqFindGeneralResults
         End Try
     End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         ' The first activation only starts TimerFtt. The data load runs on its tick, after the
         ' form is on screen, because LoadData opens a modal progress form over it.
         If ThisFormFtt Then

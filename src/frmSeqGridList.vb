@@ -178,7 +178,7 @@ Friend Class frmSeqGridList
     ''' Only the first activation starts TimerFtt. Loading waits for the timer tick so the form is
     ''' shown before the long load begins.
     ''' </summary>
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
         Try
             If ThisFormFtt Then
                 ThisFormFtt = False

@@ -562,7 +562,7 @@ exit_sub:
     End Sub
 
     '--------------------------------------------------------
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         ' Activated fires every time the form regains focus, so this one-time setup is guarded by
         ' the flag that Load sets.
         If ThisFormFtt Then

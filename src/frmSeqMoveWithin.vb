@@ -112,7 +112,7 @@ Partial Friend Class frmSeqMoveWithin
             UpdateSourceSeq()
             UpdateDestSeq()
 
-            s = "Sequence " & SeqNumStr & " moved tor " & DestSeqIndex & "." & vbCrLf & vbCrLf & _
+            s = "Sequence " & SeqNumStr & " moved to " & DestSeqIndex & "." & vbCrLf & vbCrLf & _
                     PluralX.Plural(DanceCount, "dance", 513) & "updated." & vbCrLf & _
                     PluralX.Plural(DateCount, "date", 513) & "updated."
             If PrintListUpdatedFlag Then
@@ -131,7 +131,7 @@ Partial Friend Class frmSeqMoveWithin
         UpdateSourceSeq()
     End Sub
 
-    Private Sub Me_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         If ThisFormFtt Then
             ThisFormFtt = False
             ' This runs on the first activation only. The range check guards against the

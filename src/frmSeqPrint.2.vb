@@ -146,7 +146,7 @@ Partial Friend Class frmSeqPrint
     ''' ThisFormFtt is cleared first so focus is moved only on the first activation, not every time
     ''' the form regains focus.
     ''' </summary>
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated, Me.Shown
         If ThisFormFtt Then
             ThisFormFtt = False
             ' The checks run in order and stop at the first checked format button.

@@ -81,7 +81,7 @@ Friend Class frmSeqPrintGetStyle
         End Try
 	End Sub
 	
-	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         ' The flag makes the focus move to OK only on the first activation, not each time the
         ' dialog regains focus.
         If (ThisFormFtt) Then

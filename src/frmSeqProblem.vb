@@ -81,7 +81,7 @@ Friend Class frmSeqProblem
     Private Sub cmdSetAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSetAll.Click
         SetAll(True)
     End Sub
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         Dim Index As Integer
         '
         If ThisFormFtt = False Then Exit Sub

@@ -79,7 +79,7 @@ Friend Class frmSeqProblemMultipleItems
     End Sub
     '------------------------------------------------------------
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         Dim I As Integer   'counter
 
         ' Activated fires again each time the form regains focus. This flag limits the initial

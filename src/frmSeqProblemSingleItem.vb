@@ -79,7 +79,7 @@ Friend Class frmSeqProblemSingleItem
         SetAll(1)
     End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         If Not ThisFormFtt Then Exit Sub
         ThisFormFtt = False
         Me.Text = SeqIdStr & " - Problems with sequence"

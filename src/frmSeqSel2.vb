@@ -595,7 +595,7 @@ Friend Class frmSeqSel2
         MeEditText()
     End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         If ThisFormFtt Then
             ' Focus goes to the database combo on the first activation only.
             ThisFormFtt = False

@@ -65,7 +65,7 @@ Partial Friend Class frmSeqSelectDb
         FormLoadIpFlag = False
     End Sub
 
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.Shown
         If Not ThisFormFtt Then Exit Sub
         ThisFormFtt = False
         MeResize()
@@ -235,7 +235,7 @@ Partial Friend Class frmSeqSelectDb
             .ColumnAdd(FIELDNAME_END_INDEX, 50, -1, "", 129, "End")
             .ColumnAdd(FIELDNAME_NDANCER, 50, -1, "", 129, "")
             .ColumnAdd(FIELDNAME_LIST, 80, -1, "", 2, "")
-            .ColumnAdd(FIELDNAME_TLM, 100, 6, CSDS1.DateFormatGrid, 4, "Last modified")
+            .ColumnAdd(FIELDNAME_TLM, 100, -1, CSDS1.DateFormatGrid, 4, "Last modified")
             .ColumnAdd(FIELDNAME_AUTHOR, 50, -1, "", 2, "")
             .ColumnAdd(FIELDNAME_DIFFICULTY, 60, -1, "", 2, "")
             .ColumnAdd(FIELDNAME_BIG_HEADER, 100, -1, "", 2, "")

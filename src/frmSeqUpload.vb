@@ -97,7 +97,7 @@ Friend Class frmSeqUpload
 
     End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
 
         ' Activated fires every time the form regains focus; this flag limits the upload to the
         ' first activation.

@@ -49,7 +49,7 @@ Partial Friend Class frmSeqView
     ''' Shows the sequence asked for: at the first activation, and when SeqViewX gives this open
     ''' window another one. A first sequence that can not be read closes the window.
     ''' </summary>
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.Shown
         If Not ThisFormFtt AndAlso String.Compare(SeqViewDatabaseName & "-" & CStr(SeqViewSeqIndex), MeSeqIdStr, True) = 0 Then Exit Sub
         Dim FirstFlag As Boolean = ThisFormFtt
         ThisFormFtt = False

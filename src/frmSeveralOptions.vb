@@ -41,7 +41,7 @@ Friend Class frmSeveralOptions
     ''' </summary>
     Dim XScale As Single = 1.0!, YScale As Single = 1.0!   ' Scale factors (used to compensate for computer DPI settings)
     '
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
         ' Focus goes to the first option only on the first activation, so returning to the dialog
         ' does not undo the user's choice of focus.
         If ThisFormFtt Then

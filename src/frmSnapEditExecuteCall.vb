@@ -10,7 +10,7 @@ Friend Class frmSnapEditExecuteCall
 
     Private StrToEdit As String = String.Empty
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         Try
             If ThisFormFtt Then
                 ThisFormFtt = False

@@ -481,7 +481,7 @@ Partial Friend Class frmSnapEditRec
 	''' The one-time setup waits until loading has finished. The flag is cleared before the work, so
 	''' a failure is not retried on the next activation.
 	''' </summary>
-	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
 		
 		' Activates form, but first time form is activated, calls back to snap routine.
 		

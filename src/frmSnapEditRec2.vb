@@ -77,7 +77,7 @@ Friend Class frmSnapEditRec2
         End Try
     End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
         ' Activated fires every time the dialog regains focus. Layout and loading happen only the
         ' first time, so later activations keep the user's edits.
         If ThisFormFtt Then

@@ -78,7 +78,7 @@ Partial Friend Class frmSnapFindRec
         End Try
     End Sub
 
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated, Me.Shown
         If Not ThisFormFtt Then Exit Sub
         ThisFormFtt = False
         If chkSearchOnExactCall.Checked Then txtExactSearchStr.Focus()

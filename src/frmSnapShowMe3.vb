@@ -584,7 +584,7 @@ Friend Class frmSnapShowMe3
         End Try
     End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
         MeActivated()
     End Sub
 

@@ -576,7 +576,7 @@ Partial Friend Class frmSnapShowMeViaPandC
 		UpdateClearEnabled
 	End Sub
 
-	Private Sub Me_Activated(eventSender As Object, eventArgs As EventArgs) Handles Me.Activated
+	Private Sub Me_Activated(eventSender As Object, eventArgs As EventArgs) Handles Me.Activated, Me.Shown
 		MeActivated
 	End Sub
 

@@ -42,18 +42,19 @@ Partial Public Class frmSpecialtySquares
         ExplodingFourFromSquaredSetFourInside
     End Enum
 
+    ' The start of each kind of square (MeClearAll) by its sequence type (SEQ_TYPE_*, 6 to 16).
     Private Enum EnumSpecialSeqTypes As Short
-        ECKERT_SINGLE_SQUARES = 121
-        SPIDER_SQUARES
-        CLASSIC_EXPLODING
-        COLUMNS
-        WAVES
-        BACK_TO_BACK_LINES
-        BACK_TO_BACK_COLUMNS
-        BACK_TO_BACK_WAVES
-        DIAMOND_CHAIN
-        MATRIX
-        TWO_LINES
+        ECKERT_SINGLE_SQUARES = 6
+        SPIDER_SQUARES = 9
+        CLASSIC_EXPLODING = 7
+        COLUMNS = 11
+        WAVES = 10
+        BACK_TO_BACK_LINES = 13
+        BACK_TO_BACK_COLUMNS = 14
+        BACK_TO_BACK_WAVES = 15
+        DIAMOND_CHAIN = 16
+        MATRIX = 8
+        TWO_LINES = 12
     End Enum
 
     ''' <summary>

@@ -31,7 +31,7 @@ Friend Class frmSpecifyRange
         End Try
 	End Sub
 	
-	Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+	Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
 		' Activated fires each time the form regains focus, so initial focus is set only once.
 		If ThisFormFtt Then
 			ThisFormFtt = False

@@ -94,7 +94,7 @@ Partial Friend Class frmSqdbFindRec
         End Try
     End Sub
 
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated, Me.Shown
         If Not ThisFormFtt Then Exit Sub
         ThisFormFtt = False
         If SSTab1.SelectedIndex = 0 Then txtTextString.Focus()

@@ -154,7 +154,7 @@ isOK:
 
 	End Sub
 
-    Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Activated, MyBase.Shown
         ' Runs only on the first activation after Me_Load, so later reactivations keep the user's
         ' edits.
         If (Not ThisFormFtt) Then Exit Sub

@@ -119,7 +119,7 @@ Friend Class frmSqdbSpecialReport
 	End Sub
 	
 	
-	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
 		Dim OK As Boolean
 		Dim OK2 As Boolean
 		

@@ -53,7 +53,7 @@ Public Class frmToolbarColors
     Private TL(IL.dimension) As Integer
     Private TB(IB.dimension) As Integer
 
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated, Me.Shown
         ' Focus is moved only on the first activation, so switching back to the dialog later keeps
         ' the user's focus.
         If ThisFormFtt Then

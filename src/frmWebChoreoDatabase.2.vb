@@ -48,7 +48,7 @@ Partial Public Class frmWebChoreoDatabase
     ''' ThisFormFtt is set True only in Me_Load, so the resize and timer start run on the first
     ''' activation only, not on every later one.
     ''' </summary>
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
         If ThisFormFtt Then
             ThisFormFtt = False
             MeResize()

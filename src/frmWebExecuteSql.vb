@@ -62,7 +62,7 @@ Public Class frmWebExecuteSql
         UpdateButtons()
     End Sub
 
-    Private Sub Me_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub Me_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         ' Activated fires every time the form regains focus. This guard makes the button update
         ' and first layout run only once per load.
         If Not Me.ThisFormFtt Then Return

@@ -132,7 +132,7 @@ Friend Class frmXtraGridColumns
 		End Try		
 	End Sub
 	
-	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
 		Try
 			' First activation only. DirtyFlag is cleared here so that nothing fired during load
 			' counts as a user change.

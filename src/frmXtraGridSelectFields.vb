@@ -56,7 +56,7 @@ Public Class frmXtraGridSelectFields
     Private ThisFormFtt As Boolean = True
 
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
 
         ' Focus goes to Cancel only on the first activation, not each time the dialog is
         ' reactivated.

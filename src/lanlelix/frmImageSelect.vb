@@ -160,7 +160,7 @@ Public Class frmImageSelect
             ExceptionMessage(ex, "")
         End Try
     End Sub
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated, Me.Shown
         Try
             ' Loading runs only on the first activation. It is done from TimerLoad, so it happens
             ' after this handler returns, not inside it.

@@ -228,7 +228,7 @@ Friend Class frmSnapEditCallName
         SetFocusTo(txtMirrorName)
     End Sub
 
-	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+	Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         If ThisFormFtt Then
             ThisFormFtt = False
 

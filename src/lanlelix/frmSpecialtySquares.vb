@@ -6,7 +6,7 @@ Partial Public Class frmSpecialtySquares
     ''' Activated fires every time the form regains focus. The flag limits sizing, nav-button update
     ''' and focus to the first activation, and is cleared first so this block runs once.
     ''' </summary>
-    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated, Me.Shown
         If ThisFormFtt Then
             ThisFormFtt = False
             MeResize()

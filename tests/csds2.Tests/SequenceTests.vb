@@ -2,8 +2,8 @@ Imports System.Windows.Forms
 Imports csds2
 
 ' Sequences: the kinds of sequence database, the call-type names, and the jobs "type a sequence
-' into a new database in the text editor" (Q3/Q4), "view it and the next one" (Q6) and "print the
-' print list to a text file" (Q12).
+' into a new database in the text editor" (Q3/Q4), "view it and the next one" (Q6), "print the
+' print list to a text file" (Q12), "import from a text file" (Q11) and a database name in any case (Q8).
 Public Class SequenceTests
     Implements IDisposable
 
@@ -224,6 +224,47 @@ Public Class SequenceTests
         Assert.Contains("Swing thru", Shown(0))
         Assert.StartsWith("QTEST-2", Shown(1))
         Assert.Contains("Sides pass the ocean", Shown(1))
+    End Sub
+
+    <Fact> Public Sub SequencesAreImportedFromATextFile()
+        Dim Source As String = IO.Path.Combine(Folder, "import.txt")
+        IO.File.WriteAllText(Source, "Heads lead right" & vbCrLf & "Veer left" & vbCrLf & vbCrLf & "Sides roll away" & vbCrLf)
+        CSDS1.MdbFolder = Folder
+        RunJob(Sub(Keep)
+                   Csds2X.ListDatabase = New clsListDatabase
+                   Csds2X.ListDatabase.DatabaseOpen(0)
+                   If Csds2X.AbbreviationDatabase Is Nothing Then Csds2X.AbbreviationDatabase = New clsAbbreviationDatabase
+                   MakeDatabase("Heads square thru 4")
+                   ' As frmMain's Import handler does: the import reports to this form.
+                   Dim Frm As New frmSeqImport
+                   Csds2X.FormSeqImport = Frm
+                   Keep(Frm)
+                   Frm.Show()
+                   For I As Integer = 1 To 20
+                       Application.DoEvents()
+                   Next
+                   Frm.optTextFileBlankLine.Checked = True
+                   CheckBoxRoutX.CheckBoxSetValue(Frm.chkProofread, False)
+                   Frm.comboDestDbName.SelectedIndex = 0
+                   Frm.txtSourcePathname.Text = Source
+                   Frm.cmdImport.PerformClick()
+                   Frm.Close()
+                   Csds2X.ListDatabase.DatabaseClose()
+               End Sub)
+        ' Each block of lines between blank lines is a new sequence at the end of the database.
+        Dim Ier As SeqIoRoutX.EnumSeqIoError
+        Assert.Equal("Heads lead right" & vbCrLf & "Veer left", SeqRecordRoutX.SeqRecordToSeqText(SeqIoRoutX.SeqDbDataRecGet("QTEST", 2, 1, Ier)))
+        Assert.Equal("Sides roll away", SeqRecordRoutX.SeqRecordToSeqText(SeqIoRoutX.SeqDbDataRecGet("QTEST", 3, 1, Ier)))
+    End Sub
+
+    <Fact> Public Sub ADatabaseNameTypedInLowerCaseFindsItsFile()
+        Csds2X.SeqDatabaseList = New clsSeqDatabaseList
+        Dim Ier As SeqIoRoutX.EnumSeqIoError
+        SeqDbRoutX.SeqDatabaseCreate2("qlow", "Lower case", Ier, 1)
+        Assert.Equal(SeqIoRoutX.EnumSeqIoError.SUCCESS, Ier)
+        ' The file is named in capitals; the name as typed still leads to it.
+        Assert.True(IO.File.Exists(SeqIoRoutX.SeqDatabasePathnameFromSeqDbName("qlow")))
+        Assert.Equal("Lower case", Csds2X.SeqDatabaseList.FirstRecGet("qlow", Ier).Description.Trim)
     End Sub
 
 End Class
