@@ -249,6 +249,9 @@ Partial Friend Class frmSeqEditGraphics
                 Dim Rest As String = If(Pos < 0, String.Empty, Str.Substring(Pos + 1))
                 If ExecuteLine(Line, True) Then
                     rtfEditBuffer.Text = Rest
+                    ' "Show getouts after N lines": the getouts of the formation come up once the
+                    ' sequence is that long.
+                    If GetoutDisplayCount > 0 AndAlso PrNText >= GetoutDisplayCount AndAlso Rest.Trim.Length = 0 Then MeFindGetout()
                 Else
                     rtfEditBuffer.Text = Str
                 End If

@@ -215,4 +215,69 @@ Public Class DanceTests
         Assert.Equal("", DanceRout3.FrameSeqListFromFrameIndex("X", Rec, Frm, 30))
     End Sub
 
+    ' Job D5: a template saved from a dance is found by its name (any case), read back and deleted.
+    <Fact> Public Sub ADanceTemplateIsSavedFoundAndDeleted()
+        Dim SaveMdbFolder As String = CSDS1.MdbFolder
+        CSDS1.MdbFolder = Folder
+        Dim Manager As New clsDanceManager
+        Try
+            Dim T As New DatabaseCsdsX.DanceTemplateRecord
+            T.Initialize()
+            T.Title = "Saturday"
+            T.TemplateId = -1
+            T.Frame(0).Title = "Openers"
+            T.Frame(0).SeqList = "PLUS" & vbCrLf & "   1-3"
+            Manager.TemplatePutRec(T)
+            Dim Id As Integer = Manager.TemplateNameToTemplateId("saturday")
+            Assert.True(Id > 0)
+            Dim Back As DatabaseCsdsX.DanceTemplateRecord = Manager.TemplateGetRecByTemplateId(Id)
+            Assert.Equal("Openers", Back.Frame(0).Title)
+            Assert.Equal("PLUS" & vbCrLf & "   1-3", Back.Frame(0).SeqList)
+            Manager.TemplateDeleteByTemplateId(Id)
+            Assert.Equal(-1, Manager.TemplateNameToTemplateId("Saturday"))
+        Finally
+            Manager.MyDispose()
+            CSDS1.MdbFolder = SaveMdbFolder
+        End Try
+    End Sub
+
+    ' Job D6: the used sequences of a dance (its used list, as frmDanceEdit reads it) go to a date.
+    <Fact> Public Sub TheUsedSequencesOfADanceGoToADate()
+        Dim SaveMdbFolder As String = CSDS1.MdbFolder
+        CSDS1.MdbFolder = Folder
+        Dim Dates As New clsDatesDatabase
+        Try
+            Dim Rec As New DanceInfoRout.DanceInfoRecord
+            DanceInfoRout.DanceInfoRecInit(Rec)
+            Rec.UsedFirstPtr = 1
+            Dim Frm(2) As DanceInfoRout.DanceFrameRecord
+            Frm(1) = New DanceInfoRout.DanceFrameRecord With {.SeqDb = "PLUS", .SeqIndex = 4, .Bptr = -1, .Fptr = 2, .IsUsedFlag = True}
+            Frm(2) = New DanceInfoRout.DanceFrameRecord With {.SeqDb = "PLUS", .SeqIndex = 9, .Bptr = 1, .Fptr = -1, .IsUsedFlag = True}
+            Dim Dbs As List(Of String) = Nothing, Idx As List(Of Integer) = Nothing, Valid As Boolean
+            DanceRout3.SeqListItemsFromText(DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, 20), Dbs, Idx, Valid)
+            Assert.True(Valid)
+            Dim Id As Integer = -1
+            Dates.AddDate2(New Date(2026, 3, 7), "Town hall", "Squares", Id)
+            Dim List As New clsPrintList
+            List.Clear()
+            For I As Integer = 0 To Dbs.Count - 1
+                List.AddItem(Dbs(I), Idx(I), 1)
+            Next
+            List.Sort()
+            Dim Ok As Boolean
+            Dates.AddPrintListToDateId(List, Id, Ok)
+            Assert.True(Ok)
+            Dim Info() As clsDatesDatabase.DateInfoRecord = Nothing, N As Integer
+            For Each SeqIndex As Integer In {4, 9}
+                Dates.GetInfoForSeq("PLUS", SeqIndex, Info, N, 0)
+                Assert.Equal(1, N)
+                Assert.Equal(Id, Info(1).Id)
+                Assert.Equal("Town hall", Info(1).Location)
+            Next
+        Finally
+            Dates.MyDispose()
+            CSDS1.MdbFolder = SaveMdbFolder
+        End Try
+    End Sub
+
 End Class
