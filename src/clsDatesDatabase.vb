@@ -1478,7 +1478,7 @@ Friend Class clsDatesDatabase
                     .MoveFirst()
                     Dim ItemIndex As Int32 = 1
                     While Not .EOF
-                        GetDateIdArray(ItemIndex) = RsGet_Int32OrNegOne(rs, DATE_DATE_ID)
+                        Dim A() As Int32 = GetDateIdArray : A(ItemIndex) = RsGet_Int32OrNegOne(rs, DATE_DATE_ID)
                         .MoveNext()
                         ItemIndex += 1
                     End While
@@ -1513,7 +1513,7 @@ Friend Class clsDatesDatabase
                     .MoveFirst()
                     Dim ItemIndex As Int32 = 1
                     While Not .EOF
-                        GetGroupArray(ItemIndex) = RsGet_TextOrEmpty(rs, GROUP_GROUP_NAME)
+                        Dim A() As String = GetGroupArray : A(ItemIndex) = RsGet_TextOrEmpty(rs, GROUP_GROUP_NAME)
                         .MoveNext()
                         ItemIndex += 1
                     End While
@@ -1548,7 +1548,7 @@ Friend Class clsDatesDatabase
                     .MoveFirst()
                     Dim ItemIndex As Int32 = 1
                     While Not .EOF
-                        GetLocationArray(ItemIndex) = RsGet_TextOrEmpty(rs, LOCATION_LOCATION_NAME)
+                        Dim A() As String = GetLocationArray : A(ItemIndex) = RsGet_TextOrEmpty(rs, LOCATION_LOCATION_NAME)
                         .MoveNext()
                         ItemIndex += 1
                     End While

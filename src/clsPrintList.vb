@@ -181,10 +181,10 @@ Friend Class clsPrintList
       If CurDbName.Length > 0 Then
 
         'If this is not the first database, insert a blank line
-        If OutStr.Length > 0 Then OutStr.AppendLine()
+        If OutStr.Length > 0 Then OutStr.Append(vbCrLf)
 
         'Start new database
-        OutStr.AppendLine(CurDbName)
+        OutStr.Append(CurDbName & vbCrLf)
 
         'Break the list into indented lines of at most seventy characters
         Dim TempStr As String = CurList.ToString
@@ -205,7 +205,7 @@ Friend Class clsPrintList
               K = K - 1
             End While
             OutStr.Append("   ")
-            OutStr.AppendLine(TempStr.Substring(0, K))
+            OutStr.Append(TempStr.Substring(0, K) & vbCrLf)
             TempStr = TempStr.Substring(K)
           End If
         End While

@@ -24,7 +24,7 @@ Friend Class clsTextList
     Combo1.BeginUpdate()
     Combo1.Items.Clear()
     For Each S As String In Items
-      Combo1.Items.Add(S)
+      Combo1.Items.Add(New clsTextAndId(S, 0))
     Next
     Combo1.EndUpdate()
     If KeepTextFlag Then Combo1.Text = OldText

@@ -27,7 +27,7 @@ Partial Friend Class frmDateEditItem
         mnuExportToFile.Enabled = MusicIds.Count > 0
         cmdListen.Enabled = RowFlag
         For I As Integer = 0 To 4
-            If TTMUS(I) > 0 Then ToolbarRoutX.TbButtonEnable(ToolbarMusic, TTMUS(I), RowFlag)
+            ToolbarRoutX.TbButtonEnable(ToolbarMusic, TTMUS(I), RowFlag)
         Next
     End Sub
 
