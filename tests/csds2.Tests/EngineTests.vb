@@ -198,3 +198,61 @@ Public Class EngineTests
         Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
     End Sub
 End Class
+
+' Jobs P2/P1 (a call put into the parse database is parsed) and X1 (a new specialty square of each
+' kind starts with its dancers).
+Public Class ParseAndSpecialtyTests
+    <Fact> Public Sub ACallAddedToTheParseDatabaseIsParsedAndAnUnknownWordReported()
+        Dim SaveFolder As String = CSDS1.ParseFolder
+        CSDS1.ParseFolder = IO.Path.Combine(IO.Path.GetTempPath(), "parse-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(CSDS1.ParseFolder)
+        Try
+            PARSROUTX.ParseDatabaseOpen(0)
+            For Each Rec In {Tuple.Create("HEADS", 1435S), Tuple.Create("SWING THRU", 1121S)}
+                Dim R As New PARSROUTX.ParseRecord
+                R.Initialize()
+                R.Text = Rec.Item1 : R.LenText = CShort(Rec.Item1.Length) : R.Unused = "" : R.HandleArray(1) = Rec.Item2
+                PARSROUTX.ParseRecordWriteByRecIndex(PARSROUTX.ParseDatabaseGetNRec() + 1, R)
+            Next
+            Dim Unknown As String = ""
+            Dim N As Integer
+            Dim H(20) As Short
+            PARSROUTX.ParseTextString("Heads swing thru", Unknown, N, H, 1)
+            Assert.Equal("", Unknown)
+            Assert.Equal(2, N)
+            Assert.Equal(1435S, H(1)) : Assert.Equal(1121S, H(2))
+            PARSROUTX.ParseTextString("heads xyzzy", Unknown, N, H, 1)
+            Assert.Equal("XYZZY", Unknown)
+        Finally
+            PARSROUTX.ParseDatabaseClose()
+            CSDS1.ParseFolder = SaveFolder
+        End Try
+    End Sub
+
+    <Fact> Public Sub EachSpecialtySquareStartsWithItsDancers()
+        Dim Failure As Exception = Nothing
+        Dim Counts As New List(Of Integer)
+        Dim Worker As New Threading.Thread(
+            Sub()
+                Try
+                    For Each SeqType As Integer In {6, 9, 13, 14, 15, 16}
+                        Using F As New frmSpecialtySquares
+                            F.PassedSeqType = SeqType
+                            F.Show()
+                            System.Windows.Forms.Application.DoEvents()
+                            Dim S = CType(GetType(frmSpecialtySquares).GetField("StateData", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F), DatabaseCsdsX.StateDataRecord())
+                            Counts.Add(S(1).NDancer)
+                            F.Hide()
+                        End Using
+                    Next
+                Catch ex As Exception
+                    Failure = ex
+                End Try
+            End Sub)
+        Worker.SetApartmentState(Threading.ApartmentState.STA)
+        Worker.Start()
+        Assert.True(Worker.Join(60000))
+        Assert.Null(Failure)
+        Assert.Equal(New Integer() {8, 4, 12, 6, 12, 8}, Counts.ToArray)
+    End Sub
+End Class
