@@ -47,11 +47,12 @@ Module ByteArrayRoutX
         Ptr += 4
     End Sub
 
-    ''' <summary>Writes at most NChar characters; the rest of the field keeps the bytes it had.</summary>
+    ''' <summary>Writes at most NChar characters; the rest of the field is zeroed.</summary>
     Public Sub ByteArrayInsertStringAdvance(ByRef ByteArray() As Byte, ByRef Ptr As Integer, ByVal Value As String, ByVal NChar As Integer)
         If Value Is Nothing Then Value = String.Empty
         Dim Bytes() As Byte = AnsiEncoding.GetBytes(If(Value.Length > NChar, Value.Substring(0, NChar), Value))
         Array.Copy(Bytes, 0, ByteArray, Ptr, Math.Min(Bytes.Length, NChar))
+        If Bytes.Length < NChar Then Array.Clear(ByteArray, Ptr + Bytes.Length, NChar - Bytes.Length)
         Ptr += NChar
     End Sub
 

@@ -80,7 +80,7 @@ Module SEQLINE1X
             ' lines in SeqToRtf.
             OutStr.Append("{\rtf1\ansi {\fonttbl{\f4 " & FontName _
                 & ";}{\f7\froman\fcharset0\fprq2 Times New Roman;}}" _
-                & "{\colortbl; ")
+                & "{\colortbl;")
             '
             For CurColor = 1 To MAX_SEQ_RTF_COLOR
                 OutStr.Append(RtfRoutX.RtfColorStrFromColor(SeqRtfColor(CurColor)))
