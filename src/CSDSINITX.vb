@@ -105,7 +105,10 @@ Module CSDSINITX
                       EditMusicDatabase = New clsMusicDatabase
                       EditMusicDatabase.Init(False)
                   End Sub)
-        MeStep(W, Sub() MusicFlags = New clsMusicFlags)
+        MeStep(W, Sub()
+                      MusicFlags = New clsMusicFlags
+                      MusicFlags.DatabaseInit()
+                  End Sub)
         MeStep(W, Sub() MusicLabels = New clsMusicLabels)
         MeStep(W, Sub() MusicHistory = New clsMusicHistory)
         MeStep(W, Sub() MusicQueue = New clsMusicList(MusicX.EnumMusicListType.MusicQueue))
