@@ -10,12 +10,17 @@ dotnet build tests/csds2.Tests/csds2.Tests.vbproj -nologo -v q 2>&1 | grep -E " 
 runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
 dll=tests/csds2.Tests/bin/Debug/net48/csds2.Tests.dll
 classes=$(grep -l "<Fact" tests/csds2.Tests/*.vb | xargs grep -hoE "^Public Class [A-Za-z0-9_]+" | awk '{print $3}')
-passed=0; failed=0
+passed=0; failed=0; n=100
 for c in $classes; do
-  out=$(mktemp); home=$(mktemp -d)
-  HOME="$home" MONO_IOMAP=all timeout 300 xvfb-run -a -s "-screen 0 1280x1024x24" \
-    mono "$runner" "$dll" -parallel none -class "csds2.Tests.$c" > "$out" 2>&1
-  rc=$?
+  out=$(mktemp)
+  # A display of its own for each class; a class whose X server could not be reached runs again.
+  for try in 1 2; do
+    n=$((n + 1)); home=$(mktemp -d)
+    HOME="$home" MONO_IOMAP=all timeout 300 xvfb-run -n $n -s "-screen 0 1280x1024x24" \
+      mono "$runner" "$dll" -parallel none -class "csds2.Tests.$c" > "$out" 2>&1
+    rc=$?
+    grep -qE "Could not open display|Xvfb failed" "$out" || break
+  done
   line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" "$out" | tail -1)
   if [ -z "$line" ]; then
     echo "$c: no result (exit $rc)"; tail -20 "$out"; failed=$((failed + 1)); continue
