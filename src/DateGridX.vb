@@ -53,14 +53,10 @@ Module DateGridX
             XtraGridPopulateAfter(GridControlDate, DateGridDataTable)
 
             ' The grid holds up to six rows, then scrolls.
-            Dim H As Integer = 24 + 20 * Math.Max(1, Math.Min(6, NDates))
-            GridControlDate.SetBounds(Math.Max(0, X - GridControlDate.Width), Math.Max(0, Y - H), GridControlDate.Width, H)
+            DateGridResize(GridControlDate, cmdDateOpen, cmdDateClose, X, Y)
             GridControlDate.BringToFront()
             For Each Cmd As Button In {cmdDateOpen, cmdDateClose}
-                If Cmd IsNot Nothing Then
-                    Cmd.Location = New Point(Math.Max(0, X - Cmd.Width), Math.Max(0, If(GridControlDate.Visible, GridControlDate.Top, Y) - Cmd.Height))
-                    Cmd.BringToFront()
-                End If
+                If Cmd IsNot Nothing Then Cmd.BringToFront()
             Next
         Catch ex As Exception
             ExceptionMessage(ex, "")
