@@ -102,4 +102,45 @@ Module SEQPRINTX
     End Try
   End Sub
 
+  ''' <summary>
+  ''' The incomplete sequences of SeqList: those with text that are not yet proofread (FlagMask
+  ''' SEQ_PROOFREAD_BIT clear, shown as "Not proofread" elsewhere).
+  ''' </summary>
+  Public Function SeqListNotDone(ByVal SeqList As clsPrintList) As clsPrintList
+    Dim NotDone As New clsPrintList
+    NotDone.Init(8)
+    Dim Db As String = String.Empty
+    Dim A, B As Integer
+    Dim Ier As SeqIoRoutX.EnumSeqIoError
+    For I As Integer = 1 To SeqList.GetNEntry
+      SeqList.GetEntryByIndex(I, Db, A, B)
+      If A = -1 Then Continue For
+      For J As Integer = A To B
+        Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet(Db, J, 1, Ier)
+        If Ier = SeqIoRoutX.EnumSeqIoError.SUCCESS AndAlso R.LenText > 0 AndAlso (R.FlagMask And SEQ_PROOFREAD_BIT) = 0 Then NotDone.AddItem(Db, J, 1)
+      Next
+    Next
+    NotDone.AfterMultipleChanges()
+    Return NotDone
+  End Function
+
+  ''' <summary>
+  ''' Prints the incomplete sequences of SeqList (WhatStr names it) in the print list form, which
+  ''' works on them in place of the print list; the print list is kept as it was.
+  ''' </summary>
+  Public Sub SeqPrintNotDone(ByVal SeqList As clsPrintList, ByVal WhatStr As String)
+    Dim NotDone As clsPrintList = SeqListNotDone(SeqList)
+    If NotDone.GetNEntry <= 0 Then MyMsgBox2X.MyMsgBoxOk("There are no incomplete (not proofread) sequences in " & WhatStr & ".") : Exit Sub
+    Dim Saved As clsPrintList = Csds2X.SeqPrintList
+    Csds2X.SeqPrintList = NotDone
+    Try
+      Using Frm As New frmSeqPrint
+        Frm.Text = "Print Incomplete Sequences - " & WhatStr
+        Frm.ShowDialog()
+      End Using
+    Finally
+      Csds2X.SeqPrintList = Saved
+    End Try
+  End Sub
+
 End Module

@@ -113,26 +113,20 @@ Module SeqRout2X
       ByRef EndSeqIndex As Integer, ByRef OkFlag As Boolean, ByVal OptionMask As Integer)
     OkFlag = False
     Try
-      If (OptionMask And 512) <> 0 Then
-        With New frmSeqSel3
-          .SelectedDatabase = If(SeqDbName, "")
-          If .SelectedDatabase.Length = 0 Then .SelectedDatabase = CSDS1.DefaultSeqDatabaseName
-          .FormCaption = CaptionStr & " - Select Sequence Database"
-          .PromptStr = "Sequence Database"
-          .ShowDialog()
-          If Not String.IsNullOrEmpty(.SelectedDatabase) Then
-            SeqDbName = .SelectedDatabase
-            Dim Ier As SeqIoRoutX.EnumSeqIoError
-            Dim F As SeqFirstRecord = Csds2X.SeqDatabaseList.FirstRecGet(SeqDbName, Ier)
-            SeqIndex = F.StartSeqIndex
-            EndSeqIndex = F.EndSeqIndex
-            OkFlag = True
-          End If
-        End With
-      Else
-        SeqIoRoutX.SeqPromptForDbNameAndIndex(CaptionStr, SeqDbName, SeqIndex, OkFlag)
-        EndSeqIndex = SeqIndex
-      End If
+      ' The chooser of a database and, without bit 512, of one sequence in it.
+      With New frmSeqSelectDb
+        .ActionStr = CaptionStr
+        .SeqDbName = If(String.IsNullOrEmpty(SeqDbName), CSDS1.DefaultSeqDatabaseName, SeqDbName)
+        .SelectMask = If((OptionMask And 512) <> 0, 0S, 1S)
+        .StartIndex = SeqIndex
+        .ShowDialog()
+        If .ReturnValue = MsgBoxResult.Ok Then
+          SeqDbName = .SeqDbName
+          SeqIndex = .StartIndex
+          EndSeqIndex = .EndIndex
+          OkFlag = True
+        End If
+      End With
       If OkFlag Then CSDS1.DefaultSeqDatabaseName = SeqDbName
     Catch ex As Exception
       ExceptionMessage(ex, "")

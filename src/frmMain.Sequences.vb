@@ -1,6 +1,7 @@
 ''' <summary>
-''' frmMain's Sequence menu items not in frmMain.11.vb: move within via grid, move all, proofread
-''' all databases and the tools of SeqToolsX (jobs Q14-Q19), out-of-range moves and optimizing.
+''' frmMain's Sequence menu items not in frmMain.11.vb: move within via grid, move all, print
+''' incomplete sequences (Q13), proofread all databases and the tools of SeqToolsX (jobs Q14-Q19),
+''' out-of-range moves and optimizing.
 ''' </summary>
 Partial Friend Class frmMain
 
@@ -30,6 +31,32 @@ Partial Friend Class frmMain
             ' The dialog only asks and confirms; the move is the caller's.
             If Frm.ReturnValue = MsgBoxResult.Ok Then SeqToolsX.SeqMoveAll(Frm.SourceSeqDb, Frm.DestSeqDb)
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' Prints the incomplete (not proofread) sequences of the print list.
+    ''' </summary>
+    Private Sub mnuSeqPrintNotDonePL_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSeqPrintNotDonePL.Click
+        Try
+            If Csds2X.SeqPrintList.GetNEntry <= 0 Then MyMsgBoxExclamation("Sequence print list is empty.") : Exit Sub
+            SEQPRINTX.SeqPrintNotDone(Csds2X.SeqPrintList, "the sequence print list")
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Prints the incomplete (not proofread) sequences of a database the user picks.
+    ''' </summary>
+    Private Sub mnuSeqPrintNotDoneReg_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSeqPrintNotDoneReg.Click
+        Try
+            Dim SeqDbName As String = String.Empty
+            Dim SeqList As clsPrintList = MeSeqListOfDatabase("Print Incomplete Sequences", SeqDbName)
+            If SeqList Is Nothing Then Exit Sub
+            SEQPRINTX.SeqPrintNotDone(SeqList, "sequence database " & SeqDbName)
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
     End Sub
 
     ''' <summary>

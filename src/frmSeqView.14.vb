@@ -805,6 +805,32 @@ Partial Friend Class frmSeqView
         SeqRout2X.SeqCopyHandleListToClipboard(TextArray, UBound(TextArray))
     End Sub
 
+    ''' <summary>
+    ''' Opening Edit: the commands (without shortcut keys) that work on the text of the sequence
+    ''' are enabled only when it has text.
+    ''' </summary>
+    Private Sub mnuEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuEdit.Click
+        Dim TextFlag As Boolean = SeqViewSeqRec.LenText > 0
+        mnuShowProgression.Enabled = TextFlag
+        mnuSwapHeadsSides.Enabled = TextFlag
+        mnuParse.Enabled = TextFlag
+        mnuProofread.Enabled = TextFlag
+    End Sub
+
+    ''' <summary>
+    ''' Opening View: cue sheet and lyrics are those of the music loaded in the player; the item on
+    ''' the web needs the web record id of the sequence (ChoreoDbRecId).
+    ''' </summary>
+    Private Sub mnuView_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuView.Click
+        mnuViewCueSheet.Enabled = If(MusicX.MpSound.CueSheetPathname, "").Length > 0
+        mnuViewLyrics.Enabled = If(MusicX.MpSound.LyricsPathname, "").Length > 0
+        mnuViewItemOnWeb.Enabled = ChoreoDbRecId > 0
+    End Sub
+
+    Private Sub mnuViewItemOnWeb_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuViewItemOnWeb.Click, mnuViewItemOnWeb2.Click
+        CsdsMisc2X.ViewWebChoreoId(ChoreoDbRecId)
+    End Sub
+
     Private Sub mnuClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuClose.Click
         Me.Close()
     End Sub
@@ -852,6 +878,14 @@ Partial Friend Class frmSeqView
 
     Private Sub mnuMusicCompositeHistoryList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuMusicCompositeHistoryList.Click
         MusicCompositeHistoryShow()
+    End Sub
+
+    Private Sub mnuViewCueSheet_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuViewCueSheet.Click
+        MusicX.MusicCueSheetLoad()
+    End Sub
+
+    Private Sub mnuViewLyrics_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuViewLyrics.Click
+        MusicX.MusicLyricsLoad()
     End Sub
 
     Private Sub mnuMusicLabels_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuMusicLabels.Click

@@ -61,7 +61,7 @@ Public Class SequenceGraphicsTests
 
     ' Runs Job on an STA thread whose timer closes every other window (answering No or Cancel) and
     ' returns the names of the windows closed.
-    Private Function RunJob(ByVal Job As Action(Of Func(Of Form, Boolean))) As List(Of String)
+    Private Function RunJob(ByVal Job As Action(Of Func(Of Form, Boolean)), Optional ByVal KeepType As Type = Nothing) As List(Of String)
         Dim Seen As New List(Of String)
         Dim Failure As Exception = Nothing
         Dim Worker As New Threading.Thread(
@@ -70,7 +70,7 @@ Public Class SequenceGraphicsTests
                 Dim Watch As New Timer With {.Interval = 100}
                 AddHandler Watch.Tick, Sub()
                                            For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                               If F Is Mine Then Continue For
+                                               If F Is Mine OrElse (KeepType IsNot Nothing AndAlso KeepType.IsInstanceOfType(F)) Then Continue For
                                                Seen.Add(F.Name & ":" & F.Text)
                                                F.Close()
                                            Next
@@ -152,23 +152,27 @@ Public Class SequenceGraphicsTests
     End Sub
 
     <Fact> Public Sub TheChooserReturnsTheDatabaseAndSequencePicked()
-        Dim Sel As frmSeqSelectDb = Nothing
-        Dim Shown As String = ""
+        Dim Shown As String = "", Db As String = "", Index As Integer, EndIndex As Integer, Ok As Boolean
         RunJob(Sub(Keep)
                    MakeData()
-                   Sel = New frmSeqSelectDb With {.SelectMask = 1, .ActionStr = "View"}
-                   Keep(Sel)
-                   ShowAndDo(Sel, Sub()
-                                      Shown = Sel.lblSeqId.Text
-                                      Sel.cmdOK.PerformClick()
-                                  End Sub)
+                   Dim T As New Timer With {.Interval = 300}
+                   AddHandler T.Tick, Sub()
+                                          Dim Sel As frmSeqSelectDb = Application.OpenForms.OfType(Of frmSeqSelectDb).FirstOrDefault
+                                          If Sel Is Nothing OrElse Not Sel.Visible Then Exit Sub
+                                          T.Stop()
+                                          Shown = Sel.lblSeqId.Text
+                                          Sel.cmdOK.PerformClick()
+                                      End Sub
+                   T.Start()
+                   SeqRout2X.SeqDatabaseSelect("View", Db, Index, EndIndex, Ok, 0)
+                   T.Dispose()
                    Csds2X.ListDatabase.DatabaseClose()
                    PARSROUTX.ParseDatabaseClose()
-               End Sub)
+               End Sub, GetType(frmSeqSelectDb))
         Assert.Equal("QTEST-1", Shown)
-        Assert.Equal(MsgBoxResult.Ok, Sel.ReturnValue)
-        Assert.Equal("QTEST", Sel.SeqDbName)
-        Assert.Equal(1, Sel.StartIndex)
-        Assert.Equal(1, Sel.EndIndex)
+        Assert.True(Ok)
+        Assert.Equal("QTEST", Db)
+        Assert.Equal(1, Index)
+        Assert.Equal(1, EndIndex)
     End Sub
 End Class

@@ -3,7 +3,8 @@ Imports csds2
 
 ' Sequences: the kinds of sequence database, the call-type names, and the jobs "type a sequence
 ' into a new database in the text editor" (Q3/Q4), "view it and the next one" (Q6), "print the
-' print list to a text file" (Q12), "import from a text file" (Q11) and a database name in any case (Q8).
+' print list to a text file" (Q12), "print its incomplete sequences" (Q13), "import from a text
+' file" (Q11) and a database name in any case (Q8).
 Public Class SequenceTests
     Implements IDisposable
 
@@ -70,6 +71,55 @@ Public Class SequenceTests
         Assert.Contains("frmMyMsgBox2", Seen)
     End Sub
 
+    <Fact> Public Sub OnlyTheIncompleteSequencesOfTheListArePrinted()
+        Dim OutFile As String = IO.Path.Combine(Folder, "notdone.txt")
+        Dim Caption As String = String.Empty, ListShown As String = String.Empty
+        Dim KeptAfter As Boolean
+        RunJob(Sub(Keep)
+                   MakeDatabase("Heads square thru 4")
+                   Dim SeqIndex As Integer, ErrorFlag As Boolean, Ier As SeqIoRoutX.EnumSeqIoError
+                   ' QTEST-1 proofread, QTEST-2 typed in but not proofread, QTEST-3 empty.
+                   Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet("QTEST", 1, 1, Ier)
+                   R.FlagMask = R.FlagMask Or DatabaseCsdsX.SEQ_PROOFREAD_BIT
+                   SeqIoRoutX.SeqDbDataRecPut("QTEST", 1, R)
+                   SEQEDITX.SeqEditCreateNewSequence("QTEST", SeqIndex, ErrorFlag)
+                   R = SeqIoRoutX.SeqDbDataRecGet("QTEST", SeqIndex, 1, Ier)
+                   SeqRecordRoutX.SeqRecordInsertText(R, "Sides lead right" & vbCrLf & "Veer left")
+                   SeqIoRoutX.SeqDbDataRecPut("QTEST", SeqIndex, R)
+                   SEQEDITX.SeqEditCreateNewSequence("QTEST", SeqIndex, ErrorFlag)
+                   Dim Act As New Timer With {.Interval = 200}
+                   AddHandler Act.Tick,
+                       Sub()
+                           Dim Frm As frmSeqPrint = Application.OpenForms.OfType(Of frmSeqPrint)().FirstOrDefault()
+                           If Frm Is Nothing OrElse Not Frm.Visible Then Exit Sub
+                           Act.Stop()
+                           Caption = Frm.Text
+                           ListShown = Frm.txtPrintList.Text
+                           Frm.optFormatOneTextFile.Checked = True
+                           CheckBoxRoutX.CheckBoxSetValue(Frm.chkDoubleSpace, False)
+                           CheckBoxRoutX.CheckBoxSetValue(Frm.chkOnlyProofed, False)
+                           CheckBoxRoutX.CheckBoxSetValue(Frm.chkIncludeCommentHeader, False)
+                           Frm.txtOutputPathname.Text = OutFile
+                           Frm.cmdPrint.PerformClick()
+                           Frm.Close()
+                       End Sub
+                   Act.Start()
+                   ' As frmMain's Sequence | Print incomplete | Print list does.
+                   SEQPRINTX.SeqPrintNotDone(Csds2X.SeqPrintList, "the sequence print list")
+                   Act.Dispose()
+                   KeptAfter = Csds2X.SeqPrintList.ItemIsInList("QTEST", 1)
+               End Sub, GetType(frmSeqPrint))
+        Assert.StartsWith("Print Incomplete Sequences", Caption)
+        ' The form lists only QTEST-2: QTEST-1 is proofread and QTEST-3 is empty.
+        Dim Shown As String() = ListShown.Split(New String() {vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.Equal(2, Shown.Length)
+        Assert.StartsWith("QTEST", Shown(0))
+        Assert.Equal("2", Shown(1).Trim)
+        Assert.Equal(New String() {"QTEST-2", "Sides lead right", "Veer left", ""}, IO.File.ReadAllLines(OutFile))
+        ' The print list itself is as it was.
+        Assert.True(KeptAfter)
+    End Sub
+
     ' A new database QTEST with sequence 1 holding Text (on the thread that runs the job).
     Private Sub MakeDatabase(ByVal Text As String)
         Csds2X.SeqDatabaseList = New clsSeqDatabaseList
@@ -92,7 +142,7 @@ Public Class SequenceTests
 
     ' Runs Job on an STA thread whose timer closes every other window (answering its question
     ' with No or Cancel), and returns the names of the windows closed.
-    Private Function RunJob(ByVal Job As Action(Of Func(Of Form, Boolean))) As List(Of String)
+    Private Function RunJob(ByVal Job As Action(Of Func(Of Form, Boolean)), Optional ByVal KeepType As Type = Nothing) As List(Of String)
         Dim Seen As New List(Of String)
         Dim Failure As Exception = Nothing
         Dim Worker As New Threading.Thread(
@@ -102,7 +152,7 @@ Public Class SequenceTests
                 AddHandler Watch.Tick,
                     Sub()
                         For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-                            If F Is Mine Then Continue For
+                            If F Is Mine OrElse (KeepType IsNot Nothing AndAlso KeepType.IsInstanceOfType(F)) Then Continue For
                             Seen.Add(F.Name)
                             F.Close()
                         Next
