@@ -11,11 +11,11 @@ Module FileRoutX
         WARNING = 1
     End Enum
 
-    ' Joins a folder and a file name with one "\" between them.
+    ' Joins a folder and a file name with one separator ("\" on Windows) between them.
     Public Function FolderAndFilename(ByVal Folder As String, ByVal Filename As String) As String
         If String.IsNullOrEmpty(Folder) Then Return If(Filename, "")
         If String.IsNullOrEmpty(Filename) Then Return Folder
-        Return Folder.TrimEnd("\"c, "/"c) & "\" & Filename.TrimStart("\"c, "/"c)
+        Return Folder.TrimEnd("\"c, "/"c) & IO.Path.DirectorySeparatorChar & Filename.TrimStart("\"c, "/"c)
     End Function
 
     ' Index of the last "\" (or "/") in a pathname, or -1.

@@ -15,7 +15,7 @@ Partial Public Class frmMusicCompositeHistory
 	''' Activated fires every time the window regains focus. BusyFlag stops a message box or focus
 	''' change inside this handler from re-entering it.
 	''' </summary>
-	Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Me.Activated
+	Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Me.Activated, Me.Shown
 		Static BusyFlag As Boolean = False
 		
 		If BusyFlag Then Exit Sub

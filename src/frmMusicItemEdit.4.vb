@@ -54,7 +54,9 @@ Partial Friend Class frmMusicItemEdit
                 LastPlayed = .TimeLastPlayed
                 txtLastPlayed.Text = If(LastPlayed.Year < 1900, "", " " & Format(LastPlayed, CSDS1.DateFormatGrid))
                 lblUniqueId.Text = "ID " & .UniqueId
+                lblFlags.Text = MusicFlags.BitValueToStr(MusicRecToEdit, 1)
             End With
+            PanelXXX.SelectedIndex = RegistryX.RegistryReadInt32WithRange(REG_TAB, 0, PanelXXX.TabCount - 1, 0)
             UpdateDateAdded()
             UpdateReleaseDate()
             PictureLabelUpdate()
@@ -202,6 +204,7 @@ Partial Friend Class frmMusicItemEdit
         For I As Integer = 1 To 6
             MusicRecToEdit.FlagMask(I) = F.FlagMask(I)
         Next
+        lblFlags.Text = MusicFlags.BitValueToStr(MusicRecToEdit, 1)
         UpdateLocalModifiedFlag(True)
     End Sub
 
@@ -210,57 +213,100 @@ Partial Friend Class frmMusicItemEdit
     End Sub
 
     ''' <summary>
-    ''' Writes the fields back into the record; a title is required.
+    ''' Writes the fields back into the record; a title is required. False when not written.
     ''' </summary>
+    Private Function MeSave() As Boolean
+        If txtTitle.Text.Trim.Length = 0 Then
+            MyMsgBox2X.MyMsgBox2OwnerNoReturn(Me, "The title is required.", MsgBoxStyle.Exclamation, Me.Text, MyMsgBox2X.MMB2.MUSIC, 0, 0, 0, "", "", "")
+            Return False
+        End If
+        If LocalModifiedFlag Then
+            With MusicRecToEdit
+                .Title = txtTitle.Text.Trim
+                .LabelId = CShort(Math.Max(0, ComboBoxRoutX.ComboBoxGetSelectedItemId(comboLabel)))
+                .LabelNumber = txtLabelNumber.Text.Trim
+                .Artist = txtArtist.Text.Trim
+                .Album = txtAlbum.Text.Trim
+                .Track = CShort(Val(txtTrack.Text))
+                .OriginalPerformer = txtOriginalPerformer.Text.Trim
+                .Choreographer = txtChoreographer.Text.Trim
+                .Comments = txtComments.Text.Trim
+                .PreviewText = txtPreviewText.Text
+                .MusicPathname = txtFile.Text.Trim
+                .CueSheetPathname = txtCueSheet.Text.Trim
+                .LyricsPathname = txtLyrics.Text.Trim
+                .Bpm = CShort(Math.Round(Val(txtBpm.Text) * 10))
+                .Rating = CShort(Math.Max(0, ComboBoxRoutX.ComboBoxGetSelectedItemId(comboRating)))
+                .Rhythm = CShort(Math.Max(0, ComboBoxRoutX.ComboBoxGetSelectedItemId(comboRhythm)))
+                .Phase = CShort(Math.Max(0, ComboBoxRoutX.ComboBoxGetSelectedItemId(comboPhase)))
+                .KeyOf = CShort(Math.Max(0, ComboBoxRoutX.ComboBoxGetSelectedItemId(comboKeyOf)))
+                .DeltaTempo = CShort(If(comboPercentTempo.SelectedIndex < 0, 100, ComboBoxRoutX.ComboBoxGetSelectedItemId(comboPercentTempo)))
+                .Pitch = CShort(If(comboPitch.SelectedIndex < 0, 0, ComboBoxRoutX.ComboBoxGetSelectedItemId(comboPitch)))
+                .LoopStartTimeSec = MeMaskToLoop(mskLoopStartTime.Text)
+                .LoopEndTimeSec = MeMaskToLoop(mskLoopEndTime.Text)
+                .UseVolumePreset = CheckBoxRoutX.CheckBoxIsChecked(chkUseVolumePreset)
+                .VolumePreset = CShort(NumericUpDownVolumePreset.Value)
+                .UseBalancePreset = CheckBoxRoutX.CheckBoxIsChecked(chkUseBalancePreset)
+                .BalancePreset = CShort(NumericUpDownBalancePreset.Value)
+                .DateAdded = DateAdded
+                .ReleaseDate = ReleaseDate
+                .TimeLastPlayed = LastPlayed
+            End With
+            MeDatabase().RecordWriteByUniqueId(MusicRecToEdit, 0)
+            ModifiedFlag = True
+            UpdateLocalModifiedFlag(False)
+        End If
+        Return True
+    End Function
+
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         Try
-            If txtTitle.Text.Trim.Length = 0 Then
-                MyMsgBox2X.MyMsgBox2OwnerNoReturn(Me, "The title is required.", MsgBoxStyle.Exclamation, Me.Text, MyMsgBox2X.MMB2.MUSIC, 0, 0, 0, "", "", "")
-                Exit Sub
-            End If
-            If LocalModifiedFlag Then
-                With MusicRecToEdit
-                    .Title = txtTitle.Text.Trim
-                    .LabelId = CShort(Math.Max(0, ComboBoxRoutX.ComboBoxGetSelectedItemId(comboLabel)))
-                    .LabelNumber = txtLabelNumber.Text.Trim
-                    .Artist = txtArtist.Text.Trim
-                    .Album = txtAlbum.Text.Trim
-                    .Track = CShort(Val(txtTrack.Text))
-                    .OriginalPerformer = txtOriginalPerformer.Text.Trim
-                    .Choreographer = txtChoreographer.Text.Trim
-                    .Comments = txtComments.Text.Trim
-                    .PreviewText = txtPreviewText.Text
-                    .MusicPathname = txtFile.Text.Trim
-                    .CueSheetPathname = txtCueSheet.Text.Trim
-                    .LyricsPathname = txtLyrics.Text.Trim
-                    .Bpm = CShort(Math.Round(Val(txtBpm.Text) * 10))
-                    .Rating = CShort(Math.Max(0, ComboBoxRoutX.ComboBoxGetSelectedItemId(comboRating)))
-                    .Rhythm = CShort(Math.Max(0, ComboBoxRoutX.ComboBoxGetSelectedItemId(comboRhythm)))
-                    .Phase = CShort(Math.Max(0, ComboBoxRoutX.ComboBoxGetSelectedItemId(comboPhase)))
-                    .KeyOf = CShort(Math.Max(0, ComboBoxRoutX.ComboBoxGetSelectedItemId(comboKeyOf)))
-                    .DeltaTempo = CShort(If(comboPercentTempo.SelectedIndex < 0, 100, ComboBoxRoutX.ComboBoxGetSelectedItemId(comboPercentTempo)))
-                    .Pitch = CShort(If(comboPitch.SelectedIndex < 0, 0, ComboBoxRoutX.ComboBoxGetSelectedItemId(comboPitch)))
-                    .LoopStartTimeSec = MeMaskToLoop(mskLoopStartTime.Text)
-                    .LoopEndTimeSec = MeMaskToLoop(mskLoopEndTime.Text)
-                    .UseVolumePreset = CheckBoxRoutX.CheckBoxIsChecked(chkUseVolumePreset)
-                    .VolumePreset = CShort(NumericUpDownVolumePreset.Value)
-                    .UseBalancePreset = CheckBoxRoutX.CheckBoxIsChecked(chkUseBalancePreset)
-                    .BalancePreset = CShort(NumericUpDownBalancePreset.Value)
-                    .DateAdded = DateAdded
-                    .ReleaseDate = ReleaseDate
-                    .TimeLastPlayed = LastPlayed
-                End With
-                MeDatabase().RecordWriteByUniqueId(MusicRecToEdit, 0)
-                ModifiedFlag = True
-            End If
-            Me.Close()
+            If MeSave() Then Me.Close()
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
         End Try
     End Sub
 
+    ' Cancel leaves the changes unsaved without asking.
     Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
+        UpdateLocalModifiedFlag(False)
         Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Closed by the user another way (the title bar's close box) with changes not saved: asks to save them.
+    ''' </summary>
+    Private Sub Me_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If Not LocalModifiedFlag OrElse e.CloseReason <> CloseReason.UserClosing Then Exit Sub
+        Try
+            Select Case MyMsgBox2X.MyMsgBox2("Save the changes to this music item?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, Me.Text, MyMsgBox2X.MMB2.MUSIC, 0, 0, 0, "", "", "")
+                Case MsgBoxResult.Yes : e.Cancel = Not MeSave()
+                Case MsgBoxResult.Cancel : e.Cancel = True
+            End Select
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the tab shown for the next edit. A music file renamed here keeps its new name, so an
+    ''' item not saved still takes the new pathname.
+    ''' </summary>
+    Private Sub Me_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        Try
+            RegistryX.RegistryWriteInt32(REG_TAB, PanelXXX.SelectedIndex)
+            If RenamedFlag AndAlso Not ModifiedFlag Then
+                Dim Found As Boolean
+                Dim Rec As DatabaseCsdsX.MusicRecord = MeDatabase().RecordReadByUniqueId(UniqueId, Found, 0)
+                If Found Then
+                    Rec.MusicPathname = OrigMusicPathname
+                    MeDatabase().RecordWriteByUniqueId(Rec, 0)
+                    ModifiedFlag = True
+                End If
+            End If
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
     End Sub
 
 End Class

@@ -169,6 +169,8 @@ Partial Friend Class frmMusicItemEdit
             FileRoutX.FileRename(Old, NewPathname, ErrorFlag, 0)
             If ErrorFlag Then Exit Sub
             txtFile.Text = NewPathname
+            ' The item's own file has its new name now, whether or not the edit is saved.
+            If String.Compare(Old, OrigMusicPathname, True) = 0 Then OrigMusicPathname = NewPathname : RenamedFlag = True
             UpdateLocalModifiedFlag(True)
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")

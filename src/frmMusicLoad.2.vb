@@ -124,7 +124,7 @@ Partial Friend Class frmMusicLoad
 
 #Region "Form Events"
 
-    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
 
         Static Mutex As Boolean
         Dim EditDbIsActiveFlag As Boolean

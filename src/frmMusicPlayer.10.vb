@@ -132,6 +132,11 @@ Partial Friend Class frmMusicPlayer
         If rtfHelp.Text.Length > 0 Then Clipboard.SetText(rtfHelp.Text)
     End Sub
 
+    ' No help topic of its own for the Pacemaker plug-in: it is told of in the player's topic.
+    Private Sub cmdHelpPacemaker_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdHelpPacemaker.Click
+        HelpDatabaseX.HelpDatabase.ShowUniqueId(CSDS1.HELP_MUSIC_PLAYER, 0)
+    End Sub
+
     Private Sub lblHelpDelayAndPlay3_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lblHelpDelayAndPlay3.LinkClicked
         PreferencesX.ShowPreferences(PreferencesX.PrefMusic)
     End Sub

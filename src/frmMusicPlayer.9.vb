@@ -168,7 +168,9 @@ Partial Friend Class frmMusicPlayer
         MeDelayThenPlay(False)
     End Sub
 
+    ' The delay button is placed only in the six-slot row (Preferences: delay and play); without it it is hidden.
     Private Sub UpdateNSecDelayButton()
+        cmdDelayBeforePlay.Visible = CSDS1.MusicSettings.DelayAndPlayFlag
         ToolTip1.SetToolTip(cmdDelayBeforePlay, "Play after " & CSDS1.MusicSettings.NSecDelayValue & " seconds")
     End Sub
 

@@ -113,4 +113,30 @@ Public Class MusicJobsTests
         Csds2X.MusicDatabase.RecordWriteByUniqueId(Rec)
     End Sub
 
+    <Fact> Public Sub AnItemChangedAndClosedByTheCloseBoxIsSavedOnYes()
+        Dim Closed As Boolean = False
+        Dim T As New Timer With {.Interval = 100}
+        AddHandler T.Tick, Sub()
+                               For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If TypeOf F Is frmMusicItemEdit AndAlso Not Closed Then
+                                       Closed = True
+                                       CType(F, frmMusicItemEdit).txtTitle.Text = "Jobs Song Closed"
+                                       F.BeginInvoke(New MethodInvoker(AddressOf F.Close)) ' the close box, not OK
+                                   ElseIf TypeOf F Is frmMyMsgBox2 Then
+                                       T.Stop()
+                                       CType(F.AcceptButton, Button).PerformClick()   ' "Save the changes?" Yes
+                                   End If
+                               Next
+                           End Sub
+        T.Start()
+        Dim Found As Boolean
+        MusicX.MusicEditItemByUniqueId(Id, Found, 0)                  ' a list's Edit item
+        T.Stop()
+        Assert.True(Found)
+        Dim Rec As DatabaseCsdsX.MusicRecord = Csds2X.MusicDatabase.RecordReadByUniqueId(Id, Found, 0)
+        Assert.Equal("Jobs Song Closed", Rec.Title)
+        Rec.Title = "Jobs Song"
+        Csds2X.MusicDatabase.RecordWriteByUniqueId(Rec)
+    End Sub
+
 End Class
