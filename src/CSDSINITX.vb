@@ -153,7 +153,10 @@ Module CSDSINITX
                       PartsDatabase.Init()
                   End Sub)
         MeStep(W, Sub() WebChoreoDatabase = New clsWebChoreoDatabase)
-        MeStep(W, Sub() SeqDatabaseList = New clsSeqDatabaseList)
+        MeStep(W, Sub()
+                      SeqDatabaseList = New clsSeqDatabaseList
+                      SeqDatabaseList.Refresh()
+                  End Sub)
         MeStep(W, Sub() TipTimer = New clsTipTimer)
     End Sub
 

@@ -84,8 +84,9 @@ Module PrinterDrawIconX
       Dim A As Double = Rotation * Math.PI / 180
       Dim MaxAbs As Single = 1
       For i As Integer = 1 To N
-        Px(i) = CSng(StateData.X(i) * Math.Cos(A) - StateData.Y(i) * Math.Sin(A))
-        Py(i) = CSng(StateData.X(i) * Math.Sin(A) + StateData.Y(i) * Math.Cos(A))
+        Dim Ai As Double = A + If(StateData.HexFlag AndAlso StateData.HexCcwRot IsNot Nothing, StateData.HexCcwRot(i) * 2 * Math.PI / 3, 0)
+        Px(i) = CSng(StateData.X(i) * Math.Cos(Ai) - StateData.Y(i) * Math.Sin(Ai))
+        Py(i) = CSng(StateData.X(i) * Math.Sin(Ai) + StateData.Y(i) * Math.Cos(Ai))
         MaxAbs = Math.Max(MaxAbs, Math.Max(Math.Abs(Px(i)), Math.Abs(Py(i))))
       Next
       Dim W As Integer = Pict.Width, H As Integer = Pict.Height
@@ -107,7 +108,7 @@ Module PrinterDrawIconX
         Dim Half As Single = DancerSize * 0.4F
         Using Fnt As New Font("Arial", Math.Max(6.0F, DancerSize * 0.35F), FontStyle.Bold, GraphicsUnit.Pixel)
           For i As Integer = 1 To N
-            Dim X As Single = Cx + Px(i) * Unit, Y As Single = Cy - Py(i) * Unit
+            Dim X As Single = Cx + Px(i) * Unit, Y As Single = Cy + Py(i) * Unit
             Dim Rect As New RectangleF(X - Half, Y - Half, 2 * Half, 2 * Half)
             Dim Couple As Integer = StateData.Couple(i)
             Dim Fill As Color = If(Bw OrElse Couple < 1 OrElse Couple > 8, Color.White, PdfFillColor(Couple))
@@ -134,7 +135,7 @@ Module PrinterDrawIconX
             Dim Ang As Integer = MeFacingAngle(StateData.Facing(i))
             If Ang >= 0 Then
               If PdfInvertNoseFlag Then Ang += 180
-              Dim R As Double = (Ang + Rotation) * Math.PI / 180
+              Dim R As Double = (Ang + Rotation - If(StateData.HexFlag AndAlso StateData.HexCcwRot IsNot Nothing, StateData.HexCcwRot(i) * 120, 0)) * Math.PI / 180
               Dim Nx As Single = CSng(X + Math.Cos(R) * Half * 1.35), Ny As Single = CSng(Y - Math.Sin(R) * Half * 1.35)
               Using NosePen As New Pen(Color.Black, Math.Max(2.0F, DancerSize / 10.0F))
                 G.DrawLine(NosePen, CSng(X + Math.Cos(R) * Half), CSng(Y - Math.Sin(R) * Half), Nx, Ny)

@@ -9,7 +9,8 @@ Partial Public Class frmSpecialtySquares
     ''' in the centre.
     ''' </summary>
     Private Sub MeDisplayPosition()
-        If Not AllowGraphicsFlag OrElse StateData Is Nothing Then Exit Sub
+        ' Progressive squares keep their sets in ProgStateData only (StateData stays unset).
+        If Not AllowGraphicsFlag OrElse (StateData Is Nothing AndAlso PassedSeqType <> 7) Then Exit Sub
         Try
             Dim Size As Integer = If(DancerSize > 0, DancerSize, 24)
             Dim Opt As Integer = DP_EXTEND_BIT

@@ -139,8 +139,8 @@ Partial Public Class frmSpecialtySquares
             ' The drawing canvas is used only for the Sicilian circle.
             PictureCanvas.Visible = (PassedSeqType = 12)
             PictureCanvas.BackColor = BackColor
-            ' NSet is still -1 only for an unknown PassedSeqType, so StateData is never
-            ' dimensioned in that case.
+            ' NSet is still -1 for progressive squares (their sets are ProgStateData) and for an
+            ' unknown PassedSeqType, so StateData is never dimensioned in those cases.
             If NSet > 0 Then
                 If PassedSeqType = 16 Then
                     ' Exploding squares need nine records (the four sets, four more after everyone

@@ -235,7 +235,7 @@ Public Class ParseAndSpecialtyTests
         Dim Worker As New Threading.Thread(
             Sub()
                 Try
-                    For Each SeqType As Integer In {6, 9, 13, 14, 15, 16}
+                    For Each SeqType As Integer In {6, 8, 9, 10, 11, 12, 13, 14, 15, 16}
                         Using F As New frmSpecialtySquares
                             F.PassedSeqType = SeqType
                             F.Show()
@@ -253,6 +253,84 @@ Public Class ParseAndSpecialtyTests
         Worker.Start()
         Assert.True(Worker.Join(60000))
         Assert.Null(Failure)
-        Assert.Equal(New Integer() {8, 4, 12, 6, 12, 8}, Counts.ToArray)
+        Assert.Equal(New Integer() {8, 8, 4, 4, 4, 4, 12, 6, 12, 8}, Counts.ToArray)
+    End Sub
+
+    ' A sequence's lines are parsed and danced in turn (P8/P9): Trade swaps partners and turns them
+    ' about, Trade again brings them home, and a line with a word the parser does not know is reported.
+    <Fact> Public Sub ASequenceIsDancedLineByLineAndAnUnknownLineReported()
+        Dim SaveParse As String = CSDS1.ParseFolder, SaveMdb As String = CSDS1.MdbFolder
+        Dim Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "seqexec-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(Folder)
+        CSDS1.ParseFolder = Folder : CSDS1.MdbFolder = Folder
+        Try
+            Csds2X.ListDatabase = New clsListDatabase
+            Csds2X.ListDatabase.DatabaseOpen(0)
+            MASTERX.MasterInit(0, MASTERX.EnumMasterWhoInd.LIST)
+            Dim P As Integer = MASTERX.MasterGetNewPointer()
+            Dim R As New DatabaseCsdsX.ListDbRecord
+            R.Handle = 1175 : R.Text = "Trade" : R.LevelStr = LEVROUTX.LevelLeftJustify("MS") : R.CallType = "N" : R.NDancer = 8
+            MASTERX.EditListDbMasterRec(P) = R
+            MASTERX.MasterInsert(P)
+            Csds2X.ListDatabase.UpdateFromEdit()
+            MASTERX.MasterDeallocateSpace()
+            PARSROUTX.ParseDatabaseOpen(0)
+            Dim PR As New PARSROUTX.ParseRecord
+            PR.Initialize()
+            PR.Text = "TRADE" : PR.LenText = 5 : PR.HandleArray(1) = 1175 : PR.Unused = ""
+            PARSROUTX.ParseRecordWriteByRecIndex(PARSROUTX.ParseDatabaseGetNRec() + 1, PR)
+            Dim Home As DatabaseCsdsX.StateDataRecord = StateDataRoutinesX.StateDataSquareUp(8)
+            Dim Lines() As String = {"", "Trade", "Trade", "Xyzzy"}
+            Dim H(20) As Short, N, FailLine As Integer, Err As String = ""
+            Dim States() As DatabaseCsdsX.StateDataRecord = Nothing
+            PINDSEQX.SeqTextExecute(Home, Lines, 3, H, N, States, FailLine, Err, False)
+            Assert.Equal(2, N) : Assert.Equal(1175S, H(2))
+            ' Dancer 1 stands where his partner stood, facing out; after the second Trade all are home.
+            Assert.Equal(Home.X(2), States(1).X(1)) : Assert.Equal(Home.Y(2), States(1).Y(1))
+            Assert.Equal(CShort((Home.Facing(1) + 2) Mod 4), States(1).Facing(1))
+            For I As Integer = 1 To 8
+                Assert.Equal(Home.X(I), States(2).X(I)) : Assert.Equal(Home.Y(I), States(2).Y(I)) : Assert.Equal(Home.Facing(I), States(2).Facing(I))
+            Next I
+            Assert.Equal(3, FailLine)
+            Assert.Equal("Line 3 not understood: XYZZY", Err)
+        Finally
+            PARSROUTX.ParseDatabaseClose()
+            CSDS1.ParseFolder = SaveParse : CSDS1.MdbFolder = SaveMdb
+        End Try
+    End Sub
+
+    ' X1: a new progressive square draws each of its rows x columns of sets, and its processed
+    ' text (RTF with the colour table of SEQLINE1X) is read by the text box.
+    <Fact> Public Sub AProgressiveSquareIsDrawnInEachOfItsSets()
+        Dim Drawn As New List(Of Boolean)
+        Dim Processed As String = ""
+        Dim Failure As Exception = Nothing
+        Dim Worker As New Threading.Thread(
+            Sub()
+                Try
+                    Using F As New frmSpecialtySquares
+                        F.PassedSeqType = DatabaseCsdsX.SEQ_TYPE_PROGRESSIVE
+                        F.Show()
+                        System.Windows.Forms.Application.DoEvents()
+                        Dim Pics = CType(GetType(frmSpecialtySquares).GetField("ProgPicture", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F), PictureBox(,))
+                        For I As Integer = 1 To Pics.GetUpperBound(0)
+                            For J As Integer = 1 To Pics.GetUpperBound(1)
+                                Drawn.Add(Pics(I, J).Image IsNot Nothing)
+                            Next J
+                        Next I
+                        Processed = F.rtfProcessed.Text
+                        F.Hide()
+                    End Using
+                Catch ex As Exception
+                    Failure = ex
+                End Try
+            End Sub)
+        Worker.SetApartmentState(Threading.ApartmentState.STA)
+        Worker.Start()
+        Assert.True(Worker.Join(60000))
+        Assert.Null(Failure)
+        Assert.Equal("(Progressive Squares)", Processed.Trim)
+        Assert.NotEmpty(Drawn)
+        Assert.DoesNotContain(False, Drawn)
     End Sub
 End Class
