@@ -192,6 +192,7 @@ Module CSDSINITX
         MeStep(W, Sub() SystemSettingsX.SdFormationRegistryRead())
         MeStep(W, Sub() MusicGridX.MusicGridInfoInitialize())
         MeStep(W, Sub() MusicX.MpSound.Initialize())
+        MeStep(W, Sub() SqdbDisplayRecordX.SqdbFormationInit())
     End Sub
 
     ' Run from a portable (USB) drive: the drive letter of the program replaces the one stored in

@@ -239,7 +239,7 @@ Module SqdbJobsX
         Try
             Dim InPath As String = CSDS1.GetoutFolder & "\"
             Dim Selected, ReadOnlyFlag As Boolean
-            GetPathX.GetInputPathname("file of Getin/Getout records to import", InPath, SQDBRT2X.SQDB_EXTENSION_DAT, 2, Selected, ReadOnlyFlag, 0)
+            GetPathX.GetInputPathname("file of Getin/Getout records to import", InPath, "All Files (*.*)|*.*|*.DAT|*.DAT", 2, Selected, ReadOnlyFlag, 0)
             If Not Selected Then Exit Sub
             Dim Name As String = SQDBRT3X.SqdbDatabaseSelect(512S Or 256S Or 8S)
             If Name.Length = 0 Then Exit Sub

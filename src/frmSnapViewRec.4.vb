@@ -2,10 +2,10 @@ Partial Friend Class frmSnapViewRec
     Inherits System.Windows.Forms.Form
 
     ' Snapshot FlagMask bits shown by the check boxes.
-    Private Const FLAG_DELETED As Short = 1
+    Private Const FLAG_DELETED As Short = 4
     Private Const FLAG_PRIVATE As Short = 8
     Private Const FLAG_SEX_DEPENDENT As Short = 16
-    Private Const FLAG_GETOUT_GENERATED As Short = 32
+    Private Const FLAG_GETOUT_GENERATED As Short = 1
     Private Const FLAG_MIRROR_SAME As Short = 128
     Private Const FLAG_PROTECTED As Short = 2048
     Private Const FLAG_NO_FUZZY As Short = 4096

@@ -1,0 +1,688 @@
+Imports System.Windows.Forms
+Imports csds2
+
+' Getin/getout and snapshot database jobs on a new data folder, each run from frmMain's menu (or
+' its routine) with its windows answered: G2 view, G3 find, G4 dump, G5 proofread, G6 create,
+' rename and delete, G7 sort, G8 move proofread records, G9 validate, G10 duplicates, G11 export
+' and import, G12 statistics, G13 getouts from snapshots, G14 getouts from sequences, G15 short
+' sequences, G16 getin tree, G17 special report; N2/N3 snapshot export and import, N4 un-delete,
+' N5 master ids, N6 sort.
+Public Class SquareDatabaseTests
+    Implements IDisposable
+
+    Private ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "sqdbtest-" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        IO.Directory.CreateDirectory(Folder)
+        CSDS1.SnapshotFolder = Folder : CSDS1.ParseFolder = Folder : CSDS1.GetoutFolder = Folder
+        CSDS1.MdbFolder = Folder : CSDS1.AbbrevFolder = Folder : CSDS1.SeqFolder = Folder
+        AppDataFolderX.AppDataFolder = Folder
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            IO.Directory.Delete(Folder, True)
+        Catch ex As IO.IOException
+        End Try
+    End Sub
+
+    ' The texts of the windows RunJob closed.
+    Private Shared ReadOnly Shown As New List(Of String)
+
+    ' Runs Job on an STA thread whose timer gives each window to Answer (True when it handled it;
+    ' in-progress windows are left alone); any other window is closed. The closed names are returned.
+    Private Shared Function RunJob(ByVal Job As Action, ByVal Answer As Func(Of Form, Boolean)) As List(Of String)
+        Dim Closed As New List(Of String)
+        Shown.Clear()
+        Dim Failure As Exception = Nothing
+        Dim Worker As New Threading.Thread(
+            Sub()
+                Dim Watch As New Timer With {.Interval = 150}
+                AddHandler Watch.Tick, Sub()
+                                           For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                               If F.Name.StartsWith("frmInProgress") OrElse Answer(F) Then Continue For
+                                               Closed.Add(F.Name) : Shown.Add(String.Join(vbLf, AllControls(F).Select(Function(C) C.Text)))
+                                               F.Close()
+                                           Next
+                                       End Sub
+                Watch.Start()
+                Try
+                    Csds2X.ListDatabase = New clsListDatabase
+                    Csds2X.ListDatabase.DatabaseOpen(0)
+                    Job()
+                Catch ex As Exception
+                    Failure = ex
+                End Try
+                Watch.Stop()
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
+            End Sub)
+        Worker.SetApartmentState(Threading.ApartmentState.STA)
+        Worker.IsBackground = True
+        Worker.Start()
+        Assert.True(Worker.Join(90000), "the job did not return")
+        Assert.Null(Failure)
+        Return Closed
+    End Function
+
+    Private Shared Function AllControls(ByVal C As Control) As IEnumerable(Of Control)
+        Return C.Controls.Cast(Of Control).SelectMany(Function(X) {X}.Concat(AllControls(X)))
+    End Function
+
+    ' Answers an open or save file dialog with Pathname: typed as the file name, then Open/Save.
+    Private Shared Function AnswerFileDialog(ByVal F As Form, ByVal Pathname As String) As Boolean
+        If Not F.GetType().FullName.StartsWith("System.Windows.Forms.CommonDialog") OrElse Not F.Visible Then Return False
+        Dim Ctls = AllControls(F).ToList()
+        Ctls.OfType(Of ComboBox).First(Function(C) C.GetType() Is GetType(ComboBox) AndAlso C.DropDownStyle <> ComboBoxStyle.DropDownList).Text = Pathname
+        F.BeginInvoke(New Action(Sub() Ctls.OfType(Of Button).First(Function(B) B.Text = "Open" OrElse B.Text = "Save").PerformClick()))
+        Return True
+    End Function
+
+    ' Chooses the next of Names in the getin/getout database window and presses OK.
+    Private Shared Function AnswerSqdbSelect(ByVal F As Form, ByVal Names As Queue(Of String)) As Boolean
+        Dim S As frmSqdbSelectDb = TryCast(F, frmSqdbSelectDb)
+        If S Is Nothing OrElse Not S.Visible OrElse S.List1.Items.Count = 0 Then Return S IsNot Nothing
+        ' Out of the timer's tick: a message the choice brings up must not stop the timer.
+        Dim Name As String = Names.Dequeue()
+        S.BeginInvoke(New Action(Sub()
+                                     S.List1.SelectedIndex = S.List1.FindStringExact(Name)
+                                     S.cmdOK.PerformClick()
+                                 End Sub))
+        Return True
+    End Function
+
+    ' A sorted getin/getout database Name holding one record a text line, all at one perm.
+    Private Shared Sub MakeSqdb(ByVal Name As String, ByVal ParamArray Texts() As String)
+        IO.File.WriteAllBytes(IO.Path.Combine(CSDS1.GetoutFolder, Name & ".DAT"), New Byte() {})
+        Dim Er As Boolean
+        SQDBRT2X.SqdbDatabaseOpen(Name, 0S, Er)
+        Assert.False(Er)
+        For I As Integer = 0 To Texts.Length - 1
+            Dim Rec As DatabaseCsdsX.SquaredbRecord = SQDBRT2X.SqdbRecordInitialize()
+            ' Formation 2, couples 1 1 2 2, sexes M L M L, facings R U L D (SqdbCalcPerm's example).
+            Rec.Perm = 134545743
+            Dim Ier As Short
+            SQDBROUTX.SqdbInsertText(Rec, New String() {"", Texts(I)}, 1, Ier)
+            SQDBRT2X.SqdbRecordWriteByRecIndex(I + 1, Rec)
+        Next I
+        SQDBRT2X.SqdbDatabaseClose()
+        SQDBRT3X.SqdbDatabaseSort(Name, False, False)
+    End Sub
+
+    ' Gives record Index of database Name the Perm and FlagMask.
+    Private Shared Sub SqdbRewrite(ByVal Name As String, ByVal Index As Integer, ByVal Perm As Integer, ByVal FlagMask As Short)
+        Dim Er As Boolean
+        SQDBRT2X.SqdbDatabaseOpen(Name, 0S, Er)
+        Dim Rec As DatabaseCsdsX.SquaredbRecord = SQDBRT2X.SqdbRecordReadByRecIndex(Index)
+        Rec.Perm = Perm : Rec.FlagMask = FlagMask
+        SQDBRT2X.SqdbRecordWriteByRecIndex(Index, Rec)
+        SQDBRT2X.SqdbDatabaseClose()
+    End Sub
+
+    ' Answers Yes to the program's question.
+    Private Shared Function AnswerYes(ByVal F As Form) As Boolean
+        If F.Name <> "frmMyMsgBox2" OrElse Not F.Visible Then Return False
+        Dim Yes As Button = AllControls(F).OfType(Of Button).FirstOrDefault(Function(B) B.Text = "&Yes")
+        If Yes Is Nothing Then Return False
+        F.BeginInvoke(New Action(Sub() Yes.PerformClick()))
+        Return True
+    End Function
+
+    Private Shared Function SqdbTexts(ByVal Name As String) As List(Of String)
+        Dim Er As Boolean
+        Dim Texts As New List(Of String)
+        SQDBRT2X.SqdbDatabaseOpen(Name, 0S, Er)
+        Assert.False(Er)
+        For I As Integer = 1 To SQDBRT2X.SqdbDatabaseNRec4
+            Texts.Add(SQDBROUTX.SqdbTextArrayFromSqdbRec(SQDBRT2X.SqdbRecordReadByRecIndex(I), 0)(1))
+        Next I
+        SQDBRT2X.SqdbDatabaseClose()
+        Return Texts
+    End Function
+
+    <Fact> Public Sub SnapshotRecordsExportedAreImportedBack()
+        Dim ExportFile As String = IO.Path.Combine(Folder, "SNAPEXP.DAT")
+        Dim Closed = RunJob(Sub()
+                                IO.File.WriteAllBytes(IO.Path.Combine(Folder, "SQPROOF.DB"), New Byte() {})
+                                SnapDbRout.SnapDatabaseOpen()
+                                Assert.Equal(1, SnapDbRout.SnapshotDatabaseNRec4)
+                                SnapExportX.SnapExport(csds2.My.MyProject.Forms.frmMain, ExportFile, True)
+                                Assert.Equal(516L, New IO.FileInfo(ExportFile).Length)
+                                SnapJobsX.SnapImport(csds2.My.MyProject.Forms.frmMain)
+                                Assert.Equal(2, SnapDbRout.SnapshotDatabaseNRec4)
+                                SnapDbRout.SnapDatabaseClose()
+                                SnapDbRout.SnapDatabaseOpen()
+                                Assert.Equal(2, SnapDbRout.SnapshotDatabaseNRec4)
+                                SnapDbRout.SnapDatabaseClose()
+                            End Sub,
+                            Function(F) AnswerFileDialog(F, ExportFile))
+        Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
+    End Sub
+
+    <Fact> Public Sub GetinGetoutRecordsExportedAreImportedIntoAnotherDatabase()
+        Dim ExportFile As String = IO.Path.Combine(Folder, "TST_EXPORT.DAT")
+        Dim Names As New Queue(Of String)({"TST", "TST2"})
+        Dim Closed = RunJob(Sub()
+                                MakeSqdb("TST", "Right and left grand", "Allemande left")
+                                MakeSqdb("TST2")
+                                SqdbJobsX.SqdbExport()
+                                Assert.Equal(2L * DatabaseCsdsX.LEN_SQUAREDB_RECORD, New IO.FileInfo(ExportFile).Length)
+                                SqdbJobsX.SqdbImportFromFile()
+                                Assert.Equal(New String() {"Right and left grand", "Allemande left"}, SqdbTexts("TST2").ToArray)
+                            End Sub,
+                            Function(F) AnswerFileDialog(F, ExportFile) OrElse AnswerSqdbSelect(F, Names))
+        Assert.Equal(New String() {"frmMyMsgBox2", "frmMyMsgBox2"}, Closed.ToArray)
+    End Sub
+
+    ' A sequence database QTEST holding one sequence a text (on the thread that runs the job).
+    Private Shared Sub MakeSeqDatabase(ByVal ParamArray Texts() As String)
+        Csds2X.SeqDatabaseList = New clsSeqDatabaseList
+        Csds2X.SeqPrintList = New clsPrintList
+        Csds2X.SeqPrintList.Init(8)
+        Csds2X.SeqPrintList.OpenIt(IO.Path.Combine(CSDS1.SeqFolder, "PrintList.dat"))
+        Dim Ier As SeqIoRoutX.EnumSeqIoError
+        SeqDbRoutX.SeqDatabaseCreate2("qtest", "Test sequences", Ier, 1)
+        Assert.Equal(SeqIoRoutX.EnumSeqIoError.SUCCESS, Ier)
+        Csds2X.SeqDatabaseList.Refresh()
+        CSDS1.DefaultSeqDatabaseName = "QTEST"
+        For Each Text As String In Texts
+            Dim SeqIndex As Integer
+            Dim ErrorFlag As Boolean
+            SEQEDITX.SeqEditCreateNewSequence("QTEST", SeqIndex, ErrorFlag)
+            Assert.False(ErrorFlag)
+            Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet("QTEST", SeqIndex, 1, Ier)
+            SeqRecordRoutX.SeqRecordInsertText(R, Text)
+            SeqIoRoutX.SeqDbDataRecPut("QTEST", SeqIndex, R)
+        Next
+    End Sub
+
+    ' Presses OK in the sequence chooser once it is shown.
+    Private Shared Function AnswerSeqSelect(ByVal F As Form) As Boolean
+        Dim S As frmSeqSelectOneOrAll = TryCast(F, frmSeqSelectOneOrAll)
+        If S Is Nothing OrElse Not S.Visible Then Return S IsNot Nothing
+        S.BeginInvoke(New Action(Sub() S.cmdOK.PerformClick()))
+        Return True
+    End Function
+
+    <Fact> Public Sub TheGetinTreeGetsTheFirstThreeCallsOfEachSequence()
+        Dim Closed = RunJob(Sub()
+                                MakeSeqDatabase("Heads square thru 4" & vbCrLf & "Swing thru" & vbCrLf & "Boys run" & vbCrLf & "Bend the line",
+                                                "Heads square thru 4" & vbCrLf & "Right and left thru" & vbCrLf & "Pass thru")
+                                ADDGETINX.GetinTreeUpdateFromSeqs()
+                                ADDGETINX.GetinTreeDumpDatabase(csds2.My.MyProject.Forms.frmMain)
+                            End Sub,
+                            AddressOf AnswerSeqSelect)
+        Assert.Equal(New String() {"frmMyMsgBox2", "frmMyMsgBox"}, Closed.ToArray)
+        Assert.Contains("2 sequences processed.", Shown(0))
+        ' The calls are kept cleaned (in capitals), each level in order, below the calls before it.
+        Assert.Contains("HEADS SQUARE THRU 4" & vbLf & "   RIGHT AND LEFT THRU" & vbLf & "      PASS THRU" & vbLf & "   SWING THRU" & vbLf & "      BOYS RUN", Shown(1))
+    End Sub
+
+    ' Presses OK in the sequence database chooser once it is shown.
+    Private Shared Function AnswerSeqDbSelect(ByVal F As Form) As Boolean
+        Dim S As frmSeqSelectDb = TryCast(F, frmSeqSelectDb)
+        If S Is Nothing OrElse Not S.Visible Then Return S IsNot Nothing
+        S.BeginInvoke(New Action(Sub() S.cmdOK.PerformClick()))
+        Return True
+    End Function
+
+    ' A snapshot record (as ADDREC2X makes one): the call Handle takes each dancer of Bef to its
+    ' place (same couple and sex) in Aft.
+    Private Shared Function SnapRecord(ByVal Handle As Short, ByVal Bef As DatabaseCsdsX.StateDataRecord, ByVal Aft As DatabaseCsdsX.StateDataRecord) As DatabaseCsdsX.SnapshotRecord
+        Dim SD As New DatabaseCsdsX.SnapDataRecord
+        SD.Initialize()
+        XYZTOXYZX.StateDataToSnapData(Bef, SD)
+        For J As Integer = 1 To Bef.NDancer
+            For K As Integer = 1 To Aft.NDancer
+                If Aft.Couple(K) <> Bef.Couple(J) OrElse Aft.Sex(K) <> Bef.Sex(J) Then Continue For
+                SD.AftX(J) = Aft.X(K) : SD.AftY(J) = Aft.Y(K) : SD.AftFacing(J) = Aft.Facing(K) : SD.AftActive(J) = True
+            Next K
+        Next J
+        Dim R As New DatabaseCsdsX.SnapshotRecord
+        R.Initialize()
+        R.Version = -510S : R.UnusedOne = "" : R.Tag = "" : R.TLM = ""
+        XYZTOXYZX.SnapRecInsertFields(R, SD)
+        XYZTOXYZX.SnapRecInsertHandleList(R, 1, New Short() {0, Handle})
+        Return R
+    End Function
+
+    ' What the engine needs to execute swing thru from the squared set to the lines of perm 134545743
+    ' and allemande left from there: the two calls in the list database (as its editor adds them),
+    ' the parse database and two snapshots.
+    Private Sub MakeCallsAndSnapshots()
+        MASTERX.MasterInit(0, MASTERX.EnumMasterWhoInd.LIST)
+        For Each C In {Tuple.Create(1121S, "Swing Thru"), Tuple.Create(1429S, "Allemande Left")}
+            Dim P As Integer = MASTERX.MasterGetNewPointer()
+            Dim L As New DatabaseCsdsX.ListDbRecord
+            L.Handle = C.Item1 : L.Text = C.Item2 : L.LevelStr = LEVROUTX.LevelLeftJustify("MS") : L.CallType = "N" : L.NDancer = 8
+            MASTERX.EditListDbMasterRec(P) = L
+            MASTERX.MasterInsert(P)
+        Next
+        Csds2X.ListDatabase.UpdateFromEdit()
+        MASTERX.MasterDeallocateSpace()
+        PARSROUTX.ParseDatabaseOpen(0S)
+        For Each C In {Tuple.Create("SWING THRU", 1121S), Tuple.Create("ALLEMANDE LEFT", 1429S)}
+            Dim R As New PARSROUTX.ParseRecord
+            R.Initialize()
+            R.Text = C.Item1 : R.LenText = CShort(C.Item1.Length) : R.Unused = "" : R.HandleArray(1) = C.Item2
+            PARSROUTX.ParseRecordWriteByRecIndex(PARSROUTX.ParseDatabaseGetNRec() + 1, R)
+        Next
+        ' The formation table, as the getin/getout windows set it up.
+        SqdbDisplayRecordX.SqdbFormationInit()
+        Dim Er As Boolean
+        Dim Sq As DatabaseCsdsX.StateDataRecord = StateDataRoutinesX.StateDataSquareUp(8, 0, False, False, 0)
+        Dim Lines As DatabaseCsdsX.StateDataRecord = PERM2SQPX.PermNumberToStateData(134545743, Er)
+        MakeSnapDb()
+        SnapDbRout.SnapshotRecordWrite(2, SnapRecord(1121, Sq, Lines), 0)
+        SnapDbRout.SnapshotRecordWrite(3, SnapRecord(1429, Lines, Sq), 0)
+        SnapDbRout.SnapshotDatabaseNRec4 = 3
+    End Sub
+
+    <Fact> Public Sub AGetoutIsExtractedFromTheEndOfASequence()
+        Dim Closed = RunJob(Sub()
+                                MakeCallsAndSnapshots()
+                                MakeSeqDatabase("Swing thru" & vbCrLf & "Allemande left")
+                                ' Settings the program's start makes.
+                                If Csds2X.SeqHistory Is Nothing Then Csds2X.SeqHistory = New clsHistory
+                                If String.IsNullOrEmpty(CSDS1.DateFormatGrid) Then CSDS1.DateFormatGrid = "MM/dd/yyyy"
+                                csds2.My.MyProject.Forms.frmMain.mnuExtractGETOUTsFromSequences.PerformClick()
+                                Assert.Equal(New String() {"Allemande left"}, SqdbTexts("XTRCTGO").ToArray)
+                                Dim X As Boolean
+                                SQDBRT2X.SqdbDatabaseOpen("XTRCTGO", 0S, X)
+                                Assert.Equal(134545743, SQDBRT2X.SqdbRecordReadByRecIndex(1).Perm)
+                                SQDBRT2X.SqdbDatabaseClose()
+                                SnapDbRout.SnapDatabaseClose()
+                                PARSROUTX.ParseDatabaseClose()
+                            End Sub,
+                            AddressOf AnswerSeqDbSelect)
+        Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
+        Assert.Contains("1 getout extracted from QTEST into XTRCTGO.", Shown(0))
+    End Sub
+
+    <Fact> Public Sub ADatabaseIsSortedByPerm()
+        Dim Names As New Queue(Of String)({"TST"})
+        Dim Closed = RunJob(Sub()
+                                MakeSqdb("TST", "Right and left grand", "Allemande left")
+                                ' Formation 1 instead of 2, the same dancers: a lower perm for the second record.
+                                SqdbRewrite("TST", 2, 134545743 - 67108864, 0)
+                                csds2.My.MyProject.Forms.frmMain.mnuSqdbSortDb.PerformClick()
+                                Assert.Equal(New String() {"Allemande left", "Right and left grand"}, SqdbTexts("TST").ToArray)
+                            End Sub,
+                            Function(F) AnswerSqdbSelect(F, Names))
+        Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
+        Assert.Contains("TST sorted: 2 records, 0 deleted records removed.", Shown(0))
+    End Sub
+
+    <Fact> Public Sub ADuplicateRecordIsDeleted()
+        Dim Names As New Queue(Of String)({"TST"})
+        Dim Closed = RunJob(Sub()
+                                MakeSqdb("TST", "Right and left grand", "right and  LEFT grand", "Allemande left")
+                                csds2.My.MyProject.Forms.frmMain.mnuSqdbFindDup.PerformClick()
+                                Dim Er As Boolean
+                                SQDBRT2X.SqdbDatabaseOpen("TST", 0S, Er)
+                                Assert.Equal({False, True, False}, Enumerable.Range(1, 3).Select(Function(I) SQDBRT2X.SqdbRecordIsDeleted(SQDBRT2X.SqdbRecordReadByRecIndex(I))).ToArray)
+                                SQDBRT2X.SqdbDatabaseClose()
+                            End Sub,
+                            Function(F) AnswerSqdbSelect(F, Names))
+        Assert.Equal(New String() {"frmMyMsgBox"}, Closed.ToArray)
+        Assert.Contains("Record 2 (same as record 1) deleted.", Shown(0))
+    End Sub
+
+    <Fact> Public Sub ProofreadNewGetoutsAreMovedIntoGetout()
+        Dim Closed = RunJob(Sub()
+                                MakeSqdb("GETOUT", "Right and left grand")
+                                MakeSqdb("NEWGO", "Allemande left", "Promenade home")
+                                SqdbRewrite("NEWGO", 1, 134545743, DatabaseCsdsX.SQDB_PROOFREAD_BIT)
+                                csds2.My.MyProject.Forms.frmMain.mnuSqdbMoveProofreadNewgo.PerformClick()
+                                Assert.Equal(New String() {"Right and left grand", "Allemande left"}, SqdbTexts("GETOUT").ToArray)
+                                Assert.Equal(New String() {"Promenade home"}, SqdbTexts("NEWGO").ToArray)
+                            End Sub,
+                            AddressOf AnswerYes)
+        Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
+        Assert.Contains("1 proofread record processed", Shown(0))
+    End Sub
+
+    <Fact> Public Sub RecordsAreDumpedToATextFile()
+        Dim Names As New Queue(Of String)({"TST"})
+        Dim Closed = RunJob(Sub()
+                                MakeSqdb("TST", "Right and left grand", "Allemande left")
+                                csds2.My.MyProject.Forms.frmMain.mnuSqdbDumpRec.PerformClick()
+                            End Sub,
+                            Function(F)
+                                Dim H As frmSqdbHardcopyInit = TryCast(F, frmSqdbHardcopyInit)
+                                If H Is Nothing Then Return AnswerSqdbSelect(F, Names)
+                                If H.Visible Then H.BeginInvoke(New Action(Sub() H.cmdOK.PerformClick()))
+                                Return True
+                            End Function)
+        Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
+        Dim Dump As String = IO.File.ReadAllText(IO.Path.Combine(Folder, "TST.txt"))
+        Assert.Contains("Right and left grand", Dump)
+        Assert.Contains("Allemande left", Dump)
+    End Sub
+
+    <Fact> Public Sub TheStatisticsCountTheRecords()
+        Dim Names As New Queue(Of String)({"TST"})
+        Dim Closed = RunJob(Sub()
+                                MakeSqdb("TST", "Right and left grand", "Allemande left")
+                                csds2.My.MyProject.Forms.frmMain.mnuSqdbStatistics.PerformClick()
+                            End Sub,
+                            Function(F) AnswerSqdbSelect(F, Names))
+        Assert.Equal(New String() {"frmMyMsgBox"}, Closed.ToArray)
+        Assert.Matches("Total +2 ", Shown(0))
+    End Sub
+
+    <Fact> Public Sub ARecordWithABadPermIsReportedByValidation()
+        Dim Names As New Queue(Of String)({"TST"})
+        Dim Closed = RunJob(Sub()
+                                MakeSqdb("TST", "Right and left grand", "Allemande left")
+                                ' Perm 268 (couples 1 1 2 2, sexes M M M L) puts the man of couple 1 in twice.
+                                SqdbRewrite("TST", 2, 268, 0)
+                                csds2.My.MyProject.Forms.frmMain.mnuSqdbValidateRec.PerformClick()
+                            End Sub,
+                            Function(F) AnswerSqdbSelect(F, Names))
+        Assert.Equal(New String() {"frmMyMsgBox"}, Closed.ToArray)
+        Assert.Contains("1 bad record found.", Shown(0))
+        Assert.Contains("Record 2: " & vbLf & "   Invalid perm number 268", Shown(0).Replace(vbCr, ""))
+    End Sub
+
+    <Fact> Public Sub AShortSequenceJoinsTheGetinsAndGetoutsOfAPerm()
+        Dim Closed = RunJob(Sub()
+                                MakeSqdb("GETIN", "Heads square thru 4")
+                                MakeSqdb("GETOUT", "Right and left grand")
+                                ' Only records marked for quick use (the proofread bit) are used.
+                                SqdbRewrite("GETIN", 1, 134545743, DatabaseCsdsX.SQDB_PROOFREAD_BIT)
+                                SqdbRewrite("GETOUT", 1, 134545743, DatabaseCsdsX.SQDB_PROOFREAD_BIT)
+                                csds2.My.MyProject.Forms.frmMain.mnuAutoGen.PerformClick()
+                            End Sub,
+                            Function(F)
+                                If Not TypeOf F Is frmGenBig Then Return False
+                                If F.Visible Then F.BeginInvoke(New Action(Sub() F.AcceptButton.PerformClick()))
+                                Return True
+                            End Function)
+        Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
+        Dim Text As String = IO.File.ReadAllText(IO.Path.Combine(Folder, "GENBIG.TXT"))
+        Assert.True(Text.IndexOf("Heads square thru 4") > 0 AndAlso Text.IndexOf("Right and left grand") > Text.IndexOf("Heads square thru 4"), Text)
+    End Sub
+
+    ' Types the next of Texts into an input box (a plain form titled Getin/Getout Database) and presses OK.
+    Private Shared Function AnswerInputBox(ByVal F As Form, ByVal Texts As Queue(Of String)) As Boolean
+        If F.GetType() IsNot GetType(Form) OrElse Not F.Visible Then Return False
+        Dim Ctls = AllControls(F).ToList()
+        Dim Text As String = Texts.Dequeue()
+        F.BeginInvoke(New Action(Sub()
+                                     Ctls.OfType(Of TextBox).First().Text = Text
+                                     Ctls.OfType(Of Button).First(Function(B) B.Text = "OK").PerformClick()
+                                 End Sub))
+        Return True
+    End Function
+
+    ' Presses OK in the program's question.
+    Private Shared Function AnswerOk(ByVal F As Form) As Boolean
+        If F.Name <> "frmMyMsgBox2" OrElse Not F.Visible Then Return False
+        Dim Ok As Button = AllControls(F).OfType(Of Button).FirstOrDefault(Function(B) B.Text = "OK" AndAlso B.Visible)
+        Dim Cancel As Button = AllControls(F).OfType(Of Button).FirstOrDefault(Function(B) B.Text = "Cancel" AndAlso B.Visible)
+        If Ok Is Nothing OrElse Cancel Is Nothing Then Return False
+        F.BeginInvoke(New Action(Sub() Ok.PerformClick()))
+        Return True
+    End Function
+
+    <Fact> Public Sub ADatabaseIsCreatedRenamedAndDeleted()
+        Dim Names As New Queue(Of String)({"NEWDB", "NEWDB2"})
+        Dim Typed As New Queue(Of String)({"newdb", "newdb2"})
+        Dim Closed = RunJob(Sub()
+                                csds2.My.MyProject.Forms.frmMain.mnuSqdbCreateDb.PerformClick()
+                                Assert.True(IO.File.Exists(IO.Path.Combine(Folder, "NEWDB.DAT")))
+                                csds2.My.MyProject.Forms.frmMain.mnuSqdbRenameDb.PerformClick()
+                                Assert.False(IO.File.Exists(IO.Path.Combine(Folder, "NEWDB.DAT")))
+                                Assert.True(IO.File.Exists(IO.Path.Combine(Folder, "NEWDB2.DAT")))
+                                csds2.My.MyProject.Forms.frmMain.mnuSqdbDeleteDb.PerformClick()
+                                Assert.False(IO.File.Exists(IO.Path.Combine(Folder, "NEWDB2.DAT")))
+                            End Sub,
+                            Function(F) AnswerInputBox(F, Typed) OrElse AnswerSqdbSelect(F, Names) OrElse AnswerOk(F))
+        Assert.Equal(New String() {"frmMyMsgBox2", "frmMyMsgBox2"}, Closed.ToArray)
+        Assert.Contains("Getin/Getout database NEWDB created.", Shown(0))
+        Assert.Contains("Getin/Getout database NEWDB renamed NEWDB2.", Shown(1))
+    End Sub
+
+    ' A new snapshot database (its first record has handle 1469) with one record a handle added, left open.
+    Private Sub MakeSnapDb(ByVal ParamArray Handl() As Short)
+        IO.File.WriteAllBytes(IO.Path.Combine(Folder, "SQPROOF.DB"), New Byte() {})
+        SnapDbRout.SnapDatabaseOpen()
+        For Each H As Short In Handl
+            Dim R As New DatabaseCsdsX.SnapshotRecord
+            R.Initialize()
+            R.Version = -510S : R.UnusedOne = "" : R.Tag = "" : R.TLM = ""  ' as ADDREC2X makes a new record
+            XYZTOXYZX.SnapRecInsertHandleList(R, 1, New Short() {0, H})
+            SnapDbRout.SnapshotDatabaseNRec4 += 1
+            SnapDbRout.SnapshotRecordWrite(SnapDbRout.SnapshotDatabaseNRec4, R, 0)
+        Next
+    End Sub
+
+    Private Shared Function SnapRec(ByVal I As Integer) As DatabaseCsdsX.SnapshotRecord
+        Return SnapDbRout.SnapshotRecordRead(SnapDbRout.SnapDbFile, I)
+    End Function
+
+    <Fact> Public Sub TheSnapshotDatabaseIsSortedByHandleList()
+        Dim Found As New List(Of Short)
+        Dim Closed = RunJob(Sub()
+                                ' Made by the program's start; the sort saves its settings.
+                                If Csds2X.MusicQuick Is Nothing Then Csds2X.MusicQuick = New clsMusicQuick
+                                MakeSnapDb(1429, 1121)
+                                csds2.My.MyProject.Forms.frmMain.mnuSnapSortDb.PerformClick()
+                                For I As Integer = 1 To SnapDbRout.SnapshotDatabaseNRec4
+                                    Found.Add(SnapRec(I).HandleArray(1))
+                                Next
+                                Assert.Equal(3, SnapDbRout.SnapLastRecSorted4)
+                                SnapDbRout.SnapDatabaseClose()
+                            End Sub,
+                            Function(F) False)
+        Assert.Equal(New Short() {1121, 1429, 1469}, Found.ToArray)
+        Assert.Contains("Snapshot database is now sorted.", Shown.Last())
+    End Sub
+
+    <Fact> Public Sub EveryDeletedSnapshotRecordIsUndeleted()
+        Dim Closed = RunJob(Sub()
+                                MakeSnapDb(1121, 1429)
+                                SNAPROUTX.SnapshotRecordToggleDelete(2, False)
+                                Assert.Equal(4S, SnapRec(2).FlagMask And 4S)
+                                csds2.My.MyProject.Forms.frmMain.mnuSnapUndeleteAllRecords.PerformClick()
+                                Assert.Equal(0S, SnapRec(2).FlagMask And 4S)
+                                SnapDbRout.SnapDatabaseClose()
+                            End Sub,
+                            AddressOf AnswerOk)
+        Assert.Contains("1 record un-deleted.", Shown.Last())
+    End Sub
+
+    <Fact> Public Sub RecordsWithoutAMasterIdGetNewOnes()
+        Dim Closed = RunJob(Sub()
+                                MakeSnapDb(1121, 1429)
+                                Dim R As DatabaseCsdsX.SnapshotRecord = SnapRec(2)
+                                R.MasterUniqueId = 7
+                                SnapDbRout.SnapshotRecordWrite(2, R, 0)
+                                csds2.My.MyProject.Forms.frmMain.mnuSnapUpdateMasterIDs.PerformClick()
+                                Assert.Equal({8, 7, 9}, Enumerable.Range(1, 3).Select(Function(I) SnapRec(I).MasterUniqueId).ToArray)
+                                SnapDbRout.SnapDatabaseClose()
+                            End Sub,
+                            Function(F) False)
+        Assert.Contains("2 master ids assigned.", Shown.Last())
+    End Sub
+
+    <Fact> Public Sub ARecordIsViewedAndTheNextOneShown()
+        Dim Names As New Queue(Of String)({"TST"})
+        Dim Seen As New List(Of String)
+        Dim Closed = RunJob(Sub()
+                                MakeSqdb("TST", "Right and left grand", "Allemande left")
+                                csds2.My.MyProject.Forms.frmMain.mnuSqdbViewRec.PerformClick()
+                            End Sub,
+                            Function(F)
+                                If Not TypeOf F Is frmSqdbViewRec Then Return AnswerSqdbSelect(F, Names)
+                                If Not F.Visible Then Return True
+                                Dim Ctls = AllControls(F).ToList()
+                                Seen.Add(F.Text & ": " & Ctls.OfType(Of RichTextBox).Single().Text.Trim)
+                                Dim NextButton As Button = Ctls.OfType(Of Button).Single(Function(B) B.Text = "&Next >")
+                                If NextButton.Enabled Then NextButton.PerformClick() Else F.Close()
+                                Return True
+                            End Function)
+        Assert.Empty(Closed)
+        Assert.Equal(New String() {"TST #1 of 2: Right and left grand", "TST #2 of 2: Allemande left"}, Seen.ToArray)
+    End Sub
+
+    <Fact> Public Sub RecordsFoundByTextAreShownAsARange()
+        Dim Names As New Queue(Of String)({"TST"})
+        Dim Found As Integer() = Nothing
+        Dim Closed = RunJob(Sub()
+                                MakeSqdb("TST", "Right and left grand", "Allemande left", "Promenade home")
+                                csds2.My.MyProject.Forms.frmMain.mnuSqdbFindRec.PerformClick()
+                            End Sub,
+                            Function(F)
+                                Dim Find As frmSqdbFindRec = TryCast(F, frmSqdbFindRec)
+                                If Find IsNot Nothing Then
+                                    If Find.Visible Then Find.BeginInvoke(New Action(Sub()
+                                                                                         Find.SSTab1.SelectedIndex = 1
+                                                                                         Find.chkText.Checked = True
+                                                                                         Find.txtText.Text = "LEFT"
+                                                                                         Find.cmdOK.PerformClick()
+                                                                                     End Sub))
+                                    Return True
+                                End If
+                                If TypeOf F Is frmSqdbRangeDisplay Then
+                                    If F.Visible Then Found = SQDBFINDX.FoundIndices4.Skip(1).Take(SQDBFINDX.NFoundIndices4).ToArray : F.Close()
+                                    Return True
+                                End If
+                                Return AnswerSqdbSelect(F, Names)
+                            End Function)
+        ' The range display asks what kind of database a name other than GETIN or GETOUT is.
+        Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
+        Assert.Contains("Is TST a GETOUT database?", Shown(0))
+        Assert.Equal(New Integer() {1, 2}, Found)
+    End Sub
+
+    <Fact> Public Sub AGetoutThatExecutesAndResolvesIsProofread()
+        Dim Closed = RunJob(Sub()
+                                MakeCallsAndSnapshots()
+                                MakeSqdb("GETOUT", "Allemande left")
+                                csds2.My.MyProject.Forms.frmMain.mnuProofSqdb.PerformClick()
+                                SnapDbRout.SnapDatabaseClose()
+                                PARSROUTX.ParseDatabaseClose()
+                            End Sub,
+                            Function(F)
+                                Dim P As frmProofReductionType = TryCast(F, frmProofReductionType)
+                                If P Is Nothing Then Return False
+                                If P.Visible Then P.BeginInvoke(New Action(Sub()
+                                                                               P.comboDatabaseName.SelectedIndex = P.comboDatabaseName.FindStringExact("GETOUT")
+                                                                               P.txtRangeStr.Text = "1"
+                                                                               P.cmdOK.PerformClick()
+                                                                           End Sub))
+                                Return True
+                            End Function)
+        Assert.Equal(New String() {"frmMyMsgBox"}, Closed.ToArray)
+        Assert.Contains("1 processed, 1 good, 0 bad.", Shown(0))
+    End Sub
+
+    <Fact> Public Sub GetoutsAreGeneratedFromASnapshot()
+        Dim Closed = RunJob(Sub()
+                                MakeCallsAndSnapshots()
+                                ' Record 4: swing thru from the lines back to lines, marked (64) for getout generation.
+                                Dim Er As Boolean
+                                Dim Lines As DatabaseCsdsX.StateDataRecord = PERM2SQPX.PermNumberToStateData(134545743, Er)
+                                Dim R As DatabaseCsdsX.SnapshotRecord = SnapRecord(1121, Lines, Lines)
+                                R.FlagMask = 64
+                                SnapDbRout.SnapshotRecordWrite(4, R, 0)
+                                SnapDbRout.SnapshotDatabaseNRec4 = 4
+                                ' GETOUT.GEN, as SnapGenerateGetout reads it: one list of one call (allemande left), then -1.
+                                Dim N As Integer = FreeFile()
+                                FileOpen(N, IO.Path.Combine(Folder, "GETOUT.GEN"), OpenMode.Binary)
+                                FilePut(N, 1S) : FilePut(N, True) : FilePut(N, 1429S) : FilePut(N, -1S)
+                                FileClose(N)
+                                csds2.My.MyProject.Forms.frmMain.mnuSqdbGenGetouts.PerformClick()
+                                SnapDbRout.SnapDatabaseClose()
+                                PARSROUTX.ParseDatabaseClose()
+                                ' The getout starts with the snapshot's call, at the perm of its before formation.
+                                Assert.Equal(New String() {"Swing Thru"}, SqdbTexts("NEWGO").ToArray)
+                                SQDBRT2X.SqdbDatabaseOpen("NEWGO", 0S, Er)
+                                Dim Rec As DatabaseCsdsX.SquaredbRecord = SQDBRT2X.SqdbRecordReadByRecIndex(1)
+                                SQDBRT2X.SqdbDatabaseClose()
+                                Assert.Equal(134545743, Rec.Perm)
+                                Assert.Equal(New String() {"", "Swing Thru", "L.A."}, SQDBROUTX.SqdbTextArrayFromSqdbRec(Rec, 0))
+                            End Sub,
+                            Function(F)
+                                If Not TypeOf F Is frmSnapGenerateGetouts Then Return False
+                                If F.Visible Then F.BeginInvoke(New Action(Sub() F.AcceptButton.PerformClick()))
+                                Return True
+                            End Function)
+        Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
+        Assert.Contains("1 getout added to NEWGO database.", Shown(0))
+    End Sub
+
+    <Fact> Public Sub TheSpecialReportGroupsRecordsByCall()
+        Dim OutFile As String = IO.Path.Combine(Folder, "REPORT.TXT")
+        Dim Closed = RunJob(Sub()
+                                MakeCallsAndSnapshots()
+                                If Csds2X.AbbreviationDatabase Is Nothing Then Csds2X.AbbreviationDatabase = New clsAbbreviationDatabase
+                                MakeSqdb("GETOUT", "Swing thru" & vbCrLf & "Allemande left", "Allemande left")
+                                ' The records parsed into their handles and level, as job P7 does.
+                                Dim Er, Changed, Ok As Boolean
+                                Dim Msg As String = ""
+                                SQDBRT2X.SqdbDatabaseOpen("GETOUT", 0S, Er)
+                                PINDSQDBX.ParseIndivSqdb(1, Msg, Changed, Ok, 0)
+                                PINDSQDBX.ParseIndivSqdb(2, Msg, Changed, Ok, 0)
+                                SQDBRT2X.SqdbDatabaseClose()
+                                csds2.My.MyProject.Forms.frmMain.mnuSqdbSpecialReport.PerformClick()
+                                SnapDbRout.SnapDatabaseClose()
+                                PARSROUTX.ParseDatabaseClose()
+                            End Sub,
+                            Function(F)
+                                Dim R As frmSqdbSpecialReport = TryCast(F, frmSqdbSpecialReport)
+                                If R Is Nothing Then Return False
+                                If R.Visible AndAlso R.Enabled AndAlso Not IO.File.Exists(OutFile) Then
+                                    R.BeginInvoke(New Action(Sub()
+                                                                 R.comboDatabase.SelectedIndex = R.comboDatabase.FindStringExact("GETOUT")
+                                                                 R.comboMinLevel.SelectedIndex = 0 : R.comboMaxLevel.SelectedIndex = 0
+                                                                 R.txtOutputPathname.Text = OutFile
+                                                                 R.txtHandle.Text = "Allemande left"
+                                                                 R.cmdGenerateReport.PerformClick()
+                                                             End Sub))
+                                ElseIf R.Visible AndAlso R.Enabled Then
+                                    R.Close()
+                                End If
+                                Return True
+                            End Function)
+        Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
+        ' Swing thru is listed with the record holding it and the additional call; record 2 has no other call.
+        Dim Report As String = IO.File.ReadAllText(OutFile).Replace(vbCr, "")
+        Assert.Contains("Swing Thru  [MS]" & vbLf & "   C-1MR-1LU-2ML-2LD   MS        1", Report)
+        Assert.DoesNotContain("MS        2", Report)
+    End Sub
+
+    <Fact> Public Sub GetinsAreGeneratedFromTheGetinTree()
+        Dim Closed = RunJob(Sub()
+                                MakeCallsAndSnapshots()
+                                MakeSqdb("GETIN")
+                                MakeSeqDatabase("Swing thru" & vbCrLf & "Allemande left" & vbCrLf & "Allemande left")
+                                ADDGETINX.GetinTreeUpdateFromSeqs()
+                                csds2.My.MyProject.Forms.frmMain.mnuGenGetin.PerformClick()
+                                ' Each branch executed from the squared set that ends in a formation with a perm is a getin:
+                                ' swing thru (lines), swing thru and allemande left (the squared set); allemande left
+                                ' from there is not found.
+                                Dim Er As Boolean
+                                SQDBRT2X.SqdbDatabaseOpen("NEWGETIN", 0S, Er)
+                                Dim Recs = Enumerable.Range(1, SQDBRT2X.SqdbDatabaseNRec4).Select(Function(I) SQDBRT2X.SqdbRecordReadByRecIndex(I)).ToList()
+                                SQDBRT2X.SqdbDatabaseClose()
+                                Assert.Equal(New String() {"Swing Thru", "Swing Thru" & vbCrLf & "Allemande Left"}, Recs.Select(Function(R) R.AText.TrimEnd).ToArray)
+                                Assert.Equal(134545743, Recs(0).Perm)
+                                SnapDbRout.SnapDatabaseClose()
+                                PARSROUTX.ParseDatabaseClose()
+                            End Sub,
+                            Function(F)
+                                If AnswerSeqSelect(F) Then Return True
+                                ' "Pause for 'call not found' messages?" No.
+                                Dim No As Button = AllControls(F).OfType(Of Button).FirstOrDefault(Function(B) B.Text = "&No" AndAlso B.Visible)
+                                If F.Name <> "frmMyMsgBox2" OrElse Not F.Visible OrElse No Is Nothing Then Return False
+                                F.BeginInvoke(New Action(Sub() No.PerformClick()))
+                                Return True
+                            End Function)
+        Assert.Equal(New String() {"frmMyMsgBox2", "frmMyMsgBox2"}, Closed.ToArray)
+        Assert.Contains("2 records added to NEWGETIN database.", Shown(1))
+    End Sub
+
+End Class
