@@ -167,6 +167,54 @@ Public Class EngineTests
         Assert.Equal("Snapshot record # 1 of 1", Shown)
     End Sub
 
+    ' A user's own call on a new data folder: a list record with the editor's next user handle
+    ' (20000 up), its name in the parse database, a snapshot record of it from a squared set
+    ' (each dancer to its partner's spot, facing out, as the snapshot editor saves it), and the
+    ' call typed in a sequence is danced.
+    <Fact> Public Sub ACallTheUserDefinesIsDancedFromItsSnapshot()
+        Dim Closed = RunOnNewFolder(Sub(Folder)
+                                        SnapDbRout.SnapDatabaseOpen()
+                                        PARSROUTX.ParseDatabaseOpen(0S)
+                                        MASTERX.MasterInit(0, MASTERX.EnumMasterWhoInd.LIST)
+                                        Dim R As New DatabaseCsdsX.ListDbRecord
+                                        R.Handle = CShort(Csds2X.ListDatabase.LastUserHandle + 1)
+                                        R.Text = "Swap over" : R.LevelStr = LEVROUTX.LevelIndToLevelStr(1, 0) : R.CallType = "N" : R.NDancer = 8
+                                        Dim P As Integer = MASTERX.MasterGetNewPointer()
+                                        MASTERX.EditListDbMasterRec(P) = R
+                                        MASTERX.MasterInsert(P)
+                                        Csds2X.ListDatabase.UpdateFromEdit()
+                                        MASTERX.MasterDeallocateSpace()
+                                        Assert.Equal(20000S, R.Handle)
+                                        Dim PR As New PARSROUTX.ParseRecord
+                                        PR.Initialize()
+                                        PR.Text = "SWAP OVER" : PR.LenText = 9 : PR.HandleArray(1) = R.Handle : PR.Unused = ""
+                                        PARSROUTX.ParseRecordWriteByRecIndex(PARSROUTX.ParseDatabaseGetNRec() + 1, PR)
+                                        Dim Home As DatabaseCsdsX.StateDataRecord = StateDataRoutinesX.StateDataSquareUp(8)
+                                        Dim SD As New DatabaseCsdsX.SnapDataRecord
+                                        SD.Initialize()
+                                        XYZTOXYZX.StateDataToSnapData(Home, SD)
+                                        For I As Integer = 1 To 8
+                                            Dim J As Integer = If(I Mod 2 = 1, I + 1, I - 1)
+                                            SD.AftX(I) = Home.X(J) : SD.AftY(I) = Home.Y(J) : SD.AftFacing(I) = CShort((Home.Facing(I) + 2) Mod 4) : SD.AftActive(I) = True
+                                        Next I
+                                        Dim NoMirror(20) As Short
+                                        ADDREC2X.SnapSaveNewRecord(1, List(R.Handle), False, 0, NoMirror, 0S, 0S, 0S, 0S, "", SD)
+                                        Dim H(20) As Short, N, FailLine As Integer, Err As String = ""
+                                        Dim States() As DatabaseCsdsX.StateDataRecord = Nothing
+                                        PINDSEQX.SeqTextExecute(Home, New String() {"", "Swap over"}, 1, H, N, States, FailLine, Err, False)
+                                        Assert.Equal("", Err)
+                                        Assert.Equal(20000S, H(1))
+                                        For I As Integer = 1 To 8
+                                            Dim J As Integer = If(I Mod 2 = 1, I + 1, I - 1)
+                                            Assert.Equal(Home.X(J), States(1).X(I)) : Assert.Equal(Home.Y(J), States(1).Y(I))
+                                            Assert.Equal(CShort((Home.Facing(I) + 2) Mod 4), States(1).Facing(I))
+                                        Next I
+                                        PARSROUTX.ParseDatabaseClose()
+                                        SnapDbRout.SnapDatabaseClose()
+                                    End Sub, Function(F) False)
+        Assert.Empty(Closed)
+    End Sub
+
     <Fact> Public Sub AGetoutTypedInIsStoredInANewDataFolder()
         Dim Ticks As Integer = 0
         Dim Closed = RunOnNewFolder(Sub(Folder)
