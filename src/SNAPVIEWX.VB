@@ -26,6 +26,8 @@ Module SNAPVIEWX
 
             'insert names in labels
             For I = 1 To CShort(NHandl)
+                ' The labels stand in a column from the first label's place, a row per call.
+                DCenterX = lblHandleName(I).Left : DCenterY = lblHandleName(1).Top + (I - 1) * (lblHandleName(1).Height + 6)
                 CallName = Csds2X.ListDatabase.HandleToCallName(PassedHandl(I))
                 With lblHandleName(I)
                     .Text = " " & AmpersandX.Ampersand(CallName) & "  [" & PassedHandl(I) & "] "

@@ -141,6 +141,8 @@ Partial Friend Class frmSnapViewRec
             With MeSnapRec
                 Text = "Snapshot record # " & MeRecIndex4 & " of " & SnapshotDatabaseNRec4
                 SNAPVIEWX.DisplayCallNamesFromHandleList(lblHandleName, cmdDefinition, ToolTip1, SvHandl, SvNHandl)
+                lblResolvedName.Text = Ampersand(PARSROUTX.HandleListToCallName(SvHandl, SvNHandl))
+                lblLevel.Text = LEVROUTX.LevelIndToLevelStr(PARSROUTX.HandleListToLevelIndex(SvHandl, SvNHandl), 1)
                 lblMasterId.Text = If(.MasterUniqueId > 0, "Master ID " & .MasterUniqueId, "")
                 lblAuthor.Text = Ampersand(UserNameFromUserId(.UserId, 1))
                 txtTag.Text = If(.Tag, "").Trim
