@@ -45,6 +45,8 @@ Partial Friend Class frmSeqSelectDb
             SeqDbHistory.RegistryKey = REG_HISTORY
             SeqDbHistory.RegistryRead("")
             HistoryButtonsMake()
+            ' The history stands in the buttons at the left; the menu's place for it stays hidden.
+            mnuFileHistoryPlaceHolder.Visible = False
             panelIndex.Visible = BoolValSingleRecordSelect OrElse BoolValRangeSelect
             txtIndex.Visible = BoolValSingleRecordSelect
             lblIndex.Visible = BoolValSingleRecordSelect
