@@ -3,7 +3,7 @@ Imports csds2
 
 ' Sequences: the kinds of sequence database, the call-type names, and the jobs "type a sequence
 ' into a new database in the text editor" (Q3/Q4), "view it and the next one" (Q6), "print the
-' print list to a text file" (Q12), "print its incomplete sequences" (Q13), "import from a text
+' print list to a text file" (Q12), "add an SD-formatted sequence" (Q5), "print its incomplete sequences" (Q13), "import from a text
 ' file" (Q11) and a database name in any case (Q8).
 Public Class SequenceTests
     Implements IDisposable
@@ -142,7 +142,7 @@ Public Class SequenceTests
 
     ' Runs Job on an STA thread whose timer closes every other window (answering its question
     ' with No or Cancel), and returns the names of the windows closed.
-    Private Function RunJob(ByVal Job As Action(Of Func(Of Form, Boolean)), Optional ByVal KeepType As Type = Nothing) As List(Of String)
+    Private Function RunJob(ByVal Job As Action(Of Func(Of Form, Boolean)), Optional ByVal KeepType As Type = Nothing, Optional ByVal KeepType2 As Type = Nothing) As List(Of String)
         Dim Seen As New List(Of String)
         Dim Failure As Exception = Nothing
         Dim Worker As New Threading.Thread(
@@ -152,7 +152,7 @@ Public Class SequenceTests
                 AddHandler Watch.Tick,
                     Sub()
                         For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-                            If F Is Mine OrElse (KeepType IsNot Nothing AndAlso KeepType.IsInstanceOfType(F)) Then Continue For
+                            If F Is Mine OrElse (KeepType IsNot Nothing AndAlso KeepType.IsInstanceOfType(F)) OrElse (KeepType2 IsNot Nothing AndAlso KeepType2.IsInstanceOfType(F)) Then Continue For
                             Seen.Add(F.Name)
                             F.Close()
                         Next
@@ -227,6 +227,46 @@ Public Class SequenceTests
         ' Saved as typed, with the doubled space made single (consistent formatting).
         Assert.Equal("Heads square thru 4" & vbCrLf & "Swing thru" & vbCrLf & "Allemande left",
                      SeqRecordRoutX.SeqRecordToSeqText(SeqIoRoutX.SeqDbDataRecGet("QTEST", 1, 1, Ier)))
+    End Sub
+
+    <Fact> Public Sub AnSdSequencePastedIsAddedWithItsHardAndTimeLinesInParentheses()
+        CSDS1.MdbFolder = Folder
+        CSDS1.AbbrevFolder = Folder
+        ' The date format of the chooser's grid, as the start reads it.
+        If String.IsNullOrEmpty(CSDS1.DateFormatGrid) Then CSDS1.DateFormatGrid = "MM/dd/yyyy"
+        RunJob(Sub(Keep)
+                   Csds2X.ListDatabase = New clsListDatabase
+                   Csds2X.ListDatabase.DatabaseOpen(0)
+                   If Csds2X.AbbreviationDatabase Is Nothing Then Csds2X.AbbreviationDatabase = New clsAbbreviationDatabase
+                   If Csds2X.SeqHistory Is Nothing Then Csds2X.SeqHistory = New clsHistory
+                   MakeDatabase("Heads square thru 4")
+                   ' The destination chooser is answered OK once (then closed); the pasted text is saved in the editor.
+                   Dim NChooser As Integer = 0
+                   Dim Act As New Timer With {.Interval = 300}
+                   AddHandler Act.Tick,
+                       Sub()
+                           For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+                               If Not F.Visible Then Continue For
+                               If TypeOf F Is frmSeqSel3 Then
+                                   NChooser += 1
+                                   If NChooser = 1 Then CType(F, frmSeqSel3).cmdOK.PerformClick() Else F.Close()
+                               ElseIf TypeOf F Is frmBigEdit Then
+                                   CType(F, frmBigEdit).RichTextBox1.Text = "HARD" & vbCrLf & "9:41:07 AM  Tuesday" & vbCrLf & "Heads square thru 4"
+                                   CType(F, frmBigEdit).mnuSave.PerformClick()
+                                   F.Close()
+                               End If
+                           Next
+                       End Sub
+                   Act.Start()
+                   SEQEDITX.SeqNewSDSeq()
+                   Act.Stop()
+                   Act.Dispose()
+                   Csds2X.ListDatabase.DatabaseClose()
+               End Sub, GetType(frmSeqSel3), GetType(frmBigEdit))
+        Dim Ier As SeqIoRoutX.EnumSeqIoError
+        Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet("QTEST", 2, 1, Ier)
+        Assert.Equal("(HARD)" & vbCrLf & "(9:41:07 AM  Tuesday)" & vbCrLf & "Heads square thru 4", SeqRecordRoutX.SeqRecordToSeqText(R))
+        Assert.NotEqual(0, R.FlagMask And 64)
     End Sub
 
     <Fact> Public Sub ASequenceIsViewedAndTheNextOneShown()
