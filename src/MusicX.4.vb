@@ -98,7 +98,7 @@ Partial Module MusicX
                     BackColor = COLOR_PAUSED
                     ForeColor = Color.Black
 
-                Case EnumMusicPlayerState.NOT_LOADED
+                Case EnumMusicPlayerState.NOT_LOADED, EnumMusicPlayerState.UNDEFINED   ' not loaded since the start
                     TitleStr = "Music player not loaded"
                     ArtistStr = ""
                     IdStr = ""

@@ -7,6 +7,7 @@ Friend Class frmMusicLabels
 
     Private Sub Me_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         MusicLabelsLoadedFlag = True
+        MusicLabels.RefreshData()
         LoadData()
     End Sub
 

@@ -3,13 +3,16 @@ Imports csds2
 
 ' The music jobs as frmMain's Music menu and music controls run them, behind the licence check on a
 ' new data folder: a file added to the music database and loaded into the player, play and pause
-' (history after play), the quick list and the queue, an edited item read back.
+' (history after play), the quick list and the queue, an edited item read back; the player opened
+' (M1), a folder of files added in the database editor (M3), a file loaded (M7), genre flags (M9),
+' labels (M10), the recorder (M11) and the Winamp debug box (M12).
 Public Class MusicJobsTests
 
     Private Shared Id As Integer
+    Private Shared Folder As String
 
     Shared Sub New()
-        Dim Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "musicjobs-" & Guid.NewGuid.ToString("N").Substring(0, 8))
+        Folder = IO.Path.Combine(IO.Path.GetTempPath(), "musicjobs-" & Guid.NewGuid.ToString("N").Substring(0, 8))
         IO.Directory.CreateDirectory(Folder)
         CSDS1.MdbFolder = Folder : CSDS1.OutputFolder = Folder : CSDS1.TempFolder = Folder
         CSDS1.DanceFolder = Folder : CSDS1.LabelsFolder = Folder : CSDS1.SeqFolder = Folder
@@ -24,6 +27,7 @@ Public Class MusicJobsTests
         Csds2X.MusicSpecialEvents = New clsMusicList(MusicX.EnumMusicListType.SpecialEvents)
         Csds2X.MusicQuick = New clsMusicQuick : Csds2X.MusicQuick.RegistryRead() : Csds2X.MusicQuick.DataRead(1S)
         If Csds2X.TipTimer Is Nothing Then Csds2X.TipTimer = New clsTipTimer
+        CSDS1.DateFormatGrid = RegistryX.RegistryReadString(IniFileX.REG_DATE_FORMAT_GRID, "MM/dd/yyyy") ' IniFileX.CsdsRegistryRead
         MusicX.MusicInitSoundFileType()
         MusicGridX.MusicGridInfoInitialize()
         MusicX.MpSound.Initialize()
@@ -44,6 +48,47 @@ Public Class MusicJobsTests
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         Loop
+    End Sub
+
+    Private Shared Function AllControls(ByVal C As Control) As IEnumerable(Of Control)
+        Return C.Controls.Cast(Of Control).SelectMany(Function(X) {X}.Concat(AllControls(X)))
+    End Function
+
+    ' Runs Job while a timer gives each shown window to Answer until Answer returns True (it acts out
+    ' of the tick); returns the texts of the program's messages met on the way.
+    Private Shared Function Answering(ByVal Job As Action, ByVal Answer As Func(Of Form, Boolean)) As List(Of String)
+        Dim Msgs As New List(Of String), Done As New HashSet(Of Form)
+        Dim T As New Timer With {.Interval = 150}
+        AddHandler T.Tick, Sub()
+                               For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If Not F.Visible OrElse Done.Contains(F) OrElse Not Answer(F) Then Continue For
+                                   Done.Add(F)
+                                   If TypeOf F Is frmMyMsgBox2 Then Msgs.Add(CType(F, frmMyMsgBox2).lblMessage.Text)
+                               Next
+                           End Sub
+        T.Start()
+        Try
+            Job()
+        Finally
+            T.Stop()
+        End Try
+        Return Msgs
+    End Function
+
+    ' Presses the button of F that reads Text (less "&"), out of the timer's tick.
+    Private Shared Function Press(ByVal F As Form, ByVal Text As String) As Boolean
+        Dim B As Button = AllControls(F).OfType(Of Button).FirstOrDefault(Function(X) X.Text.Replace("&", "").Trim = Text)
+        If B Is Nothing Then Return False
+        F.BeginInvoke(New MethodInvoker(AddressOf B.PerformClick))
+        Return True
+    End Function
+
+    ' Closes the music player (stopped; any question answered No), so that the next job opens it anew.
+    Private Shared Sub ClosePlayer()
+        If Not Csds2X.MusicPlayerLoadedFlag Then Exit Sub
+        MusicX.MusicPlayerControl(MusicX.Mpc.STOP_AND_REWIND)
+        Answering(Sub() Csds2X.FormMusicPlayer.Close(), Function(F) TypeOf F Is frmMyMsgBox2 AndAlso Press(F, "No"))
+        Assert.False(Csds2X.MusicPlayerLoadedFlag)
     End Sub
 
     <Fact> Public Sub AFileInTheDatabaseLoadsIntoThePlayer()
@@ -137,6 +182,166 @@ Public Class MusicJobsTests
         Assert.Equal("Jobs Song Closed", Rec.Title)
         Rec.Title = "Jobs Song"
         Csds2X.MusicDatabase.RecordWriteByUniqueId(Rec)
+    End Sub
+
+    <Fact> Public Sub MusicPlayerOpensThePlayerOnceAndBringsItBack()
+        ClosePlayer()
+        MusicX.MusicPlayerSetFocus()                               ' Music > Player
+        Pump(300)
+        Dim P As frmMusicPlayer = Csds2X.FormMusicPlayer
+        Assert.True(Csds2X.MusicPlayerLoadedFlag)
+        Assert.True(P.Visible)
+        P.WindowState = FormWindowState.Minimized
+        MusicX.MusicPlayerSetFocus()
+        Assert.Same(P, Csds2X.FormMusicPlayer)
+        Assert.Equal(FormWindowState.Normal, P.WindowState)
+        Assert.Equal(1, Application.OpenForms.OfType(Of frmMusicPlayer).Count)
+    End Sub
+
+    <Fact> Public Sub AFolderOfFilesIsAddedInTheEditorLessThoseAlreadyInTheDatabaseAndSaved()
+        Dim Dir As String = IO.Path.Combine(Folder, "add" & Guid.NewGuid.ToString("N").Substring(0, 6))
+        IO.Directory.CreateDirectory(Dir)
+        Dim Old As String = IO.Path.Combine(Dir, "Old Song.mp3"), NewFile As String = IO.Path.Combine(Dir, "New Song.mp3")
+        IO.File.Move(MusicRulesTests.MakeMp3("Old Song"), Old)
+        IO.File.Move(MusicRulesTests.MakeMp3("New Song"), NewFile)
+        Dim Rec As DatabaseCsdsX.MusicRecord = Nothing, Ok As Boolean
+        MusicX.MusicInitializeMusicRec(Rec)
+        Rec.MusicPathname = Old : Rec.Title = "Old Song"
+        Csds2X.MusicDatabase.AddNewItem(Rec, Ok, 0)
+        Dim N As Integer = Csds2X.MusicDatabase.NRec
+        MusicX.MusicEditDatabaseShow()                              ' Music > Edit music database
+        Dim E As frmMusicEditDb = Csds2X.FormMusicEditDb
+        Dim Msgs = Answering(Sub()
+                                 E.mnuAddDirectoryWav.PerformClick()    ' Add new music files from folder
+                                 E.Close()
+                             End Sub,
+                             Function(F)
+                                 If TypeOf F Is frmMusicImport Then
+                                     CType(F, frmMusicImport).txtFolder.Text = Dir
+                                     Return Press(F, "OK")
+                                 ElseIf TypeOf F Is frmMusicItemFlags Then
+                                     Return Press(F, "OK")
+                                 End If
+                                 Return TypeOf F Is frmMyMsgBox2 AndAlso (Press(F, "Yes") OrElse Press(F, "OK"))
+                             End Function)
+        Assert.False(Csds2X.MusicEditDbLoadedFlag)
+        Assert.Contains("1 duplicate file found.", Msgs(0))
+        Assert.Contains("1 file added.", Msgs(0))
+        Assert.Equal("Save changes to music database?", Msgs(1))
+        Assert.Equal(N + 1, Csds2X.MusicDatabase.NRec)
+        Dim Found As Boolean
+        Dim Added As DatabaseCsdsX.MusicRecord = Csds2X.MusicDatabase.RecordReadByUniqueId(Csds2X.MusicDatabase.UniqueIdFromMusicPathname(NewFile), Found, 0)
+        Assert.True(Found)
+        Assert.Equal("New Song", Added.Title)
+        Assert.Equal(2.61F, Added.DurationSec, 1)
+    End Sub
+
+    <Fact> Public Sub AMusicFileIsLoadedAndAddedToTheDatabaseOnYes()
+        Dim Dir As String = IO.Path.Combine(Folder, "load" & Guid.NewGuid.ToString("N").Substring(0, 6))
+        IO.Directory.CreateDirectory(Dir)
+        Dim File As String = IO.Path.Combine(Dir, "Blue Moon.mp3")
+        IO.File.Move(MusicRulesTests.MakeMp3("Blue Moon"), File)
+        Dim Msgs = Answering(Sub() MusicX.MusicLoadFromFile(),           ' Music > Load from file
+                             Function(F)
+                                 If F.GetType().FullName.StartsWith("System.Windows.Forms.CommonDialog") Then
+                                     Dim Ctls = AllControls(F).ToList()
+                                     Ctls.OfType(Of ComboBox).First(Function(C) C.GetType() Is GetType(ComboBox) AndAlso C.DropDownStyle <> ComboBoxStyle.DropDownList).Text = File
+                                     F.BeginInvoke(New Action(Sub() Ctls.OfType(Of Button).First(Function(B) B.Text = "Open").PerformClick()))
+                                     Return True
+                                 End If
+                                 Return TypeOf F Is frmMyMsgBox2 AndAlso Press(F, If(CType(F, frmMyMsgBox2).lblMessage.Text.EndsWith("Add to music database?"), "Yes", "No"))
+                             End Function)
+        Assert.Contains("Blue Moon.mp3" & vbCrLf & vbCrLf & "Add to music database?", Msgs)
+        Assert.True(MusicX.MpSound.FileLoadedFlag)
+        Assert.Equal("Blue Moon", MusicX.MpSound.Title)
+        Dim NewId As Integer = Csds2X.MusicDatabase.UniqueIdFromMusicPathname(File)
+        Assert.True(Csds2X.MusicDatabase.UniqueIdIsValid(NewId))
+        Assert.Equal(NewId, MusicX.MpSound.UniqueId)
+    End Sub
+
+    <Fact> Public Sub AGenreFlagAddedIsStoredInTheMusicDatabase()
+        Dim Bit As Integer = Csds2X.MusicFlags.UnusedBitIndex
+        Dim Modified As Boolean, Clicked As Boolean
+        Answering(Sub() MusicX.MusicGenreFlagsEdit(Modified),            ' Music > Genre flags
+                  Function(F)
+                      If TypeOf F Is frmMusicFlagItemEdit Then
+                          CType(F, frmMusicFlagItemEdit).txtName.Text = "Hoedown"
+                          CType(F, frmMusicFlagItemEdit).txtAbbreviation.Text = "HD"
+                          Return Press(F, "OK")
+                      End If
+                      Dim L As frmMusicFlags = TryCast(F, frmMusicFlags)
+                      If L Is Nothing Then Return False
+                      If Not Clicked Then Clicked = Press(L, "Add...") : Return False
+                      Return L.lstFlags.Items.Contains("Hoedown  (HD)") AndAlso Press(L, "Close")
+                  End Function)
+        Assert.True(Modified)
+        Assert.Equal("Hoedown", Csds2X.MusicFlags.BitIndexToProseName(Bit))
+        Dim Again As New clsMusicFlags                                 ' as the next start reads them
+        Again.DatabaseInit()
+        Assert.Equal("Hoedown", Again.BitIndexToProseName(Bit))
+        Assert.Equal("HD", Again.BitIndexToAbbreviation(Bit))
+    End Sub
+
+    <Fact> Public Sub APrivateLabelAddedIsKnownAndListedInTheLabelsWindowAfterTheNextStart()
+        Dim Clicked As Boolean
+        Answering(Sub() Csds2X.MusicLabels.PrivateEdit(),               ' Music > Private labels
+                  Function(F)
+                      Dim I As frmMusicLabelsPrivateEditItem = TryCast(F, frmMusicLabelsPrivateEditItem)
+                      If I IsNot Nothing Then
+                          I.txtLabelName.Text = "Test Records"
+                          I.txtAbbreviationList.Text = "TR"
+                          Return Press(I, "OK")
+                      End If
+                      Dim L As frmMusicLabelsPrivateEdit = TryCast(F, frmMusicLabelsPrivateEdit)
+                      If L Is Nothing Then Return False
+                      If Not Clicked Then Clicked = Press(L, "Add...") : Return False
+                      Return L.lstLabels.Items.Count = 1 AndAlso Press(L, "OK")
+                  End Function)
+        Assert.Equal("Test Records", Csds2X.MusicLabels.IdToLabelName(20000, 0))
+        Csds2X.MusicLabels = New clsMusicLabels                         ' as the start makes it
+        Csds2X.MusicLabels.ShowWindow()                                 ' Music > Labels
+        Dim W As frmMusicLabels = Csds2X.FormMusicLabels
+        Assert.True(Csds2X.MusicLabelsLoadedFlag)
+        Assert.Equal({"Test Records", "TR"}, W.lvLabels.Items.Cast(Of ListViewItem).Select(Function(X) X.SubItems(0).Text & "|" & X.SubItems(1).Text).Single.Split("|"c))
+        Assert.Equal("Test Records", Csds2X.MusicLabels.IdToLabelName(20000, 0))
+        W.Close()
+    End Sub
+
+    <Fact> Public Sub TheRecorderListsEachItemThatStartsPlayingOnce()
+        MusicX.MusicRecorderShow()                                      ' Music > Recorder
+        Dim R As frmMusicRecorder = Csds2X.FormMusicRecorder
+        Assert.True(Csds2X.MusicRecorderLoadedFlag)
+        R.cmdClear.PerformClick()
+        Dim Rec As DatabaseCsdsX.MusicRecord = Nothing, Ok As Boolean
+        MusicX.MusicInitializeMusicRec(Rec)
+        Rec.MusicPathname = MusicRulesTests.MakeMp3("Recorder Song") : Rec.Title = "Recorder Song"
+        Csds2X.MusicDatabase.AddNewItem(Rec, Ok, 0)
+        MusicX.MusicPlayerLoad(MusicX.MUSIC_PLAYER_SHOW)
+        MusicX.MusicLoadFromUniqueId(Csds2X.MusicDatabase.UniqueIdFromMusicPathname(Rec.MusicPathname), 0)
+        MusicX.MusicPlayerControl(MusicX.Mpc.PLAY)
+        Pump(1200)
+        MusicX.MusicPlayerControl(MusicX.Mpc.PAUSE_OR_PLAY)
+        Pump(700)
+        Assert.StartsWith("Paused:  Recorder Song", R.lblState.Text)
+        MusicX.MusicPlayerControl(MusicX.Mpc.PAUSE_OR_PLAY)          ' the same item again: no new line
+        Pump(1200)
+        MusicX.MusicPlayerControl(MusicX.Mpc.STOP_AND_REWIND)
+        Assert.Equal(1, R.lstPlayed.Items.Count)
+        Assert.EndsWith("   Recorder Song", CStr(R.lstPlayed.Items(0)))
+        R.Close()
+        Assert.False(Csds2X.MusicRecorderLoadedFlag)
+    End Sub
+
+    <Fact> Public Sub WinampDebugOnShowsThePlayersWinampMessages()
+        ClosePlayer()
+        Dim Main As frmMain = csds2.My.MyProject.Forms.frmMain
+        Main.chkWinampDebug.Checked = True                             ' <WinAmp Debug>
+        Dim Msgs = Answering(Sub() MusicX.MusicPlayerSetFocus(), Function(F) TypeOf F Is frmMyMsgBox2 AndAlso Press(F, "OK"))
+        Assert.Contains("WinampOpenFlag = False, via frmMusicPlayer.Load", Msgs)
+        Main.chkWinampDebug.Checked = False
+        ClosePlayer()
+        Msgs = Answering(Sub() MusicX.MusicPlayerSetFocus(), Function(F) TypeOf F Is frmMyMsgBox2 AndAlso Press(F, "OK"))
+        Assert.Empty(Msgs)
     End Sub
 
 End Class
