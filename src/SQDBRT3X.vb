@@ -80,6 +80,10 @@ Module SQDBRT3X
         If OKFlag Then
             DatabaseName = Name
             RecIndex4 = S
+            ' The chooser leaves no database open: the one chosen is opened for the caller.
+            Dim OpenErrorFlag As Boolean
+            SQDBRT2X.SqdbDatabaseOpen(Name, 1, OpenErrorFlag)
+            OKFlag = Not OpenErrorFlag
         End If
     End Sub
 
