@@ -3,7 +3,8 @@ Module PARSCNAMX
     ''' <summary>
     ''' Parses one line of call text into handles. LevelIndex gets the highest level of the calls
     ''' (or the level named in squiggle brackets), OkFlag is True when there is at least one handle
-    ''' and no unknown text, and ErrorStr gets the unknown text or the bracket message.
+    ''' (or no text: a comment or formation line) and no unknown text, and ErrorStr gets the
+    ''' unknown text or the bracket message.
     ''' BracketFlag is True when the text held squiggle brackets. OptionMask: 1 parses even text
     ''' that looks like a formation line, 8 removes squiggle brackets first, 16 expands
     ''' abbreviations. CallStr is not changed.
@@ -27,7 +28,7 @@ Module PARSCNAMX
             ErrorStr = Unknown
             LevelIndex = PARSROUTX.HandleListToLevelIndex(Handl, NHandl)
             If BracketLevel > 0 Then LevelIndex = BracketLevel
-            OkFlag = (NHandl > 0) And (Unknown.Length = 0)
+            OkFlag = (NHandl > 0 Or WorkStr.Trim.Length = 0) And (Unknown.Length = 0)
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
         End Try

@@ -5,8 +5,18 @@
 ''' </summary>
 Module SeqPictRout
 
+  Private PlainXs, UnsetXs As Xml.Serialization.XmlSerializer
+
   Private Function MeStateDataToText(ByRef StateData As StateDataRecord) As String
-    Dim Xs As New Xml.Serialization.XmlSerializer(GetType(StateDataRecord))
+    ' SixteenInd is 0, no member of its enum, until it is assigned; XmlSerializer rejects that,
+    ' so it is left out then (and reads back as 0).
+    If PlainXs Is Nothing Then
+      PlainXs = New Xml.Serialization.XmlSerializer(GetType(StateDataRecord))
+      Dim Ov As New Xml.Serialization.XmlAttributeOverrides
+      Ov.Add(GetType(StateDataRecord), "SixteenInd", New Xml.Serialization.XmlAttributes With {.XmlIgnore = True})
+      UnsetXs = New Xml.Serialization.XmlSerializer(GetType(StateDataRecord), Ov)
+    End If
+    Dim Xs As Xml.Serialization.XmlSerializer = If([Enum].IsDefined(GetType(EnumSixteenIndicator), StateData.SixteenInd), PlainXs, UnsetXs)
     Using Sw As New IO.StringWriter
       Xs.Serialize(Sw, StateData)
       Return Sw.ToString

@@ -569,8 +569,6 @@ Partial Friend Class frmSnapShowMeViaPandC
 
             'check prefix
             If SpecialCaseFlag Then Exit Sub
-            ' No prefix is a search of the calls alone.
-            If PrefixText.Length = 0 Then PrefixNHandl = 0 : Exit Sub
             SearchName = ""
             ParseCallName(PrefixText, PrefixNHandl, PrefixHandl, ListSize, MinusFlag, SearchName, FixCase, 1)
             ' A failed parse keeps focus in the prefix box and tells the caller to cancel.
@@ -609,7 +607,6 @@ Partial Friend Class frmSnapShowMeViaPandC
             comboSuffix.Text = SuffixText
 
             'check suffix
-            If SuffixText.Length = 0 Then SuffixNHandl = 0 : Exit Sub
             SearchName = ""
             ParseCallName(SuffixText, SuffixNHandl, SuffixHandl, ListSize, PlusFlag, SearchName, FixCase, 1)
             If Not PlusFlag Then

@@ -107,7 +107,8 @@ Friend Class frmTextSearch
 
     Private Sub MeSearchSqdb(ByVal FindStr As String)
         Dim ProcessAll As Boolean, StartIndex, EndIndex As Integer, OpenError As Boolean
-        SQDBRT2X.SqdbDatabasePromptForThenOpen(0, 0, ProcessAll, StartIndex, EndIndex, OpenError)
+        ' The database and a range of its records (all of them at first), as the other whole-database jobs ask.
+        SQDBRT2X.SqdbDatabasePromptForThenOpen(1792, 0, ProcessAll, StartIndex, EndIndex, OpenError)
         If OpenError Then Exit Sub
         Try
             If ProcessAll OrElse EndIndex < StartIndex Then
