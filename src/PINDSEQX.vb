@@ -2,7 +2,7 @@ Module PINDSEQX
 
     ''' <summary>
     ''' Parses one stored sequence: its lines are parsed and executed, and its handle list and
-    ''' parse flag are written back (OptionMask 1 only checks). HandleList gets the handles,
+    ''' parse flag are written back. HandleList gets the handles,
     ''' Message what failed ("" when all went well), and ShowMessageFlag shows a failure at once.
     ''' </summary>
     Public Sub ParseIndivSeq(ByVal SeqDbName As String, ByVal SeqIndex As Integer, ByVal ShowMessageFlag As Boolean, ByRef HandleList() As Short, ByRef Message As String, ByRef SeqIoError As SeqIoRoutX.EnumSeqIoError, ByVal OptionMask As Short)
@@ -24,14 +24,12 @@ Module PINDSEQX
             For I = 1 To NHandl
                 HandleList(I) = Handl(I)
             Next I
-            If (OptionMask And 1) = 0 Then
-                For I = 1 To DatabaseCsdsX.SEQ_MAX_N_HANDL
-                    SeqRec.Handl(I) = If(I <= NHandl, Handl(I), 0S)
-                Next I
-                SeqRec.NHandl = CShort(NHandl)
-                SeqRec.ParseFlag = (FailLine = 0)
-                SeqIoRoutX.SeqDbDataRecPut(SeqDbName, SeqIndex, SeqRec)
-            End If
+            For I = 1 To DatabaseCsdsX.SEQ_MAX_N_HANDL
+                SeqRec.Handl(I) = If(I <= NHandl, Handl(I), 0S)
+            Next I
+            SeqRec.NHandl = CShort(NHandl)
+            SeqRec.ParseFlag = (FailLine = 0)
+            SeqIoRoutX.SeqDbDataRecPut(SeqDbName, SeqIndex, SeqRec)
             If ShowMessageFlag AndAlso Message.Length > 0 Then MyMsgBox2X.MyMsgBox2NoReturn(Message, MsgBoxStyle.Exclamation, "Parse " & SeqDbName & "-" & CStr(SeqIndex), MyMsgBox2X.MMB2.ME)
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")

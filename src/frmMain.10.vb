@@ -96,7 +96,7 @@ Partial Friend Class frmMain
             Dim OldFolder As String = AppDataFolderX.AppDataFolder
             Dim OkayFlag As Boolean
             AppDataFolderX.GetAppDataFolder(Me, CSDS1.PROGRAM_NAME, "", OkayFlag, 1S)
-            If Not OkayFlag OrElse String.Equals(OldFolder, AppDataFolderX.AppDataFolder, StringComparison.OrdinalIgnoreCase) Then Exit Sub
+            If Not OkayFlag OrElse String.Equals(OldFolder.TrimEnd("\"c), AppDataFolderX.AppDataFolder.TrimEnd("\"c), StringComparison.OrdinalIgnoreCase) Then Exit Sub
             MyMsgBox2X.MyMsgBox2NoReturn("Program will now exit." & vbCrLf & vbCrLf & "Please restart program now that application data folder has changed.", _
                 MsgBoxStyle.OkOnly, "", MyMsgBox2X.MMB2.NONE, 0, 0, 0, "", "", "")
             MeExit(False, False)

@@ -1,0 +1,609 @@
+Imports System.Windows.Forms
+Imports csds2
+
+' Sequence database jobs run from frmMain's Sequence menu (or the routine it calls) on a new data
+' folder, their windows answered: Q7 view a database's sequences in a grid, Q8 the databases'
+' properties grid, rename and copy, Q9 find several sequences (one database or all), Q10 call
+' frequency count, Q14 move sequences (to another database, within one, all, out-of-range), Q15
+' proofread (print list, a range of a database, all databases).
+Public Class SequenceJobsTests
+    Implements IDisposable
+
+    Private ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "seqjobs-" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        IO.Directory.CreateDirectory(Folder)
+        CSDS1.SnapshotFolder = Folder : CSDS1.ParseFolder = Folder : CSDS1.GetoutFolder = Folder
+        CSDS1.MdbFolder = Folder : CSDS1.AbbrevFolder = Folder : CSDS1.SeqFolder = Folder
+        CSDS1.DanceFolder = Folder : CSDS1.OutputFolder = Folder
+        AppDataFolderX.AppDataFolder = Folder
+        ' Settings the program's start makes.
+        If String.IsNullOrEmpty(CSDS1.DateFormatGrid) Then CSDS1.DateFormatGrid = "MM/dd/yyyy"
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            IO.Directory.Delete(Folder, True)
+        Catch ex As IO.IOException
+        End Try
+    End Sub
+
+    ' The texts of the windows RunJob closed.
+    Private Shared ReadOnly Shown As New List(Of String)
+
+    ' Runs Job on an STA thread whose timer gives each window to Answer (True when it handled it;
+    ' in-progress windows are left alone); any other window is closed. The closed names are returned.
+    Private Shared Function RunJob(ByVal Job As Action, ByVal Answer As Func(Of Form, Boolean)) As List(Of String)
+        Dim Closed As New List(Of String)
+        Shown.Clear()
+        Dim Failure As Exception = Nothing
+        Dim Worker As New Threading.Thread(
+            Sub()
+                Dim Watch As New Timer With {.Interval = 150}
+                AddHandler Watch.Tick, Sub()
+                                           For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                               If F.Name.StartsWith("frmInProgress") OrElse Answer(F) Then Continue For
+                                               Closed.Add(F.Name) : Shown.Add(String.Join(vbLf, AllControls(F).Select(Function(C) C.Text)))
+                                               F.Close()
+                                           Next
+                                       End Sub
+                Watch.Start()
+                Try
+                    Csds2X.ListDatabase = New clsListDatabase
+                    Csds2X.ListDatabase.DatabaseOpen(0)
+                    Csds2X.DatesDatabase = New clsDatesDatabase
+                    If Csds2X.SeqHistory Is Nothing Then Csds2X.SeqHistory = New clsHistory
+                    Job()
+                    ' The parse database is a file number of this thread: the next job opens its own.
+                    PARSROUTX.ParseDatabaseClose()
+                Catch ex As Exception
+                    Failure = ex
+                End Try
+                Watch.Stop()
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
+            End Sub)
+        Worker.SetApartmentState(Threading.ApartmentState.STA)
+        Worker.IsBackground = True
+        Worker.Start()
+        Assert.True(Worker.Join(90000), "the job did not return")
+        Assert.Null(Failure)
+        Return Closed
+    End Function
+
+    Private Shared Function AllControls(ByVal C As Control) As IEnumerable(Of Control)
+        Return C.Controls.Cast(Of Control).SelectMany(Function(X) {X}.Concat(AllControls(X)))
+    End Function
+
+    ' Sequence database Name holding one sequence a text (each in the print list); QTEST is the
+    ' default database.
+    Private Shared Sub MakeSeqDatabase(ByVal Name As String, ByVal ParamArray Texts() As String)
+        ' The print list of this folder, its file a file number of this thread.
+        Csds2X.SeqPrintList = New clsPrintList
+        Csds2X.SeqPrintList.Init(8)
+        Csds2X.SeqPrintList.OpenIt(IO.Path.Combine(CSDS1.SeqFolder, "PrintList.dat"))
+        Csds2X.SeqDatabaseList = New clsSeqDatabaseList
+        Dim Ier As SeqIoRoutX.EnumSeqIoError
+        SeqDbRoutX.SeqDatabaseCreate2(Name, "Test sequences", Ier, 1)
+        Assert.Equal(SeqIoRoutX.EnumSeqIoError.SUCCESS, Ier)
+        Csds2X.SeqDatabaseList.Refresh()
+        For Each Text As String In Texts
+            Dim SeqIndex As Integer
+            Dim ErrorFlag As Boolean
+            SEQEDITX.SeqEditCreateNewSequence(Name, SeqIndex, ErrorFlag)
+            Assert.False(ErrorFlag)
+            Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet(Name, SeqIndex, 1, Ier)
+            SeqRecordRoutX.SeqRecordInsertText(R, Text)
+            SeqIoRoutX.SeqDbDataRecPut(Name, SeqIndex, R)
+        Next
+        CSDS1.DefaultSeqDatabaseName = "QTEST"
+    End Sub
+
+    Private Shared Function SeqText(ByVal Name As String, ByVal Index As Integer) As String
+        Dim Ier As SeqIoRoutX.EnumSeqIoError
+        Return SeqRecordRoutX.SeqRecordToSeqText(SeqIoRoutX.SeqDbDataRecGet(Name, Index, 1, Ier))
+    End Function
+
+    ' Presses OK in the sequence database chooser once it is shown.
+    Private Shared Function AnswerSeqDbSelect(ByVal F As Form) As Boolean
+        Dim S As frmSeqSelectDb = TryCast(F, frmSeqSelectDb)
+        If S Is Nothing OrElse Not S.Visible Then Return S IsNot Nothing
+        S.BeginInvoke(New Action(Sub() S.cmdOK.PerformClick()))
+        Return True
+    End Function
+
+    ' Presses the button Text of the program's question.
+    Private Shared Function AnswerButton(ByVal F As Form, ByVal Text As String) As Boolean
+        If F.Name <> "frmMyMsgBox2" OrElse Not F.Visible Then Return False
+        Dim B As Button = AllControls(F).OfType(Of Button).FirstOrDefault(Function(X) X.Text = Text AndAlso X.Visible)
+        If B Is Nothing Then Return False
+        F.BeginInvoke(New Action(Sub() B.PerformClick()))
+        Return True
+    End Function
+
+    ' The calls swing thru (1121) and allemande left (1429) in the list and parse databases, and
+    ' (WithSnapshots) the snapshots that take the squared set to lines of perm 134545743 and back.
+    Private Sub MakeCalls(ByVal WithSnapshots As Boolean, Optional ByVal AllemandeLevel As String = "MS")
+        MASTERX.MasterInit(0, MASTERX.EnumMasterWhoInd.LIST)
+        For Each C In {Tuple.Create(1121S, "Swing Thru"), Tuple.Create(1429S, "Allemande Left")}
+            Dim P As Integer = MASTERX.MasterGetNewPointer()
+            Dim L As New DatabaseCsdsX.ListDbRecord
+            L.Handle = C.Item1 : L.Text = C.Item2 : L.LevelStr = LEVROUTX.LevelLeftJustify(If(C.Item1 = 1429S, AllemandeLevel, "MS")) : L.CallType = "N" : L.NDancer = 8
+            MASTERX.EditListDbMasterRec(P) = L
+            MASTERX.MasterInsert(P)
+        Next
+        Csds2X.ListDatabase.UpdateFromEdit()
+        MASTERX.MasterDeallocateSpace()
+        PARSROUTX.ParseDatabaseOpen(0S)
+        For Each C In {Tuple.Create("SWING THRU", 1121S), Tuple.Create("ALLEMANDE LEFT", 1429S)}
+            Dim R As New PARSROUTX.ParseRecord
+            R.Initialize()
+            R.Text = C.Item1 : R.LenText = CShort(C.Item1.Length) : R.Unused = "" : R.HandleArray(1) = C.Item2
+            PARSROUTX.ParseRecordWriteByRecIndex(PARSROUTX.ParseDatabaseGetNRec() + 1, R)
+        Next
+        If Not WithSnapshots Then Exit Sub
+        SqdbDisplayRecordX.SqdbFormationInit()
+        Dim Er As Boolean
+        Dim Sq As DatabaseCsdsX.StateDataRecord = StateDataRoutinesX.StateDataSquareUp(8, 0, False, False, 0)
+        Dim Lines As DatabaseCsdsX.StateDataRecord = PERM2SQPX.PermNumberToStateData(134545743, Er)
+        IO.File.WriteAllBytes(IO.Path.Combine(Folder, "SQPROOF.DB"), New Byte() {})
+        SnapDbRout.SnapDatabaseOpen()
+        SnapDbRout.SnapshotRecordWrite(2, SnapRecord(1121, Sq, Lines), 0)
+        SnapDbRout.SnapshotRecordWrite(3, SnapRecord(1429, Lines, Sq), 0)
+        SnapDbRout.SnapshotDatabaseNRec4 = 3
+    End Sub
+
+    ' A snapshot record (as ADDREC2X makes one): the call Handle takes each dancer of Bef to its
+    ' place (same couple and sex) in Aft.
+    Private Shared Function SnapRecord(ByVal Handle As Short, ByVal Bef As DatabaseCsdsX.StateDataRecord, ByVal Aft As DatabaseCsdsX.StateDataRecord) As DatabaseCsdsX.SnapshotRecord
+        Dim SD As New DatabaseCsdsX.SnapDataRecord
+        SD.Initialize()
+        XYZTOXYZX.StateDataToSnapData(Bef, SD)
+        For J As Integer = 1 To Bef.NDancer
+            For K As Integer = 1 To Aft.NDancer
+                If Aft.Couple(K) <> Bef.Couple(J) OrElse Aft.Sex(K) <> Bef.Sex(J) Then Continue For
+                SD.AftX(J) = Aft.X(K) : SD.AftY(J) = Aft.Y(K) : SD.AftFacing(J) = Aft.Facing(K) : SD.AftActive(J) = True
+            Next K
+        Next J
+        Dim R As New DatabaseCsdsX.SnapshotRecord
+        R.Initialize()
+        R.Version = -510S : R.UnusedOne = "" : R.Tag = "" : R.TLM = ""
+        XYZTOXYZX.SnapRecInsertFields(R, SD)
+        XYZTOXYZX.SnapRecInsertHandleList(R, 1, New Short() {0, Handle})
+        Return R
+    End Function
+
+    ' The values of column Field of an XtraGrid, row by row.
+    Private Shared Function GridColumn(ByVal Gv As DevExpress.XtraGrid.Views.Grid.GridView, ByVal Field As String) As List(Of String)
+        Return Enumerable.Range(0, Gv.RowCount).Select(Function(I) CStr(Gv.GetRowCellValue(I, Field))).ToList()
+    End Function
+
+    <Fact> Public Sub TheSequencesOfADatabaseAreListedInTheGrid()
+        Dim Ids As List(Of String) = Nothing, Texts As List(Of String) = Nothing
+        RunJob(Sub()
+                   MakeSeqDatabase("QTEST", "Heads square thru 4" & vbCrLf & "Swing thru", "Sides pass the ocean")
+                   csds2.My.MyProject.Forms.frmMain.mnuSeqViewAllSeqsInDatabase.PerformClick()
+               End Sub,
+               Function(F)
+                   Dim G As frmSeqGridList = TryCast(F, frmSeqGridList)
+                   If G Is Nothing Then Return AnswerSeqDbSelect(F)
+                   If G.Visible AndAlso G.GridView1.RowCount > 0 Then
+                       Ids = GridColumn(G.GridView1, "Sequence") : Texts = GridColumn(G.GridView1, "SeqText")
+                       G.Close()
+                   End If
+                   Return True
+               End Function)
+        Assert.Equal(New String() {"QTEST-000001", "QTEST-000002"}, Ids.ToArray)
+        Assert.Equal(New String() {"Heads square thru 4 .. Swing thru", "Sides pass the ocean"}, Texts.ToArray)
+    End Sub
+
+    <Fact> Public Sub ADatabaseDescriptionEditedInThePropertiesGridIsSaved()
+        Dim Stage As Integer = 0
+        Dim Before As String = "", After As String = ""
+        RunJob(Sub()
+                   MakeSeqDatabase("QTEST", "Heads square thru 4")
+                   csds2.My.MyProject.Forms.frmMain.mnuSeqAllDatabases.PerformClick()
+               End Sub,
+               Function(F)
+                   Dim P As frmSeqDbProperties = TryCast(F, frmSeqDbProperties)
+                   If P IsNot Nothing Then
+                       If P.Visible AndAlso Stage = 1 Then
+                           Stage = 2
+                           P.BeginInvoke(New Action(Sub()
+                                                        P.txtDescription.Text = "Edited here"
+                                                        P.cmdOK.PerformClick()
+                                                    End Sub))
+                       End If
+                       Return True
+                   End If
+                   Dim G As frmSeqDatabaseGrid = TryCast(F, frmSeqDatabaseGrid)
+                   If G Is Nothing Then Return False
+                   If Not G.Visible OrElse G.GridView1.Rows.Count = 0 Then Return True
+                   If Stage = 0 Then
+                       Stage = 1
+                       Before = String.Join("|", {0, 1, 4}.Select(Function(I) CStr(G.GridView1.Rows(0).Cells(I).Value)))
+                       G.BeginInvoke(New Action(Sub() G.cmdProperties.PerformClick()))
+                   ElseIf Stage = 2 AndAlso Not Application.OpenForms.OfType(Of frmSeqDbProperties).Any Then
+                       Stage = 3
+                       After = CStr(G.GridView1.Rows(0).Cells(1).Value)
+                       G.Close()
+                   End If
+                   Return True
+               End Function)
+        Assert.Equal("QTEST|Test sequences|1", Before)
+        Assert.Equal("Edited here", After)
+        Dim Ier As SeqIoRoutX.EnumSeqIoError
+        Assert.Equal("Edited here", Csds2X.SeqDatabaseList.FirstRecGet("QTEST", Ier).Description.Trim)
+    End Sub
+
+    <Fact> Public Sub SequencesHoldingATextAreFound()
+        Dim Header As String = "", Summary As String = ""
+        RunJob(Sub()
+                   MakeSeqDatabase("QTEST", "Heads square thru 4" & vbCrLf & "Swing thru", "Sides pass the ocean", "Heads pass thru" & vbCrLf & "SWING THRU")
+                   csds2.My.MyProject.Forms.frmMain.mnuSeqFindGeneral.PerformClick()
+               End Sub,
+               Function(F)
+                   Dim S As frmSeqSelectOneOrAll = TryCast(F, frmSeqSelectOneOrAll)
+                   If S IsNot Nothing Then
+                       If S.Visible AndAlso S.ReturnValue <> MsgBoxResult.Ok Then
+                           S.BeginInvoke(New Action(Sub()
+                                                        S.panelFind.Controls.OfType(Of CheckBox).Single(Function(C) C.Text = "Text").Checked = True
+                                                        S.panelFind.Controls.OfType(Of TextBox).Single().Text = "swing thru"
+                                                        S.cmdOK.PerformClick()
+                                                    End Sub))
+                       End If
+                       Return True
+                   End If
+                   Dim R As frmSeqFindGeneralResults = TryCast(F, frmSeqFindGeneralResults)
+                   If R Is Nothing Then Return False
+                   If R.Visible Then Header = R.SummaryHeader : Summary = R.Summary : R.Close()
+                   Return True
+               End Function)
+        Assert.Equal("2 out of 3 sequences match search criteria.", Header)
+        ' Found sequences are given as ranges by database.
+        Assert.Contains("QTEST" & vbLf & "   1,3", Summary.Replace(vbCr, ""))
+    End Sub
+
+    <Fact> Public Sub TheCallsOfADatabaseAreCounted()
+        Dim Calls As List(Of String) = Nothing, Counts As List(Of String) = Nothing
+        RunJob(Sub()
+                   MakeCalls(False)
+                   MakeSeqDatabase("QTEST", "Swing thru" & vbCrLf & "Allemande left", "Swing thru")
+                   csds2.My.MyProject.Forms.frmMain.mnuSeqFreqCount.PerformClick()
+               End Sub,
+               Function(F)
+                   Dim C As frmFreqCount = TryCast(F, frmFreqCount)
+                   If C Is Nothing Then Return AnswerSeqDbSelect(F)
+                   If C.Visible AndAlso C.GridView1.RowCount > 0 Then
+                       Calls = GridColumn(C.GridView1, "Call") : Counts = GridColumn(C.GridView1, "Count")
+                       C.Close()
+                   End If
+                   Return True
+               End Function)
+        Dim Found = Calls.Zip(Counts, Function(A, B) A & "=" & B).OrderBy(Function(S) S).ToArray
+        Assert.Equal(New String() {"Allemande Left=1", "Swing Thru=2"}, Found)
+    End Sub
+
+    <Fact> Public Sub ASequenceIsMovedToTheEndOfAnotherDatabase()
+        Dim Stage As Integer = 0
+        RunJob(Sub()
+                   MakeSeqDatabase("QTEST2", "Sides pass the ocean")
+                   MakeSeqDatabase("QTEST", "Heads square thru 4", "Swing thru")
+                   Csds2X.SeqPrintList.AddItem("QTEST", 1, 0)
+                   csds2.My.MyProject.Forms.frmMain.mnuSeqMoveBetween.PerformClick()
+               End Sub,
+               Function(F)
+                   If AnswerButton(F, "Move It") Then Return True
+                   Dim M As frmSeqMoveBetween = TryCast(F, frmSeqMoveBetween)
+                   If M Is Nothing Then Return False
+                   ' Move is enabled once the source sequence is shown.
+                   If Not M.Visible Then Return True
+                   If Stage = 0 AndAlso M.cmdMoveIt.Enabled Then
+                       Stage = 1
+                       M.BeginInvoke(New Action(Sub()
+                                                    M.comboDatabaseSource.SelectedIndex = M.comboDatabaseSource.FindString("QTEST ")
+                                                    M.comboDatabaseDest.SelectedIndex = M.comboDatabaseDest.FindString("QTEST2")
+                                                    M.UpDownSourceIndex.Value = 1
+                                                    M.optMoveToEnd.Checked = True
+                                                    M.cmdMoveIt.PerformClick()
+                                                End Sub))
+                   ElseIf Shown.Count > 0 Then
+                       M.Close()
+                   End If
+                   Return True
+               End Function)
+        Assert.Contains("Sequence QTEST-1 moved to QTEST2-2.", Shown(0))
+        Assert.Contains("Print list updated.", Shown(0))
+        Assert.Equal("Heads square thru 4", SeqText("QTEST2", 2))
+        Assert.Equal("", SeqText("QTEST", 1))
+        Assert.True(Csds2X.SeqPrintList.ItemIsInList("QTEST2", 2))
+        Assert.False(Csds2X.SeqPrintList.ItemIsInList("QTEST", 1))
+    End Sub
+
+    <Fact> Public Sub ASequenceMovedWithinADatabaseShiftsTheOthersAndKeepsItsPrintListPlace()
+        Dim Stage As Integer = 0
+        Dim Listed As Boolean() = Nothing
+        RunJob(Sub()
+                   MakeSeqDatabase("QTEST", "Heads square thru 4", "Sides pass the ocean", "Swing thru")
+                   Csds2X.SeqPrintList.RemoveItem("QTEST", 3, 0)
+                   csds2.My.MyProject.Forms.frmMain.mnuSeqMoveWithinViaDialogBox.PerformClick()
+                   Listed = Enumerable.Range(1, 3).Select(Function(I) Csds2X.SeqPrintList.ItemIsInList("QTEST", I)).ToArray
+               End Sub,
+               Function(F)
+                   If AnswerButton(F, "Move It") Then Return True
+                   Dim M As frmSeqMoveWithin = TryCast(F, frmSeqMoveWithin)
+                   If M Is Nothing Then Return False
+                   If Not M.Visible Then Return True
+                   If Stage = 0 Then
+                       Stage = 1
+                       M.UpDownSourceIndex.Value = 1
+                       M.UpDownDestIndex.Value = 3
+                   ElseIf Stage = 1 AndAlso M.cmdMoveIt.Enabled Then
+                       ' Move is enabled once both sequences are shown.
+                       Stage = 2
+                       M.BeginInvoke(New Action(Sub() M.cmdMoveIt.PerformClick()))
+                   ElseIf Stage = 2 AndAlso Shown.Count > 0 Then
+                       M.Close()
+                   End If
+                   Return True
+               End Function)
+        Assert.Contains("Sequence QTEST-1 moved to 3.", Shown(0))
+        Assert.Equal(New String() {"Sides pass the ocean", "Swing thru", "Heads square thru 4"}, Enumerable.Range(1, 3).Select(Function(I) SeqText("QTEST", I)).ToArray)
+        ' The print list held the first two: it holds them at their new places.
+        Assert.Equal(New Boolean() {True, False, True}, Listed)
+    End Sub
+
+    <Fact> Public Sub AllSequencesWithTextAreMovedToTheEndOfAnotherDatabase()
+        RunJob(Sub()
+                   MakeSeqDatabase("QTEST2", "Sides pass the ocean")
+                   MakeSeqDatabase("QTEST", "Heads square thru 4", "", "Swing thru")
+                   csds2.My.MyProject.Forms.frmMain.mnuSeqMoveAll.PerformClick()
+               End Sub,
+               Function(F)
+                   If AnswerButton(F, "&Yes") Then Return True
+                   Dim M As frmSeqMoveAll = TryCast(F, frmSeqMoveAll)
+                   If M Is Nothing Then Return False
+                   If M.Visible Then M.BeginInvoke(New Action(Sub()
+                                                                  M.comboDatabaseSource.SelectedIndex = M.comboDatabaseSource.FindString("QTEST ")
+                                                                  M.comboDatabaseDest.SelectedIndex = M.comboDatabaseDest.FindString("QTEST2")
+                                                                  M.cmdOK.PerformClick()
+                                                              End Sub))
+                   Return True
+               End Function)
+        Assert.Contains("2 sequences moved from QTEST to QTEST2.", Shown(0))
+        Assert.Equal(New String() {"Sides pass the ocean", "Heads square thru 4", "Swing thru"}, Enumerable.Range(1, 3).Select(Function(I) SeqText("QTEST2", I)).ToArray)
+        Dim Ier As SeqIoRoutX.EnumSeqIoError
+        Assert.Equal(0, SeqRout3X.SeqFirstRecGetNSeq(Csds2X.SeqDatabaseList.FirstRecGet("QTEST", Ier)))
+    End Sub
+
+    <Fact> Public Sub TheSequencesOfThePrintListAreProofread()
+        Dim Ier As SeqIoRoutX.EnumSeqIoError
+        Dim Flag As Short
+        Dim Closed = RunJob(Sub()
+                                MakeCalls(True)
+                                MakeSeqDatabase("QTEST", "Swing thru" & vbCrLf & "Allemande left")
+                                Assert.True(Csds2X.SeqPrintList.ItemIsInList("QTEST", 1))
+                                csds2.My.MyProject.Forms.frmMain.mnuProofPrintList.PerformClick()
+                                Flag = SeqIoRoutX.SeqDbDataRecGet("QTEST", 1, 1, Ier).FlagMask
+                                SnapDbRout.SnapDatabaseClose()
+                            End Sub,
+                            Function(F)
+                                Dim P As frmProofReductionType = TryCast(F, frmProofReductionType)
+                                If P Is Nothing Then Return False
+                                If P.Visible Then P.BeginInvoke(New Action(Sub() P.cmdOK.PerformClick()))
+                                Return True
+                            End Function)
+        Assert.Equal(New String() {"frmMyMsgBox"}, Closed.ToArray)
+        Assert.Contains("1 processed, 1 good, 0 bad.", Shown(0))
+        Assert.NotEqual(0, Flag And DatabaseCsdsX.SEQ_PROOFREAD_BIT)
+    End Sub
+
+    <Fact> Public Sub ProofreadingAllDatabasesLeavesOutAnIgnoredDatabase()
+        Dim Closed = RunJob(Sub()
+                                MakeCalls(True)
+                                MakeSeqDatabase("QTEST2", "Swing thru")
+                                MakeSeqDatabase("QTEST", "Swing thru" & vbCrLf & "Allemande left")
+                                Dim Ier As SeqIoRoutX.EnumSeqIoError
+                                Dim F As SeqFirstRecord = SeqIoRoutX.SeqDbFirstRecGet("QTEST2", 0, Ier)
+                                F.IgnoreThisDbFlag = True
+                                SeqIoRoutX.SeqDbFirstRecPut("QTEST2", F)
+                                Csds2X.SeqDatabaseList.Refresh()
+                                csds2.My.MyProject.Forms.frmMain.mnuProofAllSeqDb.PerformClick()
+                                SnapDbRout.SnapDatabaseClose()
+                            End Sub,
+                            Function(F) False)
+        Assert.Equal(New String() {"frmMyMsgBox"}, Closed.ToArray)
+        Assert.Contains("1 processed, 1 good, 0 bad.", Shown(0))
+        Assert.DoesNotContain("QTEST2", Shown(0))
+    End Sub
+
+    <Fact> Public Sub ADatabaseRenamedTakesItsPrintListEntriesAndATakenNameIsRefused()
+        Dim Typed As New Queue(Of String)({"QTEST2", "QNEW"})
+        Dim Renamed(1) As Boolean
+        RunJob(Sub()
+                   MakeSeqDatabase("QTEST2")
+                   MakeSeqDatabase("QTEST", "Heads square thru 4")
+                   For I As Integer = 0 To 1
+                       Dim NewName As String = String.Empty
+                       SeqDbRoutX.SeqDatabaseRename("QTEST", Renamed(I), NewName)
+                   Next
+               End Sub,
+               Function(F)
+                   Dim E As frmEditText = TryCast(F, frmEditText)
+                   If E Is Nothing Then Return False
+                   If E.Visible AndAlso Typed.Count > 0 Then
+                       Dim Name As String = Typed.Dequeue()
+                       E.BeginInvoke(New Action(Sub()
+                                                    E.Text1.Text = Name
+                                                    E.cmdOK.PerformClick()
+                                                End Sub))
+                   End If
+                   Return True
+               End Function)
+        Assert.Equal(New Boolean() {False, True}, Renamed)
+        Assert.Contains("Sequence database QTEST2 already exists.", Shown(0))
+        Assert.False(SeqDbRoutX.SeqDatabaseExists("QTEST"))
+        Assert.Equal("Heads square thru 4", SeqText("QNEW", 1))
+        Assert.True(Csds2X.SeqPrintList.ItemIsInList("QNEW", 1))
+        Assert.False(Csds2X.SeqPrintList.ItemIsInList("QTEST", 1))
+    End Sub
+
+    <Fact> Public Sub ASequenceAboveTheDatabaseLevelIsListedAndMovedToAnotherDatabase()
+        Dim Stage As Integer = 0
+        Dim Ids As List(Of String) = Nothing, After As List(Of String) = Nothing
+        RunJob(Sub()
+                   MakeCalls(True, "PL")
+                   MakeSeqDatabase("QTEST2")
+                   MakeSeqDatabase("QTEST", "Swing thru", "Swing thru" & vbCrLf & "Allemande left")
+                   Dim Ier As SeqIoRoutX.EnumSeqIoError
+                   Dim F As SeqFirstRecord = SeqIoRoutX.SeqDbFirstRecGet("QTEST", 0, Ier)
+                   F.MaxLevel = LEVROUTX.LevelLeftJustify("MS")
+                   SeqIoRoutX.SeqDbFirstRecPut("QTEST", F)
+                   Csds2X.SeqDatabaseList.Refresh()
+                   ' Parsed, as the parse job (PALLSEQX) leaves them.
+                   For I As Integer = 1 To 2
+                       PINDSEQX.ParseIndivSeq("QTEST", I, False, {0S}, "", Ier, 0)
+                   Next
+                   SnapDbRout.SnapDatabaseClose()
+                   csds2.My.MyProject.Forms.frmMain.OutofrangeSequencseFromOneDatabaseToAnotherToolStripMenuItem.PerformClick()
+               End Sub,
+               Function(F)
+                   If AnswerButton(F, "Move It") Then Return True
+                   Dim M As frmSeqMoveBetween = TryCast(F, frmSeqMoveBetween)
+                   If M IsNot Nothing Then
+                       If Stage = 1 AndAlso M.Visible AndAlso M.cmdMoveIt.Enabled Then
+                           Stage = 2
+                           M.BeginInvoke(New Action(Sub()
+                                                        M.comboDatabaseDest.SelectedIndex = M.comboDatabaseDest.FindString("QTEST2")
+                                                        M.optMoveToEnd.Checked = True
+                                                        M.cmdMoveIt.PerformClick()
+                                                    End Sub))
+                       End If
+                       Return True
+                   End If
+                   Dim G As frmSeqGridList = TryCast(F, frmSeqGridList)
+                   If G Is Nothing Then Return AnswerSeqDbSelect(F)
+                   If Not G.Visible OrElse G.GridView1.RowCount = 0 Then Return True
+                   If Stage = 0 Then
+                       Stage = 1
+                       Ids = GridColumn(G.GridView1, "Sequence")
+                       G.BeginInvoke(New Action(Sub() G.mnuMove.PerformClick()))
+                   ElseIf Stage = 2 AndAlso Not Application.OpenForms.OfType(Of frmSeqMoveBetween).Any Then
+                       After = GridColumn(G.GridView1, "Sequence")
+                       G.Close()
+                   End If
+                   Return True
+               End Function)
+        Assert.Equal(New String() {"QTEST-000002"}, Ids.ToArray)
+        ' The grid follows the sequence to its new place.
+        Assert.Equal(New String() {"QTEST2-000001"}, After.ToArray)
+        Assert.Equal("Swing thru" & vbCrLf & "Allemande left", SeqText("QTEST2", 1))
+    End Sub
+
+    <Fact> Public Sub OnlyTheRangeOfADatabaseGivenIsProofread()
+        Dim Asked As Boolean
+        Dim Closed = RunJob(Sub()
+                                MakeCalls(True)
+                                MakeSeqDatabase("QTEST", "Flutter wheel", "Swing thru" & vbCrLf & "Allemande left", "Swing thru" & vbCrLf & "Allemande left", "Flutter wheel")
+                                csds2.My.MyProject.Forms.frmMain.mnuProofSeq.PerformClick()
+                                SnapDbRout.SnapDatabaseClose()
+                            End Sub,
+                            Function(F)
+                                Dim P As frmProofReductionType = TryCast(F, frmProofReductionType)
+                                If P Is Nothing Then Return False
+                                If P.Visible AndAlso Not Asked Then Asked = True : P.BeginInvoke(New Action(Sub()
+                                                                               P.comboDatabaseName.SelectedIndex = P.comboDatabaseName.FindString("QTEST")
+                                                                               P.txtRangeStr.Text = "2-3"
+                                                                               P.cmdOK.PerformClick()
+                                                                           End Sub))
+                                Return True
+                            End Function)
+        Assert.Equal(New String() {"frmMyMsgBox"}, Closed.ToArray)
+        Assert.Contains("2 processed, 2 good, 0 bad.", Shown(0))
+    End Sub
+
+    <Fact> Public Sub ATextIsFoundInEveryDatabaseFromTheOneChosen()
+        Dim Header As String = "", Summary As String = ""
+        RunJob(Sub()
+                   MakeSeqDatabase("QTEST2", "Sides pass the ocean", "Heads swing thru")
+                   MakeSeqDatabase("QTEST", "Heads square thru 4" & vbCrLf & "Swing thru", "Sides pass the ocean")
+                   csds2.My.MyProject.Forms.frmMain.mnuSeqFindGeneral.PerformClick()
+               End Sub,
+               Function(F)
+                   Dim S As frmSeqSelectOneOrAll = TryCast(F, frmSeqSelectOneOrAll)
+                   If S IsNot Nothing Then
+                       If S.Visible AndAlso S.ReturnValue <> MsgBoxResult.Ok Then
+                           S.BeginInvoke(New Action(Sub()
+                                                        S.chkAllDatabases.Checked = True
+                                                        S.panelFind.Controls.OfType(Of CheckBox).Single(Function(C) C.Text = "Text").Checked = True
+                                                        S.panelFind.Controls.OfType(Of TextBox).Single().Text = "swing thru"
+                                                        S.cmdOK.PerformClick()
+                                                    End Sub))
+                       End If
+                       Return True
+                   End If
+                   Dim R As frmSeqFindGeneralResults = TryCast(F, frmSeqFindGeneralResults)
+                   If R Is Nothing Then Return False
+                   If R.Visible Then Header = R.SummaryHeader : Summary = R.Summary : R.Close()
+                   Return True
+               End Function)
+        Assert.Equal("2 out of 4 sequences match search criteria.", Header)
+        Assert.Contains("QTEST" & vbLf & "   1" & vbLf, Summary.Replace(vbCr, ""))
+        Assert.Contains("QTEST2" & vbLf & "   2", Summary.Replace(vbCr, ""))
+    End Sub
+
+    <Fact> Public Sub ADatabaseIsCopiedAndTheCopyBecomesTheDefault()
+        Dim Asked As Boolean
+        Dim Copied As Boolean
+        Dim Dest As String = String.Empty
+        RunJob(Sub()
+                   MakeSeqDatabase("QTEST", "Heads square thru 4")
+                   SeqDbRoutX.SeqDatabaseCopy("QTEST", Dest, Copied)
+               End Sub,
+               Function(F)
+                   Dim C As frmSeqDatabaseCopyOptions = TryCast(F, frmSeqDatabaseCopyOptions)
+                   If C Is Nothing Then Return False
+                   ' Once loaded: the source database chosen.
+                   If C.Visible AndAlso C.ComboBoxSource.Text = "QTEST" AndAlso Not Asked Then Asked = True : C.BeginInvoke(New Action(Sub()
+                                                                  C.txtDestination.Text = "QCOPY"
+                                                                  C.cmdOK.PerformClick()
+                                                              End Sub))
+                   Return True
+               End Function)
+        Assert.True(Copied)
+        Assert.Contains("Database  QTEST  copied to  ", Shown(0))
+        Assert.Equal(New String() {"QCOPY", "QTEST"}, Enumerable.Range(1, Csds2X.SeqDatabaseList.NDatabase).Select(Function(I) Csds2X.SeqDatabaseList.DatabaseNameFromIndex(I)).ToArray)
+        Assert.Equal("Heads square thru 4", SeqText("QCOPY", 1))
+        Assert.Equal("QCOPY", CSDS1.DefaultSeqDatabaseName)
+    End Sub
+
+
+    <Fact> Public Sub OnlyASequenceThatDoesNotParseIsFoundNotParsed()
+        Dim Header As String = "", Summary As String = ""
+        RunJob(Sub()
+                   MakeCalls(True)
+                   MakeSeqDatabase("QTEST", "Swing thru" & vbCrLf & "Allemande left", "Flutter wheel")
+                   csds2.My.MyProject.Forms.frmMain.mnuSeqFindGeneral.PerformClick()
+                   SnapDbRout.SnapDatabaseClose()
+               End Sub,
+               Function(F)
+                   Dim S As frmSeqSelectOneOrAll = TryCast(F, frmSeqSelectOneOrAll)
+                   If S IsNot Nothing Then
+                       If S.Visible AndAlso S.ReturnValue <> MsgBoxResult.Ok Then
+                           S.BeginInvoke(New Action(Sub()
+                                                        S.panelFind.Controls.OfType(Of CheckBox).Single(Function(C) C.Text = "Not parsed").Checked = True
+                                                        S.cmdOK.PerformClick()
+                                                    End Sub))
+                       End If
+                       Return True
+                   End If
+                   Dim R As frmSeqFindGeneralResults = TryCast(F, frmSeqFindGeneralResults)
+                   If R Is Nothing Then Return False
+                   If R.Visible Then Header = R.SummaryHeader : Summary = R.Summary : R.Close()
+                   Return True
+               End Function)
+        ' A sequence not parsed yet is parsed first; only one that does not parse is listed.
+        Assert.Equal("1 out of 2 sequences match search criteria.", Header)
+        Assert.Contains("QTEST" & vbLf & "   2", Summary.Replace(vbCr, ""))
+    End Sub
+End Class
