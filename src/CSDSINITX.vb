@@ -109,7 +109,10 @@ Module CSDSINITX
                       MusicFlags = New clsMusicFlags
                       MusicFlags.DatabaseInit()
                   End Sub)
-        MeStep(W, Sub() MusicLabels = New clsMusicLabels)
+        MeStep(W, Sub()
+                      MusicLabels = New clsMusicLabels
+                      MusicLabels.RefreshData()
+                  End Sub)
         MeStep(W, Sub() MusicHistory = New clsMusicHistory)
         MeStep(W, Sub() MusicQueue = New clsMusicList(MusicX.EnumMusicListType.MusicQueue))
         MeStep(W, Sub() MusicSpecialEvents = New clsMusicList(MusicX.EnumMusicListType.SpecialEvents))

@@ -40,12 +40,13 @@ Public MustInherit Class MainJobsBase
         Dim Worker As New Threading.Thread(
             Sub()
                 Dim Watch As New Timer With {.Interval = 150}
+                Dim Started As Boolean = False
                 Dim Clock As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew
                 AddHandler Watch.Tick, Sub()
                                            For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
                                                ' After 20 seconds every window is closed, so that a job left waiting fails.
                                                If TypeOf F Is frmMain OrElse F.Name.StartsWith("frmInProgress") OrElse Not F.Visible OrElse Closing.Contains(F) OrElse
-                                                   (Clock.ElapsedMilliseconds < 20000 AndAlso Answer(F)) Then Continue For
+                                                   (Started AndAlso Clock.ElapsedMilliseconds < 20000 AndAlso Answer(F)) Then Continue For
                                                ' Closed out of the tick: a question the close asks must not hold the timer.
                                                Closed.Add(F.Name) : Closing.Add(F)
                                                F.BeginInvoke(Sub()
@@ -55,8 +56,11 @@ Public MustInherit Class MainJobsBase
                                            Next
                                        End Sub
                 Try
-                    StartBehindTheLicenceCheck()
+                    ' The start's own questions (an empty label table: update from the web?) are closed.
                     Watch.Start()
+                    StartBehindTheLicenceCheck()
+                    Closed.Clear()
+                    Started = True
                     Job(csds2.My.MyProject.Forms.frmMain)
                     Dim Until As Date = Now.AddSeconds(30)
                     Do While Now < Until AndAlso Application.OpenForms.Cast(Of Form).Any(Function(F) Not TypeOf F Is frmMain AndAlso F.Visible)
