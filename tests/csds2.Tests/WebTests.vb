@@ -8,8 +8,8 @@ Public Class WebTests
     Implements IDisposable
 
     Private ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "webtest-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly Store As String = IO.Path.Combine(Folder, "store")
-    Private ReadOnly Port As Integer
+    Friend ReadOnly Store As String = IO.Path.Combine(Folder, "store")
+    Friend ReadOnly Port As Integer
     Private ReadOnly Server As Process
 
     Public Sub New()
@@ -17,7 +17,8 @@ Public Class WebTests
         IO.Directory.CreateDirectory(IO.Path.Combine(Store, "csds2"))
         CSDS1.MdbFolder = Folder
         CSDS1.HtmlTempFolder = Folder
-        Dim L As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        ' A free port: the system's choice, or the one WEBTEST_PORT names (a run beside another's).
+        Dim L As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, CInt(Val(Environment.GetEnvironmentVariable("WEBTEST_PORT"))))
         L.Start()
         Port = CType(L.LocalEndpoint, Net.IPEndPoint).Port
         L.Stop()
@@ -161,6 +162,169 @@ Public Class WebTests
         Assert.False(WebMiscRout.GotInternetConnection("WebTests", False))
         WebMiscRout.GetUrlContentsText("https://www.vendor.example/csds2/upgrade_info.txt", Failed, 8)
         Assert.True(Failed)
+    End Sub
+
+End Class
+
+' The web jobs run from frmMain's menu behind the start (MainJobsBase), against the stand-in server
+' WebTests starts: upgrading the program (S3) and the data files (S4), the auto update (S5), the web
+' sequence databases (S6), a database upload (S8), the web choreography window (W1), the web update (W3).
+Public Class WebJobsTests
+    Inherits MainJobsBase
+    Implements IDisposable
+
+    Private ReadOnly Web As New WebTests
+    Private ReadOnly Messages As New List(Of String)
+
+    Private Sub DisposeBoth() Implements IDisposable.Dispose
+        Web.Dispose()
+        Dispose()
+    End Sub
+
+    ' The transfers report their end through the thread's synchronization context (see WebTests).
+    Private Shared Sub PlainContext()
+        WindowsFormsSynchronizationContext.AutoInstall = False
+        Threading.SynchronizationContext.SetSynchronizationContext(New Threading.SynchronizationContext)
+    End Sub
+
+    ' Keeps the text of a message window, which is then closed; False for any other window.
+    Private Function Told(ByVal F As Form) As Boolean
+        If TypeOf F Is frmMyMsgBox2 Then Messages.Add(CType(F, frmMyMsgBox2).MsgStr)
+        If TypeOf F Is frmMyMsgBox Then Messages.Add(Viewed(F))
+        Return False
+    End Function
+
+    ' Ticks in a frmMultipleCheckbox only the boxes whose text starts with Start, then OK.
+    Private Shared Function Choose(ByVal F As Form, ByVal Start As String) As Boolean
+        If Not TypeOf F Is frmMultipleCheckbox Then Return False
+        For Each B As CheckBox In AllControls(F).OfType(Of CheckBox)
+            B.Checked = B.Text.StartsWith(Start)
+        Next
+        Return Later(F, Sub() CType(F, frmMultipleCheckbox).cmdOK.PerformClick())
+    End Function
+
+    Private Sub Serve(ByVal Rel As String, ByVal Bytes() As Byte)
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(IO.Path.Combine(Web.Store, Rel)))
+        IO.File.WriteAllBytes(IO.Path.Combine(Web.Store, Rel), Bytes)
+    End Sub
+
+    Private Sub ServeChoreoRecord()
+        Serve("choreodb/records/3.txt", Text.Encoding.UTF8.GetBytes(String.Join(vbLf, {"#BEGIN#", "#RECORDID:3#", "#SUBMITTEDBY:7#", "#SEQTYPEIND:5#",
+            "#LEVELIND:20#", "#MODDATETIME:2020-05-06 07:08:09#", "#CREATEDATETIME:2020-05-06 07:08:09#", "#TEXT#", "heads square thru four", "#END#"}) & vbLf))
+    End Sub
+
+    <Fact> Public Sub UpgradeProgramOffersTheNewerWebVersion()
+        Serve("csds2/upgrade_info.txt", Text.Encoding.ASCII.GetBytes("VERSION=99.5" & vbLf & "EXE=csds2_995.exe" & vbLf))
+        RunJob(Sub(Main)
+                   PlainContext()
+                   Main.mnuUpgradeProgramFromWeb.PerformClick()
+               End Sub, AddressOf Told)
+        ' The offer is closed unanswered: nothing is downloaded.
+        Assert.Contains("New version = 99.50", Assert.Single(Messages))
+    End Sub
+
+    <Fact> Public Sub UpgradeDataFilesReplacesTheChosenDatabase()
+        Serve("csds2/GETIN.UPG", {9, 8, 7, 6})
+        RunJob(Sub(Main)
+                   PlainContext()
+                   Main.mnuUpgradeDataFilesFromWeb.PerformClick()
+               End Sub, Function(F) Choose(F, "Getin") OrElse Told(F))
+        Assert.Equal({9, 8, 7, 6}, IO.File.ReadAllBytes(IO.Path.Combine(CSDS1.GetoutFolder, "GETIN" & SQDBRT2X.SQDB_EXTENSION_DAT)))
+        Assert.False(IO.File.Exists(IO.Path.Combine(CSDS1.GetoutFolder, "GETIN.UPG")))
+        Assert.Contains("Getin database", Assert.Single(Messages))
+        Assert.DoesNotContain("Getout", Messages(0))
+    End Sub
+
+    <Fact> Public Sub AutoUpdateFromWebUpdatesTheChosenDatabase()
+        ServeChoreoRecord()
+        Dim Rec As DatabaseCsdsX.ChoreoRecord = Nothing
+        RunJob(Sub(Main)
+                   PlainContext()
+                   Main.mnuAutoUpdateFromWeb.PerformClick()
+                   Rec = Csds2X.WebChoreoDatabase.GetRecByChoreoId(3)
+               End Sub, Function(F) Choose(F, "Web choreo") OrElse Told(F))
+        Assert.Equal(3, Rec.RecordId)
+        Assert.Contains("heads square thru four", Rec.Text)
+    End Sub
+
+    <Fact> Public Sub DownloadSeqDatabasesBringsTheChosenLevel()
+        Dim Names() As String = {"WMSCS", "WM", "WMZB", "WMZL"}, Served As String = IO.Path.Combine(Web.Store, "csds2", "WM.SeqMdb")
+        RunJob(Sub(Main)
+                   PlainContext()
+                   MakeSeqDatabase("heads square thru four")
+                   For Each Name As String In Names
+                       IO.File.Copy(SeqIoRoutX.SeqDatabasePathnameFromSeqDbName("QTEST"), IO.Path.Combine(Web.Store, "csds2", Name & ".SeqMdb"))
+                   Next
+                   Main.mnuDownloadSeqDatabasesFromWeb.PerformClick()
+               End Sub, Function(F) Choose(F, "WM ") OrElse Told(F))
+        For Each Name As String In Names
+            Assert.Equal(IO.File.ReadAllBytes(Served), IO.File.ReadAllBytes(IO.Path.Combine(CSDS1.SeqFolder, Name & ".SeqMdb")))
+        Next
+        Assert.Matches("^Downloaded:\s+WMSCS\s+WM\s+WMZB\s+WMZL\s*$", Assert.Single(Messages))
+    End Sub
+
+    <Fact> Public Sub UploadingTheFaqDatabaseSendsItToTheWeb()
+        Dim Local As String = Nothing, Confirmed As Boolean
+        RunJob(Sub(Main)
+                   PlainContext()
+                   Local = IO.Path.Combine(CSDS1.MdbFolder, "faq.mdb")
+                   Main.mnuUploadFaqMdb.PerformClick()
+               End Sub, Function(F)
+                            If Confirmed OrElse Not TypeOf F Is frmMyMsgBox2 OrElse Not CType(F, frmMyMsgBox2).MsgStr.StartsWith("HTTP Upload  faq.mdb") Then Return Told(F)
+                            Confirmed = True
+                            Return Later(F, Sub() AllControls(F).OfType(Of Button).First(Function(B) B.Text.Replace("&", "") = "Yes").PerformClick())
+                        End Function)
+        Assert.True(Confirmed)
+        Assert.Equal(IO.File.ReadAllBytes(Local), IO.File.ReadAllBytes(IO.Path.Combine(Web.Store, "csds2", "faq.mdb")))
+        Assert.StartsWith("faq.mdb compacted.", Assert.Single(Messages))
+    End Sub
+
+    <Fact> Public Sub TheWebChoreoWindowShowsWhatItsAutoUpdateFetched()
+        ServeChoreoRecord()
+        Dim Started As Boolean, Rows As Integer
+        RunJob(Sub(Main)
+                   PlainContext()
+                   Main.mnuWebChoreoDatabase.PerformClick()
+               End Sub, Function(F)
+                            If Not TypeOf F Is frmWebChoreoDatabase Then Return Told(F)
+                            Dim W As frmWebChoreoDatabase = CType(F, frmWebChoreoDatabase)
+                            If Not Started Then
+                                Started = True
+                                Return Later(F, Sub() W.mnuAutoUpdateFromWeb.PerformClick())
+                            End If
+                            Rows = W.GridView1.DataRowCount
+                            Return Rows = 0 OrElse Csds2X.WebChoreoDatabase.UpdateIpFlag
+                        End Function)
+        Assert.Equal(1, Rows)
+    End Sub
+
+    <Fact> Public Sub WebUpdateSendsTheListDatabaseToTheWeb()
+        IO.File.WriteAllText(IO.Path.Combine(Web.Store, "admin2", "pin.txt"), "2468")
+        Dim Failed As Boolean, Result As String = "", Clicked As Boolean, Answered As New HashSet(Of Form)
+        WebExecSql.WebExecSql.SetPassword("2468")
+        WebExecSql.WebExecSql.ExecuteSqlStr(Nothing, "", "CREATE TABLE ListDb (Text TEXT, LevelInd INTEGER, CoopWeek INTEGER, CoopModule INTEGER, Handle INTEGER PRIMARY KEY, " &
+            "GarbageFlag INTEGER, CallType TEXT, NPart INTEGER, NDan INTEGER, VariantFlag INTEGER, Ordinal INTEGER, CsdsLevelText TEXT, FlagStr TEXT)", Failed, Result, 3)
+        Assert.False(Failed, Result)
+        RunJob(Sub(Main)
+                   PlainContext()
+                   AddCalls()
+                   Main.mnuWebUpdate.PerformClick()
+               End Sub, Function(F)
+                            If TypeOf F Is frmWebUpdate Then
+                                If Clicked Then Return Messages.Count = 0
+                                Clicked = True
+                                Return Later(F, Sub() CType(F, frmWebUpdate).cmdUpdateListDb.PerformClick())
+                            ElseIf F.Text = "Password" Then ' the PIN set above is offered
+                                If Answered.Add(F) Then Later(F, Sub() CType(F.AcceptButton, Button).PerformClick())
+                                Return True
+                            End If
+                            Return Told(F)
+                        End Function)
+        Assert.StartsWith("Done", Assert.Single(Messages))
+        WebExecSql.WebExecSql.ExecuteSqlStr(Nothing, "", "SELECT Handle, Text, CsdsLevelText FROM ListDb ORDER BY Handle", Failed, Result, 3)
+        Assert.False(Failed, Result)
+        Assert.Contains("20001" & vbTab & "Swing Thru" & vbTab & "PL", Result)
+        Assert.Contains("20002" & vbTab & "Circulate", Result)
     End Sub
 
 End Class
