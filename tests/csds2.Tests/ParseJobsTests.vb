@@ -7,95 +7,32 @@ Imports csds2
 ' window) or sequence, P7 parse a getin/getout database, P9 parse the sequences of a database, of
 ' all databases, of the print list or of a date, and T1 permute.
 Public Class ParseJobsTests
-    Implements IDisposable
-
-    Private ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "parsejobs-" & Guid.NewGuid().ToString("N"))
+    Inherits JobTestBase
 
     Public Sub New()
-        IO.Directory.CreateDirectory(Folder)
-        CSDS1.SnapshotFolder = Folder : CSDS1.ParseFolder = Folder : CSDS1.GetoutFolder = Folder
-        CSDS1.MdbFolder = Folder : CSDS1.AbbrevFolder = Folder : CSDS1.SeqFolder = Folder
-        CSDS1.PermuteFolder = Folder : CSDS1.OutputFolder = Folder
-        AppDataFolderX.AppDataFolder = Folder
+        MyBase.New("parsejobs", WithCaption:=True, LeaveMain:=True)
         ' As the program's start (IniFileX) sets it.
         CSDS1.DateFormatGrid = "MM/dd/yyyy"
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Try
-            IO.Directory.Delete(Folder, True)
-        Catch ex As IO.IOException
-        End Try
+    ' The list, parse, snapshot and abbreviation databases are open, as the program's start leaves them.
+    Protected Overrides Sub OpenDatabases()
+        MyBase.OpenDatabases()
+        Csds2X.AbbreviationDatabase = New clsAbbreviationDatabase
+        Csds2X.AbbreviationDatabase.DatabaseOpen(CS.OpenFlagEnum.NORMAL)
+        PARSROUTX.ParseDatabaseOpen(0S)
+        SnapDbRout.SnapDatabaseOpen()
     End Sub
 
-    ' The captions and texts of the windows RunJob closed.
-    Private Shared ReadOnly Shown As New List(Of String)
-
-    ' Runs Job on an STA thread whose timer gives each window to Answer (True when it handled it;
-    ' in-progress windows are left alone); any other window is closed. The closed names are returned.
-    ' The list, parse, snapshot and abbreviation databases are open, as the program's start leaves them.
-    Private Shared Function RunJob(ByVal Job As Action, ByVal Answer As Func(Of Form, Boolean)) As List(Of String)
-        Dim Closed As New List(Of String)
-        Shown.Clear()
-        Dim Failure As Exception = Nothing
-        Dim Worker As New Threading.Thread(
-            Sub()
-                Dim Watch As New Timer With {.Interval = 150}
-                AddHandler Watch.Tick, Sub()
-                                           For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                               If F.Name.StartsWith("frmInProgress") OrElse F.Name = "frmMain" OrElse Answer(F) Then Continue For
-                                               Closed.Add(F.Name) : Shown.Add(F.Text & vbLf & String.Join(vbLf, AllControls(F).Select(Function(C) C.Text)))
-                                               F.Close()
-                                           Next
-                                       End Sub
-                Watch.Start()
-                Try
-                    Csds2X.ListDatabase = New clsListDatabase
-                    Csds2X.ListDatabase.DatabaseOpen(0)
-                    Csds2X.AbbreviationDatabase = New clsAbbreviationDatabase
-                    Csds2X.AbbreviationDatabase.DatabaseOpen(CS.OpenFlagEnum.NORMAL)
-                    PARSROUTX.ParseDatabaseOpen(0S)
-                    SnapDbRout.SnapDatabaseOpen()
-                    Job()
-                Catch ex As Exception
-                    Failure = ex
-                End Try
-                SnapDbRout.SnapDatabaseClose()
-                PARSROUTX.ParseDatabaseClose()
-                Watch.Stop()
-                GC.Collect()
-                GC.WaitForPendingFinalizers()
-            End Sub)
-        Worker.SetApartmentState(Threading.ApartmentState.STA)
-        Worker.IsBackground = True
-        Worker.Start()
-        Assert.True(Worker.Join(90000), "the job did not return")
-        Assert.Null(Failure)
-        Return Closed
-    End Function
-
-    Private Shared Function AllControls(ByVal C As Control) As IEnumerable(Of Control)
-        Return C.Controls.Cast(Of Control).SelectMany(Function(X) {X}.Concat(AllControls(X)))
-    End Function
+    Protected Overrides Sub AfterJob()
+        SnapDbRout.SnapDatabaseClose()
+        PARSROUTX.ParseDatabaseClose()
+    End Sub
 
     ' Calls in the list database (as its editor adds them) and their names in the parse database.
     Private Shared Sub AddCalls(ByVal ParamArray Calls() As Tuple(Of Short, String))
-        MASTERX.MasterInit(0, MASTERX.EnumMasterWhoInd.LIST)
-        For Each C In Calls
-            Dim P As Integer = MASTERX.MasterGetNewPointer()
-            Dim L As New DatabaseCsdsX.ListDbRecord
-            L.Handle = C.Item1 : L.Text = C.Item2 : L.LevelStr = LEVROUTX.LevelLeftJustify("MS") : L.CallType = "N" : L.NDancer = 8
-            MASTERX.EditListDbMasterRec(P) = L
-            MASTERX.MasterInsert(P)
-        Next
-        Csds2X.ListDatabase.UpdateFromEdit()
-        MASTERX.MasterDeallocateSpace()
-        For Each C In Calls
-            Dim R As New PARSROUTX.ParseRecord
-            R.Initialize()
-            R.Text = C.Item2.ToUpper : R.LenText = CShort(C.Item2.Length) : R.Unused = "" : R.HandleArray(1) = C.Item1
-            PARSROUTX.ParseRecordWriteByRecIndex(PARSROUTX.ParseDatabaseGetNRec() + 1, R)
-        Next
+        AddListCalls(Calls.Select(Function(C) Tuple.Create(C.Item1, C.Item2, "MS")).ToArray)
+        AddParseCalls(Calls)
     End Sub
 
     <Fact> Public Sub TheParseDatabaseIsDumpedShortAndLong()
@@ -266,42 +203,11 @@ Public Class ParseJobsTests
     ' A sequence database QTEST holding one sequence a text, the default database (on the thread
     ' that runs the job), with the sequence history the program's start makes.
     Private Shared Sub MakeSeqDatabase(ByVal ParamArray Texts() As String)
-        Csds2X.SeqDatabaseList = New clsSeqDatabaseList
-        Csds2X.SeqPrintList = New clsPrintList
-        Csds2X.SeqPrintList.Init(8)
-        Csds2X.SeqPrintList.OpenIt(IO.Path.Combine(CSDS1.SeqFolder, "PrintList.dat"))
+        OpenSeqLists()
         Csds2X.SeqHistory = New clsHistory
         AddSeqDatabase("QTEST", Texts)
         CSDS1.DefaultSeqDatabaseName = "QTEST"
     End Sub
-
-    ' A sequence database Name holding one sequence a text (each put in the print list).
-    Private Shared Sub AddSeqDatabase(ByVal Name As String, ByVal ParamArray Texts() As String)
-        Dim Ier As SeqIoRoutX.EnumSeqIoError
-        SeqDbRoutX.SeqDatabaseCreate2(Name.ToLower, "Test sequences", Ier, 1)
-        Assert.Equal(SeqIoRoutX.EnumSeqIoError.SUCCESS, Ier)
-        Csds2X.SeqDatabaseList.Refresh()
-        For Each Text As String In Texts
-            Dim SeqIndex As Integer
-            Dim ErrorFlag As Boolean
-            SEQEDITX.SeqEditCreateNewSequence(Name, SeqIndex, ErrorFlag)
-            Assert.False(ErrorFlag)
-            Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet(Name, SeqIndex, 1, Ier)
-            SeqRecordRoutX.SeqRecordInsertText(R, Text)
-            SeqIoRoutX.SeqDbDataRecPut(Name, SeqIndex, R)
-        Next
-    End Sub
-
-    ' Types Index (when given) into the sequence chooser and presses OK once it is shown.
-    Private Shared Function AnswerSeqDbSelect(ByVal F As Form, ByVal Index As String) As Boolean
-        Dim S As frmSeqSelectDb = TryCast(F, frmSeqSelectDb)
-        If S Is Nothing OrElse Not S.Visible Then Return S IsNot Nothing
-        S.BeginInvoke(New Action(Sub()
-                                     If Index IsNot Nothing Then S.txtIndex.Text = Index
-                                     S.cmdOK.PerformClick()
-                                 End Sub))
-        Return True
-    End Function
 
     <Fact> Public Sub ASequenceIsParsedCallByCallAndAnUnknownWordShown()
         Dim Seen As New List(Of String)
@@ -319,37 +225,11 @@ Public Class ParseJobsTests
         Assert.DoesNotContain("Heads", Seen(2))
     End Sub
 
-    ' A snapshot record (as ADDREC2X makes one): the call Handle takes each dancer of Bef to its
-    ' place (same couple and sex) in Aft.
-    Private Shared Function SnapRecord(ByVal Handle As Short, ByVal Bef As DatabaseCsdsX.StateDataRecord, ByVal Aft As DatabaseCsdsX.StateDataRecord) As DatabaseCsdsX.SnapshotRecord
-        Dim SD As New DatabaseCsdsX.SnapDataRecord
-        SD.Initialize()
-        XYZTOXYZX.StateDataToSnapData(Bef, SD)
-        For J As Integer = 1 To Bef.NDancer
-            For K As Integer = 1 To Aft.NDancer
-                If Aft.Couple(K) <> Bef.Couple(J) OrElse Aft.Sex(K) <> Bef.Sex(J) Then Continue For
-                SD.AftX(J) = Aft.X(K) : SD.AftY(J) = Aft.Y(K) : SD.AftFacing(J) = Aft.Facing(K) : SD.AftActive(J) = True
-            Next K
-        Next J
-        Dim R As New DatabaseCsdsX.SnapshotRecord
-        R.Initialize()
-        R.Version = -510S : R.UnusedOne = "" : R.Tag = "" : R.TLM = ""
-        XYZTOXYZX.SnapRecInsertFields(R, SD)
-        XYZTOXYZX.SnapRecInsertHandleList(R, 1, New Short() {0, Handle})
-        Return R
-    End Function
-
     ' Swing thru and allemande left known to the engine: swing thru from the squared set to the
     ' lines of perm 134545743, allemande left from there back to the squared set.
     Private Sub MakeCallsAndSnapshots()
         AddCalls(Tuple.Create(1121S, "Swing Thru"), Tuple.Create(1429S, "Allemande Left"))
-        SqdbDisplayRecordX.SqdbFormationInit()
-        Dim Er As Boolean
-        Dim Sq As DatabaseCsdsX.StateDataRecord = StateDataRoutinesX.StateDataSquareUp(8, 0, False, False, 0)
-        Dim Lines As DatabaseCsdsX.StateDataRecord = PERM2SQPX.PermNumberToStateData(134545743, Er)
-        SnapDbRout.SnapshotRecordWrite(2, SnapRecord(1121, Sq, Lines), 0)
-        SnapDbRout.SnapshotRecordWrite(3, SnapRecord(1429, Lines, Sq), 0)
-        SnapDbRout.SnapshotDatabaseNRec4 = 3
+        WriteSnapshots()
     End Sub
 
     <Fact> Public Sub TheSequencesOfADatabaseAreParsedAndExecutedAndTheFailuresListed()

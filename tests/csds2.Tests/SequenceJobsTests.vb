@@ -7,109 +7,36 @@ Imports csds2
 ' frequency count, Q14 move sequences (to another database, within one, all, out-of-range), Q15
 ' proofread (print list, a range of a database, all databases).
 Public Class SequenceJobsTests
-    Implements IDisposable
-
-    Private ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "seqjobs-" & Guid.NewGuid().ToString("N"))
+    Inherits JobTestBase
 
     Public Sub New()
-        IO.Directory.CreateDirectory(Folder)
-        CSDS1.SnapshotFolder = Folder : CSDS1.ParseFolder = Folder : CSDS1.GetoutFolder = Folder
-        CSDS1.MdbFolder = Folder : CSDS1.AbbrevFolder = Folder : CSDS1.SeqFolder = Folder
-        CSDS1.DanceFolder = Folder : CSDS1.OutputFolder = Folder
-        AppDataFolderX.AppDataFolder = Folder
+        MyBase.New("seqjobs")
         ' Settings the program's start makes.
         If String.IsNullOrEmpty(CSDS1.DateFormatGrid) Then CSDS1.DateFormatGrid = "MM/dd/yyyy"
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Try
-            IO.Directory.Delete(Folder, True)
-        Catch ex As IO.IOException
-        End Try
+    Protected Overrides Sub OpenDatabases()
+        MyBase.OpenDatabases()
+        Csds2X.DatesDatabase = New clsDatesDatabase
+        If Csds2X.SeqHistory Is Nothing Then Csds2X.SeqHistory = New clsHistory
     End Sub
 
-    ' The texts of the windows RunJob closed.
-    Private Shared ReadOnly Shown As New List(Of String)
-
-    ' Runs Job on an STA thread whose timer gives each window to Answer (True when it handled it;
-    ' in-progress windows are left alone); any other window is closed. The closed names are returned.
-    Private Shared Function RunJob(ByVal Job As Action, ByVal Answer As Func(Of Form, Boolean)) As List(Of String)
-        Dim Closed As New List(Of String)
-        Shown.Clear()
-        Dim Failure As Exception = Nothing
-        Dim Worker As New Threading.Thread(
-            Sub()
-                Dim Watch As New Timer With {.Interval = 150}
-                AddHandler Watch.Tick, Sub()
-                                           For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                               If F.Name.StartsWith("frmInProgress") OrElse Answer(F) Then Continue For
-                                               Closed.Add(F.Name) : Shown.Add(String.Join(vbLf, AllControls(F).Select(Function(C) C.Text)))
-                                               F.Close()
-                                           Next
-                                       End Sub
-                Watch.Start()
-                Try
-                    Csds2X.ListDatabase = New clsListDatabase
-                    Csds2X.ListDatabase.DatabaseOpen(0)
-                    Csds2X.DatesDatabase = New clsDatesDatabase
-                    If Csds2X.SeqHistory Is Nothing Then Csds2X.SeqHistory = New clsHistory
-                    Job()
-                    ' The parse database is a file number of this thread: the next job opens its own.
-                    PARSROUTX.ParseDatabaseClose()
-                Catch ex As Exception
-                    Failure = ex
-                End Try
-                Watch.Stop()
-                GC.Collect()
-                GC.WaitForPendingFinalizers()
-            End Sub)
-        Worker.SetApartmentState(Threading.ApartmentState.STA)
-        Worker.IsBackground = True
-        Worker.Start()
-        Assert.True(Worker.Join(90000), "the job did not return")
-        Assert.Null(Failure)
-        Return Closed
-    End Function
-
-    Private Shared Function AllControls(ByVal C As Control) As IEnumerable(Of Control)
-        Return C.Controls.Cast(Of Control).SelectMany(Function(X) {X}.Concat(AllControls(X)))
-    End Function
+    ' The parse database is a file number of this thread: the next job opens its own.
+    Protected Overrides Sub CloseDatabases()
+        PARSROUTX.ParseDatabaseClose()
+    End Sub
 
     ' Sequence database Name holding one sequence a text (each in the print list); QTEST is the
     ' default database.
     Private Shared Sub MakeSeqDatabase(ByVal Name As String, ByVal ParamArray Texts() As String)
-        ' The print list of this folder, its file a file number of this thread.
-        Csds2X.SeqPrintList = New clsPrintList
-        Csds2X.SeqPrintList.Init(8)
-        Csds2X.SeqPrintList.OpenIt(IO.Path.Combine(CSDS1.SeqFolder, "PrintList.dat"))
-        Csds2X.SeqDatabaseList = New clsSeqDatabaseList
-        Dim Ier As SeqIoRoutX.EnumSeqIoError
-        SeqDbRoutX.SeqDatabaseCreate2(Name, "Test sequences", Ier, 1)
-        Assert.Equal(SeqIoRoutX.EnumSeqIoError.SUCCESS, Ier)
-        Csds2X.SeqDatabaseList.Refresh()
-        For Each Text As String In Texts
-            Dim SeqIndex As Integer
-            Dim ErrorFlag As Boolean
-            SEQEDITX.SeqEditCreateNewSequence(Name, SeqIndex, ErrorFlag)
-            Assert.False(ErrorFlag)
-            Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet(Name, SeqIndex, 1, Ier)
-            SeqRecordRoutX.SeqRecordInsertText(R, Text)
-            SeqIoRoutX.SeqDbDataRecPut(Name, SeqIndex, R)
-        Next
+        OpenSeqLists()
+        AddSeqDatabase(Name, Texts)
         CSDS1.DefaultSeqDatabaseName = "QTEST"
     End Sub
 
     Private Shared Function SeqText(ByVal Name As String, ByVal Index As Integer) As String
         Dim Ier As SeqIoRoutX.EnumSeqIoError
         Return SeqRecordRoutX.SeqRecordToSeqText(SeqIoRoutX.SeqDbDataRecGet(Name, Index, 1, Ier))
-    End Function
-
-    ' Presses OK in the sequence database chooser once it is shown.
-    Private Shared Function AnswerSeqDbSelect(ByVal F As Form) As Boolean
-        Dim S As frmSeqSelectDb = TryCast(F, frmSeqSelectDb)
-        If S Is Nothing OrElse Not S.Visible Then Return S IsNot Nothing
-        S.BeginInvoke(New Action(Sub() S.cmdOK.PerformClick()))
-        Return True
     End Function
 
     ' Presses the button Text of the program's question.
@@ -124,54 +51,14 @@ Public Class SequenceJobsTests
     ' The calls swing thru (1121) and allemande left (1429) in the list and parse databases, and
     ' (WithSnapshots) the snapshots that take the squared set to lines of perm 134545743 and back.
     Private Sub MakeCalls(ByVal WithSnapshots As Boolean, Optional ByVal AllemandeLevel As String = "MS")
-        MASTERX.MasterInit(0, MASTERX.EnumMasterWhoInd.LIST)
-        For Each C In {Tuple.Create(1121S, "Swing Thru"), Tuple.Create(1429S, "Allemande Left")}
-            Dim P As Integer = MASTERX.MasterGetNewPointer()
-            Dim L As New DatabaseCsdsX.ListDbRecord
-            L.Handle = C.Item1 : L.Text = C.Item2 : L.LevelStr = LEVROUTX.LevelLeftJustify(If(C.Item1 = 1429S, AllemandeLevel, "MS")) : L.CallType = "N" : L.NDancer = 8
-            MASTERX.EditListDbMasterRec(P) = L
-            MASTERX.MasterInsert(P)
-        Next
-        Csds2X.ListDatabase.UpdateFromEdit()
-        MASTERX.MasterDeallocateSpace()
+        AddListCalls(Tuple.Create(1121S, "Swing Thru", "MS"), Tuple.Create(1429S, "Allemande Left", AllemandeLevel))
         PARSROUTX.ParseDatabaseOpen(0S)
-        For Each C In {Tuple.Create("SWING THRU", 1121S), Tuple.Create("ALLEMANDE LEFT", 1429S)}
-            Dim R As New PARSROUTX.ParseRecord
-            R.Initialize()
-            R.Text = C.Item1 : R.LenText = CShort(C.Item1.Length) : R.Unused = "" : R.HandleArray(1) = C.Item2
-            PARSROUTX.ParseRecordWriteByRecIndex(PARSROUTX.ParseDatabaseGetNRec() + 1, R)
-        Next
+        AddParseCalls(Tuple.Create(1121S, "Swing Thru"), Tuple.Create(1429S, "Allemande Left"))
         If Not WithSnapshots Then Exit Sub
-        SqdbDisplayRecordX.SqdbFormationInit()
-        Dim Er As Boolean
-        Dim Sq As DatabaseCsdsX.StateDataRecord = StateDataRoutinesX.StateDataSquareUp(8, 0, False, False, 0)
-        Dim Lines As DatabaseCsdsX.StateDataRecord = PERM2SQPX.PermNumberToStateData(134545743, Er)
         IO.File.WriteAllBytes(IO.Path.Combine(Folder, "SQPROOF.DB"), New Byte() {})
         SnapDbRout.SnapDatabaseOpen()
-        SnapDbRout.SnapshotRecordWrite(2, SnapRecord(1121, Sq, Lines), 0)
-        SnapDbRout.SnapshotRecordWrite(3, SnapRecord(1429, Lines, Sq), 0)
-        SnapDbRout.SnapshotDatabaseNRec4 = 3
+        WriteSnapshots()
     End Sub
-
-    ' A snapshot record (as ADDREC2X makes one): the call Handle takes each dancer of Bef to its
-    ' place (same couple and sex) in Aft.
-    Private Shared Function SnapRecord(ByVal Handle As Short, ByVal Bef As DatabaseCsdsX.StateDataRecord, ByVal Aft As DatabaseCsdsX.StateDataRecord) As DatabaseCsdsX.SnapshotRecord
-        Dim SD As New DatabaseCsdsX.SnapDataRecord
-        SD.Initialize()
-        XYZTOXYZX.StateDataToSnapData(Bef, SD)
-        For J As Integer = 1 To Bef.NDancer
-            For K As Integer = 1 To Aft.NDancer
-                If Aft.Couple(K) <> Bef.Couple(J) OrElse Aft.Sex(K) <> Bef.Sex(J) Then Continue For
-                SD.AftX(J) = Aft.X(K) : SD.AftY(J) = Aft.Y(K) : SD.AftFacing(J) = Aft.Facing(K) : SD.AftActive(J) = True
-            Next K
-        Next J
-        Dim R As New DatabaseCsdsX.SnapshotRecord
-        R.Initialize()
-        R.Version = -510S : R.UnusedOne = "" : R.Tag = "" : R.TLM = ""
-        XYZTOXYZX.SnapRecInsertFields(R, SD)
-        XYZTOXYZX.SnapRecInsertHandleList(R, 1, New Short() {0, Handle})
-        Return R
-    End Function
 
     ' The values of column Field of an XtraGrid, row by row.
     Private Shared Function GridColumn(ByVal Gv As DevExpress.XtraGrid.Views.Grid.GridView, ByVal Field As String) As List(Of String)

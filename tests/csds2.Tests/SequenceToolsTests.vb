@@ -6,72 +6,26 @@ Imports csds2
 ' optimize (Q18), sequences above their database's level (Q19), formation pictures redone (Q20),
 ' text found and replaced (Q21) and the checker mover (Q22).
 Public Class SequenceToolsTests
-    Implements IDisposable
-
-    Private ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "seqtools-" & Guid.NewGuid().ToString("N"))
+    Inherits JobTestBase
 
     Public Sub New()
-        IO.Directory.CreateDirectory(Folder)
-        CSDS1.SeqFolder = Folder : CSDS1.MdbFolder = Folder : CSDS1.AbbrevFolder = Folder
-        CSDS1.DanceFolder = Folder : CSDS1.GetoutFolder = Folder : CSDS1.ParseFolder = Folder
-        AppDataFolderX.AppDataFolder = Folder
+        MyBase.New("seqtools", WithCaption:=True)
         If String.IsNullOrEmpty(CSDS1.DateFormatGrid) Then CSDS1.DateFormatGrid = "MM/dd/yyyy"
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Try
-            IO.Directory.Delete(Folder, True)
-        Catch ex As IO.IOException
-        End Try
+    ' The databases the start opens.
+    Protected Overrides Sub OpenDatabases()
+        DatabaseSchemaX.DatabaseSchemaCreateMissing(Folder)
+        Csds2X.DatesDatabase = New clsDatesDatabase
+        MyBase.OpenDatabases()
+        Csds2X.AbbreviationDatabase = New clsAbbreviationDatabase
+        If Csds2X.SeqHistory Is Nothing Then Csds2X.SeqHistory = New clsHistory
     End Sub
 
-    ' The texts of the windows RunJob closed.
-    Private ReadOnly Shown As New List(Of String)
-
-    ' Runs Job on an STA thread, with the databases the start opens, whose timer gives each window
-    ' to Answer (True when it handled it); any other window is closed. The closed names are returned.
-    Private Function RunJob(ByVal Job As Action, ByVal Answer As Func(Of Form, Boolean)) As List(Of String)
-        Dim Closed As New List(Of String)
-        Dim Failure As Exception = Nothing
-        Dim Worker As New Threading.Thread(
-            Sub()
-                Dim Watch As New Timer With {.Interval = 150}
-                AddHandler Watch.Tick, Sub()
-                                           For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                               If F.Name.StartsWith("frmInProgress") OrElse Answer(F) Then Continue For
-                                               Closed.Add(F.Name) : Shown.Add(F.Text & vbLf & String.Join(vbLf, AllControls(F).Select(Function(C) C.Text)))
-                                               F.Close()
-                                           Next
-                                       End Sub
-                Watch.Start()
-                Try
-                    DatabaseSchemaX.DatabaseSchemaCreateMissing(Folder)
-                    Csds2X.DatesDatabase = New clsDatesDatabase
-                    Csds2X.ListDatabase = New clsListDatabase
-                    Csds2X.ListDatabase.DatabaseOpen(0)
-                    Csds2X.AbbreviationDatabase = New clsAbbreviationDatabase
-                    If Csds2X.SeqHistory Is Nothing Then Csds2X.SeqHistory = New clsHistory
-                    Job()
-                    Csds2X.ListDatabase.DatabaseClose()
-                    Csds2X.DatesDatabase.MyDispose()
-                Catch ex As Exception
-                    Failure = ex
-                End Try
-                Watch.Stop()
-                GC.Collect()
-                GC.WaitForPendingFinalizers()
-            End Sub)
-        Worker.SetApartmentState(Threading.ApartmentState.STA)
-        Worker.IsBackground = True
-        Worker.Start()
-        Assert.True(Worker.Join(90000), "the job did not return")
-        Assert.Null(Failure)
-        Return Closed
-    End Function
-
-    Private Shared Function AllControls(ByVal C As Control) As IEnumerable(Of Control)
-        Return C.Controls.Cast(Of Control).SelectMany(Function(X) {X}.Concat(AllControls(X)))
-    End Function
+    Protected Overrides Sub CloseDatabases()
+        Csds2X.ListDatabase.DatabaseClose()
+        Csds2X.DatesDatabase.MyDispose()
+    End Sub
 
     Private Shared ReadOnly Property Main As frmMain
         Get
@@ -81,52 +35,15 @@ Public Class SequenceToolsTests
 
     ' A sequence database QTEST holding one sequence a text.
     Private Sub MakeSeqDatabase(ByVal ParamArray Texts() As String)
-        Csds2X.SeqDatabaseList = New clsSeqDatabaseList
-        Csds2X.SeqPrintList = New clsPrintList
-        Csds2X.SeqPrintList.Init(8)
-        Csds2X.SeqPrintList.OpenIt(IO.Path.Combine(Folder, "PrintList.dat"))
-        Dim Ier As SeqIoRoutX.EnumSeqIoError
-        SeqDbRoutX.SeqDatabaseCreate2("qtest", "Test sequences", Ier, 1)
-        Assert.Equal(SeqIoRoutX.EnumSeqIoError.SUCCESS, Ier)
-        Csds2X.SeqDatabaseList.Refresh()
+        OpenSeqLists()
         CSDS1.DefaultSeqDatabaseName = "QTEST"
-        For Each Text As String In Texts
-            Dim SeqIndex As Integer
-            Dim ErrorFlag As Boolean
-            SEQEDITX.SeqEditCreateNewSequence("QTEST", SeqIndex, ErrorFlag)
-            Assert.False(ErrorFlag)
-            Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet("QTEST", SeqIndex, 1, Ier)
-            SeqRecordRoutX.SeqRecordInsertText(R, Text)
-            SeqIoRoutX.SeqDbDataRecPut("QTEST", SeqIndex, R)
-        Next
+        AddSeqDatabase("QTEST", Texts)
         Csds2X.SeqDatabaseList.UpdateValuesForDatabase("QTEST")
     End Sub
 
     Private Shared Function SeqText(ByVal SeqIndex As Integer) As String
         Dim Ier As SeqIoRoutX.EnumSeqIoError
         Return SeqRecordRoutX.SeqRecordToSeqText(SeqIoRoutX.SeqDbDataRecGet("QTEST", SeqIndex, 1, Ier))
-    End Function
-
-    ' Calls in the list database, as its editor adds them: handle, name and level.
-    Private Shared Sub AddCalls(ByVal ParamArray Calls() As Tuple(Of Short, String, String))
-        MASTERX.MasterInit(0, MASTERX.EnumMasterWhoInd.LIST)
-        For Each C In Calls
-            Dim P As Integer = MASTERX.MasterGetNewPointer()
-            Dim L As New DatabaseCsdsX.ListDbRecord
-            L.Handle = C.Item1 : L.Text = C.Item2 : L.LevelStr = LEVROUTX.LevelLeftJustify(C.Item3) : L.CallType = "N" : L.NDancer = 8
-            MASTERX.EditListDbMasterRec(P) = L
-            MASTERX.MasterInsert(P)
-        Next
-        Csds2X.ListDatabase.UpdateFromEdit()
-        MASTERX.MasterDeallocateSpace()
-    End Sub
-
-    ' Presses OK in the sequence database chooser once it is shown.
-    Private Shared Function AnswerSeqDbSelect(ByVal F As Form) As Boolean
-        Dim S As frmSeqSelectDb = TryCast(F, frmSeqSelectDb)
-        If S Is Nothing OrElse Not S.Visible Then Return S IsNot Nothing
-        S.BeginInvoke(New Action(Sub() S.cmdOK.PerformClick()))
-        Return True
     End Function
 
     ' Presses the button Caption of the program's question (one with a Cancel button).
@@ -141,7 +58,7 @@ Public Class SequenceToolsTests
     ' Q16: every call word is spelt as in the list database; an SD-formatted sequence is left alone.
     <Fact> Public Sub CallWordsAreCapitalizedAsInTheCallList()
         Dim Closed = RunJob(Sub()
-                                AddCalls(Tuple.Create(1121S, "Swing Thru", "MS"), Tuple.Create(1100S, "Square Thru", "MS"))
+                                AddListCalls(Tuple.Create(1121S, "Swing Thru", "MS"), Tuple.Create(1100S, "Square Thru", "MS"))
                                 MakeSeqDatabase("heads SQUARE thru 4" & vbCrLf & "swing  thru", "swing thru")
                                 Dim Ier As SeqIoRoutX.EnumSeqIoError
                                 Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet("QTEST", 2, 1, Ier)
@@ -239,7 +156,7 @@ Public Class SequenceToolsTests
     <Fact> Public Sub ASequenceAboveItsDatabaseLevelIsListed()
         Dim Listed As String = Nothing
         Dim Closed = RunJob(Sub()
-                                AddCalls(Tuple.Create(1121S, "Swing Thru", "MS"), Tuple.Create(1200S, "Transfer the Column", "A2"))
+                                AddListCalls(Tuple.Create(1121S, "Swing Thru", "MS"), Tuple.Create(1200S, "Transfer the Column", "A2"))
                                 MakeSeqDatabase("Swing thru", "Swing thru" & vbCrLf & "Transfer the column")
                                 Dim F As SeqFirstRecord = SeqIoRoutX.SeqDbFirstRecGet("QTEST", 4, Nothing)
                                 F.MaxLevel = LEVROUTX.LevelLeftJustify("PL")

@@ -8,75 +8,11 @@ Imports csds2
 ' sequences, G16 getin tree, G17 special report; N2/N3 snapshot export and import, N4 un-delete,
 ' N5 master ids, N6 sort.
 Public Class SquareDatabaseTests
-    Implements IDisposable
-
-    Private ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "sqdbtest-" & Guid.NewGuid().ToString("N"))
+    Inherits JobTestBase
 
     Public Sub New()
-        IO.Directory.CreateDirectory(Folder)
-        CSDS1.SnapshotFolder = Folder : CSDS1.ParseFolder = Folder : CSDS1.GetoutFolder = Folder
-        CSDS1.MdbFolder = Folder : CSDS1.AbbrevFolder = Folder : CSDS1.SeqFolder = Folder
-        AppDataFolderX.AppDataFolder = Folder
+        MyBase.New("sqdbtest")
     End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Try
-            IO.Directory.Delete(Folder, True)
-        Catch ex As IO.IOException
-        End Try
-    End Sub
-
-    ' The texts of the windows RunJob closed.
-    Private Shared ReadOnly Shown As New List(Of String)
-
-    ' Runs Job on an STA thread whose timer gives each window to Answer (True when it handled it;
-    ' in-progress windows are left alone); any other window is closed. The closed names are returned.
-    Private Shared Function RunJob(ByVal Job As Action, ByVal Answer As Func(Of Form, Boolean)) As List(Of String)
-        Dim Closed As New List(Of String)
-        Shown.Clear()
-        Dim Failure As Exception = Nothing
-        Dim Worker As New Threading.Thread(
-            Sub()
-                Dim Watch As New Timer With {.Interval = 150}
-                AddHandler Watch.Tick, Sub()
-                                           For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                               If F.Name.StartsWith("frmInProgress") OrElse Answer(F) Then Continue For
-                                               Closed.Add(F.Name) : Shown.Add(String.Join(vbLf, AllControls(F).Select(Function(C) C.Text)))
-                                               F.Close()
-                                           Next
-                                       End Sub
-                Watch.Start()
-                Try
-                    Csds2X.ListDatabase = New clsListDatabase
-                    Csds2X.ListDatabase.DatabaseOpen(0)
-                    Job()
-                Catch ex As Exception
-                    Failure = ex
-                End Try
-                Watch.Stop()
-                GC.Collect()
-                GC.WaitForPendingFinalizers()
-            End Sub)
-        Worker.SetApartmentState(Threading.ApartmentState.STA)
-        Worker.IsBackground = True
-        Worker.Start()
-        Assert.True(Worker.Join(90000), "the job did not return")
-        Assert.Null(Failure)
-        Return Closed
-    End Function
-
-    Private Shared Function AllControls(ByVal C As Control) As IEnumerable(Of Control)
-        Return C.Controls.Cast(Of Control).SelectMany(Function(X) {X}.Concat(AllControls(X)))
-    End Function
-
-    ' Answers an open or save file dialog with Pathname: typed as the file name, then Open/Save.
-    Private Shared Function AnswerFileDialog(ByVal F As Form, ByVal Pathname As String) As Boolean
-        If Not F.GetType().FullName.StartsWith("System.Windows.Forms.CommonDialog") OrElse Not F.Visible Then Return False
-        Dim Ctls = AllControls(F).ToList()
-        Ctls.OfType(Of ComboBox).First(Function(C) C.GetType() Is GetType(ComboBox) AndAlso C.DropDownStyle <> ComboBoxStyle.DropDownList).Text = Pathname
-        F.BeginInvoke(New Action(Sub() Ctls.OfType(Of Button).First(Function(B) B.Text = "Open" OrElse B.Text = "Save").PerformClick()))
-        Return True
-    End Function
 
     ' Chooses the next of Names in the getin/getout database window and presses OK.
     Private Shared Function AnswerSqdbSelect(ByVal F As Form, ByVal Names As Queue(Of String)) As Boolean
@@ -176,24 +112,9 @@ Public Class SquareDatabaseTests
 
     ' A sequence database QTEST holding one sequence a text (on the thread that runs the job).
     Private Shared Sub MakeSeqDatabase(ByVal ParamArray Texts() As String)
-        Csds2X.SeqDatabaseList = New clsSeqDatabaseList
-        Csds2X.SeqPrintList = New clsPrintList
-        Csds2X.SeqPrintList.Init(8)
-        Csds2X.SeqPrintList.OpenIt(IO.Path.Combine(CSDS1.SeqFolder, "PrintList.dat"))
-        Dim Ier As SeqIoRoutX.EnumSeqIoError
-        SeqDbRoutX.SeqDatabaseCreate2("qtest", "Test sequences", Ier, 1)
-        Assert.Equal(SeqIoRoutX.EnumSeqIoError.SUCCESS, Ier)
-        Csds2X.SeqDatabaseList.Refresh()
+        OpenSeqLists()
         CSDS1.DefaultSeqDatabaseName = "QTEST"
-        For Each Text As String In Texts
-            Dim SeqIndex As Integer
-            Dim ErrorFlag As Boolean
-            SEQEDITX.SeqEditCreateNewSequence("QTEST", SeqIndex, ErrorFlag)
-            Assert.False(ErrorFlag)
-            Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet("QTEST", SeqIndex, 1, Ier)
-            SeqRecordRoutX.SeqRecordInsertText(R, Text)
-            SeqIoRoutX.SeqDbDataRecPut("QTEST", SeqIndex, R)
-        Next
+        AddSeqDatabase("QTEST", Texts)
     End Sub
 
     ' Presses OK in the sequence chooser once it is shown.
@@ -218,64 +139,15 @@ Public Class SquareDatabaseTests
         Assert.Contains("HEADS SQUARE THRU 4" & vbLf & "   RIGHT AND LEFT THRU" & vbLf & "      PASS THRU" & vbLf & "   SWING THRU" & vbLf & "      BOYS RUN", Shown(1))
     End Sub
 
-    ' Presses OK in the sequence database chooser once it is shown.
-    Private Shared Function AnswerSeqDbSelect(ByVal F As Form) As Boolean
-        Dim S As frmSeqSelectDb = TryCast(F, frmSeqSelectDb)
-        If S Is Nothing OrElse Not S.Visible Then Return S IsNot Nothing
-        S.BeginInvoke(New Action(Sub() S.cmdOK.PerformClick()))
-        Return True
-    End Function
-
-    ' A snapshot record (as ADDREC2X makes one): the call Handle takes each dancer of Bef to its
-    ' place (same couple and sex) in Aft.
-    Private Shared Function SnapRecord(ByVal Handle As Short, ByVal Bef As DatabaseCsdsX.StateDataRecord, ByVal Aft As DatabaseCsdsX.StateDataRecord) As DatabaseCsdsX.SnapshotRecord
-        Dim SD As New DatabaseCsdsX.SnapDataRecord
-        SD.Initialize()
-        XYZTOXYZX.StateDataToSnapData(Bef, SD)
-        For J As Integer = 1 To Bef.NDancer
-            For K As Integer = 1 To Aft.NDancer
-                If Aft.Couple(K) <> Bef.Couple(J) OrElse Aft.Sex(K) <> Bef.Sex(J) Then Continue For
-                SD.AftX(J) = Aft.X(K) : SD.AftY(J) = Aft.Y(K) : SD.AftFacing(J) = Aft.Facing(K) : SD.AftActive(J) = True
-            Next K
-        Next J
-        Dim R As New DatabaseCsdsX.SnapshotRecord
-        R.Initialize()
-        R.Version = -510S : R.UnusedOne = "" : R.Tag = "" : R.TLM = ""
-        XYZTOXYZX.SnapRecInsertFields(R, SD)
-        XYZTOXYZX.SnapRecInsertHandleList(R, 1, New Short() {0, Handle})
-        Return R
-    End Function
-
     ' What the engine needs to execute swing thru from the squared set to the lines of perm 134545743
     ' and allemande left from there: the two calls in the list database (as its editor adds them),
     ' the parse database and two snapshots.
     Private Sub MakeCallsAndSnapshots()
-        MASTERX.MasterInit(0, MASTERX.EnumMasterWhoInd.LIST)
-        For Each C In {Tuple.Create(1121S, "Swing Thru"), Tuple.Create(1429S, "Allemande Left")}
-            Dim P As Integer = MASTERX.MasterGetNewPointer()
-            Dim L As New DatabaseCsdsX.ListDbRecord
-            L.Handle = C.Item1 : L.Text = C.Item2 : L.LevelStr = LEVROUTX.LevelLeftJustify("MS") : L.CallType = "N" : L.NDancer = 8
-            MASTERX.EditListDbMasterRec(P) = L
-            MASTERX.MasterInsert(P)
-        Next
-        Csds2X.ListDatabase.UpdateFromEdit()
-        MASTERX.MasterDeallocateSpace()
+        AddListCalls(Tuple.Create(1121S, "Swing Thru", "MS"), Tuple.Create(1429S, "Allemande Left", "MS"))
         PARSROUTX.ParseDatabaseOpen(0S)
-        For Each C In {Tuple.Create("SWING THRU", 1121S), Tuple.Create("ALLEMANDE LEFT", 1429S)}
-            Dim R As New PARSROUTX.ParseRecord
-            R.Initialize()
-            R.Text = C.Item1 : R.LenText = CShort(C.Item1.Length) : R.Unused = "" : R.HandleArray(1) = C.Item2
-            PARSROUTX.ParseRecordWriteByRecIndex(PARSROUTX.ParseDatabaseGetNRec() + 1, R)
-        Next
-        ' The formation table, as the getin/getout windows set it up.
-        SqdbDisplayRecordX.SqdbFormationInit()
-        Dim Er As Boolean
-        Dim Sq As DatabaseCsdsX.StateDataRecord = StateDataRoutinesX.StateDataSquareUp(8, 0, False, False, 0)
-        Dim Lines As DatabaseCsdsX.StateDataRecord = PERM2SQPX.PermNumberToStateData(134545743, Er)
+        AddParseCalls(Tuple.Create(1121S, "Swing Thru"), Tuple.Create(1429S, "Allemande Left"))
         MakeSnapDb()
-        SnapDbRout.SnapshotRecordWrite(2, SnapRecord(1121, Sq, Lines), 0)
-        SnapDbRout.SnapshotRecordWrite(3, SnapRecord(1429, Lines, Sq), 0)
-        SnapDbRout.SnapshotDatabaseNRec4 = 3
+        WriteSnapshots()
     End Sub
 
     <Fact> Public Sub AGetoutIsExtractedFromTheEndOfASequence()
