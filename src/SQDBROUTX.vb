@@ -82,7 +82,6 @@ Module SQDBROUTX
         FormNumber = -1
 
         Try
-            If String.IsNullOrEmpty(SqdbDisplayRecordX.SqdbFormationName(1)) Then SqdbDisplayRecordX.SqdbFormationInit()
             WorkStateData = CopyOfStateDataRecord(PassedStateData)
 
             ' A 16-dancer record is read as its first eight dancers, and any other count besides 8

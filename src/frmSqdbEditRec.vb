@@ -29,7 +29,6 @@ Partial Class frmSqdbEditRec
         Dim I As Integer
         Try
             Me.Text = If((OptionMask And 1) <> 0, "Add Record - ", "Edit Record - ") & DatabaseName & If(RecIndex4 > 0, " #" & CStr(RecIndex4), "")
-            If String.IsNullOrEmpty(SqdbDisplayRecordX.SqdbFormationName(1)) Then SqdbDisplayRecordX.SqdbFormationInit()
             comboFormation.Items.Clear()
             For I = 1 To SqdbDisplayRecordX.SQDB_N_FORMATION
                 ComboBoxRoutX.ComboBoxAddItem(comboFormation, SqdbDisplayRecordX.SqdbFormationName(I), I)

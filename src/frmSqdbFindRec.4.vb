@@ -38,7 +38,6 @@ Partial Friend Class frmSqdbFindRec
                 lblSpot(I) = New Label With {.Name = PREFIX_LBL_SPOT & I, .Text = "ACEY".Substring(I, 1), .AutoSize = True, .Visible = False}
                 TabPage0.Controls.Add(lblSpot(I))
             Next I
-            If String.IsNullOrEmpty(SqdbDisplayRecordX.SqdbFormationName(1)) Then SqdbDisplayRecordX.SqdbFormationInit()
             comboFormation.Items.Clear()
             For I As Integer = 1 To SqdbDisplayRecordX.SQDB_N_FORMATION
                 ComboBoxRoutX.ComboBoxAddItem(comboFormation, SqdbDisplayRecordX.SqdbFormationName(I), I)

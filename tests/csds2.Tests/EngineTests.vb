@@ -125,6 +125,7 @@ Public Class EngineTests
                 Try
                     Csds2X.ListDatabase = New clsListDatabase
                     Csds2X.ListDatabase.DatabaseOpen(0)
+                    SqdbDisplayRecordX.SqdbFormationInit() ' the formation table, as the start makes it
                     Job(Folder)
                 Catch ex As Exception
                     Failure = ex
