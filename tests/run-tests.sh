@@ -13,13 +13,14 @@ classes=$(grep -l "<Fact" tests/csds2.Tests/*.vb | xargs grep -hoE "^Public Clas
 passed=0; failed=0; n=100
 for c in $classes; do
   out=$(mktemp)
-  # A display of its own for each class; a class whose X server could not be reached runs again.
+  # A display of its own for each class; a class whose X server could not be reached, or whose
+  # process gave no result (Mono can hang on exit after the tests finished), runs again.
   for try in 1 2; do
     n=$((n + 1)); home=$(mktemp -d)
     HOME="$home" MONO_IOMAP=all timeout 300 xvfb-run -n $n -s "-screen 0 1280x1024x24" \
       mono "$runner" "$dll" -parallel none -class "csds2.Tests.$c" > "$out" 2>&1
     rc=$?
-    grep -qE "Could not open display|Xvfb failed" "$out" || break
+    grep -qE "Could not open display|Xvfb failed" "$out" || ! grep -qE "Total: [0-9]+, Errors" "$out" || break
   done
   line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" "$out" | tail -1)
   if [ -z "$line" ]; then
