@@ -128,15 +128,56 @@ Partial Module MusicX
     End Sub
 
     ''' <summary>
-    ''' The cue sheet or lyrics reference stored in a music record, as the player shows it:
-    ''' "" when there is none.
+    ''' The file of the cue sheet or lyrics stored in a music record ("" when there is none). A
+    ''' record of the program's databases ("SD: id" square dance cue sheet, "RD: id" round dance
+    ''' cue sheet, "LY: id" lyrics) is written to a temporary file in the chosen style (RTF or
+    ''' HTML), as MusicDocumentView does; a stored file name, or a record not found, is returned
+    ''' as stored.
     ''' </summary>
     Public Function GetCueSheetPathname(ByVal StoredPathname As String) As String
-        Return If(StoredPathname, "").Trim
+        Dim P As String = If(StoredPathname, "").Trim
+        Try
+            Dim Ok As Boolean, OutPathname As String = ""
+            If P.StartsWith("SD:", StringComparison.OrdinalIgnoreCase) Then
+                Dim Found As Boolean
+                Dim CsRec As DatabaseCsdsX.CueSheetRecord = CueSheetDatabase.RecFromPathname(P, Found)
+                If Found Then CueSheetsX.CueSheetCreateFile(CsRec, Ok, If(CSDS1.CueSheetsUseRtfFlag, CueSheetsX.CUESHEET_TYPE_RTF, CueSheetsX.CUESHEET_TYPE_HTML), OutPathname, 1)
+            ElseIf P.StartsWith("RD:", StringComparison.OrdinalIgnoreCase) Then
+                Dim CsText As String = "", CsFolder As String = ""
+                RoundCueRoutX.RoundCueGenerateCueSheetStandalone(MeReferenceId(P), Ok, CsText, CsFolder, OutPathname, MeReferenceTitle(P))
+            End If
+            If Ok Then Return OutPathname
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+        Return P
     End Function
 
     Public Function GetLyricsPathname(ByVal StoredPathname As String) As String
-        Return If(StoredPathname, "").Trim
+        Dim P As String = If(StoredPathname, "").Trim
+        Try
+            If P.StartsWith("LY:", StringComparison.OrdinalIgnoreCase) Then
+                Dim LyricsRec As LyricsRecord = LyricsDatabase.GetRecByLyricsId(MeReferenceId(P))
+                If LyricsRec.LyricsId > 0 Then
+                    Dim ErrorFlag As Boolean, OutPathname As String = ""
+                    LyricsX.LyricsCreateFile(LyricsRec, If(CSDS1.CueSheetsUseRtfFlag, 1, 2), CSDS1.LyricsFolder, ErrorFlag, OutPathname, 1)
+                    If Not ErrorFlag AndAlso OutPathname.Length > 0 Then Return OutPathname
+                End If
+            End If
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+        Return P
+    End Function
+
+    ' "RD: 2   (Cha Cha Sunrise)": the id 2 and the title Cha Cha Sunrise.
+    Private Function MeReferenceId(ByVal Reference As String) As Integer
+        Return CInt(Val(RemoveParenX.RemoveParentheses(Mid(Reference, 4), RemoveParenX.ParenType.NORMAL).Trim))
+    End Function
+
+    Private Function MeReferenceTitle(ByVal Reference As String) As String
+        Dim I As Integer = Reference.IndexOf("("c)
+        Return If(I < 0, "", Reference.Substring(I + 1).TrimEnd(")"c).Trim)
     End Function
 
     Private ReadOnly PropertiesFields() As String = {"Title", "Label", "LabelNum", "Artist", "Album", "Track", "OriginalPerformer", _

@@ -167,6 +167,27 @@ Partial Friend Class clsMusicDatabase
         Return R
     End Function
 
+    ''' <summary>
+    ''' Adds a play of the music item now, at DanceName ("" when no dance is open).
+    ''' </summary>
+    Public Sub MusicCompositeHistoryAdd(ByVal MusicUniqueId As Integer, ByVal DanceName As String)
+        Dim Rs As DAO.Recordset = Nothing
+        Try
+            Dim Failed As Boolean
+            Rs = DatabaseRout2X.RecordsetOpenTable(dbs, TABLE_COMPOSITE_HISTORY, Failed)
+            If Failed Then Exit Sub
+            Rs.AddNew()
+            DatabaseRoutX.RsUpdate_Int32(Rs, COMPOSITE_HISTORY_MUSIC_UNIQUE_ID, MusicUniqueId)
+            DatabaseRoutX.RsUpdate_Date(Rs, COMPOSITE_HISTORY_LAST_PLAYED, Now)
+            DatabaseRoutX.RsUpdate_Text(Rs, COMPOSITE_HISTORY_DANCE_NAME, DanceName)
+            Rs.Update()
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+        MusicCompositeHistoryScanEnd(Rs)
+        If MusicCompositeHistoryLoadedFlag Then FormMusicCompositeHistory.LoadData(-1, 0)
+    End Sub
+
     Public Function MusicCompositeHistoryGetNRec() As Integer
         Return DatabaseRout2X.DbTableRecordCount(dbs, TABLE_COMPOSITE_HISTORY, COMPOSITE_HISTORY_COMPOSITE_HISTORY_ID, "")
     End Function

@@ -1,6 +1,6 @@
 ''' <summary>
-''' The music played at one dance (DanceName): the plays of the composite history for that
-''' dance, most recent first, with the commands to load and listen.
+''' The music played at one dance (DanceName): the music history of the dance file, most
+''' recent first, with the commands to load and listen.
 ''' </summary>
 Partial Public Class frmMusicDanceHistory
 
@@ -57,30 +57,23 @@ Partial Public Class frmMusicDanceHistory
         Try
             If SelectId < 0 Then SelectId = XtraGridGetUniqueIdOfFocusedRow(GridControl1)
             XtraGridPopulateBefore(GridControl1, GridDataTable)
-            Dim Rs As DAO.Recordset = MusicDatabase.MusicCompositeHistoryScanBegin()
-            If Rs IsNot Nothing Then
-                Do Until Rs.EOF
-                    Dim H As DatabaseCsdsX.MusicCompositeHistoryRecord = MusicDatabase.MusicCompositeHistoryRecordsetRead(Rs)
-                    If StrComp(If(H.DanceName, "").Trim, DanceName.Trim, CompareMethod.Text) = 0 Then
-                        Dim Found As Boolean
-                        Dim M As DatabaseCsdsX.MusicRecord = MusicDatabase.RecordReadByUniqueId(H.MusicUniqueId, Found, 64)
-                        Dim Row As DataRow = GridDataTable.NewRow
-                        Row(FIELDNAME_UNIQUE_ID) = H.CompositeHistoryId
-                        Row(FIELDNAME_MUSIC_UNIQUE_ID) = H.MusicUniqueId
-                        Row(FIELDNAME_PLAYED) = H.TimeLastPlayed
-                        Row(FIELDNAME_TITLE) = H.Title
-                        Row(FIELDNAME_LABEL) = MusicLabels.IdToLabelName(H.LabelId, 4)
-                        Row(FIELDNAME_LABEL_NUMBER) = MusicX.PadLabelNumber(H.LabelNumber)
-                        If Found Then
-                            Row(FIELDNAME_RATING) = PhaseRatingRhythmX.RatingToFancyStr(M.Rating, 6)
-                            Row(FIELDNAME_FLAGS) = MusicFlags.BitValueToStr(M, 0)
-                        End If
-                        GridDataTable.Rows.Add(Row)
-                    End If
-                    Rs.MoveNext()
-                Loop
-                MusicDatabase.MusicCompositeHistoryScanEnd(Rs)
-            End If
+            Dim Plays() As DanceInfoRout.DanceMusicItem = DanceInfoRout.DanceMusicHistoryRead(DanceName)
+            For I As Integer = 1 To Plays.Length - 1
+                Dim Found As Boolean
+                Dim M As DatabaseCsdsX.MusicRecord = MusicDatabase.RecordReadByUniqueId(Plays(I).MusicId, Found, 64)
+                Dim Row As DataRow = GridDataTable.NewRow
+                Row(FIELDNAME_UNIQUE_ID) = Plays(I).MusicHistoryId
+                Row(FIELDNAME_MUSIC_UNIQUE_ID) = Plays(I).MusicId
+                Row(FIELDNAME_PLAYED) = Plays(I).TimePlayed
+                If Found Then
+                    Row(FIELDNAME_TITLE) = M.Title
+                    Row(FIELDNAME_LABEL) = MusicLabels.IdToLabelName(M.LabelId, 4)
+                    Row(FIELDNAME_LABEL_NUMBER) = MusicX.PadLabelNumber(M.LabelNumber)
+                    Row(FIELDNAME_RATING) = PhaseRatingRhythmX.RatingToFancyStr(M.Rating, 6)
+                    Row(FIELDNAME_FLAGS) = MusicFlags.BitValueToStr(M, 0)
+                End If
+                GridDataTable.Rows.Add(Row)
+            Next
             XtraGridPopulateAfter(GridControl1, GridDataTable)
             XtraGridSortByColumn(GridControl1, FIELDNAME_PLAYED, XtraGridRout1X.XtraGridSort.Descending, True)
             If SelectId > 0 Then XtraGridSetRowFocusByUniqueId(GridControl1, SelectId)

@@ -194,13 +194,13 @@ Partial Public Class frmMusicDanceHistory
     End Sub
 
     ''' <summary>
-    ''' The selected plays leave the composite history (the music items stay).
+    ''' The selected plays leave the dance's music history (the music items stay).
     ''' </summary>
     Private Sub mnuRemoveItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuRemoveItem.Click, mnuRemoveItem2.Click
         Dim Ids() As Integer = XtraGridGetSelectedArrayUniqueId(GridControl1, FIELDNAME_UNIQUE_ID)
         If Ids.Length <= 1 Then Exit Sub
         If Not MyMsgBox2X.ConfirmDelete(PluralX.Plural(Ids.Length - 1, "play", 0) & " at " & DanceName & vbCrLf & vbCrLf & "Remove from the history?", MyMsgBox2X.MMB2.MUSIC, 512, "History", 0, "Remove") Then Exit Sub
-        MusicDatabase.MusicCompositeHistoryRemoveSeveralItems(Ids)
+        DanceInfoRout.DanceMusicHistoryRemoveByArray(DanceName, Ids)
         LoadData(-1, 0)
     End Sub
 

@@ -265,7 +265,8 @@ Partial Friend Class frmMusicPlayer
     ''' <summary>
     ''' Every tick: shows the position, loops back at the loop end while the automatic loop is on,
     ''' pauses at the end marker when playing between markers, adds the item to the music
-    ''' history once it has played long enough, and shows the player state.
+    ''' history and the composite history (and to the music history of the dance open in the
+    ''' dance view) once it has played long enough, and shows the player state.
     ''' </summary>
     Private Sub TimerScrollUpdate_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerScrollUpdate.Tick
         If CSDS1.MusicSemaphoreNoPeriodic > 0 OrElse UnloadIpFlag Then Exit Sub
@@ -290,6 +291,9 @@ Partial Friend Class frmMusicPlayer
                 If NotAddedToHistoryListMsPlayed >= NeedMs AndAlso MusicLoadedFromDatabaseFlag Then
                     NotAddedToHistoryListFlag = False
                     MusicHistory.AddItem(CSDS1.MusicToLoadRec.UniqueId, True)
+                    Dim DanceName As String = If(DanceViewLoadedFlag, CSDS1.DvDanceName, "")
+                    MusicDatabase.MusicCompositeHistoryAdd(CSDS1.MusicToLoadRec.UniqueId, DanceName)
+                    If DanceName <> "" Then DanceInfoRout.DanceMusicHistoryAdd(DanceName, CSDS1.MusicToLoadRec.UniqueId, False)
                 End If
             End If
             If TrackPosIsBeingScrolledFlag = False Then
@@ -547,6 +551,13 @@ Partial Friend Class frmMusicPlayer
     Public Sub UpdateModifiedParameters(ByRef CancelFlag As Boolean)
         CancelFlag = False
         Try
+            ' Each play sets tempo, pitch and balance again (ControlPauseOrPlay), which marks them
+            ' changed; a value that is still the one loaded from the record is no change.
+            With SaveMusicToLoadRec
+                If hscrlTempo.Value = If(.DeltaTempo >= 50 AndAlso .DeltaTempo <= 150, .DeltaTempo, 100) Then ModifiedTempoFlag = False
+                If SoundPitch = .Pitch Then ModifiedPitchFlag = False
+                If Not .UseBalancePreset OrElse SoundBalance = .BalancePreset Then ModifiedBalanceFlag = False
+            End With
             If MusicLoadedFromDatabaseFlag = False OrElse MeAnyModified() = False Then Exit Sub
             If CSDS1.MusicEditDatabaseIsActiveFlag Then Exit Sub
             Dim Ans As MsgBoxResult = MyMsgBox2X.MyMsgBox2Owner(Me, MusicX.MpSound.Title & vbCrLf & vbCrLf & _
