@@ -130,9 +130,9 @@ Partial Module MusicX
     ''' <summary>
     ''' The file of the cue sheet or lyrics stored in a music record ("" when there is none). A
     ''' record of the program's databases ("SD: id" square dance cue sheet, "RD: id" round dance
-    ''' cue sheet, "LY: id" lyrics) is written to a temporary file in the chosen style (RTF or
-    ''' HTML), as MusicDocumentView does; a stored file name, or a record not found, is returned
-    ''' as stored.
+    ''' cue sheet, "LY: id" lyrics) is written to a temporary file, as MusicDocumentView does (a
+    ''' square cue sheet in the chosen style, RTF or HTML; lyrics as RTF); a stored file name, or a
+    ''' record not found, is returned as stored.
     ''' </summary>
     Public Function GetCueSheetPathname(ByVal StoredPathname As String) As String
         Dim P As String = If(StoredPathname, "").Trim
@@ -160,7 +160,7 @@ Partial Module MusicX
                 Dim LyricsRec As LyricsRecord = LyricsDatabase.GetRecByLyricsId(MeReferenceId(P))
                 If LyricsRec.LyricsId > 0 Then
                     Dim ErrorFlag As Boolean, OutPathname As String = ""
-                    LyricsX.LyricsCreateFile(LyricsRec, If(CSDS1.CueSheetsUseRtfFlag, 1, 2), CSDS1.LyricsFolder, ErrorFlag, OutPathname, 1)
+                    LyricsX.LyricsCreateFile(LyricsRec, 1, CSDS1.LyricsFolder, ErrorFlag, OutPathname, 1)
                     If Not ErrorFlag AndAlso OutPathname.Length > 0 Then Return OutPathname
                 End If
             End If

@@ -185,6 +185,31 @@ Public Class CueSheetsAndLyricsTests
         Assert.Equal("", Title)
     End Sub
 
+    ' D1's cue sheet and lyrics frames: the references a music item stores ("LY: id", "RD: id") are
+    ' written to files holding the lyrics and the round cue sheet, which the dance view loads; a
+    ' file name, or lyrics not found, stay as stored.
+    <Fact> Public Sub TheLyricsAndRoundCueSheetOfAMusicItemBecomeFiles()
+        Dim Ly As New DatabaseCsdsX.LyricsRecord
+        Ly.Title = "Country Roads" : Ly.Text = "Almost heaven" & vbCrLf & "Blue Ridge Mountains" : Ly.RecordedBy = "J. Denver"
+        Ly.LyricsYear = 1971 : Ly.Comments = "" : Ly.LyricsBy = "" : Ly.ComposedBy = "" : Ly.Links = "" : Ly.MusicIdList = ""
+        Csds2X.LyricsDatabase.PutRec(Ly)
+        RoundCueRoutX.RoundCueDatabaseVerify()
+        Dim Failed As Boolean
+        Dim Dbs As DAO.Database = DatabaseRout2X.MdbDatabaseOpen(RoundCueRoutX.RoundCueDatabasePathname(), Failed)
+        Dim Rs As DAO.Recordset = DatabaseRout2X.RecordsetOpenSql(Dbs, "SELECT * FROM RoundsTable", Failed)
+        Rs.AddNew()
+        DatabaseRoutX.RsUpdate_Text(Rs, "Title", "Cha Cha Sunrise")
+        DatabaseRoutX.RsUpdate_Text(Rs, "CueSheet", "INTRO: WAIT 1 MEAS" & vbCrLf & "PART A: BASIC; NEW YORKER")
+        Rs.Update()
+        DatabaseRout2X.RecordsetClose(Rs)
+        Dim RdId As Integer = DatabaseRout2X.DbLastAutoIncrementValue(Dbs, "RoundsTable", "RoundsId")
+        DatabaseRout2X.MdbDatabaseClose(Dbs)
+        Assert.Contains("Blue Ridge Mountains", IO.File.ReadAllText(MusicX.GetLyricsPathname("LY: " & Ly.LyricsId & "   (Country Roads)")))
+        Assert.Contains("PART A: BASIC; NEW YORKER", IO.File.ReadAllText(MusicX.GetCueSheetPathname("RD: " & RdId & "   (Cha Cha Sunrise)")))
+        Assert.Equal("LY: 99", MusicX.GetLyricsPathname("LY: 99 "))
+        Assert.Equal("/music/cues/song.txt", MusicX.GetCueSheetPathname(" /music/cues/song.txt"))
+    End Sub
+
     ' Runs Work on an STA thread with a message loop of its own (the windows' timers need one).
     ' A message box that opens meanwhile is closed, as a user would; none may report an exception.
     Private Shared Sub RunSta(ByVal Work As Action)

@@ -869,37 +869,54 @@ Public Class DanceAndDateJobsTests
         Assert.DoesNotContain("Old hall", Listing)
     End Sub
 
-    ' D8: Dance | Dance music history: the music played at the default dance, not at others.
+    ' D8: Dance | Dance music history: two items played in the music player with the dance open in the
+    ' dance view are the dance's music history, and stand in Music | Composite history list (M6) with
+    ' the dance's name.
     <Fact> Public Sub TheDanceMusicHistoryListsThePlaysOfTheDance()
-        Dim Rows As New List(Of String)
+        Dim Ids As New List(Of String), Rows As New List(Of String), Composite As New List(Of String)
+        Dim Played As Boolean = False
         RunJob(Sub(Main)
-                   Dim Failed As Boolean
-                   Dim Dbs As DAO.Database = DatabaseRout2X.MdbDatabaseOpen(IO.Path.Combine(CSDS1.MdbFolder, "Music.mdb"), Failed)
-                   Dim Rs As DAO.Recordset = DatabaseRout2X.RecordsetOpenTable(Dbs, "NewHistory", Failed, 0)
-                   For Each P In {Tuple.Create(5, "CLUB"), Tuple.Create(6, "SAT"), Tuple.Create(7, "club")}
-                       Rs.AddNew()
-                       DatabaseRoutX.RsUpdate_Int32(Rs, "MusicId", P.Item1)
-                       DatabaseRoutX.RsUpdate_Date(Rs, "LastPlayed", New Date(2026, 3, P.Item1), 0)
-                       DatabaseRoutX.RsUpdate_Text(Rs, "DanceName", P.Item2)
-                       Rs.Update()
-                   Next
-                   DatabaseRout2X.RecordsetClose(Rs)
-                   DatabaseRout2X.MdbDatabaseClose(Dbs)
                    MakeDance("Club night")
                    CSDS1.DefaultDanceName = "CLUB"
+                   Main.mnuDanceView.PerformClick()
+                   For Each Title As String In {"First Song", "Second Song"}
+                       Dim Rec As DatabaseCsdsX.MusicRecord = Nothing, Ok As Boolean
+                       MusicX.MusicInitializeMusicRec(Rec)
+                       Rec.MusicPathname = MusicRulesTests.MakeMp3(Title) : Rec.Title = Title
+                       Csds2X.MusicDatabase.AddNewItem(Rec, Ok, 0)
+                       Dim Id As Integer = Csds2X.MusicDatabase.UniqueIdFromMusicPathname(Rec.MusicPathname)
+                       Ids.Add(CStr(Id))
+                       MusicX.MusicPlayerLoad(MusicX.MUSIC_PLAYER_SHOW)
+                       MusicX.MusicLoadFromUniqueId(Id, 0)
+                       MusicX.MusicPlayerControl(MusicX.Mpc.PLAY)
+                       Dim Until As Date = Now.AddSeconds(1.5)
+                       Do While Now < Until
+                           Application.DoEvents()
+                           Threading.Thread.Sleep(20)
+                       Loop
+                       MusicX.MusicPlayerControl(MusicX.Mpc.STOP_AND_REWIND)
+                   Next
+                   Played = True
                    Main.DanceMusicHistoryToolStripMenuItem.PerformClick()
+                   Main.mnuMusicCompositeHistoryList.PerformClick()
                End Sub,
             Function(F)
+                If TypeOf F Is frmDanceView OrElse TypeOf F Is frmMusicPlayer Then Return Not Played
                 Dim H As frmMusicDanceHistory = TryCast(F, frmMusicDanceHistory)
-                If H Is Nothing Then Return False
-                If H.GridView1.RowCount = 0 Then Return True
-                For R As Integer = 0 To H.GridView1.RowCount - 1
-                    Rows.Add(H.GridView1.GetRowCellValue(R, "MusicUniqueId").ToString)
+                Dim C As frmMusicCompositeHistory = TryCast(F, frmMusicCompositeHistory)
+                Dim View As DevExpress.XtraGrid.Views.Grid.GridView = If(H IsNot Nothing, H.GridView1, If(C IsNot Nothing, C.GridView1, Nothing))
+                If View Is Nothing Then Return False
+                If View.RowCount = 0 Then Return True
+                For R As Integer = 0 To View.RowCount - 1
+                    Dim Id As String = View.GetRowCellValue(R, "MusicUniqueId").ToString
+                    If H IsNot Nothing Then Rows.Add(Id) Else Composite.Add(Id & " " & View.GetRowCellValue(R, "DanceName").ToString)
                 Next
                 Return False
             End Function)
-        Rows.Sort()
-        Assert.Equal(New String() {"5", "7"}, Rows.ToArray) ' the dance's name in any case
+        Ids.Sort() : Rows.Sort() : Composite.Sort()
+        Assert.Equal(2, DanceInfoRout.DanceMusicHistoryCount("CLUB"))
+        Assert.Equal(Ids.ToArray, Rows.ToArray)
+        Assert.Equal(Ids.Select(Function(Id) Id & " CLUB").ToArray, Composite.ToArray)
     End Sub
 
 End Class

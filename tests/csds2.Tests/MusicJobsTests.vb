@@ -112,6 +112,9 @@ Public Class MusicJobsTests
         MusicX.MusicPlayerControl(MusicX.Mpc.PAUSE_OR_PLAY)
         Pump(200)
         Assert.Equal(CSDS1.EnumMusicPlayerState.PAUSED, CSDS1.MusicPlayerState)
+        Dim Cancel As Boolean                                       ' other music to load: a play changed no setting
+        Assert.Empty(Answering(Sub() MusicX.MusicUpdateModifiedParameters(Cancel), Function(F) TypeOf F Is frmMyMsgBox2 AndAlso Press(F, "No")))
+        Assert.False(Cancel)
     End Sub
 
     <Fact> Public Sub TheAutomaticLoopKeepsThePlayerInsideTheLoop()
@@ -142,6 +145,33 @@ Public Class MusicJobsTests
         Csds2X.MusicQueue.AddItem(Id, Ok, 0S)
         Assert.True(Ok)
         Assert.Equal(NQueue + 1, Csds2X.MusicQueue.NRec)
+    End Sub
+
+    ' M8: Music > Special events: Add... puts the items chosen from the music database into the list;
+    ' one of them loads into the player.
+    <Fact> Public Sub ItemsAddedToTheSpecialEventsAreListedAndOneLoads()
+        Dim Rec As DatabaseCsdsX.MusicRecord = Nothing, Ok As Boolean
+        MusicX.MusicInitializeMusicRec(Rec)
+        Rec.MusicPathname = MusicRulesTests.MakeMp3("Birthday Song") : Rec.Title = "Birthday Song"
+        Csds2X.MusicDatabase.AddNewItem(Rec, Ok, 0)
+        Dim Id2 As Integer = Csds2X.MusicDatabase.UniqueIdFromMusicPathname(Rec.MusicPathname)
+        MusicX.MusicSpecialEventsShow()
+        Dim W As frmMusicSpecialEvents = Csds2X.FormMusicSpecialEvents
+        Answering(Sub() W.cmdAdd.PerformClick(),
+                  Function(F)
+                      Dim S As frmMusicDbSelectItem = TryCast(F, frmMusicDbSelectItem)
+                      If S Is Nothing OrElse S.GridView1.RowCount = 0 Then Return False
+                      XtraGridRout1X.XtraGridSelectByArrayUniqueId(S.GridControl1, {0, Id, Id2}, 1, 1, -1)
+                      Return Press(S, "OK")
+                  End Function)
+        Assert.Equal({"Birthday Song", "Jobs Song"}, W.lvItems.Items.Cast(Of ListViewItem).Select(Function(X) X.Text).OrderBy(Function(X) X).ToArray)
+        Assert.Equal(" 2 items", W.lblCount.Text)
+        MusicX.MusicPlayerLoad(MusicX.MUSIC_PLAYER_SHOW)
+        W.lvItems.Items.Cast(Of ListViewItem).First(Function(X) X.Text = "Birthday Song").Selected = True
+        W.cmdLoad.PerformClick()
+        Assert.Equal(Id2, MusicX.MpSound.UniqueId)
+        Assert.Equal(2, Csds2X.MusicSpecialEvents.NRec)            ' a special event stays in its list
+        W.Close()
     End Sub
 
     <Fact> Public Sub AnEditedItemReadsBack()
