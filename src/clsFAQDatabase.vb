@@ -545,6 +545,8 @@ Public Class clsFaqDatabase
         Catch ex As Exception
             ExceptionMessage(ex, "")
         End Try
+        ' A run that stopped early still closes its progress window.
+        If cip IsNot Nothing Then cip.EndForm()
 
         CurlyInProgressFlag = False
     End Sub

@@ -488,14 +488,24 @@ Partial Friend Class frmCueSheetDatabase
         LoadDataBegin()
     End Sub
 
-    ''' <summary>Updates every cue sheet that came from the web, then reloads the grid.</summary>
+    ''' <summary>
+    ''' Updates every cue sheet that came from the web and adds those of the web's list
+    ''' ("Count;WebRecordId,Modified;...") not held here, then reloads the grid.
+    ''' </summary>
     Private Sub MeAutoUpdateFromWeb()
         Dim Ids As New List(Of Integer)
+        Dim ErrorFlag As Boolean
         Try
             If Not WebMiscRout.GotInternetConnection("CueSheet.AutoUpdateFromWeb", True) Then Exit Sub
             For Each Row As DataRow In GridDataTable.Rows
                 If CInt(Row(FIELDNAME_WEB_RECORD_ID)) > 0 Then Ids.Add(CInt(Row(FIELDNAME_WEB_RECORD_ID)))
             Next Row
+            Dim WebList As String = WebMiscRout.GetUrlContentsText(HTTP_CEDERNET & "recorddb/csds_get_cuesheet_info.php", ErrorFlag, 0, 100, "", "")
+            If ErrorFlag Then Exit Sub
+            For Each Item As String In WebList.Split(";"c).Skip(1)
+                Dim Id As Integer = NetMisc.ValInt32(Item)
+                If Id > 0 AndAlso Not Ids.Contains(Id) Then Ids.Add(Id)
+            Next Item
             UpdateIpFlag = True
             With InProgressControl1
                 .IpMessage = "Auto update from web..."

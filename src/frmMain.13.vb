@@ -175,6 +175,25 @@ Partial Friend Class frmMain
         End Try
     End Sub
 
+    ' The pages of the program's site named after the items: how to upgrade, the revision history.
+    Private Sub mnuHowToUpgrade_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHowToUpgrade.Click
+        Try
+            If Not GotInternetConnection("Main.HowToUpgrade", True) Then Exit Sub
+            ShellRoutX.ShellOpenUrl("https://www.csds2.example/how-to-upgrade.html")
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    Private Sub mnuWebChangeList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuWebChangeList.Click
+        Try
+            If Not GotInternetConnection("Main.WebChangeList", True) Then Exit Sub
+            ShellRoutX.ShellOpenUrl("https://www.csds2.example/revision-history.html")
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
     '--- Dance
 
     ' Opening the Dance menu brings its recent dances up to date.

@@ -7,12 +7,14 @@ by path (csds2/, choreodb/, faqdb/, helpdb/, admin2/, ...).
 
   python3 webserver.py STORE [PORT]     (default port 8018; FTP on PORT+1 when pyftpdlib is there)
 
-Store files: any file is served as is; <dir>/records/<id>.txt are the records of a web database
-(choreodb, faqdb, helpdb, ideas); contacts.txt holds "UserId<TAB>UserKey<TAB>Name" lines;
+Store files: any file is served as is (also a .php page the stand-in does not make itself);
+<dir>/records/<id>.txt are the records of a web database (choreodb, faqdb, helpdb, ideas);
+faqdb/sections.txt and categories.txt the FAQ's sections and categories; recorddb/cuesheets/<id>.txt
+the square cue sheets; recorddb/clips/ the uploaded music clips; contacts.txt holds "UserId<TAB>UserKey<TAB>Name" lines;
 admin2/pin.txt the web-SQL PIN, admin2/web.sqlite its database; ftpusers.txt "user<TAB>password".
 userinfo.mdb (the licence file) is never served or stored.
 """
-import cgi, datetime, html, os, re, sqlite3, sys, threading
+import base64, cgi, datetime, html, os, re, sqlite3, sys, threading
 from http.server import BaseHTTPRequestHandler, ThreadingHTTPServer
 from urllib.parse import urlsplit, parse_qs, unquote
 
@@ -130,15 +132,160 @@ def web_exec_sql(form):
         return 'FAIL - SQL'
 
 
+def mod_date(path, text):
+    """A record's change date: its #MODDATETIME field, else the file's time."""
+    return record_field(text, 'MODDATETIME') or stamp(path)
+
+
+def help_get_info():
+    """helpdb/csds_get_info.php: "LastId;ProgramId,UniqueId,DataType,ModDateTime,DoneFlag;..."."""
+    recs = records('helpdb')
+    out = [str(recs[-1][0] if recs else 0)]
+    for i, p in recs:
+        t = read(os.path.relpath(p, STORE))
+        out.append('%s,%d,%s,%s,%s' % (record_field(t, 'PROGRAMID') or '0', i, record_field(t, 'DATATYPE') or '0',
+                                       mod_date(p, t), record_field(t, 'DONEFLAG') or '0'))
+    return ';'.join(out) + ';'
+
+
+def help_write(uid, fields, blob):
+    body = ['#BEGIN#'] + ['#%s:%s#' % (k, v) for k, v in fields] + ['#B1#'] + blob.splitlines() + ['#B2#', '#END#']
+    p = store_path('helpdb/records/%d.txt' % uid)
+    os.makedirs(os.path.dirname(p), exist_ok=True)
+    with open(p, 'w', encoding='utf-8') as f:
+        f.write('\n'.join(body) + '\n')
+
+
+def help_new_id(q):
+    """new_unique_id.php: reserves the next id with an empty record of the program."""
+    with LOCK:
+        ids = [i for i, _ in records('helpdb')]
+        new = (ids[-1] if ids else 0) + 1
+        help_write(new, [('TITLE', ''), ('UNIQUEID', new), ('PROGRAMID', q.get('ProgramId', '0')), ('DATATYPE', 1), ('DONEFLAG', 0),
+                         ('MODDATETIME', datetime.datetime.now().strftime('%Y-%m-%d %H:%M:%S'))], '')
+    return str(new)
+
+
+def help_after_upload(q):
+    """update_after_upload.php: the uploaded Help<id>.blob and Help<id>.param become record <id>."""
+    uid = int(q.get('UniqueId', '0') or 0)
+    blob, param = read('helpdb/uploads/Help%d.blob' % uid), read('helpdb/uploads/Help%d.param' % uid)
+    if uid <= 0 or blob is None or param is None:
+        return 'FAIL - NOT UPLOADED'
+    f = dict(l.split('=', 1) for l in param.splitlines() if '=' in l)
+    blob = blob.replace("\\'", "'")
+    with LOCK:
+        help_write(uid, [('TITLE', f.get('Title', '').replace("\\'", "'")), ('UNIQUEID', uid), ('PROGRAMID', f.get('ProgramId', '0')),
+                         ('DATATYPE', f.get('DataType', '1')), ('IMAGEWIDTH', f.get('ImageWidth', '0')),
+                         ('IMAGEHEIGHT', f.get('ImageHeight', '0')), ('DONEFLAG', f.get('DoneFlag', '0')),
+                         ('MODDATETIME', f.get('ModDateTime', ''))], blob)
+    return 'SUCCESS %d' % uid
+
+
+def help_blob(text):
+    m = re.search(r'#B1#\r?\n(.*?)\r?\n?#B2#', text, re.S)
+    return m.group(1) if m else ''
+
+
+def faq_sec_and_cat():
+    """faqdb/csds_get_sec_and_cat.php: the sections and categories as INSERT lines ending in #EOL#.
+    faqdb/sections.txt holds "SectionId<TAB>Name<TAB>SortOrder", faqdb/categories.txt
+    "CategoryId<TAB>SectionId<TAB>Name<TAB>SortOrder"; an id a record names and no file lists is
+    given its number as name."""
+    def rows(name, width):
+        out = []
+        for line in (read('faqdb/' + name, '') or '').splitlines():
+            f = [x.strip() for x in line.split('\t')]
+            if f[0].isdigit():
+                out.append((f + [''] * width)[:width])
+        return out
+    sq = lambda v: "'" + v.replace("'", "''") + "'"
+    num = lambda v: str(int(v)) if v.strip().lstrip('-').isdigit() else '0'
+    secs, cats = rows('sections.txt', 3), rows('categories.txt', 4)
+    for _, p in records('faqdb'):
+        t = read(os.path.relpath(p, STORE))
+        s, c = record_field(t, 'SECTIONID'), record_field(t, 'CATEGORYID')
+        if s.isdigit() and s not in [r[0] for r in secs]:
+            secs.append([s, 'Section ' + s, s])
+        if c.isdigit() and c not in [r[0] for r in cats]:
+            cats.append([c, s if s.isdigit() else '0', 'Category ' + c, c])
+    lines = ['INSERT INTO FaqSection (SectionId, SectionName, SortOrder) VALUES (%s, %s, %s)' % (num(r[0]), sq(r[1]), num(r[2])) for r in secs]
+    lines += ['INSERT INTO FaqCategory (CategoryId, SectionId, CategoryName, SortOrder) VALUES (%s, %s, %s, %s)'
+              % (num(r[0]), num(r[1]), sq(r[2]), num(r[3])) for r in cats]
+    return ''.join(l + '#EOL#' for l in lines)
+
+
+def cuesheets():
+    """The square cue sheets of the web site: recorddb/cuesheets/<id>.txt, each the page
+    csds_get_cuesheet.php gives ("Field=Value" lines, then "#TEXT#" and the cue sheet)."""
+    d = store_path('recorddb/cuesheets')
+    ids = sorted(int(n[:-4]) for n in os.listdir(d) if re.fullmatch(r'\d+\.txt', n)) if os.path.isdir(d) else []
+    return [(i, os.path.join(d, '%d.txt' % i)) for i in ids]
+
+
+def cuesheet_field(text, name):
+    head = text.split('#TEXT#', 1)[0]
+    m = re.search(r'^\s*' + name + r'\s*=(.*)$', head, re.M | re.I)
+    return m.group(1).strip() if m else ''
+
+
+def clip_pathnames(q):
+    """pelsaza_get_clip_pathnames.php: the RecordList row of a label and number in admin2/web.sqlite
+    (the table the clip upload updates through web SQL)."""
+    try:
+        with LOCK, sqlite3.connect(store_path('admin2/web.sqlite')) as db:
+            r = db.execute('SELECT RecordId, ClipPathname1, ClipPathname2 FROM RecordList WHERE LabelId = ? AND Number = ?',
+                           (int(q.get('LabelId', '0') or 0), q.get('Number', ''))).fetchone()
+    except sqlite3.Error as e:
+        sys.stderr.write('clip_pathnames: %s\n' % e)
+        r = None
+    if r is None:
+        return ''
+    return '<RecordId>%s</RecordId><ClipPathname1>%s</ClipPathname1><ClipPathname2>%s</ClipPathname2>' % tuple('' if v is None else v for v in r)
+
+
 def php(rel, q):
     """Answers a PHP page from what the store holds; None when the page is unknown."""
     d, page = os.path.split(rel)
     app = d or page.split('_')[0]
+    qid = lambda k: int(q.get(k, '0') or 0) if (q.get(k, '0') or '0').isdigit() else 0
+    if app == 'helpdb':
+        if page == 'csds_get_info.php':
+            return help_get_info()
+        if page == 'new_unique_id.php':
+            return help_new_id(q)
+        if page == 'delete_unique_id.php':
+            p = store_path('helpdb/records/%d.txt' % qid('UniqueId'))
+            if not os.path.isfile(p):
+                return 'FAIL - NOT FOUND'
+            os.remove(p)
+            return 'SUCCESS'
+        if page == 'update_after_upload.php':
+            return help_after_upload(q)
+    if app == 'faqdb' and page == 'csds_get_sec_and_cat.php':
+        return faq_sec_and_cat()
+    if page == 'csds_get_cuesheet_info.php':
+        out = []
+        for i, p in cuesheets():
+            out.append('%d,%s' % (i, cuesheet_field(read(os.path.relpath(p, STORE)), 'Modified') or stamp(p)))
+        return ';'.join([str(len(out))] + out) + ';'
+    if page == 'csds_get_cuesheet.php':
+        return read('recorddb/cuesheets/%d.txt' % qid('RecordId'), 'FAIL - NOT FOUND')
+    if page == 'cuesheet_viewsingle.php':
+        t = read('recorddb/cuesheets/%d.txt' % qid('RecordId'))
+        return ('<html><body><h1>%s</h1><pre>%s</pre></body></html>' % (html.escape(cuesheet_field(t, 'Title')), html.escape(t.split('#TEXT#', 1)[-1]))
+                if t else 'FAIL - NOT FOUND')
+    if page == 'pelsaza_get_clip_filename_list.php':
+        d2 = store_path('recorddb/clips')
+        names = sorted(os.listdir(d2)) if os.path.isdir(d2) else []
+        return ''.join('%s, %s;\n' % (n, stamp(os.path.join(d2, n))) for n in names)
+    if page == 'pelsaza_get_clip_pathnames.php':
+        return clip_pathnames(q)
     if page.endswith('get_info.php'):
         recs = records(app)
         if page.startswith('ideas_'):
             return ';'.join([str(len(recs))] + [str(i) for i, _ in recs]) + ';'
-        return ';'.join([str(recs[-1][0] if recs else 0)] + ['%d,%s' % (i, stamp(p)) for i, p in recs]) + ';'
+        return ';'.join([str(recs[-1][0] if recs else 0)] + ['%d,%s' % (i, mod_date(p, read(os.path.relpath(p, STORE)))) for i, p in recs]) + ';'
     if 'get_record' in page or page == 'csds_update_item.php':
         ids = [v for k, v in q.items() if k.lower().endswith('id')]
         t = read('%s/records/%s.txt' % (app, int(ids[0]))) if ids and ids[0].isdigit() else None
@@ -155,11 +302,24 @@ def php(rel, q):
         return choreo_upload(q)
     if page == 'makeseqdatabase2.php':
         return make_seq_database(q)
+    if page == 'admin_update_files.php':
+        return 'Administrator files updated: %d records in choreodb' % len(records('choreodb'))
     if page.endswith('update_user_and_version.php'):
         with LOCK, open(store_path('csds2/user_versions.txt'), 'a') as f:
             f.write('%s\t%s\t%s\n' % (datetime.datetime.now().isoformat(' ', 'seconds'), q.get('UserId', ''), q.get('Version', '')))
         return 'SUCCESS'
     return None
+
+
+def help_page(rel):
+    """helpdb pages of the help site: uid/<id> (an item as HTML) and image/<id> (an image item)."""
+    m = re.fullmatch(r'(uid|image)/(\d+)', rel)
+    t = read('helpdb/records/%s.txt' % m.group(2)) if m else None
+    if t is None:
+        return None
+    if m.group(1) == 'image':
+        return base64.b64decode(help_blob(t)), 'image/' + {'2': 'jpeg', '3': 'gif', '4': 'png', '5': 'bmp', '6': 'x-icon'}.get(record_field(t, 'DATATYPE'), 'png')
+    return '<html><head><title>%s</title></head><body>%s</body></html>' % (html.escape(record_field(t, 'TITLE')), help_blob(t)), 'text/html; charset=utf-8'
 
 
 class Handler(BaseHTTPRequestHandler):
@@ -183,14 +343,18 @@ class Handler(BaseHTTPRequestHandler):
                 return self.reply(403, 'Forbidden')
             if rel == '':
                 return self.reply(200, 'CSDS web stand-in\n')
-            if rel.endswith('.php'):
-                body = php(rel, q)
-                return self.reply(404, 'Not Found') if body is None else self.reply(200, body)
+            body = php(rel, q) if rel.endswith('.php') else None
+            if body is not None:
+                return self.reply(200, body)
+            page = help_page(rel)
+            if page is not None:
+                return self.reply(200, *page)
+            # Any other page, .php or not, is a store file served as is.
             p = store_path(rel)
             if not os.path.isfile(p):
                 return self.reply(404, 'Not Found')
             with open(p, 'rb') as f:
-                self.reply(200, f.read(), 'application/octet-stream')
+                self.reply(200, f.read(), 'text/html; charset=utf-8' if re.search(r'\.(html?|php)$', rel, re.I) else 'application/octet-stream')
         except PermissionError:
             self.reply(403, 'Forbidden')
 

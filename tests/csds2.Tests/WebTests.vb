@@ -327,4 +327,105 @@ Public Class WebJobsTests
         Assert.Contains("20002" & vbTab & "Circulate", Result)
     End Sub
 
+    ' S5 with the help and FAQ databases ticked: the help item and the FAQ item of the store, in the
+    ' form the web databases keep them, reach the help window and the FAQ window.
+    <Fact> Public Sub AutoUpdateFromWebBringsTheHelpAndFaqItemsIntoTheirWindows()
+        Serve("helpdb/records/2.txt", Text.Encoding.UTF8.GetBytes(String.Join(vbLf, {"#BEGIN#", "#TITLE:Getting around#", "#UNIQUEID:2#", "#PROGRAMID:1#",
+            "#MODDATETIME:2026-11-01 10:00:00#", "#DATATYPE:1#", "#DONEFLAG:1#", "#B1#", "<P>Use the menus.</P>", "#B2#", "#END#"}) & vbLf))
+        Serve("faqdb/sections.txt", Text.Encoding.UTF8.GetBytes("1" & vbTab & "General" & vbTab & "1" & vbLf))
+        Serve("faqdb/records/1.txt", Text.Encoding.UTF8.GetBytes(String.Join(vbLf, {"#BEGIN#", "#RECORDID:1#", "#SECTIONID:1#", "#CATEGORYID:4#",
+            "#SHORTTITLE:Tip timer#", "#MODDATETIME:2026-11-02 10:00:00#", "#CREATEDATETIME:2026-11-02 10:00:00#", "#Q1#", "How is the tip timer set?", "#Q2#",
+            "#A1#", "In Preferences.", "#A2#", "#END#"}) & vbLf))
+        Dim HelpTitles() As String = Nothing, FaqTitle As String = Nothing, Answer As String = Nothing
+        RunJob(Sub(Main)
+                   PlainContext()
+                   Main.mnuAutoUpdateFromWeb.PerformClick()
+                   Main.mnuHelpDatabase.PerformClick()
+                   Main.mnuFaqDatabase.PerformClick()
+               End Sub, Function(F)
+                            If TypeOf F Is frmMultipleCheckbox Then
+                                For Each B As CheckBox In AllControls(F).OfType(Of CheckBox)
+                                    B.Checked = B.Text.StartsWith("Help") OrElse B.Text.StartsWith("FAQ")
+                                Next
+                                Return Later(F, Sub() CType(F, frmMultipleCheckbox).cmdOK.PerformClick())
+                            ElseIf TypeOf F Is frmHelpDatabaseView Then
+                                Dim Root As TreeNode = CType(F, frmHelpDatabaseView).TreeView1.Nodes("html")
+                                If Root Is Nothing OrElse Root.Nodes.Count = 0 Then Return True
+                                HelpTitles = Root.Nodes.Cast(Of TreeNode).Select(Function(N) N.Text).ToArray
+                            ElseIf TypeOf F Is frmFaqDatabaseView Then
+                                Dim V As frmFaqDatabaseView = CType(F, frmFaqDatabaseView)
+                                If V.txtAnswer.Text = "" Then Return True
+                                FaqTitle = V.ListView1.Items(0).SubItems(1).Text : Answer = V.txtAnswer.Text
+                            End If
+                            Return Told(F)
+                        End Function)
+        Assert.Equal(New String() {"Getting around"}, HelpTitles)
+        Assert.Equal("Tip timer", FaqTitle)
+        Assert.Equal("In Preferences.", Answer)
+        Assert.Equal(2, Messages.Where(Function(M) M.StartsWith("1 added")).Count)
+    End Sub
+
+    ' C1: the square cue sheet window's auto update brings the web's cue sheet into an empty database.
+    <Fact> Public Sub TheCueSheetAutoUpdateFillsAnEmptyDatabase()
+        Serve("recorddb/cuesheets/5.txt", Text.Encoding.UTF8.GetBytes(String.Join(vbLf, {"Title=Blue Moon", "LabelId=3", "LabelNumber=101",
+            "Modified=2026-11-03 10:00:00", "#TEXT#", "OPENER: circle left, promenade"}) & vbLf))
+        Dim Started As Boolean, Rows As Integer, Rec As DatabaseCsdsX.CueSheetRecord = Nothing
+        RunJob(Sub(Main)
+                   PlainContext()
+                   ' The cue sheet folder, as Preferences sets it.
+                   CSDS1.CueSheetFolder = IO.Directory.CreateDirectory(IO.Path.Combine(Folder, "cue")).FullName
+                   Main.mnuSquareCueSheetDatabase.PerformClick()
+               End Sub, Function(F)
+                            If Not TypeOf F Is frmCueSheetDatabase Then Return Told(F)
+                            Dim W As frmCueSheetDatabase = CType(F, frmCueSheetDatabase)
+                            If Not Started Then
+                                Started = True
+                                Return Later(F, Sub() W.mnuAutoUpdateFromWeb.PerformClick())
+                            End If
+                            Rows = XtraGridDataTableRowCount(W.GridControl1)
+                            If Rows > 0 Then Rec = Csds2X.CueSheetDatabase.RecFromUniqueId(XtraGridGetUniqueIdOfFocusedRow(W.GridControl1))
+                            Return Rows = 0
+                        End Function)
+        Assert.Equal(1, Rows)
+        Assert.Equal("Blue Moon", Rec.Title)
+        Assert.Equal(5, Rec.WebRecordId)
+        Assert.Contains("circle left", Rec.Text)
+        Assert.Empty(Messages)
+    End Sub
+
+    ' S7: How to upgrade and the revision history hand the system's opener the mapped addresses of
+    ' their pages of the program's site, which the stand-in serves from the store. There is no opener
+    ' here; Mono's shell start runs a file that the address names as a path under the current
+    ' folder, so a script put there records what it was given.
+    <Fact> Public Sub HowToUpgradeAndTheRevisionHistoryOpenTheirPages()
+        Serve("how-to-upgrade.html", Text.Encoding.UTF8.GetBytes("Upgrade steps"))
+        Serve("revision-history.html", Text.Encoding.UTF8.GetBytes("Changes"))
+        Dim Site As String = "http://127.0.0.1:" & Web.Port & "/www.csds2.example/"
+        Dim Here As String = IO.Path.Combine(IO.Path.GetDirectoryName(Web.Store), "here"), Log As String = IO.Path.Combine(Here, "opened.txt")
+        For Each Page As String In {"how-to-upgrade.html", "revision-history.html"}
+            Dim Opener As String = IO.Path.Combine(Here, (Site & Page).Replace("//", "/"))
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(Opener))
+            IO.File.WriteAllText(Opener, "#!/bin/sh" & vbLf & "echo """ & Page & """ >> """ & Log & """" & vbLf)
+            Process.Start("/bin/chmod", "+x """ & Opener & """").WaitForExit()
+        Next
+        Dim OldFolder As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = Here
+        Try
+            RunJob(Sub(Main)
+                       Main.mnuHowToUpgrade.PerformClick()
+                       Main.mnuWebChangeList.PerformClick()
+                   End Sub, AddressOf Told)
+        Finally
+            Environment.CurrentDirectory = OldFolder
+        End Try
+        Dim Until As Date = Now.AddSeconds(10)
+        Do While (Not IO.File.Exists(Log) OrElse IO.File.ReadAllLines(Log).Length < 2) AndAlso Now < Until
+            Threading.Thread.Sleep(100)
+        Loop
+        Assert.Equal({"how-to-upgrade.html", "revision-history.html"}, IO.File.ReadAllLines(Log))
+        Dim Failed As Boolean
+        Assert.Equal("Upgrade steps", WebMiscRout.GetUrlContentsText(WebMiscRout.WebUrlMap("https://www.csds2.example/how-to-upgrade.html"), Failed, 8))
+        Assert.Empty(Messages)
+    End Sub
+
 End Class
