@@ -16,6 +16,7 @@ Friend Class frmDateSelect
     Friend WithEvents cmdCancel As New Button
 
     Public Sub New()
+        ClientSize = New Size(464, 378)
         lblPrompt.SetBounds(12, 8, 440, 20)
         With ListView1
             .SetBounds(12, 32, 440, 300)
@@ -33,7 +34,6 @@ Friend Class frmDateSelect
         Controls.AddRange(New Control() {lblPrompt, ListView1, cmdAdd, cmdOK, cmdCancel})
         AcceptButton = cmdOK
         CancelButton = cmdCancel
-        ClientSize = New Size(464, 378)
         ShowInTaskbar = False
         StartPosition = FormStartPosition.CenterScreen
         Text = "Dates"

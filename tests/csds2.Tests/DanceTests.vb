@@ -280,4 +280,13 @@ Public Class DanceTests
         End Try
     End Sub
 
+    ' Jobs D6, D10, D11: the date chooser's New date, OK and Cancel buttons lie inside its window.
+    <Fact> Public Sub TheDateChoosersButtonsAreInsideItsWindow()
+        Using F As New frmDateSelect
+            For Each B As Windows.Forms.Button In {F.cmdAdd, F.cmdOK, F.cmdCancel}
+                Assert.True(F.ClientRectangle.Contains(B.Bounds), B.Text & " " & B.Bounds.ToString)
+            Next
+        End Using
+    End Sub
+
 End Class
