@@ -131,7 +131,7 @@ Module PALLSEQX
                     Dim Msg As String = ""
                     PINDSEQX.ParseIndivSeq(Db, SeqIndex, False, Handl, Msg, Ier, 0)
                     If Msg.Length = 0 Then NOk += 1 Else NFail += 1 : Failures.AppendLine(Db & "-" & SeqIndex & ":  " & Msg)
-                    If UseCounts IsNot Nothing AndAlso Handl IsNot Nothing Then
+                    If UseCounts IsNot Nothing AndAlso Handl IsNot Nothing AndAlso Msg.Length = 0 Then
                         For K As Integer = 1 To Handl.Length - 1
                             Dim H As Integer = Handl(K)
                             If H > 0 AndAlso H < UseCounts.Length AndAlso UseCounts(H) >= 0 AndAlso UseCounts(H) < 9999 Then UseCounts(H) += 1S

@@ -232,19 +232,35 @@ Public Class ParseJobsTests
         WriteSnapshots()
     End Sub
 
+    ' The calls of the sequences parsed (not of those that failed) are added to the use counts of
+    ' the list chosen.
     <Fact> Public Sub TheSequencesOfADatabaseAreParsedAndExecutedAndTheFailuresListed()
         Dim Recs As New List(Of SeqRecord)
+        Dim UseCount() As Short = Nothing
         Dim Closed = RunJob(Sub()
                                 MakeCallsAndSnapshots()
-                                MakeSeqDatabase("Swing thru" & vbCrLf & "Allemande left", "Xyzzy")
+                                Dim Ldf As New LDFROUTX.LdfFirstRecord
+                                LDFROUTX.LdfFirstRecInit(Ldf, "Club", "")
+                                Csds2X.ListDatabase.LdfFirstRecordWrite(Ldf)
+                                UseCount = Csds2X.ListDatabase.UseCountArrayGet("Club")
+                                UseCount(1121) = 0 : UseCount(1429) = 0
+                                Csds2X.ListDatabase.UseCountArrayPut("Club", UseCount)
+                                MakeSeqDatabase("Swing thru" & vbCrLf & "Allemande left", "Xyzzy", "Allemande left")
                                 csds2.My.MyProject.Forms.frmMain.mnuParseSeq.PerformClick()
                                 Dim Ier As SeqIoRoutX.EnumSeqIoError
                                 Recs.Add(SeqIoRoutX.SeqDbDataRecGet("QTEST", 1, 5, Ier))
                                 Recs.Add(SeqIoRoutX.SeqDbDataRecGet("QTEST", 2, 5, Ier))
+                                UseCount = Csds2X.ListDatabase.UseCountArrayGet("Club")
                             End Sub,
-                            Function(F) AnswerSeqDbSelect(F, Nothing) OrElse AnswerParseAll(F))
+                            Function(F)
+                                Dim P As frmParseAll = TryCast(F, frmParseAll)
+                                If P IsNot Nothing AndAlso P.Visible Then P.comboListName.SelectedIndex = 1
+                                Return AnswerSeqDbSelect(F, Nothing) OrElse AnswerParseAll(F)
+                            End Function)
         Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
-        Assert.Contains("1 sequence(s) parsed, 1 failed." & vbLf & vbLf & "QTEST-2:  Line 1 not understood: XYZZY", Shown(0).Replace(vbCr, ""))
+        Assert.Contains("1 sequence(s) parsed, 2 failed." & vbLf & vbLf & "QTEST-2:  Line 1 not understood: XYZZY" & vbLf & "QTEST-3:  Line 1 could not be executed", Shown(0).Replace(vbCr, ""))
+        Assert.Equal(1S, UseCount(1121))
+        Assert.Equal(1S, UseCount(1429)) ' not counted for QTEST-3, which failed
         Assert.Equal(2S, Recs(0).NHandl)
         Assert.Equal(New Short() {1121, 1429}, Recs(0).Handl.Skip(1).Take(2).ToArray)
         Assert.True(Recs(0).ParseFlag)
