@@ -560,7 +560,7 @@ Partial Friend Class frmSqdbRangeDisplay
     Private Sub cmdUseAndInsert_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdUseAndInsert.Click
         MeUseRecord(2)
     End Sub
-    Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Me.Activated
+    Private Sub Me_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Me.Activated, Me.Shown
         ' This guard blocks re-entry, because the message box raised by CheckEmpty activates the
         ' form again.
         Static Done As Boolean = False

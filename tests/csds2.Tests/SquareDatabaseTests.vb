@@ -402,8 +402,11 @@ Public Class SquareDatabaseTests
     <Fact> Public Sub RecordsFoundByTextAreShownAsARange()
         Dim Names As New Queue(Of String)({"TST"})
         Dim Found As Integer() = Nothing
+        Dim Rows As Integer = -1, Tools As Boolean = True
+        Dim Watch As New Diagnostics.Stopwatch
         Dim Closed = RunJob(Sub()
                                 MakeSqdb("TST", "Right and left grand", "Allemande left", "Promenade home")
+                                SqdbDisplayRecordX.SqdbFormationInit() ' the formation table, as the start makes it
                                 csds2.My.MyProject.Forms.frmMain.mnuSqdbFindRec.PerformClick()
                             End Sub,
                             Function(F)
@@ -417,8 +420,16 @@ Public Class SquareDatabaseTests
                                                                                      End Sub))
                                     Return True
                                 End If
-                                If TypeOf F Is frmSqdbRangeDisplay Then
-                                    If F.Visible Then Found = SQDBFINDX.FoundIndices4.Skip(1).Take(SQDBFINDX.NFoundIndices4).ToArray : F.Close()
+                                Dim R As frmSqdbRangeDisplay = TryCast(F, frmSqdbRangeDisplay)
+                                If R IsNot Nothing Then
+                                    ' Shown (Xvfb has no window manager to activate it), it fills its grid; closed when
+                                    ' filled, or after 5 seconds.
+                                    If R.Visible AndAlso Not Watch.IsRunning Then Watch.Start()
+                                    If R.Visible AndAlso (R.GridView1.DataRowCount > 0 OrElse Watch.ElapsedMilliseconds > 5000) Then
+                                        Found = SQDBFINDX.FoundIndices4.Skip(1).Take(SQDBFINDX.NFoundIndices4).ToArray
+                                        Rows = R.GridView1.DataRowCount : Tools = R.mnuTools.Visible
+                                        R.Close()
+                                    End If
                                     Return True
                                 End If
                                 Return AnswerSqdbSelect(F, Names)
@@ -427,6 +438,8 @@ Public Class SquareDatabaseTests
         Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
         Assert.Contains("Is TST a GETOUT database?", Shown(0))
         Assert.Equal(New Integer() {1, 2}, Found)
+        Assert.Equal(2, Rows)
+        Assert.False(Tools) ' the private menu hidden
     End Sub
 
     <Fact> Public Sub AGetoutThatExecutesAndResolvesIsProofread()
