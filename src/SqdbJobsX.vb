@@ -204,7 +204,7 @@ Module SqdbJobsX
             If Not MeSelectRange(FromRec, ToRec) Then Exit Sub
             Dim Name As String = SQDBRT2X.SqdbDatabaseName
             SQDBRT2X.SqdbDatabaseClose()
-            Dim OutPath As String = FileRoutX.FolderAndFilename(CSDS1.GetoutFolder, Name & "_EXPORT" & SQDBRT2X.SQDB_EXTENSION_DAT)
+            Dim OutPath As String = FileRoutX.FolderAndFilename(CSDS1.OutputFolder, Name & "_EXPORT" & SQDBRT2X.SQDB_EXTENSION_DAT)
             ' Read first: the chosen file is emptied by GetOutputPathname, and may be this database.
             Dim Db() As Byte = System.IO.File.ReadAllBytes(MeDbPath(Name, SQDBRT2X.SQDB_EXTENSION_DAT))
             Dim Selected As Boolean
@@ -237,7 +237,7 @@ Module SqdbJobsX
     ''' </summary>
     Public Sub SqdbImportFromFile()
         Try
-            Dim InPath As String = CSDS1.GetoutFolder & "\"
+            Dim InPath As String = CSDS1.OutputFolder & "\"
             Dim Selected, ReadOnlyFlag As Boolean
             GetPathX.GetInputPathname("file of Getin/Getout records to import", InPath, "All Files (*.*)|*.*|*.DAT|*.DAT", 2, Selected, ReadOnlyFlag, 0)
             If Not Selected Then Exit Sub

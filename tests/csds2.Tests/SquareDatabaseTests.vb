@@ -95,7 +95,9 @@ Public Class SquareDatabaseTests
         Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
     End Sub
 
+    ' The export is proposed in the output folder (the start's data folder), not among the databases.
     <Fact> Public Sub GetinGetoutRecordsExportedAreImportedIntoAnotherDatabase()
+        CSDS1.GetoutFolder = IO.Directory.CreateDirectory(IO.Path.Combine(Folder, "Getout")).FullName
         Dim ExportFile As String = IO.Path.Combine(Folder, "TST_EXPORT.DAT")
         Dim Names As New Queue(Of String)({"TST", "TST2"})
         Dim Closed = RunJob(Sub()
@@ -103,10 +105,16 @@ Public Class SquareDatabaseTests
                                 MakeSqdb("TST2")
                                 SqdbJobsX.SqdbExport()
                                 Assert.Equal(2L * DatabaseCsdsX.LEN_SQUAREDB_RECORD, New IO.FileInfo(ExportFile).Length)
+                                SQDBRT3X.SqdbGetDatabaseList()
+                                Assert.Equal(New String() {"", "TST", "TST2"}, SQDBRT3X.GlobSqdbDatabaseName)
                                 SqdbJobsX.SqdbImportFromFile()
                                 Assert.Equal(New String() {"Right and left grand", "Allemande left"}, SqdbTexts("TST2").ToArray)
                             End Sub,
-                            Function(F) AnswerFileDialog(F, ExportFile) OrElse AnswerSqdbSelect(F, Names))
+                            Function(F)
+                                ' The export's file as proposed; the import's typed.
+                                If AllControls(F).Any(Function(C) TypeOf C Is Button AndAlso C.Text = "Save") Then Return AnswerFileDialog(F, "TST_EXPORT.DAT")
+                                Return AnswerFileDialog(F, ExportFile) OrElse AnswerSqdbSelect(F, Names)
+                            End Function)
         Assert.Equal(New String() {"frmMyMsgBox2", "frmMyMsgBox2"}, Closed.ToArray)
     End Sub
 
