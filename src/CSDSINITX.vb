@@ -75,6 +75,7 @@ Module CSDSINITX
         ' the data folder's other .DAT files (SQPARSE.DAT, PrintList.dat) out of that list.
         GetoutFolder = FileRoutX.FolderAndFilename(DataFolder, "Getout")
         If Not NorleniaMisc.ExistFolder(GetoutFolder) Then System.IO.Directory.CreateDirectory(GetoutFolder)
+        GengoFileCreateMissing(DataFolder)
         LabelsFolder = DataFolder
         ParseFolder = DataFolder
         PermuteFolder = DataFolder
@@ -89,6 +90,21 @@ Module CSDSINITX
         CueSheetFolder = RegistryX.RegistryReadString(REG_CUE_SHEET_FOLDER, "")
         LyricsFolder = RegistryX.RegistryReadString(REG_LYRICS_FOLDER, "")
         DocumentFolder = RegistryX.RegistryReadString(REG_DOCUMENT_FOLDER, "")
+    End Sub
+
+    ' GETOUT.GEN, the getout call sequences that Generate getouts from snapshots tries
+    ' (SnapGenerateGetoutX): each a count, an enable flag and its handles; -1 ends. Here the
+    ' one-call resolves: allemande left, right and left grand, promenade, home.
+    Public Sub GengoFileCreateMissing(ByVal Folder As String)
+        Dim Pathname As String = FileRoutX.FolderAndFilename(Folder, DatabaseCsdsX.GENGO_FILENAME)
+        If System.IO.File.Exists(Pathname) Then Exit Sub
+        Dim N As Integer = FreeFile()
+        FileOpen(N, Pathname, OpenMode.Binary)
+        For Each Handle As Short In {1429S, 1356S, 1430S, 1508S}
+            FilePut(N, 1S) : FilePut(N, True) : FilePut(N, Handle)
+        Next
+        FilePut(N, -1S)
+        FileClose(N)
     End Sub
 
     ' The global objects of Csds2X; their constructors and Init open their own files. Each is a

@@ -482,11 +482,8 @@ Public Class SquareDatabaseTests
                                 R.FlagMask = 64
                                 SnapDbRout.SnapshotRecordWrite(4, R, 0)
                                 SnapDbRout.SnapshotDatabaseNRec4 = 4
-                                ' GETOUT.GEN, as SnapGenerateGetout reads it: one list of one call (allemande left), then -1.
-                                Dim N As Integer = FreeFile()
-                                FileOpen(N, IO.Path.Combine(Folder, "GETOUT.GEN"), OpenMode.Binary)
-                                FilePut(N, 1S) : FilePut(N, True) : FilePut(N, 1429S) : FilePut(N, -1S)
-                                FileClose(N)
+                                ' GETOUT.GEN, as the start makes it (of its resolves only allemande left has a snapshot here).
+                                CSDSINITX.GengoFileCreateMissing(Folder)
                                 csds2.My.MyProject.Forms.frmMain.mnuSqdbGenGetouts.PerformClick()
                                 SnapDbRout.SnapDatabaseClose()
                                 PARSROUTX.ParseDatabaseClose()
