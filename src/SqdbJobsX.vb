@@ -195,6 +195,34 @@ Module SqdbJobsX
     End Sub
 
     ''' <summary>
+    ''' Job G10 (Remove leading ALL + more): the handle list of each record of a range cleaned up by
+    ''' CLEANHANX.HandleListCleanUp (a leading ALL dropped, then its further passes) and written back
+    ''' when it changed.
+    ''' </summary>
+    Public Sub SqdbRemoveLeadingAll()
+        Try
+            Dim FromRec, ToRec, NChanged As Integer
+            If Not MeSelectRange(FromRec, ToRec) Then Exit Sub
+            For I As Integer = FromRec To ToRec
+                Dim Rec As DatabaseCsdsX.SquaredbRecord = SQDBRT2X.SqdbRecordReadByRecIndex(I)
+                If Rec.Perm = 0 OrElse SQDBRT2X.SqdbRecordIsDeleted(Rec) Then Continue For
+                Dim Handl() As Short = CType(Rec.Handl.Clone, Short())
+                Dim NHandl As Integer = Math.Max(0, Array.FindLastIndex(Handl, Function(H) H > 0))
+                CLEANHANX.HandleListCleanUp(Handl, NHandl, 0)
+                If Handl.SequenceEqual(Rec.Handl) Then Continue For
+                Rec.Handl = Handl
+                SQDBRT2X.SqdbRecordWriteByRecIndex(I, Rec)
+                NChanged += 1
+            Next I
+            Dim Name As String = SQDBRT2X.SqdbDatabaseName
+            SQDBRT2X.SqdbDatabaseClose()
+            MyMsgBox2X.MyMsgBoxInfo(PluralX.Plural(NChanged, "record", 0) & " changed in " & Name & ".")
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Job G11: the records of a range (deleted ones left out) copied, as they are stored, to a
     ''' file that SqdbImportFromFile reads back.
     ''' </summary>

@@ -53,6 +53,14 @@ Partial Friend Class frmMain
         End Try
     End Sub
 
+    Private Sub mnuSqdbRemoveLeadingAll_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSqdbRemoveLeadingAll.Click
+        Try
+            SqdbJobsX.SqdbRemoveLeadingAll()
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
     Private Sub mnuSqdbImport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSqdbImport.Click
         Try
             SqdbJobsX.SqdbImportFromFile()

@@ -208,6 +208,32 @@ Public Class SquareDatabaseTests
         Assert.Contains("Record 2 (same as record 1) deleted.", Shown(0))
     End Sub
 
+    ' <Remove leading ALL + more>: ALL (1467) before allemande left (1429) is dropped from record 1's handles.
+    <Fact> Public Sub ALeadingAllIsRemovedFromTheHandles()
+        Dim Names As New Queue(Of String)({"TST"})
+        Dim Lists As New List(Of Short())
+        Dim Closed = RunJob(Sub()
+                                MakeSqdb("TST", "All allemande left", "Allemande left")
+                                Dim Er As Boolean
+                                SQDBRT2X.SqdbDatabaseOpen("TST", 0S, Er)
+                                For I As Integer = 1 To 2
+                                    Dim Rec As DatabaseCsdsX.SquaredbRecord = SQDBRT2X.SqdbRecordReadByRecIndex(I)
+                                    Rec.Handl(1) = If(I = 1, 1467S, 1429S) : Rec.Handl(2) = If(I = 1, 1429S, 0S)
+                                    SQDBRT2X.SqdbRecordWriteByRecIndex(I, Rec)
+                                Next I
+                                SQDBRT2X.SqdbDatabaseClose()
+                                csds2.My.MyProject.Forms.frmMain.mnuSqdbRemoveLeadingAll.PerformClick()
+                                SQDBRT2X.SqdbDatabaseOpen("TST", 0S, Er)
+                                Lists.AddRange(Enumerable.Range(1, 2).Select(Function(I) SQDBRT2X.SqdbRecordReadByRecIndex(I).Handl.Take(3).ToArray))
+                                SQDBRT2X.SqdbDatabaseClose()
+                            End Sub,
+                            Function(F) AnswerSqdbSelect(F, Names))
+        Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
+        Assert.Contains("1 record changed in TST.", Shown(0))
+        Assert.Equal(New Short() {0, 1429, 0}, Lists(0))
+        Assert.Equal(New Short() {0, 1429, 0}, Lists(1))
+    End Sub
+
     <Fact> Public Sub ProofreadNewGetoutsAreMovedIntoGetout()
         Dim Closed = RunJob(Sub()
                                 MakeSqdb("GETOUT", "Right and left grand")
