@@ -1169,6 +1169,8 @@ Namespace DevExpress.XtraGrid.Views.Base
                 Dim rowH = If(RowHeight > 0, RowHeight, rf.Height + 6) + mPreviewHeight
                 Dim shownRows = If(g.Columns.Count = 0, 0, mVisible.Count)
                 If g.RowCount <> shownRows OrElse g.RowTemplate.Height <> rowH Then
+                    ' No current cell while the rows go: Mono moves it row by row and fails when scrolled.
+                    g.CurrentCell = Nothing
                     g.RowCount = 0
                     g.RowTemplate.Height = rowH
                     g.RowCount = shownRows

@@ -438,32 +438,27 @@ Public Class MainJobsTests
         Assert.Equal("Plus", LISTROUTX.ListDefaultNameGet())
     End Sub
 
-    ' L2: List | Edit list database: a call added and saved on close (Yes) is in the list database.
-    <Fact> Public Sub ACallAddedInTheListDatabaseEditorIsSaved()
-        Dim Phase As Integer = 0
+    ' L2: List | Edit list database: calls added one after another (the grid scrolled by then) and
+    ' saved on close (Yes) are in the list database.
+    <Fact> Public Sub CallsAddedInTheListDatabaseEditorAreSaved()
+        Dim Calls As New Queue(Of String)({"Square Thru", "Swing Thru", "Boys Run", "Bend the Line", "Allemande Left", "Heads", "Spin Chain Thru"})
         RunJob(Sub(Main) Main.mnuListDatabaseEdit.PerformClick(),
             Function(F)
                 Dim E As frmListDatabaseEdit = TryCast(F, frmListDatabaseEdit)
                 If E IsNot Nothing Then
-                    Select Case Phase
-                        Case 0
-                            Phase = 1
-                            Return Later(F, Sub() E.mnuAdd.PerformClick())
-                        Case 1
-                            If Not E.GroupBoxEdit.Visible Then Return True
-                            Phase = 2
-                            E.txtEditText.Text = "Swing Thru"
-                            Return Later(F, Sub() E.cmdSaveEdits.PerformClick())
-                    End Select
-                    Return E.GroupBoxEdit.Visible ' saved: closed
+                    If Not E.Enabled OrElse Calls.Count = 0 Then Return E.GroupBoxEdit.Visible ' all saved: closed
+                    If Not E.GroupBoxEdit.Visible Then Return Later(F, Sub() E.mnuAdd.PerformClick())
+                    E.txtEditText.Text = Calls.Dequeue()
+                    Return Later(F, Sub() E.cmdSaveEdits.PerformClick())
                 ElseIf TypeOf F Is frmMyMsgBox2 Then ' "Save changes to list database?"
                     Return Later(F, Sub() AllControls(F).OfType(Of Button).First(Function(B) B.Text.Replace("&", "") = "Yes").PerformClick())
                 End If
                 Return False
             End Function)
-        Assert.Equal(1, Csds2X.ListDatabase.NRec)
-        Assert.Equal("Swing Thru", DatabaseCsdsX.MasterListData(1).Text)
-        Assert.Equal(20000S, Csds2X.ListDatabase.LastUserHandle)
+        Assert.Equal(7, Csds2X.ListDatabase.NRec)
+        Assert.Equal("Allemande Left", DatabaseCsdsX.MasterListData(1).Text)
+        Assert.Equal("Swing Thru", Csds2X.ListDatabase.HandleToCallName(20001))
+        Assert.Equal(20006S, Csds2X.ListDatabase.LastUserHandle)
     End Sub
 
     ' L3: List | Dump list database: every call, in name order, with its level and handle.
