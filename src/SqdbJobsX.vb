@@ -195,6 +195,34 @@ Module SqdbJobsX
     End Sub
 
     ''' <summary>
+    ''' Job G10 (Remove leading ALL + more): the handle list of each record of a range cleaned up by
+    ''' CLEANHANX.HandleListCleanUp (a leading ALL dropped, then its further passes) and written back
+    ''' when it changed.
+    ''' </summary>
+    Public Sub SqdbRemoveLeadingAll()
+        Try
+            Dim FromRec, ToRec, NChanged As Integer
+            If Not MeSelectRange(FromRec, ToRec) Then Exit Sub
+            For I As Integer = FromRec To ToRec
+                Dim Rec As DatabaseCsdsX.SquaredbRecord = SQDBRT2X.SqdbRecordReadByRecIndex(I)
+                If Rec.Perm = 0 OrElse SQDBRT2X.SqdbRecordIsDeleted(Rec) Then Continue For
+                Dim Handl() As Short = CType(Rec.Handl.Clone, Short())
+                Dim NHandl As Integer = Math.Max(0, Array.FindLastIndex(Handl, Function(H) H > 0))
+                CLEANHANX.HandleListCleanUp(Handl, NHandl, 0)
+                If Handl.SequenceEqual(Rec.Handl) Then Continue For
+                Rec.Handl = Handl
+                SQDBRT2X.SqdbRecordWriteByRecIndex(I, Rec)
+                NChanged += 1
+            Next I
+            Dim Name As String = SQDBRT2X.SqdbDatabaseName
+            SQDBRT2X.SqdbDatabaseClose()
+            MyMsgBox2X.MyMsgBoxInfo(PluralX.Plural(NChanged, "record", 0) & " changed in " & Name & ".")
+        Catch ex As Exception
+            ExceptionRout.ExceptionMessage(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Job G11: the records of a range (deleted ones left out) copied, as they are stored, to a
     ''' file that SqdbImportFromFile reads back.
     ''' </summary>
@@ -204,7 +232,7 @@ Module SqdbJobsX
             If Not MeSelectRange(FromRec, ToRec) Then Exit Sub
             Dim Name As String = SQDBRT2X.SqdbDatabaseName
             SQDBRT2X.SqdbDatabaseClose()
-            Dim OutPath As String = FileRoutX.FolderAndFilename(CSDS1.GetoutFolder, Name & "_EXPORT" & SQDBRT2X.SQDB_EXTENSION_DAT)
+            Dim OutPath As String = FileRoutX.FolderAndFilename(CSDS1.OutputFolder, Name & "_EXPORT" & SQDBRT2X.SQDB_EXTENSION_DAT)
             ' Read first: the chosen file is emptied by GetOutputPathname, and may be this database.
             Dim Db() As Byte = System.IO.File.ReadAllBytes(MeDbPath(Name, SQDBRT2X.SQDB_EXTENSION_DAT))
             Dim Selected As Boolean
@@ -237,7 +265,7 @@ Module SqdbJobsX
     ''' </summary>
     Public Sub SqdbImportFromFile()
         Try
-            Dim InPath As String = CSDS1.GetoutFolder & "\"
+            Dim InPath As String = CSDS1.OutputFolder & "\"
             Dim Selected, ReadOnlyFlag As Boolean
             GetPathX.GetInputPathname("file of Getin/Getout records to import", InPath, "All Files (*.*)|*.*|*.DAT|*.DAT", 2, Selected, ReadOnlyFlag, 0)
             If Not Selected Then Exit Sub

@@ -95,7 +95,9 @@ Public Class SquareDatabaseTests
         Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
     End Sub
 
+    ' The export is proposed in the output folder (the start's data folder), not among the databases.
     <Fact> Public Sub GetinGetoutRecordsExportedAreImportedIntoAnotherDatabase()
+        CSDS1.GetoutFolder = IO.Directory.CreateDirectory(IO.Path.Combine(Folder, "Getout")).FullName
         Dim ExportFile As String = IO.Path.Combine(Folder, "TST_EXPORT.DAT")
         Dim Names As New Queue(Of String)({"TST", "TST2"})
         Dim Closed = RunJob(Sub()
@@ -103,10 +105,16 @@ Public Class SquareDatabaseTests
                                 MakeSqdb("TST2")
                                 SqdbJobsX.SqdbExport()
                                 Assert.Equal(2L * DatabaseCsdsX.LEN_SQUAREDB_RECORD, New IO.FileInfo(ExportFile).Length)
+                                SQDBRT3X.SqdbGetDatabaseList()
+                                Assert.Equal(New String() {"", "TST", "TST2"}, SQDBRT3X.GlobSqdbDatabaseName)
                                 SqdbJobsX.SqdbImportFromFile()
                                 Assert.Equal(New String() {"Right and left grand", "Allemande left"}, SqdbTexts("TST2").ToArray)
                             End Sub,
-                            Function(F) AnswerFileDialog(F, ExportFile) OrElse AnswerSqdbSelect(F, Names))
+                            Function(F)
+                                ' The export's file as proposed; the import's typed.
+                                If AllControls(F).Any(Function(C) TypeOf C Is Button AndAlso C.Text = "Save") Then Return AnswerFileDialog(F, "TST_EXPORT.DAT")
+                                Return AnswerFileDialog(F, ExportFile) OrElse AnswerSqdbSelect(F, Names)
+                            End Function)
         Assert.Equal(New String() {"frmMyMsgBox2", "frmMyMsgBox2"}, Closed.ToArray)
     End Sub
 
@@ -198,6 +206,32 @@ Public Class SquareDatabaseTests
                             Function(F) AnswerSqdbSelect(F, Names))
         Assert.Equal(New String() {"frmMyMsgBox"}, Closed.ToArray)
         Assert.Contains("Record 2 (same as record 1) deleted.", Shown(0))
+    End Sub
+
+    ' <Remove leading ALL + more>: ALL (1467) before allemande left (1429) is dropped from record 1's handles.
+    <Fact> Public Sub ALeadingAllIsRemovedFromTheHandles()
+        Dim Names As New Queue(Of String)({"TST"})
+        Dim Lists As New List(Of Short())
+        Dim Closed = RunJob(Sub()
+                                MakeSqdb("TST", "All allemande left", "Allemande left")
+                                Dim Er As Boolean
+                                SQDBRT2X.SqdbDatabaseOpen("TST", 0S, Er)
+                                For I As Integer = 1 To 2
+                                    Dim Rec As DatabaseCsdsX.SquaredbRecord = SQDBRT2X.SqdbRecordReadByRecIndex(I)
+                                    Rec.Handl(1) = If(I = 1, 1467S, 1429S) : Rec.Handl(2) = If(I = 1, 1429S, 0S)
+                                    SQDBRT2X.SqdbRecordWriteByRecIndex(I, Rec)
+                                Next I
+                                SQDBRT2X.SqdbDatabaseClose()
+                                csds2.My.MyProject.Forms.frmMain.mnuSqdbRemoveLeadingAll.PerformClick()
+                                SQDBRT2X.SqdbDatabaseOpen("TST", 0S, Er)
+                                Lists.AddRange(Enumerable.Range(1, 2).Select(Function(I) SQDBRT2X.SqdbRecordReadByRecIndex(I).Handl.Take(3).ToArray))
+                                SQDBRT2X.SqdbDatabaseClose()
+                            End Sub,
+                            Function(F) AnswerSqdbSelect(F, Names))
+        Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
+        Assert.Contains("1 record changed in TST.", Shown(0))
+        Assert.Equal(New Short() {0, 1429, 0}, Lists(0))
+        Assert.Equal(New Short() {0, 1429, 0}, Lists(1))
     End Sub
 
     <Fact> Public Sub ProofreadNewGetoutsAreMovedIntoGetout()
@@ -402,8 +436,11 @@ Public Class SquareDatabaseTests
     <Fact> Public Sub RecordsFoundByTextAreShownAsARange()
         Dim Names As New Queue(Of String)({"TST"})
         Dim Found As Integer() = Nothing
+        Dim Rows As Integer = -1, Tools As Boolean = True
+        Dim Watch As New Diagnostics.Stopwatch
         Dim Closed = RunJob(Sub()
                                 MakeSqdb("TST", "Right and left grand", "Allemande left", "Promenade home")
+                                SqdbDisplayRecordX.SqdbFormationInit() ' the formation table, as the start makes it
                                 csds2.My.MyProject.Forms.frmMain.mnuSqdbFindRec.PerformClick()
                             End Sub,
                             Function(F)
@@ -417,8 +454,16 @@ Public Class SquareDatabaseTests
                                                                                      End Sub))
                                     Return True
                                 End If
-                                If TypeOf F Is frmSqdbRangeDisplay Then
-                                    If F.Visible Then Found = SQDBFINDX.FoundIndices4.Skip(1).Take(SQDBFINDX.NFoundIndices4).ToArray : F.Close()
+                                Dim R As frmSqdbRangeDisplay = TryCast(F, frmSqdbRangeDisplay)
+                                If R IsNot Nothing Then
+                                    ' Shown (Xvfb has no window manager to activate it), it fills its grid; closed when
+                                    ' filled, or after 5 seconds.
+                                    If R.Visible AndAlso Not Watch.IsRunning Then Watch.Start()
+                                    If R.Visible AndAlso (R.GridView1.DataRowCount > 0 OrElse Watch.ElapsedMilliseconds > 5000) Then
+                                        Found = SQDBFINDX.FoundIndices4.Skip(1).Take(SQDBFINDX.NFoundIndices4).ToArray
+                                        Rows = R.GridView1.DataRowCount : Tools = R.mnuTools.Visible
+                                        R.Close()
+                                    End If
                                     Return True
                                 End If
                                 Return AnswerSqdbSelect(F, Names)
@@ -427,6 +472,8 @@ Public Class SquareDatabaseTests
         Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
         Assert.Contains("Is TST a GETOUT database?", Shown(0))
         Assert.Equal(New Integer() {1, 2}, Found)
+        Assert.Equal(2, Rows)
+        Assert.False(Tools) ' the private menu hidden
     End Sub
 
     <Fact> Public Sub AGetoutThatExecutesAndResolvesIsProofread()
@@ -461,11 +508,8 @@ Public Class SquareDatabaseTests
                                 R.FlagMask = 64
                                 SnapDbRout.SnapshotRecordWrite(4, R, 0)
                                 SnapDbRout.SnapshotDatabaseNRec4 = 4
-                                ' GETOUT.GEN, as SnapGenerateGetout reads it: one list of one call (allemande left), then -1.
-                                Dim N As Integer = FreeFile()
-                                FileOpen(N, IO.Path.Combine(Folder, "GETOUT.GEN"), OpenMode.Binary)
-                                FilePut(N, 1S) : FilePut(N, True) : FilePut(N, 1429S) : FilePut(N, -1S)
-                                FileClose(N)
+                                ' GETOUT.GEN, as the start makes it (of its resolves only allemande left has a snapshot here).
+                                CSDSINITX.GengoFileCreateMissing(Folder)
                                 csds2.My.MyProject.Forms.frmMain.mnuSqdbGenGetouts.PerformClick()
                                 SnapDbRout.SnapDatabaseClose()
                                 PARSROUTX.ParseDatabaseClose()
