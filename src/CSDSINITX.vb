@@ -173,7 +173,7 @@ Module CSDSINITX
                   End Sub)
         MeStep(W, Sub()
                       SeqPrintList = New clsPrintList
-                      SeqPrintList.Init(8)
+                      SeqPrintList.Init(32)
                       SeqPrintList.OpenIt(FileRoutX.FolderAndFilename(SeqFolder, "PrintList.dat"))
                   End Sub)
         MeStep(W, Sub()

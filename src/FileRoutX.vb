@@ -23,13 +23,12 @@ Module FileRoutX
         Return Pathname.LastIndexOfAny(New Char() {"\"c, "/"c})
     End Function
 
-    ' Folder of a pathname, without the trailing "\" (a drive root keeps it, as "C:\").
+    ' Folder of a pathname, with its trailing "\" (as "C:\Csds2\").
     Public Function FolderFromPathname(ByVal Pathname As String, Optional ByVal OptionMask As Short = 0S) As String
         If String.IsNullOrEmpty(Pathname) Then Return ""
         Dim I As Integer = MeLastSlash(Pathname)
         If I < 0 Then Return ""
-        If I = 2 AndAlso Pathname.Substring(1, 1) = ":" Then Return Pathname.Substring(0, 3)
-        Return Pathname.Substring(0, I)
+        Return Pathname.Substring(0, I + 1)
     End Function
 
     Public Function FilenameFromPathname(ByVal Pathname As String) As String

@@ -171,7 +171,7 @@ Public MustInherit Class JobTestBase
     Protected Shared Sub OpenSeqLists()
         Csds2X.SeqDatabaseList = New clsSeqDatabaseList
         Csds2X.SeqPrintList = New clsPrintList
-        Csds2X.SeqPrintList.Init(8)
+        Csds2X.SeqPrintList.Init(32)
         Csds2X.SeqPrintList.OpenIt(IO.Path.Combine(CSDS1.SeqFolder, "PrintList.dat"))
     End Sub
 
