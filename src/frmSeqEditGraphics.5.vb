@@ -21,6 +21,9 @@ Partial Friend Class frmSeqEditGraphics
     Private Const DANCER_SIZE_MIN As Integer = 12, DANCER_SIZE_MAX As Integer = 80
 
     Private OrigText As String = String.Empty
+    ' The danced lines and the edit buffer as TextRestore left them (a sequence whose lines can't
+    ' all be danced keeps the rest in the buffer).
+    Private RestoredText As String = String.Empty
     Private OrigListName As String = String.Empty
     Private InPrintListFlag As Boolean
     Private PictureLayout As Integer = 1 ' 0 = after only (join), 1 = side by side, 2 = one above the other
@@ -121,6 +124,7 @@ Partial Friend Class frmSeqEditGraphics
             ComboBoxRoutX.ComboBoxSetListIndexByItem(comboListName, If(OrigListName.Length > 0, OrigListName, "<none>"), NotFoundFlag, 4)
             rtfEditBuffer.Text = String.Empty
             ProcessAllLines(OrigText)
+            RestoredText = CurrentText() & vbLf & rtfEditBuffer.Text
             ListPanelPopulate()
         Catch ex As Exception
             ExceptionMessage(ex, "")
@@ -388,7 +392,7 @@ Partial Friend Class frmSeqEditGraphics
         ErrorFlag = False
         Try
             If CloseWithoutUpdateFlag Then Exit Sub
-            If CurrentText() = OrigText AndAlso Not AttributesChanged() Then UpdatePrintStatus() : Exit Sub
+            If (CurrentText() = OrigText OrElse CurrentText() & vbLf & rtfEditBuffer.Text = RestoredText) AndAlso Not AttributesChanged() Then UpdatePrintStatus() : Exit Sub
             Dim Msg As String = "Sequence " & PrSeqDbName & "-" & CStr(PrSeqIndex4) & " modified." & vbCrLf & vbCrLf & "Do you want to save the changes?"
             If rtfEditBuffer.Text.Trim.Length > 0 Then Msg = Msg & vbCrLf & vbCrLf & "(The lines left in the Edit Buffer are not saved.)"
             Select Case MyMsgBox2X.MyMsgBox2(Msg, MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "Edit Sequence", MyMsgBox2X.MMB2.DOCUMENT, 0, 0, 0, "", "", "")

@@ -383,6 +383,7 @@ Partial Friend Class frmSeqSelectDb
         SeqDbRoutX.SeqDatabaseCopy(DbName, Destination, SuccessFlag)
         If Not SuccessFlag Then Exit Sub
         Csds2X.SeqDatabaseList.Refresh()
+        Csds2X.SeqDatabaseList.UpdateValuesForDatabase(Destination)
         LoadData(Destination)
     End Sub
 
