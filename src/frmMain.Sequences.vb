@@ -6,7 +6,8 @@
 Partial Friend Class frmMain
 
     ''' <summary>
-    ''' The sequences of a database in the sequence grid, where they can be moved up and down.
+    ''' The sequences of a database in the sequence grid, where one can be moved to another place
+    ''' in the database (or to another database).
     ''' </summary>
     Private Sub mnuSeqMoveWithinViaGrid_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSeqMoveWithinViaGrid.Click
         Try
@@ -17,6 +18,7 @@ Partial Friend Class frmMain
                 Frm.FormCaption = SeqDbName & " - Move Sequences"
                 Frm.NameOfList = Frm.FormCaption
                 Frm.ShowMoveToAnotherDbFlag = True
+                Frm.ShowMoveWithinDbFlag = True
                 Frm.PopulateFromList(SeqList)
                 Frm.ShowDialog(Me)
             End Using

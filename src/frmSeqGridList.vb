@@ -5,6 +5,7 @@ Friend Class frmSeqGridList
     Private Enum IM
         REMOVE
         MOVE_BETWEEN_DATABASES
+        MOVE_WITHIN_DATABASE
         EDIT_GRAPHICS
         EDIT_TEXT
         SHOW_PROGRESSION
@@ -33,6 +34,7 @@ Friend Class frmSeqGridList
     Public ShowAddToPrintListFlag As Boolean = True
     Public ShowAddToDanceFlag As Boolean = True
     Public ShowMoveToAnotherDbFlag As Boolean = False
+    Public ShowMoveWithinDbFlag As Boolean = False
     '
     Public RemovedStr As String = ""
     Public ContentsStr As String = ""
@@ -128,6 +130,7 @@ Friend Class frmSeqGridList
             '
             TbButtonEnable(Toolbar1, TB(IM.REMOVE), SelectedFlag)
             TbButtonEnable(Toolbar1, TB(IM.MOVE_BETWEEN_DATABASES), SelectedFlag)
+            TbButtonEnable(Toolbar1, TB(IM.MOVE_WITHIN_DATABASE), SelectedFlag)
             TbButtonEnable(Toolbar1, TB(IM.EDIT_GRAPHICS), OneSelectedFlag)
             TbButtonEnable(Toolbar1, TB(IM.EDIT_TEXT), OneSelectedFlag)
             TbButtonEnable(Toolbar1, TB(IM.SHOW_PROGRESSION), OneSelectedFlag)
@@ -428,6 +431,7 @@ Friend Class frmSeqGridList
             TbInit(Toolbar1, MainX.MasterImageList, TB)
             TbAddWithMenu(Toolbar1, TB(IM.REMOVE), 98, "Remove item(s) from list", mnuRemove) 'shouldn't really think of removal as editing
             TbSep(Toolbar1)
+            TbAdd(Toolbar1, TB(IM.MOVE_WITHIN_DATABASE), 240, "Move to another place in the database")
             TbAddWithMenu(Toolbar1, TB(IM.MOVE_BETWEEN_DATABASES), 240, "Move to another database", mnuMove)
             TbSep(Toolbar1)
             TbAddWithMenu(Toolbar1, TB(IM.EDIT_GRAPHICS), 10, "Edit sequence [Graphics]" & "  (" & SCtrl & "+G)", mnuEditGraphics) 'shortcuts in tooltips
@@ -483,6 +487,7 @@ Friend Class frmSeqGridList
             mnuMove.Visible = ShowMoveToAnotherDbFlag
             mnuMove2.Visible = ShowMoveToAnotherDbFlag
             TbButtonSetVisible(Toolbar1, TB(IM.MOVE_BETWEEN_DATABASES), ShowMoveToAnotherDbFlag)
+            TbButtonSetVisible(Toolbar1, TB(IM.MOVE_WITHIN_DATABASE), ShowMoveWithinDbFlag)
             ' TB(IM.MOVE_BETWEEN_DATABASES) + 1 is the separator added right after the move
             ' button. It is hidden along with the button.
             TbButtonSetVisible(Toolbar1, TB(IM.MOVE_BETWEEN_DATABASES) + 1, ShowMoveToAnotherDbFlag)
@@ -596,6 +601,7 @@ Friend Class frmSeqGridList
         Select Case I
             Case TB(IM.REMOVE) : MeRemove()
             Case TB(IM.MOVE_BETWEEN_DATABASES) : MeMove()
+            Case TB(IM.MOVE_WITHIN_DATABASE) : MeMoveWithin()
             Case TB(IM.EDIT_GRAPHICS) : MeEditSeq(True)
             Case TB(IM.EDIT_TEXT) : MeEditSeq(False)
             Case TB(IM.SHOW_PROGRESSION) : MeProgression()
@@ -999,6 +1005,23 @@ Friend Class frmSeqGridList
                 LoadData(-1)
             End If
             AfterNavigate()
+        Catch ex As Exception
+            ExceptionMessage(ex, "")
+        End Try
+    End Sub
+    ''' <summary>
+    ''' The selected sequence to another place in its database (frmSeqMoveWithin); the grid then
+    ''' shows the database's new order.
+    ''' </summary>
+    Private Sub MeMoveWithin()
+        Try
+            If NotOneSelected("Move", 0) Then Exit Sub
+            With New frmSeqMoveWithin
+                .PassedSeqDb = CurSeqDb
+                .SeqIndexToMove = CurSeqIndex
+                .ShowDialog()
+                If .SuccessFlag Then LoadData(-1)
+            End With
         Catch ex As Exception
             ExceptionMessage(ex, "")
         End Try
