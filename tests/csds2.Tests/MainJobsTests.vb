@@ -590,6 +590,58 @@ Public Class MainJobsTests
         Assert.Equal(New String() {"About Dances", "Getting Started"}, Titles)
     End Sub
 
+    ' S2: System | Status counts a sequence of a database with a long name once in the print list,
+    ' also after the next start has read the list back from its file and the sequence is ticked
+    ' "In print list" again.
+    <Fact> Public Sub TheStatusReportCountsThePrintListOfALongDatabaseName()
+        Dim Report As String = Nothing
+        RunJob(Sub(Main)
+                   Dim Ier As SeqIoRoutX.EnumSeqIoError
+                   SeqDbRoutX.SeqDatabaseCreate2("mymainstream", "Test sequences", Ier, 1)
+                   Csds2X.SeqDatabaseList.Refresh()
+                   Dim SeqIndex As Integer, ErrorFlag As Boolean
+                   For Each Text As String In {"Heads square thru 4", "Sides lead right"}
+                       SEQEDITX.SeqEditCreateNewSequence("MYMAINSTREAM", SeqIndex, ErrorFlag)
+                       Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet("MYMAINSTREAM", SeqIndex, 1, Ier)
+                       SeqRecordRoutX.SeqRecordInsertText(R, Text)
+                       SeqIoRoutX.SeqDbDataRecPut("MYMAINSTREAM", SeqIndex, R)
+                       SeqRout2X.SeqsInPrintListUpdate("MYMAINSTREAM", SeqIndex, True)
+                   Next
+                   Csds2X.SeqPrintList.CloseIt()
+                   GetType(CSDSINITX).GetMethod("MeHistoriesInit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing)
+                   SeqRout2X.SeqsInPrintListUpdate("MYMAINSTREAM", 2, True)
+                   Main.mnuSystemStatus.PerformClick()
+               End Sub,
+            Function(F)
+                If F.Text = "CSDS System Status" Then Report = Viewed(F)
+                Return False
+            End Function)
+        Assert.Contains("1 sequence database containing 2 sequences", Report)
+        Assert.Contains("2 sequences in print list.", Report)
+    End Sub
+
+    ' S13: System | Run previous version offers the other programs of the program's folder by their
+    ' file names, never the running program (CSDS2.EXE) itself; with none it says so.
+    <Fact> Public Sub ThePreviousVersionsOfferedAreTheOtherProgramsOfTheFolder()
+        Dim Offered As String() = {}
+        Dim Said As String = ""
+        RunJob(Sub(Main) Main.mnuRunPreviousVersion.PerformClick(),
+            Function(F)
+                Dim P As frmPreviousVersionSelect = TryCast(F, frmPreviousVersionSelect)
+                If P Is Nothing Then
+                    Said &= String.Join(" ", AllControls(F).Select(Function(C) C.Text)) & vbLf
+                    Dim OK As Button = AllControls(F).OfType(Of Button).FirstOrDefault(Function(B) B.Text = "OK")
+                    Return F.Text = "Warning" AndAlso Later(F, Sub() OK.PerformClick())
+                End If
+                If P.GridControl1.DataSource Is Nothing Then Return True
+                Offered = CType(P.GridControl1.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(R) CStr(R("File"))).OrderBy(Function(N) N).ToArray
+                Return False
+            End Function)
+        Dim Others As String() = IO.Directory.GetFiles(NorleniaMisc.AppExeFolder(), "*.exe").Select(Function(P) IO.Path.GetFileName(P)) _
+            .Where(Function(N) N.ToUpper <> "CSDS2.EXE").OrderBy(Function(N) N).ToArray
+        Assert.Equal(Others, Offered)
+        If Others.Length = 0 Then Assert.Contains("No previous versions found", Said)
+    End Sub
 End Class
 
 ' Dance (D1, D2, D3, D4, D7, D8) and Date (D9-D14) jobs; D5 and D6 are in DanceTests.
