@@ -175,4 +175,36 @@ Public Class SequenceGraphicsTests
         Assert.Equal(1, Index)
         Assert.Equal(1, EndIndex)
     End Sub
+
+    ' Q2: a sequence whose lines can't all be danced (the rest stays in the edit buffer), closed
+    ' unchanged, is not offered for saving and keeps every line.
+    <Fact> Public Sub ASequenceClosedUnchangedKeepsTheLinesLeftInTheEditBuffer()
+        Dim Text As String = "Trade" & vbCrLf & "Nonsense call" & vbCrLf & "Trade"
+        Dim Buffer As String = "", StayedOpen As Boolean, Stored As String = ""
+        Dim Seen As List(Of String) = RunJob(
+            Sub(Keep)
+                MakeData()
+                Dim Ier As SeqIoRoutX.EnumSeqIoError
+                Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet("QTEST", 1, 1, Ier)
+                SeqRecordRoutX.SeqRecordInsertText(R, Text)
+                SeqIoRoutX.SeqDbDataRecPut("QTEST", 1, R)
+                Dim Frm As New frmSeqEditGraphics With {.PrSeqDbName = "QTEST", .PrSeqIndex4 = 1}
+                Keep(Frm)
+                ShowAndDo(Frm, Sub()
+                                   Buffer = Frm.rtfEditBuffer.Text
+                                   Frm.Close()
+                                   ' A question answered Cancel keeps the editor open: it is then left unsaved.
+                                   StayedOpen = Frm.Visible
+                                   If StayedOpen Then Frm.GetType.GetField("CloseWithoutUpdateFlag", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Frm, True)
+                               End Sub)
+                Frm.Dispose()
+                Stored = SeqRecordRoutX.SeqRecordToSeqText(SeqIoRoutX.SeqDbDataRecGet("QTEST", 1, 1, Ier))
+                Csds2X.ListDatabase.DatabaseClose()
+                PARSROUTX.ParseDatabaseClose()
+            End Sub)
+        Assert.Equal("Nonsense call" & vbLf & "Trade", Buffer)
+        Assert.False(StayedOpen)
+        Assert.Empty(Seen)
+        Assert.Equal(Text, Stored)
+    End Sub
 End Class
