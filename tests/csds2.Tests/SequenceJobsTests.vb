@@ -493,4 +493,88 @@ Public Class SequenceJobsTests
         Assert.Equal("1 out of 2 sequences match search criteria.", Header)
         Assert.Contains("QTEST" & vbLf & "   2", Summary.Replace(vbCr, ""))
     End Sub
+
+    ' Q8: Database > Copy in the sequence chooser: the description given to the copy in the
+    ' properties it offers is the one the chooser then shows.
+    <Fact> Public Sub TheChooserShowsTheDescriptionGivenToACopy()
+        Dim Stage As Integer = 0
+        Dim Current As String = ""
+        RunJob(Sub()
+                   MakeSeqDatabase("QTEST", "Heads square thru 4")
+                   csds2.My.MyProject.Forms.frmMain.mnuSeqViewAllSeqsInDatabase.PerformClick()
+               End Sub,
+               Function(F)
+                   If AnswerButton(F, "&Yes") Then Return True
+                   Dim S As frmSeqSelectDb = TryCast(F, frmSeqSelectDb)
+                   If S IsNot Nothing Then
+                       If S.Visible AndAlso Stage = 0 Then Stage = 1 : S.BeginInvoke(New Action(Sub() S.mnuDatabaseCopy.PerformClick()))
+                       If Not S.Visible OrElse Stage < 3 OrElse Not S.lblCurrentDatabase.Text.StartsWith("QCOPY") Then Return True
+                       Current = S.lblCurrentDatabase.Text
+                       Return False
+                   End If
+                   Dim C As frmSeqDatabaseCopyOptions = TryCast(F, frmSeqDatabaseCopyOptions)
+                   If C IsNot Nothing Then
+                       If C.Visible AndAlso Stage = 1 AndAlso C.ComboBoxSource.Text = "QTEST" Then Stage = 2 : C.BeginInvoke(New Action(Sub()
+                                                                                                                          C.txtDestination.Text = "QCOPY"
+                                                                                                                          C.cmdOK.PerformClick()
+                                                                                                                      End Sub))
+                       Return True
+                   End If
+                   Dim P As frmSeqDbProperties = TryCast(F, frmSeqDbProperties)
+                   If P Is Nothing Then Return False
+                   If P.Visible AndAlso Stage = 2 AndAlso P.txtDescription.Text <> "" Then Stage = 3 : P.BeginInvoke(New Action(Sub()
+                                                                                                                      P.txtDescription.Text = "Copy of the test"
+                                                                                                                      P.cmdOK.PerformClick()
+                                                                                                                  End Sub))
+                   Return True
+               End Function)
+        Assert.Equal("QCOPY  (Copy of the test)", Current)
+    End Sub
+
+    ' Q14: Sequence | Move | Sequences within a database | via Grid: the sequence chosen in the
+    ' grid is moved to another place in its database, and the grid shows the new order.
+    <Fact> Public Sub ASequenceChosenInTheGridIsMovedWithinItsDatabase()
+        Dim Stage As Integer = 0
+        Dim Listed As List(Of String) = Nothing
+        RunJob(Sub()
+                   MakeSeqDatabase("QTEST", "Heads square thru 4", "Sides pass the ocean", "Swing thru")
+                   csds2.My.MyProject.Forms.frmMain.mnuSeqMoveWithinViaGrid.PerformClick()
+               End Sub,
+               Function(F)
+                   If AnswerButton(F, "Move It") Then Return True
+                   If TypeOf F Is frmSeqSelectDb Then Return AnswerSeqDbSelect(F)
+                   Dim G As frmSeqGridList = TryCast(F, frmSeqGridList)
+                   If G IsNot Nothing Then
+                       If Not G.Visible OrElse G.GridView1.RowCount = 0 Then Return True
+                       If Stage = 0 Then
+                           Stage = 1
+                           Dim B As ToolStripItem = G.Toolbar1.Items.Cast(Of ToolStripItem).Single(Function(I) I.ToolTipText = "Move to another place in the database" AndAlso I.Visible)
+                           ' As a mouse click on the button: the toolbar's ItemClicked.
+                           G.BeginInvoke(New Action(Sub() G.Toolbar1.GetType.GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(G.Toolbar1, {New ToolStripItemClickedEventArgs(B)})))
+                       ElseIf Stage = 4 Then
+                           Listed = GridColumn(G.GridView1, "SeqText")
+                           Return False
+                       End If
+                       Return True
+                   End If
+                   Dim M As frmSeqMoveWithin = TryCast(F, frmSeqMoveWithin)
+                   If M Is Nothing Then Return False
+                   If Not M.Visible Then Return True
+                   If Stage = 1 Then
+                       Stage = 2
+                       M.UpDownDestIndex.Value = 3
+                   ElseIf Stage = 2 AndAlso M.cmdMoveIt.Enabled Then
+                       Stage = 3
+                       M.BeginInvoke(New Action(Sub() M.cmdMoveIt.PerformClick()))
+                   ElseIf Stage = 3 AndAlso Shown.Count > 0 Then
+                       Stage = 4
+                       M.Close()
+                   End If
+                   Return True
+               End Function)
+        Assert.Contains("Sequence QTEST-1 moved to 3.", Shown(0))
+        Dim Order As String() = {"Sides pass the ocean", "Swing thru", "Heads square thru 4"}
+        Assert.Equal(Order, Enumerable.Range(1, 3).Select(Function(I) SeqText("QTEST", I)).ToArray)
+        Assert.Equal(Order, Listed.ToArray)
+    End Sub
 End Class
