@@ -55,24 +55,46 @@ Module WebJobsX
     End Function
 
     ''' <summary>
-    ''' Downloads one file of the data-file site to Pathname; True when it arrived.
+    ''' Downloads one file of the data-file site to Pathname; True when it arrived. A failed
+    ''' download leaves no file.
     ''' </summary>
     Private Function MeDownload(ByVal WebFilename As String, ByVal Pathname As String) As Boolean
         Dim Dl As New clsWebDownloadWithProgressBar
         Dl.Caption = "Csds2 - Download File"
         Dl.StartDownload(URL_DATA_FILES & WebFilename, Pathname, 1)
-        Return Dl.WaitForCompletion
+        If Dl.WaitForCompletion Then Return True
+        FileDelete(Pathname, 0)
+        Return False
     End Function
 
     ''' <summary>
-    ''' Downloads the chosen upgrade files (*.UPG) and applies each through its database's own
-    ''' upgrade step, which runs when the database is opened again.
+    ''' Downloads a database file that replaces Pathname as it is: CloseDb closes the program's
+    ''' open copy before the file is replaced and OpenDb opens it again. True when it was replaced.
+    ''' </summary>
+    Private Function MeReplaceDatabase(ByVal WebFilename As String, ByVal Pathname As String, ByVal CloseDb As Action, ByVal OpenDb As Action) As Boolean
+        Dim TempPathname As String = Pathname & ".tmp"
+        If Not MeDownload(WebFilename, TempPathname) Then Return False
+        If CloseDb IsNot Nothing Then CloseDb()
+        FileDelete(Pathname, 0)
+        IO.File.Move(TempPathname, Pathname)
+        If OpenDb IsNot Nothing Then OpenDb()
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Downloads the chosen upgrade files (CSDS1.UPGRADE_FILENAME_*) and applies each: the parse
+    ''' and snapshot databases through their own upgrade step, which runs when the database is
+    ''' opened again, the contra calls through its auto update, the others by replacing the
+    ''' database file. A file that an upload item sends is asked for under the name it sends.
     ''' </summary>
     Public Sub UpgradeDataFilesFromWeb()
         Dim Done As New System.Text.StringBuilder
         Try
-            Dim Pick() As Boolean = MeChoose("Upgrade data files from web", {"Parse database (SQPARSE)", "Snapshot database (SQPROOF.UPG)", _
-                    "Getin database (GETIN.UPG)", "Getout database (GETOUT.UPG)", "Contra calls database (CONTRA.UPG)"}, {True, True, True, True, True})
+            Dim Texts() As String = {"Parse database (SQPARSE)", "Snapshot database (SQPROOF.UPG)", "Getin database (GETIN.UPG)", "Getout database (GETOUT.UPG)", _
+                    "Contra calls database (CONTRA.UPG)", "Abbreviation database (ABBREV1.UPG)", "Parts database (PARTS.UPG)", "List database (List.mdb)", _
+                    "Chest definitions database (ELLAVAN_CHEST.UPG)", "Web choreo database (WEB_CHOREO.UPG)", "Definition database (DEFINITION.UPG)", _
+                    "Round cue sheet database (ROUND_CUE.UPG)", "Square cue sheet database (SquareCue.mdb)", "Lyrics database (Lyrics.mdb)"}
+            Dim Pick() As Boolean = MeChoose("Upgrade data files from web", Texts, Texts.Select(Function(T) True).ToArray)
             If Pick Is Nothing Then Exit Sub
             If Not GotInternetConnection("UpgradeDataFilesFromWeb", True) Then Exit Sub
             If Pick(1) AndAlso MeDownload(CSDS1.UPGRADE_FILENAME_PARSE.Replace(".UPG", ".DAT"), FolderAndFilename(ParseFolder, CSDS1.UPGRADE_FILENAME_PARSE)) Then
@@ -80,7 +102,8 @@ Module WebJobsX
                 PARSROUTX.ParseDatabaseOpen(0)
                 Done.AppendLine("Parse database")
             End If
-            If Pick(2) AndAlso MeDownload(CSDS1.UPGRADE_FILENAME_SNAPSHOT, FolderAndFilename(SnapshotFolder, CSDS1.UPGRADE_FILENAME_SNAPSHOT)) Then
+            ' The snapshot upload (SnapExportX.SnapCreateUpgradeFile) sends SQPROOF.DB.
+            If Pick(2) AndAlso MeDownload("SQPROOF.DB", FolderAndFilename(SnapshotFolder, CSDS1.UPGRADE_FILENAME_SNAPSHOT)) Then
                 SnapDbRout.SnapDatabaseClose()
                 SnapDbRout.SnapDatabaseOpen()
                 Done.AppendLine("Snapshot database")
@@ -98,6 +121,27 @@ Module WebJobsX
                 End If
             Next I
             If Pick(5) Then ContraCallsDatabase.AutoUpdateFromWebBegin()
+            ' The others are their database files, under the names their uploads send.
+            If Pick(6) AndAlso MeReplaceDatabase(DatabaseCsdsX.ABBREV_1_FILENAME, FolderAndFilename(AbbrevFolder, DatabaseCsdsX.ABBREV_1_FILENAME), _
+                    Sub() AbbreviationDatabase.DatabaseClose(), Sub() AbbreviationDatabase.DatabaseOpen(CS.OpenFlagEnum.NORMAL)) Then Done.AppendLine("Abbreviation database")
+            If Pick(7) AndAlso MeReplaceDatabase(PARTS_DATABASE_FILENAME, FolderAndFilename(MdbFolder, PARTS_DATABASE_FILENAME), _
+                    Sub() PartsDatabase.MyDispose(), Sub() PartsDatabase.Init()) Then Done.AppendLine("Parts database")
+            If Pick(8) AndAlso MeReplaceDatabase(CSDS1.UPGRADE_FILENAME_LIST, FolderAndFilename(MdbFolder, CSDS1.UPGRADE_FILENAME_LIST), _
+                    Sub() ListDatabase.DatabaseClose(), Sub() ListDatabase.DatabaseOpen(0)) Then Done.AppendLine("List database")
+            ' Each window of the chest definitions opens the file itself.
+            If Pick(9) AndAlso MeReplaceDatabase(ELLAVAN_CHEST_DATABASE_FILENAME, FolderAndFilename(MdbFolder, ELLAVAN_CHEST_DATABASE_FILENAME), _
+                    Nothing, Nothing) Then Done.AppendLine("Chest definitions database")
+            If Pick(10) AndAlso MeReplaceDatabase("WebChoreo.mdb", FolderAndFilename(MdbFolder, "WebChoreo.mdb"), _
+                    Sub() WebChoreoDatabase.MyDispose(), Sub() WebChoreoDatabase = New clsWebChoreoDatabase) Then Done.AppendLine("Web choreo database")
+            If Pick(11) AndAlso MeReplaceDatabase(DEFINITION_DATABASE_FILENAME, FolderAndFilename(MdbFolder, DEFINITION_DATABASE_FILENAME), _
+                    Sub() DefinitionDatabase.DatabaseClose(), Sub() DefinitionDatabase.DatabaseOpen(False)) Then Done.AppendLine("Definition database")
+            ' No upload sends the round cue sheets; they are opened where they are read.
+            If Pick(12) AndAlso MeReplaceDatabase(CSDS1.UPGRADE_FILENAME_ROUND_CUE, RoundCueRoutX.RoundCueDatabasePathname(), _
+                    Nothing, Nothing) Then Done.AppendLine("Round cue sheet database")
+            If Pick(13) AndAlso MeReplaceDatabase(CSDS1.UPGRADE_FILENAME_SQUARE_CUE, FolderAndFilename(MdbFolder, CSDS1.UPGRADE_FILENAME_SQUARE_CUE), _
+                    Sub() CueSheetDatabase.DatabaseClose(), Sub() CueSheetDatabase.Init()) Then Done.AppendLine("Square cue sheet database")
+            If Pick(14) AndAlso MeReplaceDatabase(CSDS1.UPGRADE_FILENAME_LYRICS, FolderAndFilename(MdbFolder, CSDS1.UPGRADE_FILENAME_LYRICS), _
+                    Sub() LyricsDatabase.MyDispose(), Sub() LyricsDatabase = New clsLyricsDatabase) Then Done.AppendLine("Lyrics database")
             If Done.Length > 0 Then MyMsgBox2NoReturn("Upgraded:" & vbCrLf & vbCrLf & Done.ToString, MsgBoxStyle.OkOnly, "Upgrade data files from web", MMB2.NONE, 0, 0, 0, "", "", "")
         Catch ex As Exception
             ExceptionMessage(ex, "")
@@ -197,6 +241,7 @@ Module WebJobsX
     Public Sub UploadParseDatabase()
         PARSROUTX.ParseDatabaseClose()
         UploadDataFile(FolderAndFilename(ParseFolder, "SQPARSE.DAT"), "SQPARSE.DAT")
+        PARSROUTX.ParseDatabaseOpen(0)
     End Sub
 
     Public Sub UploadGetinGetoutUpgrade(ByVal Name As String)

@@ -298,6 +298,51 @@ Public Class WebJobsTests
         Assert.Equal(1, Rows)
     End Sub
 
+    ' The databases the upload items send (a chest definition, a square cue sheet, made here by the
+    ' program's own classes) come back under the names sent and replace the open ones; a file the
+    ' web lacks (the lyrics) leaves the database as it was and nothing beside it.
+    <Fact> Public Sub UpgradeDataFilesBringsTheDatabasesTheUploadsSend()
+        Dim Cue As New DatabaseCsdsX.CueSheetRecord With {.Title = "Try Cue"}, Found As DatabaseCsdsX.CueSheetRecord = Nothing, CallName As String = Nothing
+        Dim Lyrics As String = Nothing, LyricsBefore() As Byte = Nothing
+        RunJob(Sub(Main)
+                   PlainContext()
+                   Dim Chest As New EllavanChestDefX.EllavanChestRecord
+                   Chest.Initialize()
+                   Chest.CallName = "Swing Thru"
+                   Chest.PhpFilename = "swing_thru.php"
+                   Chest.HandleArray(1) = 20001
+                   Dim Db As New clsEllavanChestDatabase
+                   Db.WriteRec(Chest)
+                   Db.MyDispose()
+                   Csds2X.CueSheetDatabase.PutRecByUniqueId(0, Cue)
+                   For Each Name As String In {"EllavanChest.mdb", "SquareCue.mdb"}
+                       IO.File.Copy(IO.Path.Combine(CSDS1.MdbFolder, Name), IO.Path.Combine(Web.Store, "csds2", Name))
+                   Next
+                   Db = New clsEllavanChestDatabase
+                   Db.ClearAllEllavanChestRecords()
+                   Db.MyDispose()
+                   Csds2X.CueSheetDatabase.DeleteByUniqueId(Cue.UniqueId)
+                   Lyrics = IO.Path.Combine(CSDS1.MdbFolder, "Lyrics.mdb")
+                   LyricsBefore = IO.File.ReadAllBytes(Lyrics)
+                   Main.mnuUpgradeDataFilesFromWeb.PerformClick()
+                   Found = Csds2X.CueSheetDatabase.RecFromUniqueId(Cue.UniqueId)
+                   Db = New clsEllavanChestDatabase
+                   CallName = Db.ReadRecById(Db.EllavanChestIdFromHandle(20001)).CallName
+                   Db.MyDispose()
+               End Sub, Function(F)
+                            If Not TypeOf F Is frmMultipleCheckbox Then Return Told(F)
+                            For Each B As CheckBox In AllControls(F).OfType(Of CheckBox)
+                                B.Checked = {"Chest", "Square", "Lyrics"}.Any(Function(S) B.Text.StartsWith(S))
+                            Next
+                            Return Later(F, Sub() CType(F, frmMultipleCheckbox).cmdOK.PerformClick())
+                        End Function)
+        Assert.Equal("Try Cue", Found.Title)
+        Assert.Equal("Swing Thru", CallName)
+        Assert.Equal(LyricsBefore, IO.File.ReadAllBytes(Lyrics))
+        Assert.Empty(IO.Directory.GetFiles(CSDS1.MdbFolder, "*.tmp"))
+        Assert.Matches("^Upgraded:\s+Chest definitions database\s+Square cue sheet database\s*$", Assert.Single(Messages))
+    End Sub
+
     <Fact> Public Sub WebUpdateSendsTheListDatabaseToTheWeb()
         IO.File.WriteAllText(IO.Path.Combine(Web.Store, "admin2", "pin.txt"), "2468")
         Dim Failed As Boolean, Result As String = "", Clicked As Boolean, Answered As New HashSet(Of Form)
