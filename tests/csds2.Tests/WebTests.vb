@@ -343,6 +343,25 @@ Public Class WebJobsTests
         Assert.Matches("^Upgraded:\s+Chest definitions database\s+Square cue sheet database\s*$", Assert.Single(Messages))
     End Sub
 
+    ' The parse database is closed while it is sent and reads its records again afterwards.
+    <Fact> Public Sub UploadingTheParseDatabaseLeavesItOpen()
+        Dim Local As String = Nothing, Confirmed As Boolean, NRec As Integer
+        RunJob(Sub(Main)
+                   PlainContext()
+                   Local = IO.Path.Combine(CSDS1.ParseFolder, "SQPARSE.DAT")
+                   PARSROUTX.ParseDatabaseOpen(0)
+                   Main.mnuUpgParseDatabase.PerformClick()
+                   NRec = PARSROUTX.ParseDatabaseGetNRec()
+               End Sub, Function(F)
+                            If Confirmed OrElse Not TypeOf F Is frmMyMsgBox2 OrElse Not CType(F, frmMyMsgBox2).MsgStr.StartsWith("HTTP Upload  SQPARSE.DAT") Then Return Told(F)
+                            Confirmed = True
+                            Return Later(F, Sub() AllControls(F).OfType(Of Button).First(Function(B) B.Text.Replace("&", "") = "Yes").PerformClick())
+                        End Function)
+        Assert.True(Confirmed)
+        Assert.Equal(IO.File.ReadAllBytes(Local), IO.File.ReadAllBytes(IO.Path.Combine(Web.Store, "csds2", "SQPARSE.DAT")))
+        Assert.Equal(CInt(New IO.FileInfo(Local).Length \ PARSROUTX.LEN_PARSE_RECORD), NRec)
+    End Sub
+
     <Fact> Public Sub WebUpdateSendsTheListDatabaseToTheWeb()
         IO.File.WriteAllText(IO.Path.Combine(Web.Store, "admin2", "pin.txt"), "2468")
         Dim Failed As Boolean, Result As String = "", Clicked As Boolean, Answered As New HashSet(Of Form)
