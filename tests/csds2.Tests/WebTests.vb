@@ -298,6 +298,70 @@ Public Class WebJobsTests
         Assert.Equal(1, Rows)
     End Sub
 
+    ' The databases the upload items send (a chest definition, a square cue sheet, made here by the
+    ' program's own classes) come back under the names sent and replace the open ones; a file the
+    ' web lacks (the lyrics) leaves the database as it was and nothing beside it.
+    <Fact> Public Sub UpgradeDataFilesBringsTheDatabasesTheUploadsSend()
+        Dim Cue As New DatabaseCsdsX.CueSheetRecord With {.Title = "Try Cue"}, Found As DatabaseCsdsX.CueSheetRecord = Nothing, CallName As String = Nothing
+        Dim Lyrics As String = Nothing, LyricsBefore() As Byte = Nothing
+        RunJob(Sub(Main)
+                   PlainContext()
+                   Dim Chest As New EllavanChestDefX.EllavanChestRecord
+                   Chest.Initialize()
+                   Chest.CallName = "Swing Thru"
+                   Chest.PhpFilename = "swing_thru.php"
+                   Chest.HandleArray(1) = 20001
+                   Dim Db As New clsEllavanChestDatabase
+                   Db.WriteRec(Chest)
+                   Db.MyDispose()
+                   Csds2X.CueSheetDatabase.PutRecByUniqueId(0, Cue)
+                   For Each Name As String In {"EllavanChest.mdb", "SquareCue.mdb"}
+                       IO.File.Copy(IO.Path.Combine(CSDS1.MdbFolder, Name), IO.Path.Combine(Web.Store, "csds2", Name))
+                   Next
+                   Db = New clsEllavanChestDatabase
+                   Db.ClearAllEllavanChestRecords()
+                   Db.MyDispose()
+                   Csds2X.CueSheetDatabase.DeleteByUniqueId(Cue.UniqueId)
+                   Lyrics = IO.Path.Combine(CSDS1.MdbFolder, "Lyrics.mdb")
+                   LyricsBefore = IO.File.ReadAllBytes(Lyrics)
+                   Main.mnuUpgradeDataFilesFromWeb.PerformClick()
+                   Found = Csds2X.CueSheetDatabase.RecFromUniqueId(Cue.UniqueId)
+                   Db = New clsEllavanChestDatabase
+                   CallName = Db.ReadRecById(Db.EllavanChestIdFromHandle(20001)).CallName
+                   Db.MyDispose()
+               End Sub, Function(F)
+                            If Not TypeOf F Is frmMultipleCheckbox Then Return Told(F)
+                            For Each B As CheckBox In AllControls(F).OfType(Of CheckBox)
+                                B.Checked = {"Chest", "Square", "Lyrics"}.Any(Function(S) B.Text.StartsWith(S))
+                            Next
+                            Return Later(F, Sub() CType(F, frmMultipleCheckbox).cmdOK.PerformClick())
+                        End Function)
+        Assert.Equal("Try Cue", Found.Title)
+        Assert.Equal("Swing Thru", CallName)
+        Assert.Equal(LyricsBefore, IO.File.ReadAllBytes(Lyrics))
+        Assert.Empty(IO.Directory.GetFiles(CSDS1.MdbFolder, "*.tmp"))
+        Assert.Matches("^Upgraded:\s+Chest definitions database\s+Square cue sheet database\s*$", Assert.Single(Messages))
+    End Sub
+
+    ' The parse database is closed while it is sent and reads its records again afterwards.
+    <Fact> Public Sub UploadingTheParseDatabaseLeavesItOpen()
+        Dim Local As String = Nothing, Confirmed As Boolean, NRec As Integer
+        RunJob(Sub(Main)
+                   PlainContext()
+                   Local = IO.Path.Combine(CSDS1.ParseFolder, "SQPARSE.DAT")
+                   PARSROUTX.ParseDatabaseOpen(0)
+                   Main.mnuUpgParseDatabase.PerformClick()
+                   NRec = PARSROUTX.ParseDatabaseGetNRec()
+               End Sub, Function(F)
+                            If Confirmed OrElse Not TypeOf F Is frmMyMsgBox2 OrElse Not CType(F, frmMyMsgBox2).MsgStr.StartsWith("HTTP Upload  SQPARSE.DAT") Then Return Told(F)
+                            Confirmed = True
+                            Return Later(F, Sub() AllControls(F).OfType(Of Button).First(Function(B) B.Text.Replace("&", "") = "Yes").PerformClick())
+                        End Function)
+        Assert.True(Confirmed)
+        Assert.Equal(IO.File.ReadAllBytes(Local), IO.File.ReadAllBytes(IO.Path.Combine(Web.Store, "csds2", "SQPARSE.DAT")))
+        Assert.Equal(CInt(New IO.FileInfo(Local).Length \ PARSROUTX.LEN_PARSE_RECORD), NRec)
+    End Sub
+
     <Fact> Public Sub WebUpdateSendsTheListDatabaseToTheWeb()
         IO.File.WriteAllText(IO.Path.Combine(Web.Store, "admin2", "pin.txt"), "2468")
         Dim Failed As Boolean, Result As String = "", Clicked As Boolean, Answered As New HashSet(Of Form)
