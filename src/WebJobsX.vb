@@ -85,7 +85,7 @@ Module WebJobsX
     ''' Downloads the chosen upgrade files (CSDS1.UPGRADE_FILENAME_*) and applies each: the parse
     ''' and snapshot databases through their own upgrade step, which runs when the database is
     ''' opened again, the contra calls through its auto update, the others by replacing the
-    ''' database file. A file that an upload item sends is asked for under the name it sends.
+    ''' database file.
     ''' </summary>
     Public Sub UpgradeDataFilesFromWeb()
         Dim Done As New System.Text.StringBuilder
@@ -102,8 +102,7 @@ Module WebJobsX
                 PARSROUTX.ParseDatabaseOpen(0)
                 Done.AppendLine("Parse database")
             End If
-            ' The snapshot upload (SnapExportX.SnapCreateUpgradeFile) sends SQPROOF.DB.
-            If Pick(2) AndAlso MeDownload("SQPROOF.DB", FolderAndFilename(SnapshotFolder, CSDS1.UPGRADE_FILENAME_SNAPSHOT)) Then
+            If Pick(2) AndAlso MeDownload(CSDS1.UPGRADE_FILENAME_SNAPSHOT, FolderAndFilename(SnapshotFolder, CSDS1.UPGRADE_FILENAME_SNAPSHOT)) Then
                 SnapDbRout.SnapDatabaseClose()
                 SnapDbRout.SnapDatabaseOpen()
                 Done.AppendLine("Snapshot database")
@@ -121,21 +120,21 @@ Module WebJobsX
                 End If
             Next I
             If Pick(5) Then ContraCallsDatabase.AutoUpdateFromWebBegin()
-            ' The others are their database files, under the names their uploads send.
-            If Pick(6) AndAlso MeReplaceDatabase(DatabaseCsdsX.ABBREV_1_FILENAME, FolderAndFilename(AbbrevFolder, DatabaseCsdsX.ABBREV_1_FILENAME), _
+            ' The others are their database files.
+            If Pick(6) AndAlso MeReplaceDatabase(CSDS1.UPGRADE_FILENAME_ABBREVIATION, FolderAndFilename(AbbrevFolder, DatabaseCsdsX.ABBREV_1_FILENAME), _
                     Sub() AbbreviationDatabase.DatabaseClose(), Sub() AbbreviationDatabase.DatabaseOpen(CS.OpenFlagEnum.NORMAL)) Then Done.AppendLine("Abbreviation database")
-            If Pick(7) AndAlso MeReplaceDatabase(PARTS_DATABASE_FILENAME, FolderAndFilename(MdbFolder, PARTS_DATABASE_FILENAME), _
+            If Pick(7) AndAlso MeReplaceDatabase(CSDS1.UPGRADE_FILENAME_PARTS, FolderAndFilename(MdbFolder, PARTS_DATABASE_FILENAME), _
                     Sub() PartsDatabase.MyDispose(), Sub() PartsDatabase.Init()) Then Done.AppendLine("Parts database")
             If Pick(8) AndAlso MeReplaceDatabase(CSDS1.UPGRADE_FILENAME_LIST, FolderAndFilename(MdbFolder, CSDS1.UPGRADE_FILENAME_LIST), _
                     Sub() ListDatabase.DatabaseClose(), Sub() ListDatabase.DatabaseOpen(0)) Then Done.AppendLine("List database")
             ' Each window of the chest definitions opens the file itself.
-            If Pick(9) AndAlso MeReplaceDatabase(ELLAVAN_CHEST_DATABASE_FILENAME, FolderAndFilename(MdbFolder, ELLAVAN_CHEST_DATABASE_FILENAME), _
+            If Pick(9) AndAlso MeReplaceDatabase(CSDS1.UPGRADE_FILENAME_ELLAVAN_CHEST, FolderAndFilename(MdbFolder, ELLAVAN_CHEST_DATABASE_FILENAME), _
                     Nothing, Nothing) Then Done.AppendLine("Chest definitions database")
-            If Pick(10) AndAlso MeReplaceDatabase("WebChoreo.mdb", FolderAndFilename(MdbFolder, "WebChoreo.mdb"), _
+            If Pick(10) AndAlso MeReplaceDatabase(CSDS1.UPGRADE_FILENAME_WEB_CHOREO, FolderAndFilename(MdbFolder, "WebChoreo.mdb"), _
                     Sub() WebChoreoDatabase.MyDispose(), Sub() WebChoreoDatabase = New clsWebChoreoDatabase) Then Done.AppendLine("Web choreo database")
-            If Pick(11) AndAlso MeReplaceDatabase(DEFINITION_DATABASE_FILENAME, FolderAndFilename(MdbFolder, DEFINITION_DATABASE_FILENAME), _
+            If Pick(11) AndAlso MeReplaceDatabase(CSDS1.UPGRADE_FILENAME_DEFINITION, FolderAndFilename(MdbFolder, DEFINITION_DATABASE_FILENAME), _
                     Sub() DefinitionDatabase.DatabaseClose(), Sub() DefinitionDatabase.DatabaseOpen(False)) Then Done.AppendLine("Definition database")
-            ' No upload sends the round cue sheets; they are opened where they are read.
+            ' The round cue sheets are opened where they are read.
             If Pick(12) AndAlso MeReplaceDatabase(CSDS1.UPGRADE_FILENAME_ROUND_CUE, RoundCueRoutX.RoundCueDatabasePathname(), _
                     Nothing, Nothing) Then Done.AppendLine("Round cue sheet database")
             If Pick(13) AndAlso MeReplaceDatabase(CSDS1.UPGRADE_FILENAME_SQUARE_CUE, FolderAndFilename(MdbFolder, CSDS1.UPGRADE_FILENAME_SQUARE_CUE), _

@@ -298,10 +298,10 @@ Public Class WebJobsTests
         Assert.Equal(1, Rows)
     End Sub
 
-    ' The databases the upload items send (a chest definition, a square cue sheet, made here by the
-    ' program's own classes) come back under the names sent and replace the open ones; a file the
-    ' web lacks (the lyrics) leaves the database as it was and nothing beside it.
-    <Fact> Public Sub UpgradeDataFilesBringsTheDatabasesTheUploadsSend()
+    ' Upgrade files that are databases (a chest definition as ELLAVAN_CHEST.UPG, a square cue sheet as
+    ' SquareCue.mdb, made here by the program's own classes) replace the open ones; a file the web
+    ' lacks (the lyrics) leaves the database as it was and nothing beside it.
+    <Fact> Public Sub UpgradeDataFilesReplaceTheirDatabases()
         Dim Cue As New DatabaseCsdsX.CueSheetRecord With {.Title = "Try Cue"}, Found As DatabaseCsdsX.CueSheetRecord = Nothing, CallName As String = Nothing
         Dim Lyrics As String = Nothing, LyricsBefore() As Byte = Nothing
         RunJob(Sub(Main)
@@ -315,9 +315,8 @@ Public Class WebJobsTests
                    Db.WriteRec(Chest)
                    Db.MyDispose()
                    Csds2X.CueSheetDatabase.PutRecByUniqueId(0, Cue)
-                   For Each Name As String In {"EllavanChest.mdb", "SquareCue.mdb"}
-                       IO.File.Copy(IO.Path.Combine(CSDS1.MdbFolder, Name), IO.Path.Combine(Web.Store, "csds2", Name))
-                   Next
+                   IO.File.Copy(IO.Path.Combine(CSDS1.MdbFolder, "EllavanChest.mdb"), IO.Path.Combine(Web.Store, "csds2", "ELLAVAN_CHEST.UPG"))
+                   IO.File.Copy(IO.Path.Combine(CSDS1.MdbFolder, "SquareCue.mdb"), IO.Path.Combine(Web.Store, "csds2", "SquareCue.mdb"))
                    Db = New clsEllavanChestDatabase
                    Db.ClearAllEllavanChestRecords()
                    Db.MyDispose()
