@@ -244,7 +244,6 @@ Partial Module MusicX
         Try
             Dim P As String = If(Pathname, "").Trim
             If P.Length = 0 Then Exit Sub
-            Dim IdStr As String = RemoveParenX.RemoveParentheses(Mid(P, 4), RemoveParenX.ParenType.NORMAL).Trim
             If P.StartsWith("SD:", StringComparison.OrdinalIgnoreCase) Then
                 Dim Found As Boolean
                 Dim CsRec As DatabaseCsdsX.CueSheetRecord = CueSheetDatabase.RecFromPathname(P, Found)
@@ -256,11 +255,11 @@ Partial Module MusicX
                 CueSheetsX.CueSheetCreateFile(CsRec, Ok, If(CSDS1.CueSheetsUseRtfFlag, CueSheetsX.CUESHEET_TYPE_RTF, CueSheetsX.CUESHEET_TYPE_HTML), P, 1)
                 If Not Ok Then Exit Sub
             ElseIf P.StartsWith("LY:", StringComparison.OrdinalIgnoreCase) Then
-                LyricsX.LyricsViewByLyricsId(CInt(Val(IdStr)), 1)
+                LyricsX.LyricsViewByLyricsId(MeReferenceId(P), 1)
                 Exit Sub
             ElseIf P.StartsWith("RD:", StringComparison.OrdinalIgnoreCase) Then
                 Dim Ok As Boolean, CsText As String = "", CsFolder As String = ""
-                RoundCueRoutX.RoundCueGenerateCueSheetStandalone(CInt(Val(IdStr)), Ok, CsText, CsFolder, P, Title)
+                RoundCueRoutX.RoundCueGenerateCueSheetStandalone(MeReferenceId(P), Ok, CsText, CsFolder, P, Title)
                 If Not Ok Then Exit Sub
             End If
             LaunchFileViewerX.LaunchFileViewer(P, If(Title, "").Trim, "", 3)
