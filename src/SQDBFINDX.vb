@@ -150,12 +150,14 @@ Module SQDBFINDX
     End Sub
 
     ''' <summary>
-    ''' The generalized search's tests on one record; every test turned on must pass.
+    ''' The generalized search's tests on one record; every test turned on must pass. A perm
+    ''' search (SearchType 1) passes the records of its perm.
     ''' </summary>
     Public Function SqdbGenPassesFilter(ByRef Rec As DatabaseCsdsX.SquaredbRecord) As Boolean
         Dim I, L As Integer
         Dim Found As Boolean
         With SqdbSearchRec
+            If .SearchType = 1 Then Return Rec.Perm = .FindPerm4
             If .SearchByDeletedFlag AndAlso SQDBRT2X.SqdbRecordIsDeleted(Rec) <> .DeletedFlag Then Return False
             If .SearchByTextFlag AndAlso Not String.IsNullOrEmpty(.Text) Then
                 If If(Rec.AText, "").IndexOf(.Text, StringComparison.OrdinalIgnoreCase) < 0 Then Return False

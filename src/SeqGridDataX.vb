@@ -62,7 +62,7 @@ Module SeqGridDataX
       Dim IsAnUpdate As Boolean
       For i = 1 To SeqDbName.Length - 1
         Dim aSeqdBName As String = SeqDbName(i)
-        Dim aFilename As String = FileRoutX.FolderAndFilename(CSDS1.SeqFolder, aSeqdBName + ".SeqMdb")
+        Dim aFilename As String = SeqIoRoutX.SeqDatabasePathnameFromSeqDbName(aSeqdBName)
         Tlm = FileRoutX.FileGetDateTimeLastModified(aFilename)
         IsAnUpdate = True
         For n As Integer = 1 To NSeqGridData

@@ -415,6 +415,8 @@ Friend Class clsContraCallsDatabase
     Sub CreateUpgradeFile()
         Try
             If Not GotInternetConnection("ContraCallsUpgradeFile", True) Then Exit Sub
+            'Number the calls made here, so the file holds them
+            UpdateMasterIdNumbers(0)
 
             'Create upgrade file
             Dim sqlInsert As New StringBuilder, Errflag As Boolean,

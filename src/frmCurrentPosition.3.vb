@@ -301,7 +301,7 @@ Partial Class frmCurrentPosition
                             UndoStar(TextStr)
                             Dim Row As DataRow = Table.NewRow()
                             Row(FIELDNAME_RECINDEX) = I
-                            Row(FIELDNAME_LEVEL) = If(Rec.LevelStr, "").Trim
+                            Row(FIELDNAME_LEVEL) = LEVROUTX.LevelIndexFromLevelStr(Rec.LevelStr)
                             Row(FIELDNAME_TEXT) = TextStr
                             Row(FIELDNAME_DELETED) = If(SqdbRecordIsDeleted(Rec), "Yes", "")
                             Row(FIELDNAME_MASTERID) = Rec.MasterUniqueId

@@ -320,6 +320,13 @@ Partial Friend Class frmSeqEditGraphics
         Return SeqRout2X.SequenceTextFromArray(PrNText, Lines, 0)
     End Function
 
+    ''' <summary>
+    ''' The text as opened: the stored text, or the lines danced and the edit buffer as TextRestore left them.
+    ''' </summary>
+    Private Function TextUnchanged() As Boolean
+        Return CurrentText() = OrigText OrElse CurrentText() & vbLf & rtfEditBuffer.Text = RestoredText
+    End Function
+
     Private Function AttributesChanged() As Boolean
         If CheckBoxIsChecked(chkStar) <> ((OrigSeqRec.FlagMask And &H2S) <> 0) Then Return True
         If ComboBoxRoutX.ComboBoxGetSelectedItemId(comboDifficulty) <> OrigSeqRec.Difficulty Then Return True
@@ -353,7 +360,7 @@ Partial Friend Class frmSeqEditGraphics
             Rec.FlagMask = If(CheckBoxIsChecked(chkStar), Rec.FlagMask Or &H2S, Rec.FlagMask And &HFFFDS)
             Rec.Difficulty = CByte(ComboBoxRoutX.ComboBoxGetSelectedItemId(comboDifficulty))
             Rec.Rating = CByte(ComboBoxRoutX.ComboBoxGetSelectedItemId(comboRating))
-            If NewText <> OrigText Then
+            If Not TextUnchanged() Then
                 Rec.NPicture = 0
                 Rec.PictIndexArray = ""
                 Rec.PromHomeDistance = 0
@@ -392,7 +399,7 @@ Partial Friend Class frmSeqEditGraphics
         ErrorFlag = False
         Try
             If CloseWithoutUpdateFlag Then Exit Sub
-            If (CurrentText() = OrigText OrElse CurrentText() & vbLf & rtfEditBuffer.Text = RestoredText) AndAlso Not AttributesChanged() Then UpdatePrintStatus() : Exit Sub
+            If TextUnchanged() AndAlso Not AttributesChanged() Then UpdatePrintStatus() : Exit Sub
             Dim Msg As String = "Sequence " & PrSeqDbName & "-" & CStr(PrSeqIndex4) & " modified." & vbCrLf & vbCrLf & "Do you want to save the changes?"
             If rtfEditBuffer.Text.Trim.Length > 0 Then Msg = Msg & vbCrLf & vbCrLf & "(The lines left in the Edit Buffer are not saved.)"
             Select Case MyMsgBox2X.MyMsgBox2(Msg, MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "Edit Sequence", MyMsgBox2X.MMB2.DOCUMENT, 0, 0, 0, "", "", "")
@@ -632,7 +639,7 @@ Partial Friend Class frmSeqEditGraphics
 
     Private Sub UpdateDep()
         Try
-            Dim Modified As Boolean = CurrentText() <> OrigText OrElse AttributesChanged()
+            Dim Modified As Boolean = Not TextUnchanged() OrElse AttributesChanged()
             ToolbarRoutX.TbButtonEnable(Toolbar1, TB(TB_SAVE), Modified)
             mnuUndoAll.Enabled = Modified OrElse rtfEditBuffer.TextLength > 0
             ToolbarRoutX.TbButtonEnable(Toolbar1, TB(TB_UNDO_ALL), mnuUndoAll.Enabled)

@@ -102,7 +102,7 @@ Partial Friend Class frmSqdbRangeDisplay
         Dim TextStr As String = Sb.ToString
         UndoStar(TextStr)
         MyRow(FIELDNAME_RECINDEX) = RecIndex
-        MyRow(FIELDNAME_LEVEL) = Rec.LevelStr.Trim
+        MyRow(FIELDNAME_LEVEL) = LevelIndexFromLevelStr(Rec.LevelStr)
         MyRow(FIELDNAME_RESOLVE) = RecResolveStr(Rec)
         MyRow(FIELDNAME_TEXT) = TextStr
         MyRow(FIELDNAME_LINES) = NLines
@@ -224,7 +224,7 @@ Partial Friend Class frmSqdbRangeDisplay
 
     ''' <summary>Shows only the records of level LevelStr (again for the same level: all).</summary>
     Private Sub LimitLevel(ByVal LevelStr As String)
-        LimitColumn(FIELDNAME_LEVEL, LevelStr)
+        LimitColumn(FIELDNAME_LEVEL, CStr(LevelIndexFromLevelStr(LevelStr)))
     End Sub
 
     ''' <summary>Shows only the records ending in resolve ResolveStr (again for the same: all).</summary>

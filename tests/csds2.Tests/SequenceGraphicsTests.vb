@@ -176,11 +176,13 @@ Public Class SequenceGraphicsTests
         Assert.Equal(1, EndIndex)
     End Sub
 
-    ' Q2: a sequence whose lines can't all be danced (the rest stays in the edit buffer), closed
-    ' unchanged, is not offered for saving and keeps every line.
+    ' Q2: a sequence whose lines can't all be danced (the rest stays in the edit buffer) is not
+    ' offered for saving while unchanged; its difficulty changed and saved, or the editor closed,
+    ' it keeps every line.
     <Fact> Public Sub ASequenceClosedUnchangedKeepsTheLinesLeftInTheEditBuffer()
         Dim Text As String = "Trade" & vbCrLf & "Nonsense call" & vbCrLf & "Trade"
         Dim Buffer As String = "", StayedOpen As Boolean, Stored As String = ""
+        Dim SaveOffered As Boolean, SaveOfferedAfterChange As Boolean, Difficulty As Integer, StoredDifficulty As Integer
         Dim Seen As List(Of String) = RunJob(
             Sub(Keep)
                 MakeData()
@@ -192,17 +194,28 @@ Public Class SequenceGraphicsTests
                 Keep(Frm)
                 ShowAndDo(Frm, Sub()
                                    Buffer = Frm.rtfEditBuffer.Text
+                                   SaveOffered = Frm.Toolbar1.Items(0).Enabled
+                                   Frm.comboDifficulty.SelectedIndex = (Frm.comboDifficulty.SelectedIndex + 1) Mod Frm.comboDifficulty.Items.Count
+                                   Difficulty = ComboBoxRoutX.ComboBoxGetSelectedItemId(Frm.comboDifficulty)
+                                   SaveOfferedAfterChange = Frm.Toolbar1.Items(0).Enabled
+                                   ' As a mouse click on the button: the toolbar's ItemClicked.
+                                   Frm.Toolbar1.GetType.GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Frm.Toolbar1, {New ToolStripItemClickedEventArgs(Frm.Toolbar1.Items(0))})
                                    Frm.Close()
                                    ' A question answered Cancel keeps the editor open: it is then left unsaved.
                                    StayedOpen = Frm.Visible
                                    If StayedOpen Then Frm.GetType.GetField("CloseWithoutUpdateFlag", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Frm, True)
                                End Sub)
                 Frm.Dispose()
-                Stored = SeqRecordRoutX.SeqRecordToSeqText(SeqIoRoutX.SeqDbDataRecGet("QTEST", 1, 1, Ier))
+                R = SeqIoRoutX.SeqDbDataRecGet("QTEST", 1, 1, Ier)
+                Stored = SeqRecordRoutX.SeqRecordToSeqText(R)
+                StoredDifficulty = R.Difficulty
                 Csds2X.ListDatabase.DatabaseClose()
                 PARSROUTX.ParseDatabaseClose()
             End Sub)
         Assert.Equal("Nonsense call" & vbLf & "Trade", Buffer)
+        Assert.False(SaveOffered)
+        Assert.True(SaveOfferedAfterChange)
+        Assert.Equal(Difficulty, StoredDifficulty)
         Assert.False(StayedOpen)
         Assert.Empty(Seen)
         Assert.Equal(Text, Stored)

@@ -495,10 +495,10 @@ Public Class SequenceJobsTests
     End Sub
 
     ' Q8: Database > Copy in the sequence chooser: the description given to the copy in the
-    ' properties it offers is the one the chooser then shows.
+    ' properties it offers is the one the chooser then shows, also after Refresh Grid.
     <Fact> Public Sub TheChooserShowsTheDescriptionGivenToACopy()
         Dim Stage As Integer = 0
-        Dim Current As String = ""
+        Dim Current As String = "", Refreshed As String = ""
         RunJob(Sub()
                    MakeSeqDatabase("QTEST", "Heads square thru 4")
                    csds2.My.MyProject.Forms.frmMain.mnuSeqViewAllSeqsInDatabase.PerformClick()
@@ -509,7 +509,16 @@ Public Class SequenceJobsTests
                    If S IsNot Nothing Then
                        If S.Visible AndAlso Stage = 0 Then Stage = 1 : S.BeginInvoke(New Action(Sub() S.mnuDatabaseCopy.PerformClick()))
                        If Not S.Visible OrElse Stage < 3 OrElse Not S.lblCurrentDatabase.Text.StartsWith("QCOPY") Then Return True
-                       Current = S.lblCurrentDatabase.Text
+                       If Stage = 3 Then
+                           Current = S.lblCurrentDatabase.Text
+                           Stage = 4 : S.BeginInvoke(New Action(Sub()
+                                                                    S.mnuRefreshDatabaseList.PerformClick()
+                                                                    Stage = 5
+                                                                End Sub))
+                           Return True
+                       End If
+                       If Stage < 5 Then Return True
+                       Refreshed = S.lblCurrentDatabase.Text
                        Return False
                    End If
                    Dim C As frmSeqDatabaseCopyOptions = TryCast(F, frmSeqDatabaseCopyOptions)
@@ -529,6 +538,7 @@ Public Class SequenceJobsTests
                    Return True
                End Function)
         Assert.Equal("QCOPY  (Copy of the test)", Current)
+        Assert.Equal(Current, Refreshed)
     End Sub
 
     ' Q14: Sequence | Move | Sequences within a database | via Grid: the sequence chosen in the

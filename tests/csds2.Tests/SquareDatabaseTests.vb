@@ -476,6 +476,56 @@ Public Class SquareDatabaseTests
         Assert.False(Tools) ' the private menu hidden
     End Sub
 
+    ' G3 by perm on a database with records added after its sort: only the records of the perm are
+    ' found, each row holds its level, and the limit on a level keeps that level's rows.
+    <Fact> Public Sub RecordsFoundByPermAreThoseOfThePermWithTheirLevels()
+        Dim Names As New Queue(Of String)({"TST"})
+        Dim Found As Integer() = Nothing, Levels As New List(Of String), Limited As Integer = -1
+        Dim Watch As New Diagnostics.Stopwatch
+        RunJob(Sub()
+                   MakeSqdb("TST", "Right and left grand")
+                   Dim Er As Boolean, Ier As Short
+                   SQDBRT2X.SqdbDatabaseOpen("TST", 0S, Er)
+                   For Each Added In {Tuple.Create(69075082, "PL", "Allemande left"), Tuple.Create(134545743, "MS", "Promenade home")}
+                       Dim Rec As DatabaseCsdsX.SquaredbRecord = SQDBRT2X.SqdbRecordInitialize()
+                       Rec.Perm = Added.Item1 : Rec.LevelStr = LEVROUTX.LevelLeftJustify(Added.Item2)
+                       SQDBROUTX.SqdbInsertText(Rec, New String() {"", Added.Item3}, 1, Ier)
+                       SQDBRT2X.SqdbRecordWriteByRecIndex(SQDBRT2X.SqdbDatabaseNRec4 + 1, Rec)
+                   Next
+                   SQDBRT2X.SqdbDatabaseClose()
+                   SqdbDisplayRecordX.SqdbFormationInit()
+                   csds2.My.MyProject.Forms.frmMain.mnuSqdbFindRec.PerformClick()
+               End Sub,
+               Function(F)
+                   Dim Find As frmSqdbFindRec = TryCast(F, frmSqdbFindRec)
+                   If Find IsNot Nothing Then
+                       If Find.Visible Then Find.BeginInvoke(New Action(Sub()
+                                                                            Find.SSTab1.SelectedIndex = 0
+                                                                            Find.txtTextString.Text = SQDBROUTX.PermNumberToPermStr(134545743)
+                                                                            Find.cmdOK.PerformClick()
+                                                                        End Sub))
+                       Return True
+                   End If
+                   Dim R As frmSqdbRangeDisplay = TryCast(F, frmSqdbRangeDisplay)
+                   If R Is Nothing Then Return AnswerSqdbSelect(F, Names)
+                   If R.Visible AndAlso Not Watch.IsRunning Then Watch.Start()
+                   If R.Visible AndAlso (R.GridView1.DataRowCount > 0 OrElse Watch.ElapsedMilliseconds > 5000) Then
+                       Found = SQDBFINDX.FoundIndices4.Skip(1).Take(SQDBFINDX.NFoundIndices4).OrderBy(Function(I) I).ToArray
+                       For H As Integer = 0 To R.GridView1.DataRowCount - 1
+                           ' As the Level column draws its cell (LevelCustomDrawCell).
+                           Levels.Add(LEVROUTX.LevelIndToLevelStr(NetMisc.ValInt16(CStr(R.GridView1.GetRowCellValue(H, "Level"))), 1))
+                       Next
+                       R.GetType.GetMethod("LimitLevel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(R, {"MS"})
+                       Limited = R.GridView1.DataRowCount
+                       R.Close()
+                   End If
+                   Return True
+               End Function)
+        Assert.Equal(New Integer() {1, 3}, Found)
+        Assert.Contains("MS", Levels)
+        Assert.Equal(1, Limited)
+    End Sub
+
     <Fact> Public Sub AGetoutThatExecutesAndResolvesIsProofread()
         Dim Closed = RunJob(Sub()
                                 MakeCallsAndSnapshots()

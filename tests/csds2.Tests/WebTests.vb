@@ -361,6 +361,32 @@ Public Class WebJobsTests
         Assert.Equal(CInt(New IO.FileInfo(Local).Length \ PARSROUTX.LEN_PARSE_RECORD), NRec)
     End Sub
 
+    ' S8 > CONTRA.UPG: the contra calls made here reach the upgrade file sent to the web, and S4
+    ' brings them into an emptied database.
+    <Fact> Public Sub ContraCallsMadeHereReachTheUpgradeFileAndComeBackThroughS4()
+        Dim Emptied As Integer = -1, Upgraded As Integer = -1, Sent As String = ""
+        RunJob(Sub(Main)
+                   PlainContext()
+                   Csds2X.ContraCallsDatabase.UpdateByContraCallsId(0, "", "BAL", "Balance", "balance", 4, "")
+                   Csds2X.ContraCallsDatabase.UpdateByContraCallsId(0, "", "SW", "Swing", "swing", 8, "")
+                   Main.mnuUpgContraCalls.PerformClick()
+                   Sent = IO.File.ReadAllText(IO.Path.Combine(Web.Store, "csds2", "CONTRA.UPG"))
+                   Csds2X.ContraCallsDatabase.ClearDatabaseContents()
+                   Emptied = Csds2X.ContraCallsDatabase.NItem
+                   Main.mnuUpgradeDataFilesFromWeb.PerformClick()
+                   Upgraded = Csds2X.ContraCallsDatabase.NItem
+               End Sub, Function(F)
+                            If TypeOf F Is frmMyMsgBox2 AndAlso CType(F, frmMyMsgBox2).MsgStr.StartsWith("HTTP Upload") Then
+                                Return Later(F, Sub() AllControls(F).OfType(Of Button).First(Function(B) B.Text.Replace("&", "") = "Yes").PerformClick())
+                            End If
+                            Return Choose(F, "Contra") OrElse Told(F)
+                        End Function)
+        Assert.Contains("'Balance'", Sent)
+        Assert.Contains("'Swing'", Sent)
+        Assert.Equal(0, Emptied)
+        Assert.Equal(2, Upgraded)
+    End Sub
+
     <Fact> Public Sub WebUpdateSendsTheListDatabaseToTheWeb()
         IO.File.WriteAllText(IO.Path.Combine(Web.Store, "admin2", "pin.txt"), "2468")
         Dim Failed As Boolean, Result As String = "", Clicked As Boolean, Answered As New HashSet(Of Form)
