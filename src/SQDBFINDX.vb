@@ -59,7 +59,6 @@ Module SQDBFINDX
     Public SqdbFindSkipDeletedFlag As Boolean
     Public NFoundIndices4 As Integer
     Public FoundIndices4() As Integer
-    Private FoundCurrent As Integer
 
     Private Const REG_SQDB_SEARCH As String = "SqdbSearch"
 
@@ -71,7 +70,6 @@ Module SQDBFINDX
 
     Public Sub SqdbFindRecordsFoundIndicesInit()
         NFoundIndices4 = 0
-        FoundCurrent = 0
         ReDim FoundIndices4(100)
     End Sub
 
@@ -84,18 +82,24 @@ Module SQDBFINDX
 
     Public Sub SqdbFindRecordsEnd()
         NFoundIndices4 = 0
-        FoundCurrent = 0
         FoundIndices4 = Nothing
     End Sub
 
     ''' <summary>
-    ''' Steps the current found record forward (1) or back (-1), wrapping at the ends.
+    ''' Sets the perm search to the perm after (1) or before (-1) the current one in the sorted
+    ''' database, leaving out deleted records as the perm search does; at either end the search stays.
     ''' </summary>
     Public Sub SqdbFindRecPlusMinus(ByVal Delta As Integer)
-        If NFoundIndices4 <= 0 Then Exit Sub
-        FoundCurrent = FoundCurrent + Delta
-        If FoundCurrent < 1 Then FoundCurrent = NFoundIndices4
-        If FoundCurrent > NFoundIndices4 Then FoundCurrent = 1
+        If SqdbSearchRec.SearchType <> 1 Or SqdbSearchRec.PermFindStart4 <= 0 Then Exit Sub
+        Dim RecIndex4 As Integer = If(Delta > 0, SqdbSearchRec.PermFindEnd4, SqdbSearchRec.PermFindStart4) + Delta
+        Do While RecIndex4 >= 1 And RecIndex4 <= SQDBRT2X.SqdbLastRecSorted4
+            Dim SqdbRec As DatabaseCsdsX.SquaredbRecord = SQDBRT2X.SqdbRecordReadByRecIndex(RecIndex4)
+            If SqdbRec.Perm > 0 And SqdbRec.Perm <> SqdbSearchRec.FindPerm4 And Not (SqdbFindSkipDeletedFlag And SQDBRT2X.SqdbRecordIsDeleted(SqdbRec)) Then
+                SqdbFindInitFindByPerm(SqdbRec.Perm)
+                Exit Sub
+            End If
+            RecIndex4 = RecIndex4 + Delta
+        Loop
     End Sub
 
     ''' <summary>

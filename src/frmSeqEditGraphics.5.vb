@@ -124,7 +124,7 @@ Partial Friend Class frmSeqEditGraphics
             ComboBoxRoutX.ComboBoxSetListIndexByItem(comboListName, If(OrigListName.Length > 0, OrigListName, "<none>"), NotFoundFlag, 4)
             rtfEditBuffer.Text = String.Empty
             ProcessAllLines(OrigText)
-            RestoredText = CurrentText() & vbLf & rtfEditBuffer.Text
+            RestoredText = TextLines()
             ListPanelPopulate()
         Catch ex As Exception
             ExceptionMessage(ex, "")
@@ -324,7 +324,14 @@ Partial Friend Class frmSeqEditGraphics
     ''' The text as opened: the stored text, or the lines danced and the edit buffer as TextRestore left them.
     ''' </summary>
     Private Function TextUnchanged() As Boolean
-        Return CurrentText() = OrigText OrElse CurrentText() & vbLf & rtfEditBuffer.Text = RestoredText
+        Return CurrentText() = OrigText OrElse TextLines() = RestoredText
+    End Function
+
+    ''' <summary>
+    ''' The lines danced and the lines of the edit buffer, in order, wherever the line between them stands.
+    ''' </summary>
+    Private Function TextLines() As String
+        Return String.Join(vbLf, (CurrentText() & vbLf & rtfEditBuffer.Text).Split(New Char() {ChrW(13), ChrW(10)}, StringSplitOptions.RemoveEmptyEntries))
     End Function
 
     Private Function AttributesChanged() As Boolean

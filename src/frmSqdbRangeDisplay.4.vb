@@ -727,10 +727,12 @@ Partial Friend Class frmSqdbRangeDisplay
 	
 	Private Sub mnuFindNext_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFindNext.Click
 		SqdbFindRecPlusMinus(1)
+		MePerformSearch(2)
 	End Sub
 	
 	Private Sub mnuFindPrev_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFindPrev.Click
 		SqdbFindRecPlusMinus(-1)
+		MePerformSearch(2)
 	End Sub
 	
 	Private Sub mnuHiddenDelete_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHiddenDelete.Click

@@ -177,12 +177,12 @@ Public Class SequenceGraphicsTests
     End Sub
 
     ' Q2: a sequence whose lines can't all be danced (the rest stays in the edit buffer) is not
-    ' offered for saving while unchanged; its difficulty changed and saved, or the editor closed,
-    ' it keeps every line.
+    ' offered for saving while unchanged, also with every danced line undone into the buffer; its
+    ' difficulty changed and saved, or the editor closed, it keeps every line.
     <Fact> Public Sub ASequenceClosedUnchangedKeepsTheLinesLeftInTheEditBuffer()
         Dim Text As String = "Trade" & vbCrLf & "Nonsense call" & vbCrLf & "Trade"
         Dim Buffer As String = "", StayedOpen As Boolean, Stored As String = ""
-        Dim SaveOffered As Boolean, SaveOfferedAfterChange As Boolean, Difficulty As Integer, StoredDifficulty As Integer
+        Dim SaveOffered As Boolean, SaveOfferedAfterUndo As Boolean = True, SaveOfferedAfterChange As Boolean, Difficulty As Integer, StoredDifficulty As Integer
         Dim Seen As List(Of String) = RunJob(
             Sub(Keep)
                 MakeData()
@@ -195,6 +195,9 @@ Public Class SequenceGraphicsTests
                 ShowAndDo(Frm, Sub()
                                    Buffer = Frm.rtfEditBuffer.Text
                                    SaveOffered = Frm.Toolbar1.Items(0).Enabled
+                                   Dim UndoAll As ToolStripItem = Frm.ToolbarEditBottom.Items.Cast(Of ToolStripItem).First(Function(I) I.ToolTipText = "Undo all lines")
+                                   Frm.ToolbarEditBottom.GetType.GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Frm.ToolbarEditBottom, {New ToolStripItemClickedEventArgs(UndoAll)})
+                                   SaveOfferedAfterUndo = Frm.Toolbar1.Items(0).Enabled
                                    Frm.comboDifficulty.SelectedIndex = (Frm.comboDifficulty.SelectedIndex + 1) Mod Frm.comboDifficulty.Items.Count
                                    Difficulty = ComboBoxRoutX.ComboBoxGetSelectedItemId(Frm.comboDifficulty)
                                    SaveOfferedAfterChange = Frm.Toolbar1.Items(0).Enabled
@@ -214,6 +217,7 @@ Public Class SequenceGraphicsTests
             End Sub)
         Assert.Equal("Nonsense call" & vbLf & "Trade", Buffer)
         Assert.False(SaveOffered)
+        Assert.False(SaveOfferedAfterUndo)
         Assert.True(SaveOfferedAfterChange)
         Assert.Equal(Difficulty, StoredDifficulty)
         Assert.False(StayedOpen)

@@ -526,6 +526,46 @@ Public Class SquareDatabaseTests
         Assert.Equal(1, Limited)
     End Sub
 
+    ' G3 Find > Next perm # / Previous perm # after a perm search of a sorted database: the window
+    ' shows the records of the perm after or before, and at the first and last perm stays as it is.
+    <Fact> Public Sub NextAndPreviousPermNumberShowTheNeighbouringPerms()
+        Dim Names As New Queue(Of String)({"TST"})
+        Dim Steps As New List(Of String), Started As Boolean
+        RunJob(Sub()
+                   MakeSqdb("TST", "Right and left grand", "Allemande left", "Promenade home", "Swing thru")
+                   SqdbRewrite("TST", 1, 69075082, 0) : SqdbRewrite("TST", 2, 134545743, 0)
+                   SqdbRewrite("TST", 3, 262412, 0) : SqdbRewrite("TST", 4, 69075082, 0)
+                   SQDBRT3X.SqdbDatabaseSort("TST", False, False)
+                   SqdbDisplayRecordX.SqdbFormationInit()
+                   csds2.My.MyProject.Forms.frmMain.mnuSqdbFindRec.PerformClick()
+               End Sub,
+               Function(F)
+                   Dim Find As frmSqdbFindRec = TryCast(F, frmSqdbFindRec)
+                   If Find IsNot Nothing Then
+                       If Find.Visible Then Find.BeginInvoke(New Action(Sub()
+                                                                            Find.SSTab1.SelectedIndex = 0
+                                                                            Find.txtTextString.Text = SQDBROUTX.PermNumberToPermStr(69075082)
+                                                                            Find.cmdOK.PerformClick()
+                                                                        End Sub))
+                       Return True
+                   End If
+                   Dim R As frmSqdbRangeDisplay = TryCast(F, frmSqdbRangeDisplay)
+                   If R Is Nothing Then Return AnswerSqdbSelect(F, Names)
+                   If R.Visible AndAlso R.GridView1.DataRowCount > 0 AndAlso Not Started Then
+                       Started = True
+                       R.BeginInvoke(New Action(Sub()
+                                                    For Each Item In {Nothing, R.mnuFindNext, R.mnuFindNext, R.mnuFindPrev, R.mnuFindPrev, R.mnuFindPrev}
+                                                        If Item IsNot Nothing Then Item.PerformClick()
+                                                        Steps.Add(String.Join(" ", SQDBFINDX.FoundIndices4.Skip(1).Take(SQDBFINDX.NFoundIndices4).Select(Function(I) SQDBRT2X.SqdbRecordReadByRecIndex(I).Perm)) & " / " & R.GridView1.DataRowCount)
+                                                    Next
+                                                    R.Close()
+                                                End Sub))
+                   End If
+                   Return True
+               End Function)
+        Assert.Equal(New String() {"69075082 69075082 / 2", "134545743 / 1", "134545743 / 1", "69075082 69075082 / 2", "262412 / 1", "262412 / 1"}, Steps.ToArray)
+    End Sub
+
     <Fact> Public Sub AGetoutThatExecutesAndResolvesIsProofread()
         Dim Closed = RunJob(Sub()
                                 MakeCallsAndSnapshots()
