@@ -476,6 +476,18 @@ Public Class SquareDatabaseTests
         Assert.False(Tools) ' the private menu hidden
     End Sub
 
+    ' Searches for Perm in the find window (its perm tab) and presses OK.
+    Private Shared Function AnswerFindByPerm(ByVal F As Form, ByVal Perm As Integer) As Boolean
+        Dim Find As frmSqdbFindRec = TryCast(F, frmSqdbFindRec)
+        If Find Is Nothing OrElse Not Find.Visible Then Return Find IsNot Nothing
+        Find.BeginInvoke(New Action(Sub()
+                                        Find.SSTab1.SelectedIndex = 0
+                                        Find.txtTextString.Text = SQDBROUTX.PermNumberToPermStr(Perm)
+                                        Find.cmdOK.PerformClick()
+                                    End Sub))
+        Return True
+    End Function
+
     ' G3 by perm on a database with records added after its sort: only the records of the perm are
     ' found, each row holds its level, and the limit on a level keeps that level's rows.
     <Fact> Public Sub RecordsFoundByPermAreThoseOfThePermWithTheirLevels()
@@ -497,17 +509,8 @@ Public Class SquareDatabaseTests
                    csds2.My.MyProject.Forms.frmMain.mnuSqdbFindRec.PerformClick()
                End Sub,
                Function(F)
-                   Dim Find As frmSqdbFindRec = TryCast(F, frmSqdbFindRec)
-                   If Find IsNot Nothing Then
-                       If Find.Visible Then Find.BeginInvoke(New Action(Sub()
-                                                                            Find.SSTab1.SelectedIndex = 0
-                                                                            Find.txtTextString.Text = SQDBROUTX.PermNumberToPermStr(134545743)
-                                                                            Find.cmdOK.PerformClick()
-                                                                        End Sub))
-                       Return True
-                   End If
                    Dim R As frmSqdbRangeDisplay = TryCast(F, frmSqdbRangeDisplay)
-                   If R Is Nothing Then Return AnswerSqdbSelect(F, Names)
+                   If R Is Nothing Then Return AnswerFindByPerm(F, 134545743) OrElse AnswerSqdbSelect(F, Names)
                    If R.Visible AndAlso Not Watch.IsRunning Then Watch.Start()
                    If R.Visible AndAlso (R.GridView1.DataRowCount > 0 OrElse Watch.ElapsedMilliseconds > 5000) Then
                        Found = SQDBFINDX.FoundIndices4.Skip(1).Take(SQDBFINDX.NFoundIndices4).OrderBy(Function(I) I).ToArray
@@ -540,17 +543,8 @@ Public Class SquareDatabaseTests
                    csds2.My.MyProject.Forms.frmMain.mnuSqdbFindRec.PerformClick()
                End Sub,
                Function(F)
-                   Dim Find As frmSqdbFindRec = TryCast(F, frmSqdbFindRec)
-                   If Find IsNot Nothing Then
-                       If Find.Visible Then Find.BeginInvoke(New Action(Sub()
-                                                                            Find.SSTab1.SelectedIndex = 0
-                                                                            Find.txtTextString.Text = SQDBROUTX.PermNumberToPermStr(69075082)
-                                                                            Find.cmdOK.PerformClick()
-                                                                        End Sub))
-                       Return True
-                   End If
                    Dim R As frmSqdbRangeDisplay = TryCast(F, frmSqdbRangeDisplay)
-                   If R Is Nothing Then Return AnswerSqdbSelect(F, Names)
+                   If R Is Nothing Then Return AnswerFindByPerm(F, 69075082) OrElse AnswerSqdbSelect(F, Names)
                    If R.Visible AndAlso R.GridView1.DataRowCount > 0 AndAlso Not Started Then
                        Started = True
                        R.BeginInvoke(New Action(Sub()
