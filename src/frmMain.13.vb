@@ -167,28 +167,23 @@ Partial Friend Class frmMain
 
     ' The program's home page, named by the item's text.
     Private Sub mnuHelpInternet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpInternet.Click
-        Try
-            If Not GotInternetConnection("Main.HelpInternet", True) Then Exit Sub
-            ShellRoutX.ShellOpenUrl("https://www.csds2.example/")
-        Catch ex As Exception
-            ExceptionRout.ExceptionMessage(ex, "")
-        End Try
+        MeOpenSitePage("Main.HelpInternet", "")
     End Sub
 
     ' The pages of the program's site named after the items: how to upgrade, the revision history.
     Private Sub mnuHowToUpgrade_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHowToUpgrade.Click
-        Try
-            If Not GotInternetConnection("Main.HowToUpgrade", True) Then Exit Sub
-            ShellRoutX.ShellOpenUrl("https://www.csds2.example/how-to-upgrade.html")
-        Catch ex As Exception
-            ExceptionRout.ExceptionMessage(ex, "")
-        End Try
+        MeOpenSitePage("Main.HowToUpgrade", "how-to-upgrade.html")
     End Sub
 
     Private Sub mnuWebChangeList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuWebChangeList.Click
+        MeOpenSitePage("Main.WebChangeList", "revision-history.html")
+    End Sub
+
+    ' Opens Page of the program's site once the internet connection is checked for Where.
+    Private Sub MeOpenSitePage(ByVal Where As String, ByVal Page As String)
         Try
-            If Not GotInternetConnection("Main.WebChangeList", True) Then Exit Sub
-            ShellRoutX.ShellOpenUrl("https://www.csds2.example/revision-history.html")
+            If Not GotInternetConnection(Where, True) Then Exit Sub
+            ShellRoutX.ShellOpenUrl("https://www.csds2.example/" & Page)
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
         End Try
