@@ -22,7 +22,7 @@ Partial Friend Class frmSeqEditGraphics
 
     Private OrigText As String = String.Empty
     ' The danced lines and the edit buffer as TextRestore left them (a sequence whose lines can't
-    ' all be danced keeps the rest in the buffer).
+    ' all be danced keeps the rest in the buffer), after a save the lines saved.
     Private RestoredText As String = String.Empty
     Private OrigListName As String = String.Empty
     Private InPrintListFlag As Boolean
@@ -124,7 +124,7 @@ Partial Friend Class frmSeqEditGraphics
             ComboBoxRoutX.ComboBoxSetListIndexByItem(comboListName, If(OrigListName.Length > 0, OrigListName, "<none>"), NotFoundFlag, 4)
             rtfEditBuffer.Text = String.Empty
             ProcessAllLines(OrigText)
-            RestoredText = TextLines()
+            RestoredText = TextLines(rtfEditBuffer.Text)
             ListPanelPopulate()
         Catch ex As Exception
             ExceptionMessage(ex, "")
@@ -321,17 +321,17 @@ Partial Friend Class frmSeqEditGraphics
     End Function
 
     ''' <summary>
-    ''' The text as opened: the stored text, or the lines danced and the edit buffer as TextRestore left them.
+    ''' The text as opened or saved: the stored text, or the lines danced and the edit buffer as TextRestore or a save left them.
     ''' </summary>
     Private Function TextUnchanged() As Boolean
-        Return CurrentText() = OrigText OrElse TextLines() = RestoredText
+        Return CurrentText() = OrigText OrElse TextLines(rtfEditBuffer.Text) = RestoredText
     End Function
 
     ''' <summary>
-    ''' The lines danced and the lines of the edit buffer, in order, wherever the line between them stands.
+    ''' The lines danced and the lines of BufferText, in order, wherever the line between them stands.
     ''' </summary>
-    Private Function TextLines() As String
-        Return String.Join(vbLf, (CurrentText() & vbLf & rtfEditBuffer.Text).Split(New Char() {ChrW(13), ChrW(10)}, StringSplitOptions.RemoveEmptyEntries))
+    Private Function TextLines(ByVal BufferText As String) As String
+        Return String.Join(vbLf, (CurrentText() & vbLf & BufferText).Split(New Char() {ChrW(13), ChrW(10)}, StringSplitOptions.RemoveEmptyEntries))
     End Function
 
     Private Function AttributesChanged() As Boolean
@@ -390,6 +390,7 @@ Partial Friend Class frmSeqEditGraphics
             End If
             SeqFirstRec = Csds2X.SeqDatabaseList.FirstRecGet(PrSeqDbName, Ier)
             GetOrig()
+            RestoredText = TextLines("")
             UpdatePrintStatus()
             SuccessFlag = True
             UpdateDep()

@@ -178,11 +178,13 @@ Public Class SequenceGraphicsTests
 
     ' Q2: a sequence whose lines can't all be danced (the rest stays in the edit buffer) is not
     ' offered for saving while unchanged, also with every danced line undone into the buffer; its
-    ' difficulty changed and saved, or the editor closed, it keeps every line.
+    ' difficulty changed and saved, or the editor closed, it keeps every line. A new text saved is
+    ' then the unchanged one: undone into the buffer it is not offered for saving again.
     <Fact> Public Sub ASequenceClosedUnchangedKeepsTheLinesLeftInTheEditBuffer()
         Dim Text As String = "Trade" & vbCrLf & "Nonsense call" & vbCrLf & "Trade"
-        Dim Buffer As String = "", StayedOpen As Boolean, Stored As String = ""
+        Dim Buffer As String = "", StayedOpen As Boolean, Stored As String = "", StoredFirst As String = ""
         Dim SaveOffered As Boolean, SaveOfferedAfterUndo As Boolean = True, SaveOfferedAfterChange As Boolean, Difficulty As Integer, StoredDifficulty As Integer
+        Dim SaveOfferedAfterTextChange As Boolean, SaveOfferedAfterSavedUndo As Boolean = True
         Dim Seen As List(Of String) = RunJob(
             Sub(Keep)
                 MakeData()
@@ -193,16 +195,24 @@ Public Class SequenceGraphicsTests
                 Dim Frm As New frmSeqEditGraphics With {.PrSeqDbName = "QTEST", .PrSeqIndex4 = 1}
                 Keep(Frm)
                 ShowAndDo(Frm, Sub()
+                                   ' As a mouse click on a button: its toolbar's ItemClicked.
+                                   Dim Click As Action(Of ToolStripItem) = Sub(Item) Item.Owner.GetType.GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Item.Owner, {New ToolStripItemClickedEventArgs(Item)})
                                    Buffer = Frm.rtfEditBuffer.Text
                                    SaveOffered = Frm.Toolbar1.Items(0).Enabled
                                    Dim UndoAll As ToolStripItem = Frm.ToolbarEditBottom.Items.Cast(Of ToolStripItem).First(Function(I) I.ToolTipText = "Undo all lines")
-                                   Frm.ToolbarEditBottom.GetType.GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Frm.ToolbarEditBottom, {New ToolStripItemClickedEventArgs(UndoAll)})
+                                   Click(UndoAll)
                                    SaveOfferedAfterUndo = Frm.Toolbar1.Items(0).Enabled
                                    Frm.comboDifficulty.SelectedIndex = (Frm.comboDifficulty.SelectedIndex + 1) Mod Frm.comboDifficulty.Items.Count
                                    Difficulty = ComboBoxRoutX.ComboBoxGetSelectedItemId(Frm.comboDifficulty)
                                    SaveOfferedAfterChange = Frm.Toolbar1.Items(0).Enabled
-                                   ' As a mouse click on the button: the toolbar's ItemClicked.
-                                   Frm.Toolbar1.GetType.GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Frm.Toolbar1, {New ToolStripItemClickedEventArgs(Frm.Toolbar1.Items(0))})
+                                   Click(Frm.Toolbar1.Items(0))
+                                   StoredFirst = SeqRecordRoutX.SeqRecordToSeqText(SeqIoRoutX.SeqDbDataRecGet("QTEST", 1, 1, Ier))
+                                   Frm.rtfEditBuffer.Text = "Trade"
+                                   CallPrivate(Frm, "ForwardOneLine")
+                                   SaveOfferedAfterTextChange = Frm.Toolbar1.Items(0).Enabled
+                                   Click(Frm.Toolbar1.Items(0))
+                                   Click(UndoAll)
+                                   SaveOfferedAfterSavedUndo = Frm.Toolbar1.Items(0).Enabled
                                    Frm.Close()
                                    ' A question answered Cancel keeps the editor open: it is then left unsaved.
                                    StayedOpen = Frm.Visible
@@ -220,8 +230,11 @@ Public Class SequenceGraphicsTests
         Assert.False(SaveOfferedAfterUndo)
         Assert.True(SaveOfferedAfterChange)
         Assert.Equal(Difficulty, StoredDifficulty)
+        Assert.Equal(Text, StoredFirst)
+        Assert.True(SaveOfferedAfterTextChange)
+        Assert.False(SaveOfferedAfterSavedUndo)
         Assert.False(StayedOpen)
         Assert.Empty(Seen)
-        Assert.Equal(Text, Stored)
+        Assert.Equal("Trade", Stored)
     End Sub
 End Class
