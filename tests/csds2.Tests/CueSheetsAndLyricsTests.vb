@@ -158,19 +158,24 @@ Public Class CueSheetsAndLyricsTests
         LyricsFontX.LyricsRtfFontPut(1, "Arial", 12, False, False, Color.Black)
     End Sub
 
-    <Fact> Public Sub ARoundCueSheetIsAddedFoundShownAndRemoved()
+    ' Adds a round with this title and cue sheet to RoundCue.mdb (made when missing); its RoundsId.
+    Private Shared Function AddRoundCueSheet(ByVal Title As String, ByVal CueSheet As String) As Integer
         RoundCueRoutX.RoundCueDatabaseVerify()
-        Assert.True(RoundCueRoutX.RoundCueDatabaseFound())
         Dim Failed As Boolean
         Dim Dbs As DAO.Database = DatabaseRout2X.MdbDatabaseOpen(RoundCueRoutX.RoundCueDatabasePathname(), Failed)
         Dim Rs As DAO.Recordset = DatabaseRout2X.RecordsetOpenSql(Dbs, "SELECT * FROM RoundsTable", Failed)
         Rs.AddNew()
-        DatabaseRoutX.RsUpdate_Text(Rs, "Title", "Waltz Away")
-        DatabaseRoutX.RsUpdate_Text(Rs, "CueSheet", "INTRO" & vbCrLf & "wait 2 meas")
+        DatabaseRoutX.RsUpdate_Text(Rs, "Title", Title)
+        DatabaseRoutX.RsUpdate_Text(Rs, "CueSheet", CueSheet)
         Rs.Update()
         DatabaseRout2X.RecordsetClose(Rs)
-        Dim Id As Integer = DatabaseRout2X.DbLastAutoIncrementValue(Dbs, "RoundsTable", "RoundsId")
+        AddRoundCueSheet = DatabaseRout2X.DbLastAutoIncrementValue(Dbs, "RoundsTable", "RoundsId")
         DatabaseRout2X.MdbDatabaseClose(Dbs)
+    End Function
+
+    <Fact> Public Sub ARoundCueSheetIsAddedFoundShownAndRemoved()
+        Dim Id As Integer = AddRoundCueSheet("Waltz Away", "INTRO" & vbCrLf & "wait 2 meas")
+        Assert.True(RoundCueRoutX.RoundCueDatabaseFound())
         Dim Title As String = ""
         RoundCueRoutX.RoundCueTitleFromUniqueId(Id, Title)
         Assert.Equal("Waltz Away", Title)
@@ -178,7 +183,8 @@ Public Class CueSheetsAndLyricsTests
         RoundCueRoutX.RoundCueGenerateCueSheetStandalone(Id, Ok, Text, CsFolder, CsPathname, Title)
         Assert.True(Ok)
         Assert.Contains("wait 2 meas", IO.File.ReadAllText(CsPathname))
-        Dbs = DatabaseRout2X.MdbDatabaseOpen(RoundCueRoutX.RoundCueDatabasePathname(), Failed)
+        Dim Failed As Boolean
+        Dim Dbs As DAO.Database = DatabaseRout2X.MdbDatabaseOpen(RoundCueRoutX.RoundCueDatabasePathname(), Failed)
         DatabaseRout2X.SqlExecute(Dbs, "DELETE FROM RoundsTable", 0)
         DatabaseRout2X.MdbDatabaseClose(Dbs)
         RoundCueRoutX.RoundCueTitleFromUniqueId(Id, Title)
@@ -193,17 +199,7 @@ Public Class CueSheetsAndLyricsTests
         Ly.Title = "Country Roads" : Ly.Text = "Almost heaven" & vbCrLf & "Blue Ridge Mountains" : Ly.RecordedBy = "J. Denver"
         Ly.LyricsYear = 1971 : Ly.Comments = "" : Ly.LyricsBy = "" : Ly.ComposedBy = "" : Ly.Links = "" : Ly.MusicIdList = ""
         Csds2X.LyricsDatabase.PutRec(Ly)
-        RoundCueRoutX.RoundCueDatabaseVerify()
-        Dim Failed As Boolean
-        Dim Dbs As DAO.Database = DatabaseRout2X.MdbDatabaseOpen(RoundCueRoutX.RoundCueDatabasePathname(), Failed)
-        Dim Rs As DAO.Recordset = DatabaseRout2X.RecordsetOpenSql(Dbs, "SELECT * FROM RoundsTable", Failed)
-        Rs.AddNew()
-        DatabaseRoutX.RsUpdate_Text(Rs, "Title", "Cha Cha Sunrise")
-        DatabaseRoutX.RsUpdate_Text(Rs, "CueSheet", "INTRO: WAIT 1 MEAS" & vbCrLf & "PART A: BASIC; NEW YORKER")
-        Rs.Update()
-        DatabaseRout2X.RecordsetClose(Rs)
-        Dim RdId As Integer = DatabaseRout2X.DbLastAutoIncrementValue(Dbs, "RoundsTable", "RoundsId")
-        DatabaseRout2X.MdbDatabaseClose(Dbs)
+        Dim RdId As Integer = AddRoundCueSheet("Cha Cha Sunrise", "INTRO: WAIT 1 MEAS" & vbCrLf & "PART A: BASIC; NEW YORKER")
         Assert.Contains("Blue Ridge Mountains", IO.File.ReadAllText(MusicX.GetLyricsPathname("LY: " & Ly.LyricsId & "   (Country Roads)")))
         Assert.Contains("PART A: BASIC; NEW YORKER", IO.File.ReadAllText(MusicX.GetCueSheetPathname("RD: " & RdId & "   (Cha Cha Sunrise)")))
         Assert.Equal("LY: 99", MusicX.GetLyricsPathname("LY: 99 "))
