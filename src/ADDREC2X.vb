@@ -306,6 +306,7 @@ Module ADDREC2X
                 Next I
             End If
 
+            Ecn.Dispose()
             Ecn = Nothing
             '
             Exit Sub
@@ -314,6 +315,8 @@ Module ADDREC2X
             '
             ExceptionMessage(Ex, "")
             Exit Sub
+        Finally
+            If Ecn IsNot Nothing Then Ecn.Dispose()
         End Try
         '
     End Sub
