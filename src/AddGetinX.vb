@@ -83,7 +83,10 @@ Module ADDGETINX
 
          'Check existence of getin tree file.
          Text = FileRoutX.FolderAndFilename(AppDataFolderX.AppDataFolder, "GETINTREE.DAT")
-         If NorleniaMisc.FileNotFound("", Text, "Getin Tree", 0) Then Exit Sub
+         If NorleniaMisc.FileNotFound("", Text, "Getin Tree", 0) Then
+            SqdbDatabaseClose()
+            Exit Sub
+         End If
 
          'Ask user whether to prompt if no standard call found when a branch is selected.
          Msg = "Pause for 'call not found' messages?"
@@ -96,7 +99,7 @@ Module ADDGETINX
                                           MyMsgBox2X.MMB2.ME, 0, 0, 0, "", "", "")
             Case MsgBoxResult.Yes : ExecuteCallOption = ExecuteCall1X.XEQ.CLEAR
             Case MsgBoxResult.No : ExecuteCallOption = ExecuteCall1X.XEQ.NO_PROMPT
-            Case Else : Exit Sub
+            Case Else : SqdbDatabaseClose() : Exit Sub
          End Select
 
          frm = New frmInProgress2
@@ -128,7 +131,13 @@ Module ADDGETINX
          'Open destination database file.
          Text = FileRoutX.FolderAndFilename(CSDS1.GetoutFolder, "NEWGETIN.DAT")
          OpenFile(Text, SqdbFileUnit, 1, 270, bAbort, 0)
-         If bAbort Then Exit Sub
+         If bAbort Then
+            FileClose(TreeFileUnit)
+            SqdbDatabaseClose()
+            frm.ControlEnd()
+            frm.Close()
+            Exit Sub
+         End If
          ' NEWGETIN.DAT has 270-byte records. NFoundMax starts as the existing record count, and
          ' each new getin is written at the next index, so records are appended after existing
          ' ones.
@@ -640,7 +649,11 @@ Module ADDGETINX
 
          'Open the getin tree file.
          OpenFile(TreeFilename, FileUnit, 1, LEN_GETIN_TREE_RECORD, FileNotOpen, 0)
-         If FileNotOpen Then GoTo Finished
+         If FileNotOpen Then
+            frm.ControlEnd()
+            frm.Close()
+            GoTo Finished
+         End If
 
          ' Existence is tested before opening. For a file that was absent, record 1 is written as
          ' the root, with no next line, no son and blank text.
@@ -961,6 +974,7 @@ TUFS_Loop_Bottom:  'New seq file.
          Msg = PluralX.Plural(NCount, "sequence", 512) & "processed." & vbNewLine & PluralX.Plural(NLast - [NEW], "branch", 514) & "added."
          MyMsgBox2NoReturn(Msg, MsgBoxStyle.Information, Name, MyMsgBox2X.MMB2.ME, 0, 0, 0, "", "", "")
       Catch ex As Exception
+         If FileUnit > 0 Then FileClose(FileUnit)
          ExceptionMessage(ex, "")
       End Try
 Finished:
