@@ -24,18 +24,18 @@ Module AddLineNumbersX
             End If
             'Otherwise process the string
             '
-            LenIncr = vbCrLf.Length
+            LenIncr = vbLf.Length
             LenStr = PassedStr.Length
             LineNum = 0
             If LenStr > 0 Then
                 NewStart = 1
-                ' Counts CrLf pairs, and NewStart ends just past the last one. Any text after it
+                ' Counts line feeds (each CrLf pair ends in one), and NewStart ends just past the last one. Any text after it
                 ' counts as one more line, so "a"+CrLf+"b" is 2 lines and "a"+CrLf is 1.
-                J = InStr(1, PassedStr, vbCrLf)
+                J = InStr(1, PassedStr, vbLf)
                 Do While J > 0
                     LineNum += 1
                     NewStart = J + LenIncr        'new starting point
-                    J = InStr(J + 1, PassedStr, vbCrLf)
+                    J = InStr(J + 1, PassedStr, vbLf)
                 Loop
                 'If the last character of the string is a line ending, then we
                 'already counted the last line.  If not, there are more characters
