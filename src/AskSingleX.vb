@@ -24,6 +24,7 @@ Module AskSingleX
       ' caller's value stays as passed.
       If OkayFlag = True Then ValueToEdit = frm.ValueToEdit
 
+      frm.Dispose()
       frm = Nothing
 
     Catch ex As Exception
