@@ -76,7 +76,7 @@ Module BreakUpOutputLineX
                             If Pos1 < Pos4 Then
                                 Done = True
                                 If (OptionMask And 8) <> 0 Then
-                                    Dim msg As String = "BreakUpOutputLine: Word too long" & vbCrLf & vbCrLf & "     " & PassedStr.Substring(Pos4 - 1, Cpl - Indentation + 1)
+                                    Dim msg As String = "BreakUpOutputLine: Word too long" & vbCrLf & vbCrLf & "     " & PassedStr.Substring(Pos4 - 1, SoFar - Pos4 + 1)
                                     MyMsgBoxExclamation(msg)
                                 End If
                                 Pos1 = Pos4
