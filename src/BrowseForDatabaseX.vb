@@ -8,7 +8,7 @@ Module BrowseForDatabaseX
         ' Cleared first so an exception before the dialog returns leaves it False.
         SelectedFlag = False
         Try
-            Dim theDialog As New frmBrowseForDatabase
+            Using theDialog As New frmBrowseForDatabase
             theDialog.FormCaption = FormCaption
             theDialog.RegHistoryListName = RegHistoryListName
             theDialog.DatabasePathname = DatabasePathname
@@ -17,7 +17,7 @@ Module BrowseForDatabaseX
             ' The pathname is copied back whatever the outcome, so test SelectedFlag before using
             ' it.
             DatabasePathname = theDialog.DatabasePathname
-            theDialog = Nothing
+            End Using
             DoEvents()
         Catch ex As Exception
             ExceptionMessage(ex, "")
