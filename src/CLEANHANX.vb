@@ -256,7 +256,7 @@ Module CLEANHANX
             ' 1506 and 1109 are examined too.
             While J < NHandl
                 J = J + 1
-                If Handl(J) = 679 And Handl(J + 1) <> 1467 AndAlso J < NHandl Then
+                If J < NHandl AndAlso Handl(J) = 679 AndAlso Handl(J + 1) <> 1467 Then
                     K = J + 1
                     TempB = True
                     While TempB
@@ -359,9 +359,7 @@ Module CLEANHANX
                                     TempBB = False
                                     If K < NHandl Then
                                         ' consider cases of two notes in a row.
-                                        BT = Handl(K + 1)
-                                        SearchList = Csds2X.ListDatabase.HandleToListDbRecord(BT)
-                                        If SearchList.CallType = "N" Then
+                                        If Csds2X.ListDatabase.HandleToListDbRecord(Handl(K + 1)).CallType = "N" Then
                                             TempBB = True
                                         End If
                                     End If
@@ -462,7 +460,7 @@ Module CLEANHANX
                     K = K - 1
 
                     TempI = K - J
-                    If TempI > 1 Then
+                    If TempI > 1 AndAlso K < NHandl Then
                         ' A run of two or more entries leaves its last entry in place when the
                         ' entry after the run is one of these codes.
                         Select Case Handl(K + 1)
@@ -805,7 +803,7 @@ eNextB2:
                                                         ' After &H1D9 or &H52, a following 1470 to 1473
                                                         ' stays with it, so the moved code goes after that
                                                         ' entry as well.
-                                                        Select Case Handl(L + 1)
+                                                        Select Case If(L < NHandl, Handl(L + 1), 0)
                                                             Case 1470, 1471, 1472, 1473
                                                                 ' if the next one is any raised delta-beat.
                                                                 L = L + 1
