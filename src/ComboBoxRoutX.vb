@@ -347,6 +347,8 @@ Public Sub ListBoxSetListIndexByItem(ByVal ListBox1 As System.Windows.Forms.List
    Try
       Dim CaseSensitiveFlag As Boolean
       Dim ItemValue As String
+      ' Keeps a Nothing argument from reaching ItemToFind.Equals.
+      If String.IsNullOrEmpty(ItemToFind) Then ItemToFind = ""
       CaseSensitiveFlag = CBool(OptionMask And 4S)
       With ListBox1
          If .Items.Count > 0 Then
@@ -828,6 +830,8 @@ Public Sub ComboBoxAutosize(ByVal ComboBox1 As System.Windows.Forms.ComboBox)
       End With
    Catch Excep As Exception
       ExceptionRout.ExceptionMessage(Excep, "")
+   Finally
+      If g IsNot Nothing Then g.Dispose()
    End Try
 End Sub
 End Module
