@@ -33,6 +33,8 @@ Module CreateShortcutX
             MyIcon.Save(MyIconStream)
             MyIconStream.Close()
             MyIconStream = Nothing
+            MyIcon.Dispose()
+            MyBitmap.Dispose()
             MyBitmap = Nothing
             '
             CreateShortcutSetIconFilePathname(MeIconFilePathname)
