@@ -108,9 +108,9 @@ Module CsdsX
             If String.IsNullOrEmpty(CSDS1.OutputFolder) Then
                 CSDS1.OutputFolder = SDrive & ":\"
             Else
-                ' A folder starting with a backslash gets the drive prefix, for example \Out
-                ' becomes C:\Out.
-                If (CSDS1.OutputFolder.Substring(0, 1) = "\") Then
+                ' A folder starting with a single backslash gets the drive prefix, for example \Out
+                ' becomes C:\Out; a path starting with two backslashes is left as it is.
+                If (CSDS1.OutputFolder.Substring(0, 1) = "\") AndAlso Not CSDS1.OutputFolder.StartsWith("\\") Then
                     'if relative folder
                     '   prefix the Drive
                     CSDS1.OutputFolder = SDrive & ":" & CSDS1.OutputFolder
