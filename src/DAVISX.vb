@@ -181,7 +181,7 @@ Module DAVISX
                                 pos2 = 5
                                 pos3 = -11
                             Case 5
-                                layoutStr = "B-LR-LR-1MR-MR"
+                                layoutStr = "B-LR-LR1MR-MR"
                                 pos1 = 2
                                 pos2 = -11
                                 pos3 = 5
