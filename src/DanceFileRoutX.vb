@@ -269,6 +269,8 @@ Module DanceFileRoutX
         NewFrameRec.Bptr = -1                 '//Insert 
         NewFrameRec.Fptr = -1
 
+        If DanceInfoRec.Frame(FrameIndex).FirstPtr = -1 Then MoveTo = 1
+
         Select Case MoveTo
 
           Case 1                               '//Record is first
@@ -327,6 +329,7 @@ Module DanceFileRoutX
         DanceData.FrmWrite(NFrameRec, DanceFrameRec, RtnCode)
         If RtnCode <> 0 Then
           MsgBox("ErrorCode = " & RtnCode)
+          GoTo ExitPoint
         End If
 
         NAdded = NAdded + 1
