@@ -25,7 +25,7 @@ Module DanceFrameMoveX
 
             DanceInfoRec = New DanceInfoRout.DanceInfoRecord
             DanceInfoRec.Initialize()
-            DanceInfoRout.DanceInfoRecRead(CSDS1.DvDanceName, DanceInfoRec, Ok)
+            DanceInfoRout.DanceInfoRecRead(DanceName, DanceInfoRec, Ok)
             If Not Ok Then Exit Sub
             DanceFrmRec = DanceInfoRout.DanceFrmRead(DanceName)
 
