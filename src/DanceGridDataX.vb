@@ -122,9 +122,11 @@ Public Module DanceGridDataX
                             .LevelIndex = LEVROUTX.LevelIndexFromLevelStr(DanceInfoRec.DanceLevel)
                             .LocationStr = DanceInfoRec.Location.Trim
                             .GroupStr = DanceInfoRec.GroupName.Trim
-                            ' When the date is not valid, the slot's DanceDate is left as it was.
+                            ' When the date is not valid, the slot's DanceDate is set to the empty date.
                             If DateTimeRoutX.DateIsValid(DanceInfoRec.DanceDate) Then
                                 .DanceDate = DanceInfoRec.DanceDate
+                            Else
+                                .DanceDate = Nothing
                             End If
                             .QuicklistName = DanceInfoRec.QuickListName.Trim
                             .TipSeconds = DanceInfoRec.TipSeconds
