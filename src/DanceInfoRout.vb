@@ -136,11 +136,14 @@ Module DanceInfoRout
 
             ' InfoRead replaces the whole record, including the defaults set above; the three
             ' counts are filled in afterwards because they are read separately from the database.
-            DanceInfoRec = objDanceData.InfoRead()
-            DanceInfoRec.UnusedCount = objDanceData.UnusedCount()
-            DanceInfoRec.UsedCount = objDanceData.UsedCount()
-            DanceInfoRec.HeldCount = objDanceData.HeldCount()
-            objDanceData.DatabaseClose()
+            Try
+                DanceInfoRec = objDanceData.InfoRead()
+                DanceInfoRec.UnusedCount = objDanceData.UnusedCount()
+                DanceInfoRec.UsedCount = objDanceData.UsedCount()
+                DanceInfoRec.HeldCount = objDanceData.HeldCount()
+            Finally
+                objDanceData.DatabaseClose()
+            End Try
             objDanceData = Nothing
             SuccessFlag = True
         Catch ex As Exception
@@ -540,9 +543,11 @@ LB:
             objDanceData.DatabaseOpen(DanceName, True, ErrorFlag)
             If ErrorFlag Then GoTo LB
 
-            TempArray = objDanceData.FrmRead()
-
-            objDanceData.DatabaseClose()
+            Try
+                TempArray = objDanceData.FrmRead()
+            Finally
+                objDanceData.DatabaseClose()
+            End Try
             objDanceData = Nothing
         Catch ex As Exception
             ExceptionMessage(ex, "")
