@@ -287,7 +287,8 @@ Module DanceOldDatabaseStructure
          OpenErrorFlag = False
 
          If ((OptionMask And DanceDatabaseOpenX.DancePrepareToCreateFlag) = 0) AndAlso (Not DanceExists(DanceName)) Then
-            If ((OptionMask And DanceDatabaseOpenX.DanceSuppressError) <> 0) Then MyMsgBoxExclamation("Dance '" & DanceName & "' not found.")
+            If ((OptionMask And DanceDatabaseOpenX.DanceSuppressError) = 0) Then MyMsgBoxExclamation("Dance '" & DanceName & "' not found.")
+            OpenErrorFlag = True
             Return
          End If
          Dim AccessMask As Integer
@@ -300,7 +301,7 @@ Module DanceOldDatabaseStructure
          DanceFilename = FolderAndFilename(DanceFolder, DanceName & ".DNC")
          OpenFile(DanceFilename, DanceFile, AccessMask, OLD_DANCE_NBYTES_FIRST_RECORD, OpenErrorFlag, 0)
          If OpenErrorFlag Then
-            If ((OptionMask And DanceDatabaseOpenX.DanceSuppressError) <> 0) Then MyMsgBoxExclamation("Dance open error - '" & DanceName & "'")
+            If ((OptionMask And DanceDatabaseOpenX.DanceSuppressError) = 0) Then MyMsgBoxExclamation("Dance open error - '" & DanceName & "'")
             Return
 
          End If
@@ -603,7 +604,7 @@ Module DanceOldDatabaseStructure
             .RemovedSeqFrameIndex = OldDanceInfoRec.RemovedSeqFrameIndex
 
             .SeqSel2MinLevelIndex = OldDanceInfoRec.SeqSel2MinLevelIndex
-            .SeqSel2MinLevelIndex = OldDanceInfoRec.SeqSel2MaxLevelIndex
+            .SeqSel2MaxLevelIndex = OldDanceInfoRec.SeqSel2MaxLevelIndex
             .SeqSel2SeqDb = OldDanceInfoRec.SeqSel2SeqDbName8
 
             .DanceLevel = OldDanceInfoRec.DanceLevel
@@ -869,6 +870,7 @@ LExit:
          ' A missing frame file is reported unless the prepare-to-create flag is set.
          If ((OptionMask And DanceDatabaseOpenX.DancePrepareToCreateFlag) = 0) AndAlso (Not ExistFile(LinkFilename)) Then
             MyMsgBoxExclamation("Frame File for dance '" & DanceName & "' not found.")
+            OpenErrorFlag = True
             Return
 
          End If
