@@ -62,7 +62,7 @@ Module DanceViewHighlightLineX
                     If FirstChar = Cnt Then
                         Txt = String.Empty
                     Else
-                        Txt = Mid(Txt, FirstChar)
+                        Txt = Mid(Txt, FirstChar + 1)
                     End If
                 End If
 
@@ -182,6 +182,9 @@ Module DanceViewHighlightLineX
             ' Error 5 is ignored silently.
             If Err.Number <> 5 Then
                 ExceptionMessage(SysExcept, String.Empty)
+            End If
+            If RichTextBox1 IsNot Nothing AndAlso Not RichTextBox1.IsDisposed Then
+                RtfUpdateEnd(RichTextBox1.Handle)
             End If
         End Try
 
