@@ -20,7 +20,7 @@ Module DatabaseCompactAndRepairX
             DatabaseLockedPathnameExt = FileRoutX.GetFileExtension(DatabasePathname, True).ToLower
             ' Jet keeps a .ldb lock file beside an open database, so its presence means another
             ' user or process has this file open and compaction must not start.
-            DatabaseLockedPathname = DatabasePathname.ToLower.Replace(DatabaseLockedPathnameExt, ".ldb")
+            DatabaseLockedPathname = DatabasePathname.ToLower.Substring(0, DatabasePathname.Length - DatabaseLockedPathnameExt.Length) & ".ldb"
             If NorleniaMisc.ExistFile(DatabaseLockedPathname) Then
                 S = "Database is already open (i.e., locked) - compaction aborted" & vbCrLf & vbCrLf & DatabasePathname
                 MyMsgBox2X.MyMsgBox2NoReturn(S, , "Failure - Compact and Repair Database")
