@@ -108,6 +108,7 @@ Module DatabaseExportImport
         Dim RefreshData As New clsRefresh
         DoEvents()
 
+        Dim RsExp As DAO.Recordset = Nothing
         Try
             Dim Delimiter As String
             Dim ReplaceComma As String
@@ -157,7 +158,6 @@ Module DatabaseExportImport
             Next i
             sb.AppendLine()
 
-            Dim RsExp As DAO.Recordset
             Dim TableDoesNotExist As Boolean
             ' The header is built before the table is checked. If the table is missing, nothing is
             ' written and SuccessFlag stays False.
@@ -221,6 +221,7 @@ Module DatabaseExportImport
                 End If
             End With
             RecordsetClose(RsExp)
+            RsExp = Nothing
 
             Dim Cancel As Boolean
             ' The whole file is built in memory and written once. An exception before this point
@@ -229,6 +230,7 @@ Module DatabaseExportImport
             SuccessFlag = Not Cancel
         Catch ex As Exception
             ExceptionMessage(ex)
+            If RsExp IsNot Nothing Then RecordsetClose(RsExp)
         End Try
 
 Finished:
