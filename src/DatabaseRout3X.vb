@@ -190,9 +190,10 @@ Module DatabaseRout3X
 
     '   Removes the time part from all dates
     Public Sub TableFieldRemoveTimeFromDate(ByRef dbs As DAO.Database, ByVal TableName As String, ByVal FieldName As String)
+        Dim rs As DAO.Recordset = Nothing
         Try
             Dim OpenFailed As Boolean
-            Dim rs As DAO.Recordset = RecordsetOpenTable(dbs, TableName, OpenFailed, 0)
+            rs = RecordsetOpenTable(dbs, TableName, OpenFailed, 0)
             If OpenFailed Then
                 Return
             End If
@@ -222,6 +223,7 @@ Module DatabaseRout3X
             RecordsetClose(rs)
         Catch ex As Exception
             ExceptionMessage(ex, "")
+            If rs IsNot Nothing Then RecordsetClose(rs)
         End Try
     End Sub
 
