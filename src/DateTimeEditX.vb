@@ -5,7 +5,7 @@ Module DateTimeEditX
         ' leaves DateToEdit as it was.
         ModifiedFlag = False
         Try
-            Dim objDateTimeEdit As New frmDateTimeEdit
+            Using objDateTimeEdit As New frmDateTimeEdit
             objDateTimeEdit.OptionMask = OptionMask
             objDateTimeEdit.FormCaption = FormCaption
             objDateTimeEdit.CurDate = DateToEdit
@@ -17,7 +17,7 @@ Module DateTimeEditX
                 ModifiedFlag = True
                 DateToEdit = objDateTimeEdit.CurDate
             End If
-            objDateTimeEdit = Nothing
+            End Using
 
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
@@ -27,7 +27,7 @@ Module DateTimeEditX
     Sub DateEditByDate(ByVal FormCaption As String, ByRef DateToEdit As DateTime, ByVal CustomFormat As String, ByRef ModifiedFlag As Boolean)
         ModifiedFlag = False
         Try
-            Dim objDateTimeEdit As New frmDateTimeEdit
+            Using objDateTimeEdit As New frmDateTimeEdit
             ' The mask is fixed at &H1 here. Only DateTimeEdit lets the caller choose it.
             objDateTimeEdit.OptionMask = &H1
             objDateTimeEdit.FormCaption = FormCaption
@@ -37,7 +37,7 @@ Module DateTimeEditX
 
             ModifiedFlag = (objDateTimeEdit.ReturnValue = MsgBoxResult.Ok)
             If ModifiedFlag Then DateToEdit = objDateTimeEdit.CurDate
-            objDateTimeEdit = Nothing
+            End Using
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
         End Try
@@ -47,7 +47,7 @@ Module DateTimeEditX
         ModifiedFlag = False
 
         Try
-            Dim objDateTimeEdit As New frmDateTimeEdit
+            Using objDateTimeEdit As New frmDateTimeEdit
             objDateTimeEdit.OptionMask = &H1
             objDateTimeEdit.FormCaption = FormCaption
             ' A part that is zero or negative starts the dialog at Now. For example, 0, 5, 12
@@ -68,7 +68,7 @@ Module DateTimeEditX
                 TheMonth = objDateTimeEdit.CurDate.Month
                 TheDay = objDateTimeEdit.CurDate.Day
             End If
-            objDateTimeEdit = Nothing
+            End Using
 
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
