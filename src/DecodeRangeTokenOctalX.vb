@@ -193,6 +193,10 @@ Public Module DecodeRangeTokenOctalX
         End If
       End If
     Catch ex As Exception
+      If IER = 0 Then
+        IER = 3
+        If DashIndex = 1 OrElse (DashIndex > 1 AndAlso Val("&O" & TokenStr.Substring(0, DashIndex - 1) & "&") <= Integer.MaxValue) Then IER = 4
+      End If
       Call ExceptionRout.ExceptionMessage(ex, "")
     End Try
 
