@@ -133,6 +133,7 @@ Module DivideAndConquerX
 		Dim XCoordsTwoQuarterTagCoord() As Short
 		Dim XCoordsTwoQuarterTagCoordX() As Short
 		Dim Orientation As Integer
+		Dim DacDepthRaised As Boolean
 
 		Try
 
@@ -612,6 +613,7 @@ Module DivideAndConquerX
 				Case Else
 					ChopHorizontalFlag = DacChopHorizontalFlag(DacDepth - 1)
 			End Select
+			DacDepthRaised = True
 
 			If BoxFirstFlag = False Then
 
@@ -1256,7 +1258,7 @@ Module DivideAndConquerX
 											Loop
 
 										ElseIf NewOutsideCount > CurOutsideCount Then
-											SafetyCount = SafetyCount
+											SafetyCount = 0
 											Do While NewOutsideCount > CurOutsideCount
 												SafetyCount = SafetyCount + 1
 												If SafetyCount > 20 Then
@@ -1399,6 +1401,7 @@ Module DivideAndConquerX
 
 			' Every success path reaches this decrement.
 			DacDepth = DacDepth - 1
+			DacDepthRaised = False
 
 			If FoundFlag AndAlso NewStateData.NDancer = 8 Then
 
@@ -1515,6 +1518,7 @@ Module DivideAndConquerX
 		End Try
 
 8099:
+		If DacDepthRaised Then DacDepth = DacDepth - 1
 		If DebugFlag Then ExecDebugRoutineExit(ECR.DebugFlag, "DivideAndConquer", ECR, PassedStateData, NewStateData, PassedHandl, PassedNHandl, FoundInfoRec, XeqMask)
 
 	End Sub
