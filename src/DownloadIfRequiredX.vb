@@ -138,8 +138,13 @@ Module DownloadIfRequiredX
                     Case 2
                         'Change the application data folder
                         If z = 2 Then 'With 2 choices the second one is Cancel/Abort
-                            'Cancel
-                            SuccessIndicator = EnumDlir.ERROR_CANCELLED_BY_USER
+                            If ((OptionMask And 1) = 1) Then
+                                'Abort
+                                SuccessIndicator = EnumDlir.ERROR_ABORT_PROGRAM
+                            Else
+                                'Cancel
+                                SuccessIndicator = EnumDlir.ERROR_CANCELLED_BY_USER
+                            End If
                         Else
                             ' A changed folder ends the loop with restart-required, and the
                             ' destination file is not deleted.
