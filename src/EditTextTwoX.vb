@@ -11,7 +11,7 @@ Module EditTextTwoX
         ' Cleared first so a cancelled dialog or an early exception returns False.
         SelectedFlag = False
         Try
-            Dim frm As New frmEditTextTwo
+            Using frm As New frmEditTextTwo
             ' copy to form values
             frm.FormCaption = FormCaption
             frm.StringOneCaption = StringOneCaption
@@ -37,7 +37,7 @@ Module EditTextTwoX
                 StringTwo = frm.StringTwo
             End If
 
-            frm = Nothing
+            End Using
         Catch ex As Exception
             ' Shown to the user, not rethrown; callers rely on SelectedFlag.
             ExceptionMessage(ex, "")
