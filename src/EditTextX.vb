@@ -51,6 +51,7 @@ Friend Module EditTextX
           StrToEdit = .StrToEdit
         End If
       End With
+      Call EditForm.Dispose()
 
       ' Handles pending messages, such as repaints of the area the dialog covered, before
       ' returning.
@@ -136,6 +137,7 @@ Friend Module EditTextX
           StrToEdit = .StrToEdit
         End If
       End With
+      Call EditForm.Dispose()
 
       Call NetMisc.DoEvents()
     Catch ex As Exception
@@ -196,6 +198,7 @@ Friend Module EditTextX
           FormTop = .FormTop
         End If
       End With
+      Call EditForm.Dispose()
 
       Call NetMisc.DoEvents()
     Catch ex As Exception
