@@ -518,7 +518,7 @@ Module EllavanChestDefX
                                             Next J
                                         End If
                                         If T1Count > 0 Then
-                                            Dim FontUsed As New Font("Arial", 9, FontStyle.Bold)
+                                            Using FontUsed As New Font("Arial", 9, FontStyle.Bold)
                                             For J As Integer = 1 To T1Count
                                                 Dim T1Pieces() As String = Split(Tee(J), ",")
                                                 Dim SpotX1 As Integer = NetMisc.ValInt32(T1Pieces(0))  'space x1
@@ -530,6 +530,7 @@ Module EllavanChestDefX
                                                 Dim SpaceY1 As Integer = MidHgt + SpotY1 * DFORMSPACING \ 2
                                                 PictureBoxRout.PictureBoxDrawText(MyPictureBox, DisplayText, SpaceX1, SpaceY1, FontUsed, Color.Black, 3)
                                             Next J
+                                            End Using
                                         End If
                                         ' Keeps TextStr through StartPos (the tag plus the first
                                         ' inner character) and from CurStartPos (the last inner
