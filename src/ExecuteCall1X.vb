@@ -22,7 +22,7 @@ Module ExecuteCall1X
     Public Const FTR_SPOT As Int64 = 123400000
 
     ''' <summary>
-    ''' Size of CallStack. CalLStackPush stores names only at indexes below this.
+    ''' Size of CallStack. CalLStackPush stores names only at indexes up to this.
     ''' </summary>
     Public Const MAX_CALL_STACK As Integer = 100
 
@@ -2031,7 +2031,7 @@ FailExit:
                 End If
             End If
 
-            If ECR.Depth = 0 Then
+            If ECR.Depth = 1 Then
                 If DivideAndConquerX.DacDepth > 0 Then
                     ExecDebug.ExecDebugMsg("ExecuteCall", "DacDepth incorrect:" & CStr(DivideAndConquerX.DacDepth))
                 End If
@@ -2072,7 +2072,7 @@ FailExit:
             End If
 
             '	Search for gratuitious modifiers.  This is observation only at this point
-            If ECR.Depth = 0 And Not ECR.GratuitousCheckIpFlag Then
+            If ECR.Depth = 1 And Not ECR.GratuitousCheckIpFlag Then
                 If FoundInfoRec.FoundFlag Then
                     If (PassedXeqMask And XEQ.NO_PROMPT) = 0 Or CSDS1.BatchCheckForGratuitousFlag Then
                         Dim ShortenedHandl() As Short
@@ -3130,6 +3130,7 @@ CheckNextSpot:
                     D.Init(NSnaps, SnapOrder1, SnapMasterIds, SnapMirrors, PicBox)
                     D.ShowDialog()
                     SelectedIdx = D.SelectedItem
+                    D.Dispose()
                     D = Nothing    ' This releases the object
 
                     ' A SelectedIdx of 0 or less, from a cancelled dialog, falls through to manual
@@ -3235,6 +3236,10 @@ CheckNextSpot:
 
                 ' Now deallocate all of the picture boxes.
                 For I = 1 To NSnaps
+                    If PicBox(I) IsNot Nothing Then
+                        If PicBox(I).Image IsNot Nothing Then PicBox(I).Image.Dispose()
+                        PicBox(I).Dispose()
+                    End If
                     PicBox(I) = Nothing
                 Next
 
@@ -3625,7 +3630,7 @@ PopExit:
 
                         '	Set up ModifiedHandl to be the new handle.
                         Dim ModifiedNHandl As Integer = 0
-                        Dim ModifiedHandl(20) As Short
+                        Dim ModifiedHandl(NHandl + 2) As Short
                         ModifiedNHandl += 1
                         ModifiedHandl(ModifiedNHandl) = 32350
                         For I = 1 To J - 1
@@ -3872,12 +3877,12 @@ PopExit:
 
     ''' <summary>
     ''' The counter rises on every push, even past MAX_CALL_STACK, so pushes and pops stay paired;
-    ''' names are stored only below index 100. Every push needs a CallStackPop with the same name.
+    ''' names are stored only up to index 100. Every push needs a CallStackPop with the same name.
     ''' </summary>
     Public Sub CalLStackPush(ByVal RoutineName As String)
         Try
             NCallStack += 1
-            If NCallStack < MAX_CALL_STACK Then
+            If NCallStack <= MAX_CALL_STACK Then
                 CallStack(NCallStack) = RoutineName
             End If
         Catch ex As Exception
