@@ -274,7 +274,7 @@ Partial Module ExecuteCall2X
                             Next
 
                             'No candidate partner at all: give up.
-                            If CoupleCount(Person) = 0 Then GoTo NE_X
+                            If CoupleCount(Person) = 0 AndAlso CommandNumber = MaxPass Then GoTo NE_X
                         End If
                     Next
 
@@ -283,7 +283,7 @@ Partial Module ExecuteCall2X
                     ' candidates, because of the check at 234.
                     For Person = 1 To PassedStateData.NDancer
                         If ExtrapolationType(Person) = -1 Then
-                            If CoupleCount(Person) = 1 Then
+                            If CoupleCount(Person) = 1 AndAlso ExtrapolationType(Dancerscouple(Person, 1)) = -1 Then
                                 dx = Dancerscouple(Person, 1)
                                 ' The partner link is stored both ways, so
                                 ' ExtrapolationType(ExtrapolationType(p)) = p for every paired
