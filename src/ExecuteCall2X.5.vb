@@ -280,7 +280,7 @@ Partial Module ExecuteCall2X
                 End If
 
                 ' The found result is cleared if the rotation magnitudes differ.
-                If (Math.Abs(NewStateData.RotationValue) <> Math.Abs(TempStateData.RotationValue)) Then
+                If (Math.Abs(ResultsStateData.RotationValue) <> Math.Abs(TempStateData.RotationValue)) Then
                     FoundInfoClear(FoundInfoRec1, 123400016)
                 End If
 
