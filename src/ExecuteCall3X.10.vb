@@ -25,7 +25,7 @@ Partial Module ExecuteCall3X
 
         Dim DebugBoundary As Boolean = False
 
-        Dim CaseDone As Boolean = False
+        Dim CaseDone As Boolean = True
 
         Dim Index As Integer, J As Integer, K As Integer
         Dim N As Integer, JnkNum As Integer
