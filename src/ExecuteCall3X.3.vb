@@ -379,7 +379,7 @@ NextExtrapolation:
 
 					' On pass 2 this compares against pass 1's rotation, so the two halves must
 					' turn by the same amount.
-					If System.Math.Abs(NewStateData.RotationValue) <> System.Math.Abs(TestStateDataX.RotationValue) Then
+					If k = 2 AndAlso System.Math.Abs(NewStateData.RotationValue) <> System.Math.Abs(TestStateDataX.RotationValue) Then
 						ExecuteCallSupportRout.FoundInfoClear(InnerFoundInfoRec, 123400077)
 					End If
 
