@@ -190,6 +190,7 @@ Partial Module ExecuteCall3X
 											' after it. The stored facing is therefore the one
 											' built from TmpFacing.
 											TmpFacing = NewStateData.Facing(i)
+											CalledRoll = 0
 											If Cord(i) And 1 Then
 												If Cord(i) And 8 Then
 													ProcessIntrinsic.ExecuteRoll(TmpFacing, 1)
