@@ -442,6 +442,7 @@ Terminate:
                     End Select
 
                 Next i
+                If CenterSwitch And Direction = 0 Then GoTo Terminate
             End While
 
             'Extrapolate the active positions and the person IDs.
