@@ -371,10 +371,10 @@ Partial Module ExecuteCall3X
                         CPt(Idx1) = TmpY(Idx1)
                     Next
 
-                    ' Only six pair bits are examined. Bits at or above NCommon are always zero
+                    ' Eight pair bits are examined. Bits at or above NCommon are always zero
                     ' because QQ0 never exceeds NMax, so TmpX2 and TmpY2 are read only for
                     ' recorded pairs.
-                    For QQ = 1 To 6                       'bug 000376
+                    For QQ = 1 To 8                       'bug 000376
                         Select Case QQ
                             Case 1
                                 QQMask = 1
@@ -388,6 +388,10 @@ Partial Module ExecuteCall3X
                                 QQMask = 16
                             Case 6
                                 QQMask = 32
+                            Case 7
+                                QQMask = 64
+                            Case 8
+                                QQMask = 128
                         End Select
                         If ((QQ0 And QQMask) <> 0) Then
                             Idx1 = TmpX2(QQ)
