@@ -648,7 +648,7 @@ ExitSub:
                 SB1.RotationValue = NSD.RotationValue
                 SB1.CircularFlag = NSD.CircularFlag
                 SB1.NDancer = NSD.NDancer
-                SB1.OrigNDancer = NSD.NDancer
+                SB1.OrigNDancer = NSD.OrigNDancer
                 SB2.RotationValue = NSD.RotationValue
                 SB2.CircularFlag = NSD.CircularFlag
                 SB2.NDancer = NSD.NDancer
@@ -1522,8 +1522,8 @@ ExitSub:
                 Next Dancer
             End If
 
-            ' Exactly four centers are required.
-            If (CenterCount <> 4) Then GoTo ExitSub
+            ' Exactly four centers, and two movers on each side, are required.
+            If (CenterCount <> 4) OrElse (LeftCount <> 2) OrElse (RightCount <> 2) Then GoTo ExitSub
 
             ' MoverList is ordered left1, left2, right1, right2. FindDistortedBox returns BoxOrder
             ' as indices into it, and every mover move below is written in that order.
