@@ -769,11 +769,13 @@ Module ExecuteCallExtrapolations
                     Case 269
                         ExtrapolationType1 = ET.COUNTER_ROTATE ' outsides counter rotate (both sets)
                     Case 1408
-                        Select Case Handl(LX + 2)
-                            Case 1289, 1290, 1293, 1337
+                        If LX + 1 < NHandl Then
+                            Select Case Handl(LX + 2)
+                                Case 1289, 1290, 1293, 1337
 
-                                ExtrapolationType1 = ET.START_WHEEL_THE
-                        End Select
+                                    ExtrapolationType1 = ET.START_WHEEL_THE
+                            End Select
+                        End If
                 End Select
             End If
 
