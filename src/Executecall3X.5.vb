@@ -291,7 +291,7 @@ TryAgain6or3:
                             XP = " -2, -2,  0,  0,  0,  0,  2,  2,"
                             YP = " -1,  1, -1, -3,  1,  3, -1,  1,"
                         Case 16
-                            XP = " -8, -2,  0,  0,  0,  0,  2,  2,"
+                            XP = " -2, -2,  0,  0,  0,  0,  2,  2,"
                             YP = " -1,  1, -3,  1, -1,  3, -1,  1,"
                         Case 17
                             XP = " -3, -3, -1,  1, -1,  1,  3,  3,"
@@ -730,13 +730,13 @@ CaseSolved:
                         Select Case TempStateData.Facing(J)
                             Case 0, 2, &H82
                                 If RShift Then
-                                    TempStateData.Facing(J) = Convert.ToInt16(FacingDir)
+                                    If J > PassedStateData.NDancer Then TempStateData.Facing(J) = Convert.ToInt16(FacingDir)
                                 Else
                                     GoTo Quit_ExtrapolatePhantomTandem
                                 End If
                             Case 1, 3, &H83
                                 If Not RShift Then
-                                    TempStateData.Facing(J) = Convert.ToInt16(FacingDir)
+                                    If J > PassedStateData.NDancer Then TempStateData.Facing(J) = Convert.ToInt16(FacingDir)
                                 Else
                                     GoTo Quit_ExtrapolatePhantomTandem
                                 End If
