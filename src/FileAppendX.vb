@@ -9,12 +9,14 @@ Public Sub FileAppend _
 	' SuccessFlag stays False if the source is missing or any step throws.
 	SuccessFlag = False
 
+	Dim ifile_source As Integer = 0
+	Dim ifile_destination As Integer = 0
 	Try
 		If Not (NorleniaMisc.ExistFile(SourcePathname)) Then Exit Sub
 
-		Dim ifile_source As Integer = FreeFile()
+		ifile_source = FreeFile()
 		FileOpen(ifile_source, SourcePathname, OpenMode.Binary, OpenAccess.Read, OpenShare.Default, 8192)
-		Dim ifile_destination As Integer = FreeFile()
+		ifile_destination = FreeFile()
 		FileOpen(ifile_destination, DestinationPathname, OpenMode.Binary, OpenAccess.Write, OpenShare.Default, -1)
 		Dim currbyte_destination As Long = LOF(ifile_destination)
 		' Binary-mode positions are 1-based, so LOF + 1 is just past the last byte and the writes
@@ -54,6 +56,9 @@ Public Sub FileAppend _
 		Dim AddlMsg As String = _
 		 "Source = " & SourcePathname & vbCrLf & _
 		 "Destination = " & DestinationPathname
+
+		If ifile_source > 0 Then FileClose(ifile_source)
+		If ifile_destination > 0 Then FileClose(ifile_destination)
 
 		ExceptionMessage(ex, AddlMsg)
 	End Try
