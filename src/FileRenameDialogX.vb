@@ -16,6 +16,7 @@ Public Sub FileRenameDialog _
 			msg = "File does not exist." & vbCrLf & vbCrLf & _
 			 OldPathname
 			MsgBox(msg, vbOKOnly, "FileRenameDialog")
+			SuccessFlag = False
 			Exit Sub
 		End If
 
@@ -46,6 +47,7 @@ Public Sub FileRenameDialog _
 		If (SuccessFlag) Then
 			NewPathname = f.NewPathname
 		End If
+		f.Dispose()
 		f = Nothing
 
 	Catch ex As Exception
