@@ -14,7 +14,7 @@ Module FileTruncateX
                 ' ERROR IF ORIG FILE SMALLER THAN NEW FILE SIZE
                 If stream.Length < NewByteSize4 Then
                     ' A size equal to the file length passes and leaves the file unchanged. The
-                    ' flag is set before throwing because the catch only reports the exception.
+                    ' flag is set here as well as in the catch that reports the exception.
                     ErrorFlag = True
                     Throw New ArgumentOutOfRangeException("length", _
                         "The specified length is greater than that of the file.")
@@ -23,6 +23,7 @@ Module FileTruncateX
                 stream.SetLength(NewByteSize4)
             End Using
         Catch ex As Exception
+            ErrorFlag = True
             ExceptionRout.ExceptionMessage(ex, "")
         End Try
     End Sub
