@@ -46,6 +46,7 @@ Module FindWhatX
                 StrToFind = F.StrToFind
                 MatchCaseFlag = F.MatchCaseFlag
             End If
+            F.Dispose()
             F = Nothing
 
         Catch ex As Exception
