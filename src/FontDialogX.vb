@@ -35,11 +35,15 @@ Module FontDialogX
             With New FontDialog
                 Try
                     ' The style built from the flags is applied here. If this throws, the catch
-                    ' retries with the same name and size in Italic only, and a failure there goes
-                    ' to the outer catch.
+                    ' retries with the same name and size in Italic only, and if that throws too
+                    ' it falls back to the default font, Arial 9.
                     .Font = New System.Drawing.Font(FontName, FontSize, FontNewStyle)
                 Catch ex As Exception
-                    .Font = New System.Drawing.Font(FontName, FontSize, System.Drawing.FontStyle.Italic)
+                    Try
+                        .Font = New System.Drawing.Font(FontName, FontSize, System.Drawing.FontStyle.Italic)
+                    Catch ex2 As Exception
+                        .Font = New System.Drawing.Font("Arial", 9)
+                    End Try
                 End Try
                 '        OptionMask = (FixedPitchOnly*4)
                 '            ( 64 for Report Title and Header Size Range)
