@@ -12,7 +12,8 @@ Module FontSizeChangeX
         'Returns ModifiedFlag = True or False
         'FontSize Value will be modified by reference
         Try
-            With New frmFontSizeChange
+            Using frm As New frmFontSizeChange
+            With frm
                 .FontName = FontName
                 .FontSize = FontSize
                 .FormCaption = FormCaption
@@ -26,6 +27,7 @@ Module FontSizeChangeX
                     FontSize = .FontSize
                 End If
             End With
+            End Using
         Catch ex As Exception
             Call ExceptionMessage(ex, "")
         End Try
