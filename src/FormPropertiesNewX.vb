@@ -144,9 +144,8 @@ Friend Module FormPropertiesNewX
             End If
             With PassedForm
 
-                ' When minimized, zeros are written for X, Y, W and H, with the minimized state.
-                ' On restore that becomes a normal 640 by 480 window at 0,0 when that fits the
-                ' screen.
+                ' When minimized, the form's normal bounds from RestoreBounds are written, with the
+                ' minimized state. On restore that becomes a normal window at those bounds.
                 Select Case .WindowState
                     Case FormWindowState.Maximized, FormWindowState.Normal
                         X = .Left
@@ -154,6 +153,10 @@ Friend Module FormPropertiesNewX
                         W = .Width
                         H = .Height
                     Case Else '   vbminimized Do not change any bounds since were not changed when minimized 
+                        X = .RestoreBounds.Left
+                        Y = .RestoreBounds.Top
+                        W = .RestoreBounds.Width
+                        H = .RestoreBounds.Height
                 End Select
 
                 X2 = CInt(.WindowState)
