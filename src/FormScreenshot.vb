@@ -13,6 +13,7 @@ Public Module FormScreenshot
    ''' </summary>
    Public Sub FormScreenshotSave(ByVal Container As Object, ByVal OutputFilePathname As String, ByRef SuccessFlag As Boolean, ByVal OptionMask As Short)
 
+      Dim bmp As Bitmap = Nothing
       Try
          SuccessFlag = False
 
@@ -92,7 +93,7 @@ Public Module FormScreenshot
          End If
 
          ' At 24 bits per pixel, the saved image has no alpha channel in any format.
-         Dim bmp As New Bitmap(Width, Height, Drawing.Imaging.PixelFormat.Format24bppRgb)
+         bmp = New Bitmap(Width, Height, Drawing.Imaging.PixelFormat.Format24bppRgb)
          Using g As Graphics = Graphics.FromImage(bmp)
             ' A screen copy takes whatever is visible at that spot, including windows lying over
             ' the container.
@@ -127,6 +128,7 @@ Public Module FormScreenshot
 
          ' Output file
          bmp.Save(OutputFilePathname, Format)
+         bmp.Dispose()
          bmp = Nothing
 
          SuccessFlag = True
@@ -138,6 +140,8 @@ Public Module FormScreenshot
 
       Catch Ex As Exception
          ExceptionMessage(Ex, "")
+      Finally
+         If bmp IsNot Nothing Then bmp.Dispose()
       End Try
    End Sub
 
@@ -199,6 +203,7 @@ Public Module FormScreenshot
 
             Gr.DrawImage(FormBitmap, 0, 0, DestRect, GraphicsUnit.Pixel)
          End Using
+         FormBitmap.Dispose()
 
          Return ContainerBitmap
 
@@ -206,7 +211,7 @@ Public Module FormScreenshot
          ExceptionMessage(Ex, "")
       End Try
 
-      Return New Bitmap(0, 0)
+      Return Nothing
    End Function
 #End Region
 
