@@ -129,16 +129,18 @@ Module FormSizeX
 
                ScreenGetDimensions(ScreenLeft, ScreenTop, ScreenWidth, ScreenHeight, 1)
 
-               ' If either dimension is below its minimum, both are set to the minimum. So 800x300
-               ' with a minimum of 640x480 becomes 640x480, and the width shrinks. On a 1920-wide
-               ' area the left edge is then (1920 - 640) \ 2 = 640.
+               ' If either dimension is below its minimum, only that dimension is raised to the
+               ' minimum. So 800x300 with a minimum of 640x480 becomes 800x480. On a 1920-wide
+               ' area the left edge is then (1920 - 800) \ 2 = 560.
                If .Width < MinWidth Or .Height < MinHeight _
                Then
                   ' Center the resized form only then
-                  Dim FormLeft As Integer = ScreenLeft + (ScreenWidth - MinWidth) \ 2
-                  Dim FormTop As Integer = ScreenTop + (ScreenHeight - MinHeight) \ 2
+                  Dim FormWidth As Integer = Math.Max(.Width, MinWidth)
+                  Dim FormHeight As Integer = Math.Max(.Height, MinHeight)
+                  Dim FormLeft As Integer = ScreenLeft + (ScreenWidth - FormWidth) \ 2
+                  Dim FormTop As Integer = ScreenTop + (ScreenHeight - FormHeight) \ 2
 
-                  .SetBounds(FormLeft, FormTop, MinWidth, MinHeight)
+                  .SetBounds(FormLeft, FormTop, FormWidth, FormHeight)
                End If
             End If
          End With
