@@ -3,10 +3,10 @@ Option Explicit On
 Friend Module FormatNumber
     Public Function FormatThreeCommas(ByVal IVal As Int64) As String
 
-        ' The "0,0" format always gives at least two digits, so 5 becomes "05". The loop strips
-        ' leading zeros and commas but keeps one character. For example, 0 gives "00" and then
+        ' The "#,0" format always gives at least one digit, so 5 becomes "5" and -5 becomes "-5". The loop strips
+        ' leading zeros and commas but keeps one character. For example, 0 gives
         ' "0", and 1234567 gives "1,234,567".
-        Dim RetStr As String = IVal.ToString("0,0")
+        Dim RetStr As String = IVal.ToString("#,0")
         Try
             Dim Again As Boolean = True
             Do While Again
