@@ -16,6 +16,7 @@ Sub FormationView(ByVal CallingForm As System.Windows.Forms.Form, ByRef CurState
         ViewForm.CallingForm = CallingForm
         ' Modal; this call returns only after the dialog closes.
         ViewForm.ShowDialog()
+        ViewForm.Dispose()
         ViewForm = Nothing
     Catch ex As Exception
         ' Errors are reported here and not rethrown.
