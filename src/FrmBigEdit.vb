@@ -1249,7 +1249,7 @@ Friend Class frmBigEdit
                 For i As Integer = TopLine To BottomLine
                     With lblLineNumber(i + FirstVisible)
                         .Top = Y + RichTextBox1.GetPositionFromCharIndex(RichTextBox1.GetFirstCharIndexFromLine(i)).Y
-                        .Visible = (Y >= FirstNotVisible)
+                        .Visible = (.Top >= FirstNotVisible)
                         .Text = (i + 1).ToString
                     End With
                 Next
