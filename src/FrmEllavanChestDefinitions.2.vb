@@ -44,7 +44,7 @@ Private Sub ShowDef(Optional ByVal SpecifiedLanguage As Integer = -1)
     If TempPathname.Length <= 0 Then
         WebBrowserRoutX.WebBrowserNavigate(WebBrowser1, BlankPathname, Dummy, 1)
     Else
-        TempPathname = TempPathname & "xxx".Replace("/", "\")
+        TempPathname = (TempPathname & "xxx").Replace("/"c, IO.Path.DirectorySeparatorChar)
 
         ' With a case-insensitive match, the browser is sent to the blank page only when the
         ' current URL does not already contain it.
@@ -267,7 +267,7 @@ Do While ZeroInd > 0
     ' JapanFlag is only set when a record was read, so PhpFilename is valid here. The old file is
     ' deleted before writing, and NavigatingJapanFlag is true only for this navigation.
     If JapanFlag Then
-        TempPathname = FileRoutX.FolderAndFilename(CSDS1.HtmlTempFolder, JAPAN_TEMP_PREFIX & EllavanChestRec.PhpFilename.Replace(".php", ".html"))
+        TempPathname = FileRoutX.FolderAndFilename(CSDS1.HtmlTempFolder, JAPAN_TEMP_PREFIX & EllavanChestRec.PhpFilename.Replace(".php4", ".php").Replace(".php", ".html"))
         FileRoutX.FileDelete(TempPathname, 0)
         FileRoutX.FileContentsWriteString(TempPathname, CallText, Dummy)
         NavigatingJapanFlag = True
