@@ -248,6 +248,7 @@ FinishHere:
 
 		Catch ex As Exception
 
+			Me.Enabled = True
 			ExceptionRout.ExceptionMessage(ex, "")
 
 		End Try
@@ -750,6 +751,7 @@ FinishHere:
 		Dim NewSeqIndex As Integer
 
 		SEQEDITX.SeqEditCreateNewSequence(SeqDbName, NewSeqIndex, LocalChangeFlag)
+		If LocalChangeFlag = True Then Exit Sub
 
 		SeqIndex = NewSeqIndex
 
@@ -782,6 +784,7 @@ FinishHere:
 					NewSeqDbName = .PassedSeqDbName
 					NewSeqIndex = .PassedSeqIndex
 				End If
+				.Dispose()
 			End With
 
 			If GotSeq Then MeChangeCurrentSeqDbAndIndex(NewSeqDbName, NewSeqIndex)
@@ -924,6 +927,10 @@ FinishHere:
 			Call UpdateDep()
 
 			If NewSeqIndex4 <= 0 Then Exit Sub
+
+			Dim LocalChangeFlag As Boolean
+			EditTerm(LocalChangeFlag)
+			If LocalChangeFlag = True Then Exit Sub
 
 			' Trailing empty sequences of the current database are removed before switching away.
 			SeqIoRoutX.SeqDbRemoveEmptySeqsAtEnd(SeqDbName, SeqIndex)
