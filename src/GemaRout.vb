@@ -50,7 +50,7 @@ Module GemaRout
       CaptionArr(2) = "&Include Music ID"
       CaptionArr(3) = "Selected Items Only"
 
-      Dim frm As New frmMultipleCheckbox
+      Using frm As New frmMultipleCheckbox
       frm.InitializeFormIcon(MasterImageList, 109)
       frm.NBox = NOption
       frm.FormCaption = "GEMA Report"
@@ -63,7 +63,7 @@ Module GemaRout
         GemaOptions.IncludeIdFlag = frm.CheckValue(2)
         GemaOptions.SelectedItemsOnlyFlag = frm.CheckValue(3)
       End If
-      frm = Nothing
+      End Using
 
       ' On Cancel the registry is left untouched and WasSpecifiedFlag stays False, but the
       ' returned flags still hold the values read from the registry.
