@@ -67,6 +67,9 @@ Module GENBIGX
 
     Try
 
+      GetinFile = 0
+      GetoutFile = 0
+
       ' Both databases are taken from GetoutFolder.
       GetinFileSpec = FolderAndFilename(GetoutFolder, "GETIN.DAT")
       If FileNotFound("", GetinFileSpec, "GETIN Database", 0) = True Then Exit Sub
@@ -107,11 +110,18 @@ Module GENBIGX
       NRecGetinFile4 = Convert.ToInt32(LOF(GetinFile) \ 270)
 
       OpenFile(GetoutFileSpec, GetoutFile, 5, 270, WasError, 0)
-      If WasError = True Then Exit Sub
+      If WasError = True Then
+        FileClose(GetinFile)
+        Exit Sub
+      End If
       NRecGetoutFile4 = Convert.ToInt32(LOF(GetoutFile) \ 270)
 
       TextWriter = TextWriterOpen(OutputPathname, WasError, 0)
-      If WasError = True Then Exit Sub
+      If WasError = True Then
+        FileClose(GetinFile)
+        FileClose(GetoutFile)
+        Exit Sub
+      End If
 
       ' Progress bar
       IP = New clsInProgress
@@ -270,6 +280,8 @@ Module GENBIGX
           Dim GetinHintFlag As Boolean
           Dim MayBeZeroFlag As Boolean
           Dim HintFlag As Boolean
+          Dim GetinQuickFlag As Boolean
+          Dim QuickFlag As Boolean
 
           ' Scan the GETIN records.
 
@@ -277,6 +289,7 @@ Module GENBIGX
           StopGetin = I4Getin
           GetinHintFlag = False
           GetinMayBeZeroFlag = False
+          GetinQuickFlag = False
           Do
 
             ' Read the next one
@@ -312,6 +325,7 @@ Module GENBIGX
               ' quick use record to start a sequence, so process it.
 
               LevelIndex = LevelIndexFromLevelStr(RecX.LevelStr)
+              GetinQuickFlag = True
               ' Level index below LevelIndexToSkip sets the hint flag and equal sets the
               ' may-be-zero flag. Indices above it or below 1 set nothing. These flags matter only
               ' when OneLevelOnlyFlag is True.
@@ -349,6 +363,7 @@ Module GENBIGX
           StartGetout = I4Getout
           StopGetout = I4Getout
           HintFlag = False
+          QuickFlag = False
           MayBeZeroFlag = False
           Do
 
@@ -385,6 +400,7 @@ Module GENBIGX
               ' quick use record to start a sequence, so process it.
 
               LevelIndex = LevelIndexFromLevelStr(RecX.LevelStr)
+              QuickFlag = True
               If LevelIndex >= 1 Then
 
                 If LevelIndex < LevelIndexToSkip Then
@@ -440,10 +456,9 @@ Module GENBIGX
 
           Else
 
-            ' Output must include one or more getin or getout
-            ' records at any qualified level.  So unconditionally this report is
-            ' to include this PERM # in the analysis.
-            IncludeFlag = True
+            ' Output must include one or more getin and getout
+            ' quick use records at any qualified level for this PERM #.
+            IncludeFlag = GetinQuickFlag And QuickFlag
 
           End If
 
@@ -587,11 +602,16 @@ Module GENBIGX
                       Else
                         ' Break it out on a blank.
                         NChar = 57
-                        Do Until Mid(OutputWork, NChar, 1) = " "
+                        Do Until NChar <= 3 OrElse Mid(OutputWork, NChar, 1) = " "
                           NChar -= 1
                         Loop
-                        TextWriter.WriteLine(Mid(OutputWork, 1, NChar - 1))
-                        OutputWork = "   " & Mid(OutputWork, NChar + 1)
+                        If NChar <= 3 Then
+                          TextWriter.WriteLine(Mid(OutputWork, 1, 57))
+                          OutputWork = "   " & Mid(OutputWork, 58)
+                        Else
+                          TextWriter.WriteLine(Mid(OutputWork, 1, NChar - 1))
+                          OutputWork = "   " & Mid(OutputWork, NChar + 1)
+                        End If
                         ' Indentation for next pass
                         TextWriter.Write(Space(20))
                       End If
@@ -728,11 +748,16 @@ Module GENBIGX
                       Else
                         ' Break it out on a blank.
                         NChar = 57
-                        Do Until Mid(OutputWork, NChar, 1) = " "
+                        Do Until NChar <= 3 OrElse Mid(OutputWork, NChar, 1) = " "
                           NChar -= 1
                         Loop
-                        TextWriter.WriteLine(Mid(OutputWork, 1, NChar - 1))
-                        OutputWork = "   " & Mid(OutputWork, NChar + 1)
+                        If NChar <= 3 Then
+                          TextWriter.WriteLine(Mid(OutputWork, 1, 57))
+                          OutputWork = "   " & Mid(OutputWork, 58)
+                        Else
+                          TextWriter.WriteLine(Mid(OutputWork, 1, NChar - 1))
+                          OutputWork = "   " & Mid(OutputWork, NChar + 1)
+                        End If
                         ' Indentation for next pass
                         TextWriter.Write(Space(20))
                       End If
@@ -823,6 +848,7 @@ Module GENBIGX
       FileClose(GetoutFile)
 
       TextWriterClose(TextWriter)
+      TextWriter = Nothing
 
       IP.EndForm()
       IP = Nothing
@@ -830,6 +856,10 @@ Module GENBIGX
       OutputFileCreated("", FormCaption, OutputPathname, 0)
 
     Catch ex As Exception
+      If IP IsNot Nothing Then IP.EndForm()
+      If TextWriter IsNot Nothing Then TextWriterClose(TextWriter)
+      If GetinFile <> 0 Then FileClose(GetinFile)
+      If GetoutFile <> 0 Then FileClose(GetoutFile)
       ExceptionMessage(ex, "")
     End Try
 
