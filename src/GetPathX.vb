@@ -124,7 +124,7 @@ Module GetPathX
 	''' Pathname is in and out and is only replaced when a file is chosen. Template may be empty
 	''' (all files), ".txt" in any case (text filter), a bare extension without "|", or a full
 	''' filter string used with TemplateIndex. OptionMask &amp;H1 uses ProseName as the whole title
-	''' instead of prefixing "Select ".
+	''' instead of prefixing "Select ". OptionMask &amp;H2 keeps an existing file at the chosen path.
 	''' </summary>
 	Public Sub GetOutputPathname(ByVal ProseName As String, ByRef Pathname As String, ByVal Template As String, ByVal TemplateIndex As Integer, ByRef SelectedFlag As Boolean, ByVal OptionMask As Short)
 		Dim M As String
@@ -170,10 +170,10 @@ Module GetPathX
 					End If
 				End With
 
-				' An existing file at the chosen path is deleted here, before the caller writes
-				' anything. If it cannot be deleted, SelectedFlag is reset so the caller does not
-				' go on to use that path.
-				If SelectedFlag AndAlso NorleniaMisc.ExistFile(Pathname) Then
+				' Unless &H2 is set, an existing file at the chosen path is deleted here, before the
+				' caller writes anything. If it cannot be deleted, SelectedFlag is reset so the caller
+				' does not go on to use that path.
+				If SelectedFlag AndAlso (OptionMask And &H2US) = 0US AndAlso NorleniaMisc.ExistFile(Pathname) Then
 					Try
 						System.IO.File.Delete(Pathname)
 					Catch ex As System.Exception
@@ -376,7 +376,7 @@ Module GetPathX
 			Ext = String.Empty
 			Do While KeepGoing
 				KeepGoing = False
-				GetOutputPathname(PROMPT, OutputPathname, Template, 1, SelectedFlag, OptionMask)
+				GetOutputPathname(PROMPT, OutputPathname, Template, 1, SelectedFlag, OptionMask Or &H2S)
 				If SelectedFlag = False Then
 					Return
 				End If
@@ -390,6 +390,14 @@ Module GetPathX
 						KeepGoing = True
 				End Select
 			Loop
+			If SelectedFlag AndAlso NorleniaMisc.ExistFile(OutputPathname) Then
+				Try
+					System.IO.File.Delete(OutputPathname)
+				Catch ex As System.Exception
+					MsgBox(ex.Message & ControlChars.NewLine & ControlChars.NewLine & OutputPathname, MsgBoxStyle.Critical, "File Delete Error")
+					SelectedFlag = False
+				End Try
+			End If
 		Catch ex As System.Exception
 			ExceptionRout.ExceptionMessage(ex, "")
 		End Try
