@@ -60,7 +60,7 @@ Module HandleListFixUpX
 						End Select
 				End Select
 				If k > 0 Then
-					IntArrayRoutX.Int16ArrayRemoveRange(Handl, NHandl, K1, k)   ' remove word = works from handle list
+					IntArrayRoutX.Int16ArrayRemoveRange(Handl, NHandl, k, K1)   ' remove word = works from handle list
 
 					AllActiveFlag = True
 				End If
@@ -198,10 +198,7 @@ Label1:
 				I = I + 1
 				Select Case Handl(I)
 					Case 1134 ' datas transmit
-						NHandl = NHandl - 1
-						For J = I To NHandl
-							Handl(J) = Handl(J + 1)
-						Next
+						NHandl = I
 				End Select
 			Loop
 
