@@ -18,6 +18,30 @@ Module HtmlRout3
     Private Const MIMETYPE_BMP As String = "bmp"
     Private Const MIMETYPE_ICON As String = "x-icon"
 
+    ''' <summary>
+    ''' Writes PassedImage to MS as a single-entry icon file holding PNG-compressed image data.
+    ''' </summary>
+    Private Sub SaveAsIcon(ByVal PassedImage As Image, ByVal MS As MemoryStream)
+        Using PngStream As MemoryStream = New MemoryStream
+            PassedImage.Save(PngStream, ImageFormat.Png)
+            Dim PngBytes() As Byte = PngStream.ToArray()
+            Dim BW As BinaryWriter = New BinaryWriter(MS)
+            BW.Write(CShort(0))
+            BW.Write(CShort(1))
+            BW.Write(CShort(1))
+            BW.Write(CByte(If(PassedImage.Width >= 256, 0, PassedImage.Width)))
+            BW.Write(CByte(If(PassedImage.Height >= 256, 0, PassedImage.Height)))
+            BW.Write(CByte(0))
+            BW.Write(CByte(0))
+            BW.Write(CShort(1))
+            BW.Write(CShort(32))
+            BW.Write(PngBytes.Length)
+            BW.Write(22)
+            BW.Write(PngBytes)
+            BW.Flush()
+        End Using
+    End Sub
+
     Public Function ImageToHtmlImageSrc(ByVal PassedImage As Image, ByVal MimeType As String) As String
 
         Try
@@ -34,7 +58,7 @@ Module HtmlRout3
                     Case Is = MIMETYPE_BMP
                         PassedImage.Save(MS, System.Drawing.Imaging.ImageFormat.Bmp)
                     Case Is = MIMETYPE_ICON
-                        PassedImage.Save(MS, System.Drawing.Imaging.ImageFormat.Icon)
+                        SaveAsIcon(PassedImage, MS)
                     Case Else
                         ' An unlisted MimeType shows a message box and returns empty without
                         ' saving or encoding anything.
@@ -91,7 +115,7 @@ Module HtmlRout3
                     Case Is = MIMETYPE_BMP
                         PassedImage.Save(MS, System.Drawing.Imaging.ImageFormat.Bmp)
                     Case Is = MIMETYPE_ICON
-                        PassedImage.Save(MS, System.Drawing.Imaging.ImageFormat.Icon)
+                        SaveAsIcon(PassedImage, MS)
                     Case Else
                         MsgBox("ImageToHtmlImageSrcToFile, MimeType=" & MimeType)
                         Return String.Empty
