@@ -90,9 +90,15 @@ Module HtmlRoutX
                         Else
                             TailStr = HtmlEntitiesRemove.Substring(ParseBeg + StrLen2 - 1)
                         End If
-                        ' The entity is replaced in place by one character, so the text after it
-                        ' shifts left by StrLen2 - 1.
-                        HtmlEntitiesRemove = HeadStr & ChrW(EntityCodeNum) & TailStr
+                        ' The entity is replaced in place by one character, or by a surrogate pair
+                        ' for codes above 65535, so the text after it shifts left.
+                        If EntityCodeNum > 65535 Then
+                            If EntityCodeNum <= &H10FFFF Then
+                                HtmlEntitiesRemove = HeadStr & Char.ConvertFromUtf32(EntityCodeNum) & TailStr
+                            End If
+                        Else
+                            HtmlEntitiesRemove = HeadStr & ChrW(EntityCodeNum) & TailStr
+                        End If
 					End If
 				Else
 					Exit Do
@@ -239,9 +245,9 @@ Module HtmlRoutX
                         End If
                         ContentsStr = HeadStr & TailStr
 					End If
-                    ' When no closing tag follows, the opening tag stays and the search moves past
-                    ' it.
-                    StrLoc = OpenLoc + 1
+                    ' After a removal the search resumes at the same position. When no closing tag
+                    ' follows, the opening tag stays and the search moves past it.
+                    StrLoc = OpenLoc + If(CloseLoc > 0, 0, 1)
                     KeepGoing = (StrLoc < ContentsStr.Length)
 				End If
 			Loop 
@@ -282,8 +288,8 @@ Module HtmlRoutX
                         ContentsStr = HeadStr & TailStr
                     End If
                     ' The search resumes where the removed tag began, so a tag that now starts at
-                    ' that position is found next.
-                    StrLoc = OpenLoc
+                    ' that position is found next. An opening tag with no ">" stays and is passed.
+                    StrLoc = OpenLoc + If(CloseLoc > 0, 0, 1)
                     KeepGoing = (StrLoc < ContentsStr.Length)
                 End If
             Loop
@@ -337,31 +343,31 @@ Module HtmlRoutX
     End Function
 
 	Private Sub MePopulate()
-		MeEntityPopulate(128, "&euro;")
-		MeEntityPopulate(130, "&sbquo;")
-		MeEntityPopulate(131, "&fnof;")
-		MeEntityPopulate(132, "&bdquo;")
-		MeEntityPopulate(133, "&hellip;")
-		MeEntityPopulate(134, "&dagger;")
-		MeEntityPopulate(135, "&Dagger;")
-		MeEntityPopulate(136, "&circ;")
-		MeEntityPopulate(137, "&permil;")
-		MeEntityPopulate(138, "&Scaron;")
-		MeEntityPopulate(139, "&lsaquo;")
-		MeEntityPopulate(140, "&OElig;")
-		MeEntityPopulate(145, "&lsquo;")
-		MeEntityPopulate(146, "&rsquo;")
-		MeEntityPopulate(147, "&ldquo;")
-		MeEntityPopulate(148, "&rdquo;")
-		MeEntityPopulate(149, "&bull;")
-		MeEntityPopulate(150, "&ndash;")
-		MeEntityPopulate(151, "&mdash;")
-		MeEntityPopulate(152, "&tilde;")
-		MeEntityPopulate(153, "&trade;")
-		MeEntityPopulate(154, "&scaron;")
-		MeEntityPopulate(155, "&rsaquo;")
-		MeEntityPopulate(156, "&oelig;")
-		MeEntityPopulate(159, "&Yuml;")
+		MeEntityPopulate(8364, "&euro;")
+		MeEntityPopulate(8218, "&sbquo;")
+		MeEntityPopulate(402, "&fnof;")
+		MeEntityPopulate(8222, "&bdquo;")
+		MeEntityPopulate(8230, "&hellip;")
+		MeEntityPopulate(8224, "&dagger;")
+		MeEntityPopulate(8225, "&Dagger;")
+		MeEntityPopulate(710, "&circ;")
+		MeEntityPopulate(8240, "&permil;")
+		MeEntityPopulate(352, "&Scaron;")
+		MeEntityPopulate(8249, "&lsaquo;")
+		MeEntityPopulate(338, "&OElig;")
+		MeEntityPopulate(8216, "&lsquo;")
+		MeEntityPopulate(8217, "&rsquo;")
+		MeEntityPopulate(8220, "&ldquo;")
+		MeEntityPopulate(8221, "&rdquo;")
+		MeEntityPopulate(8226, "&bull;")
+		MeEntityPopulate(8211, "&ndash;")
+		MeEntityPopulate(8212, "&mdash;")
+		MeEntityPopulate(732, "&tilde;")
+		MeEntityPopulate(8482, "&trade;")
+		MeEntityPopulate(353, "&scaron;")
+		MeEntityPopulate(8250, "&rsaquo;")
+		MeEntityPopulate(339, "&oelig;")
+		MeEntityPopulate(376, "&Yuml;")
 		MeEntityPopulate(160, "&nbsp;")
 		MeEntityPopulate(161, "&iexcl;")
 		MeEntityPopulate(162, "&cent;")
