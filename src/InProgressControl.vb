@@ -30,6 +30,7 @@ Partial Friend Class InProgressControl
     Private DeltaGauge As Double
     Private localDeltaPercent As Single
     Private localIpMsgFontSize As Single
+    Private localIpMsgFont As Font
     Private localCancelMsgboxCaption As String = String.Empty
     Private LocalCancelPrompt As String = String.Empty
     Private localIpMessage As String = String.Empty
@@ -527,6 +528,7 @@ Partial Friend Class InProgressControl
                 cmdCancel.Height = 25
                 ' The 32 extra pixels make room for the button image beside the text.
                 cmdCancel.Width = TextRenderer.MeasureText(cmdCancel.Text, cmdCancel.Font).Width + 32
+                cmdCancel.Left = (PanelWidth - cmdCancel.Width) \ 2
                 hgt = hgt + cmdCancel.Height
             End If
 
@@ -538,6 +540,8 @@ Partial Friend Class InProgressControl
 
             panelInProgress.Height = mHeight
             MeResize()
+            pictProgressBar.SetBounds(BarLeft, BarTop, BarWidth, BarHeight)
+            MeResizeProgressBarInternal()
             NetMisc.DoEvents()
 
         Catch ex As System.Exception
@@ -609,7 +613,12 @@ Partial Friend Class InProgressControl
 
                 ' Only the size and the bold style are set, so any other style on the current font
                 ' is dropped.
-                .Font = New Font(.Font.Name, localIpMsgFontSize, iFontStyle)
+                Dim oldIpMsgFont As Font = localIpMsgFont
+                localIpMsgFont = New Font(.Font.Name, localIpMsgFontSize, iFontStyle)
+                .Font = localIpMsgFont
+                If oldIpMsgFont IsNot Nothing Then
+                    oldIpMsgFont.Dispose()
+                End If
 
                 ResizeMessage()
                 .Invalidate()
@@ -789,7 +798,7 @@ Partial Friend Class InProgressControl
         Dim lft As Integer
 
         Try
-            lft = (Me.ClientRectangle.Width - lblLowerText.Width) \ 2
+            lft = (panelInProgress.Width - lblLowerText.Width) \ 2
             CenterRout.LabelMove(lblLowerText, lft, LowerTextTop, -1)
 
         Catch
