@@ -110,6 +110,7 @@ Module LEVROUTX
                 LevelStr = ""
             End If
 
+            X1.Dispose()
             X1 = Nothing
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
