@@ -65,6 +65,7 @@ Module LISTEDITX
                     Form1.ShowDialog()
                     ' Only an Ok result counts as a change.
                     ModifiedFlag = Form1.ReturnValue = MsgBoxResult.Ok
+                    Form1.Dispose()
                     Form1 = Nothing
 
                 Case EnumListEditorType.ByItem
@@ -75,6 +76,7 @@ Module LISTEDITX
                     Form1.ListName = ListName
                     Form1.ShowDialog()
                     ModifiedFlag = Form1.ReturnValue = MsgBoxResult.Ok
+                    Form1.Dispose()
                     Form1 = Nothing
 
                 Case EnumListEditorType.SingleButton
@@ -82,6 +84,7 @@ Module LISTEDITX
                     Form1.ListName = ListName
                     Form1.ShowDialog()
                     ModifiedFlag = Form1.ReturnValue = MsgBoxResult.Ok
+                    Form1.Dispose()
                     Form1 = Nothing
 
                 Case Else
@@ -116,6 +119,7 @@ Module LISTEDITX
             Form1.ShowDialog()
             ' This form reports a change through its own flag, not through ReturnValue.
             ModifiedFlag = Form1.ModifiedFlag
+            Form1.Dispose()
             Form1 = Nothing
 
             If ModifiedFlag Then
