@@ -882,7 +882,7 @@ LABEL_SKIP_DB:
                     MinLevelStr = "PL"
                     MaxLevelStr = "PLV"
                 Case "PLBELOW"
-                    MinLevelStr = "MSV"
+                    MinLevelStr = "MS"
                     MaxLevelStr = "PLV"
                 Case "A1"
                     MinLevelStr = "A1"
