@@ -55,6 +55,7 @@ Public Sub ListViewList(ByVal PassedListName As String)
 		Dialog_Renamed.ListName = PassedListName
         ' ShowDialog blocks until the user closes the dialog.
         Dialog_Renamed.ShowDialog()
+		Dialog_Renamed.Dispose()
 		Dialog_Renamed = Nothing
 		
 	Catch ex As System.Exception
