@@ -39,6 +39,9 @@ Module LabelRoutX
                 RichTextBox1.SelectedText = vbCrLf & vbCrLf
             End If
             RtfCopyPictureToRichTextBox(PictureBox1, RichTextBox1, RtfInsertUseClipboardFlag)
+            PictureBox1.Image.Dispose()
+            PictureBox1.Image = Nothing
+            PictureBox1.Dispose()
             PictureBox1 = Nothing
         Catch excep As Exception
             ExceptionMessage(excep, "")
