@@ -1,6 +1,6 @@
 Module LocaleRoutX
-    Private Const LOCALE_SYSTEM_DEFAULT As Integer = &H400 '{*  Default SYSTEM_NATIVE locale  *}
-    Private Const LOCALE_USER_DEFAULT As Integer = &H800 '{*  Default USER_DEFAULT locale  *}
+    Private Const LOCALE_SYSTEM_DEFAULT As Integer = &H800 '{*  Default SYSTEM_NATIVE locale  *}
+    Private Const LOCALE_USER_DEFAULT As Integer = &H400 '{*  Default USER_DEFAULT locale  *}
     Private Const LOCALE_ILANGUAGE As Integer = &H1 ' language id
     Private Const LOCALE_SCURRENCY As Integer = &H14 'local monetary symbol
 
