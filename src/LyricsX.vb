@@ -118,7 +118,7 @@ Module LyricsX
     OptionMask As Short)
     Dim LyricsContents As String
     Try
-      OutputPathname = LyricsGetOutputPathname(LyricsRec, LyricsFormat, LyricsFolder, OptionMask)
+      OutputPathname = LyricsGetOutputPathname(LyricsRec, LyricsFormat, DestinationFolder, OptionMask)
       If OutputPathname.Length <= 0 Then
         Exit Sub
       End If
@@ -144,6 +144,9 @@ Module LyricsX
       ' Hyphens and spaces are removed before illegal characters, so "Blue Moon - Live" becomes
       ' "BlueMoonLive". A title with nothing left gives "", and no file is written.
       OutputFilename = RemoveIllegalFilenameCharacters(LyricsRec.Title.Trim().Replace("-", "").Replace(" ", "")).Trim()
+      If OutputFilename.Length <= 0 Then
+        Exit Try
+      End If
       If String.IsNullOrEmpty(DestinationFolder) Then
         DestinationFolder2 = ""
       Else
@@ -154,9 +157,6 @@ Module LyricsX
       If (OptionMask And 1) <> 0 Then
         OutputFilename = "_temp_" & OutputFilename
         DestinationFolder2 = TempFolder
-      End If
-      If OutputFilename.Length <= 0 Then
-        Exit Try
       End If
       Dim Extension As String = ""
       ' Format codes are 0 = text, 1 = RTF and 2 = HTML. Any other code gets no extension, and
