@@ -31,7 +31,7 @@ Module MusicDatabaseRoutX
             Dim N As Integer
             Dim IdList As String
 
-            Dim F As New frmMusicDbSelectItem
+            Using F As New frmMusicDbSelectItem
             F.OneItemOnlyFlag = False 'allow more than one item to be selected
             F.UniqueIdForFocus = -1 'focus on this recnum on entrance
             F.ShowDialog()
@@ -45,7 +45,7 @@ Module MusicDatabaseRoutX
                     IdListToIdArray(IdList, IdArray)
                 End If
             End If
-            F = Nothing
+            End Using
         Catch ex As Exception
             ExceptionMessage(ex, "")
             ReDim IdArray(0)
