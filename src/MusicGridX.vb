@@ -318,6 +318,7 @@ Module MusicGridX
             SelectedRowsOnlyFlag = fMusicGridCopySelectedOrAll.SelectedRowsOnlyFlag
             DestinationFolder = fMusicGridCopySelectedOrAll.DestinationFolder
             Response = fMusicGridCopySelectedOrAll.ReturnValue
+            fMusicGridCopySelectedOrAll.Dispose()
             fMusicGridCopySelectedOrAll = Nothing
 
             ' Only OK starts the copy, and any other return value does nothing.
