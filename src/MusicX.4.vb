@@ -902,6 +902,7 @@ Partial Module MusicX
                 UniqueId = .LoadUniqueId
                 ' ModifiedFlag is returned even when nothing is chosen to load.
                 ModifiedFlag = .ModifiedFlag
+                .Dispose()
             End With
 
             If UniqueId <= 0 Then
