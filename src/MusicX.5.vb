@@ -173,7 +173,7 @@ Partial Module MusicX
             For Drvidx = 1 To NumDriveLetters
 
                'if drive letter then translate to portable drive
-               If (NumDriveLetters = 2) Then
+               If (Drvidx = 2) Then
                   ' The portable letter replaces everything up to and including the colon, so
                   ' PortableDriveLetter must carry its own colon. For "D:\Music\a.mp3", i = 2 and
                   ' Substring(2) is "\Music\a.mp3". Paths with no colon, or with one in first
