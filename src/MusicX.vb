@@ -798,6 +798,7 @@ Partial Module MusicX
             If p1 > 1 Then
                 If p1 = LabelNumberStr.Length - 3 Then
                     LabelNumberStr = Mid(LabelNumberStr, 1, LabelNumberStr.Length - 4)
+                    If LabelNumberStr.EndsWith("-") Then LabelNumberStr = Mid(LabelNumberStr, 1, LabelNumberStr.Length - 1)
                 End If
             End If
 
@@ -806,6 +807,7 @@ Partial Module MusicX
             If p1 > 1 Then
                 If p1 = LabelNumberStr.Length - 2 Then
                     LabelNumberStr = Mid(LabelNumberStr, 1, LabelNumberStr.Length - 3)
+                    If LabelNumberStr.EndsWith("-") Then LabelNumberStr = Mid(LabelNumberStr, 1, LabelNumberStr.Length - 1)
                 End If
             End If
 
