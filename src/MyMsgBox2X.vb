@@ -205,6 +205,7 @@ Module MyMsgBox2X
                 End If
 
                 Ians = .Ians
+                If (OptionMaskTwo And 512) = 0 Then .Dispose()
 
             End With 'MyMsgBoxForm
             MyMsgBoxForm = Nothing
@@ -254,6 +255,7 @@ Module MyMsgBox2X
 
                 CheckBoxValueFlag = .CheckBoxValueFlag
                 Ians = .Ians
+                .Dispose()
 
             End With 'MyMsgBoxForm
             MyMsgBoxForm = Nothing
@@ -314,6 +316,7 @@ Module MyMsgBox2X
                 End If
 
                 Ians = .Ians
+                If (OptionMaskTwo And 512) = 0 Then .Dispose()
 
             End With 'MyMsgBoxForm
             MyMsgBoxForm = Nothing
@@ -363,6 +366,7 @@ Module MyMsgBox2X
 
                 CheckBoxValueFlag = .CheckBoxValueFlag
                 Ians = .Ians
+                .Dispose()
 
             End With 'MyMsgBoxForm
             MyMsgBoxForm = Nothing
@@ -411,6 +415,7 @@ Module MyMsgBox2X
                 End If
 
                 Ians = .Ians
+                If (OptionMaskTwo And 512) = 0 Then .Dispose()
 
             End With 'MyMsgBoxForm
             MyMsgBoxForm = Nothing
@@ -458,6 +463,7 @@ Module MyMsgBox2X
                 End If
 
                 Ians = .Ians
+                If (OptionMaskTwo And 512) = 0 Then .Dispose()
 
             End With 'MyMsgBoxForm
             MyMsgBoxForm = Nothing
@@ -561,7 +567,7 @@ Module MyMsgBox2X
 
             ' OptionMaskTwo is 32, which has bit 512 clear, so the box is modal and OwnerForm is
             ' brought to front afterwards.
-            Ians = MyMsgBox2Owner(OwnerForm, MsgStr, Flags, TitleStr, CaptionIconId, OptionMaskOne, 32, 0, "Delete", "Cancel", "")
+            Ians = MyMsgBox2Owner(OwnerForm, MsgStr, Flags, TitleStr, CaptionIconId, OptionMaskOne, 32, 0, YesButtonStr, "Cancel", "")
 
             ConfirmDeleteOwner = (Ians = MsgBoxResult.Yes)
 
