@@ -56,9 +56,9 @@ Module NTimesX
                 End If
                 If (NTimesPointer > 0) Then
                     Select Case InHandl(NTimesPointer)
-                        ' 1480 to 1482 are replaced one-for-one, so the output fits when
+                        ' 1480 to 1483 are replaced one-for-one, so the output fits when
                         ' MaxNOutHandl equals NInHandl. The other codes need one spare slot.
-                        Case 1480, 1481, 1482
+                        Case 1480, 1481, 1482, 1483
                             If (MaxNOutHandl >= NInHandl) Then
                                 ModifiedFlag = True
                             End If
@@ -606,7 +606,7 @@ Module NTimesX
                         ' The extra cleanup runs only when NumbTemp was inserted.
                         CLEANHANX.HandleListCleanUp2(Handl, NHandl, 1)
                     End If
-                    ModifiedFlag = True
+                    ModifiedFlag = (ToBeInserted <= PassedMaxNHandl)
                     LookAhead = 0
                     ' After each 1710, or 1710 followed by 1488, every 643 group is cut down to
                     ' 643 32766 by removing everything between them. The scan reads up to slot
