@@ -208,7 +208,7 @@ Module NetMisc
         Try
             If (Not String.IsNullOrEmpty(PassedStr)) Then
                 Dim DblVal As Double = Val(PassedStr)
-                If (DblVal > Int64.MaxValue) Then Return Int64.MaxValue
+                If (DblVal >= Int64.MaxValue) Then Return Int64.MaxValue
                 If (DblVal < Int64.MinValue) Then Return Int64.MinValue
                 Return CType(DblVal, Int64)
             End If
