@@ -161,7 +161,7 @@ Friend Module NorleniaMisc
           MessageStr &= vbCrLf & vbCrLf & _
             "Create this folder?"
           ResultMsgBox = MyMsgBox2X.MyMsgBox2(MessageStr, _
-            MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or _
+            MsgBoxStyle.YesNo Or _
               MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, _
             MessageBoxCaption, _
             MyMsgBox2X.MMB2.NONE, _
@@ -432,6 +432,7 @@ Friend Module NorleniaMisc
       ' Just catch the exception if there is no WaitForInputIdle
     End Try
 
+    NotepadProcessInstance.Dispose()
     NotepadProcessInstance = Nothing
   End Sub
 
