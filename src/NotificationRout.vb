@@ -30,6 +30,8 @@ Public Module NotificationRout
                         .Show(OwnerForm)
                     Else
                         .ShowDialog(OwnerForm)
+                        .FontForText.Dispose()
+                        .Dispose()
                     End If
                 Else
                     ' With no owner and no active form, nothing is shown.
@@ -40,6 +42,8 @@ Public Module NotificationRout
                             .Show(ThisForm)
                         Else
                             .ShowDialog(ThisForm)
+                            .FontForText.Dispose()
+                            .Dispose()
                         End If
                     End If
                 End If
