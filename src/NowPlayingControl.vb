@@ -96,6 +96,8 @@ Partial Friend Class NowPlayingControl
 				PrevRsStr = RsStr
 				PrevRsColor = RsColor
 				MeUpdateWidth()
+			Else
+				PrevRsStr = RsStr
 			End If
 			
 		Catch ex As Exception
