@@ -25,6 +25,7 @@ Module PARSEDDBX
 			Dim Frm As New frmParseDatabaseEdit
 			Frm.ShowDialog()
 			DatabaseModifiedFlag = Frm.DatabaseModifiedFlag
+			Frm.Dispose()
 			Frm = Nothing
 			
 		Catch ex As Exception
