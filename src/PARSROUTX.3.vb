@@ -359,9 +359,9 @@ SkipR:
                                     End If
                                 Case 2212 '& modifier
                                     If j + 1 < NHandl Then
-                                        ' Reads the caller's HandleArray rather than the reordered
-                                        ' H. It needs at least two tokens after this one.
-                                        Temp = Csds2X.ListDatabase.HandleToCallName(HandleArray(j + 1)) & " And"
+                                        ' Reads the reordered H, naming the token it consumes. It
+                                        ' needs at least two tokens after this one.
+                                        Temp = Csds2X.ListDatabase.HandleToCallName(H(j + 1)) & " And"
                                         j = j + 1
                                         Match = False
                                     End If
@@ -937,8 +937,7 @@ SkipR:
                                         Temp = "Any Courtesy Turn By"
                                     Else
                                         Match = False
-                                        ' Looks at the caller's HandleArray, not the reordered H.
-                                        If Csds2X.ListDatabase.HandleToCallType(HandleArray(j - 1)) <> "N" Then
+                                        If Csds2X.ListDatabase.HandleToCallType(H(j - 1)) <> "N" Then
                                             Temp = "Any Courtesy Turn By"
                                         Else
                                             Temp = "By"
