@@ -85,6 +85,7 @@ Partial Module PARSROUTX
                 ' 1473 when they are 679, 630 or 1506. Y is checked only when the second separator
                 ' is also present.
                 If Handle_i = 1022 OrElse Handle_i = 67 Then
+                    If i + 2 > NHandl Then Continue For
                     Select Case HandleArray(i + 1)
                         Case 1435, 1436
                         Case Else
@@ -94,6 +95,7 @@ Partial Module PARSROUTX
                     If VariableTypeHandle_i = 679 OrElse VariableTypeHandle_i = 630 OrElse VariableTypeHandle_i = 1506 Then
                         HandleArray(i + 2) = 1473
                     End If
+                    If i + 4 > NHandl Then Continue For
                     Select Case HandleArray(i + 3)
                         Case 1435, 1436
                         Case Else
@@ -853,7 +855,7 @@ Partial Module PARSROUTX
                     If J + 1 <= NHandl Then
                         Select Case HandleArray(J + 1)
                             Case 417, 418, 419, 420, 422, 424, 1057, 1060, 1061, 1238, 1650
-                                HandleArray(J - 1) = HandleArray(J)
+                                HandleArray(k) = HandleArray(J)
                                 HandleArray(J) = 1025
                         End Select
                     End If
@@ -1236,8 +1238,8 @@ Partial Module PARSROUTX
                                 ' priority-1 handle, so 679 X Y 1737 becomes X Y 1737 679.
                                 Case 1737 'The two preceding handles get the same priority
                                     Index_of_Handle_i_in_i1Array = 2
-                                    i1Array(i - 1) = Index_of_Handle_i_in_i1Array
-                                    i1Array(i - 2) = Index_of_Handle_i_in_i1Array
+                                    If i > 1 Then i1Array(i - 1) = Index_of_Handle_i_in_i1Array
+                                    If i > 2 Then i1Array(i - 2) = Index_of_Handle_i_in_i1Array
                             End Select
                         End If
                         i1Array(i) = Index_of_Handle_i_in_i1Array
