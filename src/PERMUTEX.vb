@@ -121,6 +121,7 @@ Module PERMUTEX
                 Dim ErrFlag As Boolean
                 OpenFile(PermuteFName, PermuteDbFile, 1, LEN_PERMUTE_RECORD, ErrFlag, 0)
                 If ErrFlag Then
+                    ErrorFlag = True
                     Exit Sub
                 End If
                 '   First enter a record of all zeroes
@@ -134,6 +135,7 @@ Module PERMUTEX
                 Dim ErrFlag As Boolean
                 OpenFile(PermuteFName, PermuteDbFile, 1, LEN_PERMUTE_RECORD, ErrFlag, 0)
                 If ErrFlag Then
+                    ErrorFlag = True
                     Exit Sub
                 End If
                 ' Bytes past the last full 142-byte record are not counted.
@@ -156,6 +158,7 @@ Module PERMUTEX
             End If
         Catch ex As Exception
             ExceptionMessage(ex, "")
+            ErrorFlag = True
         End Try
     End Sub
 
