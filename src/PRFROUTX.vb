@@ -511,6 +511,7 @@ Friend Module PRFROUTX
                     End If
                 End If
             End With
+            LocalDlg.Dispose()
             LocalDlg = Nothing
 
         Catch vbException As Exception
@@ -751,13 +752,6 @@ Friend Module PRFROUTX
             NewSeqRecord.Initialize()
             Call SeqRecordClear(NewSeqRecord, NewFirstRecord)
 
-            '-------------------------------------------
-            'Add 1 to NewFirstRecord.EndSeqIndex
-            '-------------------------------------------
-            NewSeqIndex = NewFirstRecord.EndSeqIndex + 1
-            NewFirstRecord.EndSeqIndex = NewSeqIndex
-            SeqIoRoutX.SeqDbFirstRecPut(TextName, NewFirstRecord)
-
             '----------------------------
             'Get the new comment
             '----------------------------
@@ -771,9 +765,16 @@ Friend Module PRFROUTX
                 NewComment = NewComment & TextArray(Ptr) & vbCrLf
             Next Ptr
             NewSeqRecord.Text = NewComment
-            ' A text longer than 32767 characters throws here, after EndSeqIndex has already been
+            ' A text longer than 32767 characters throws here, before EndSeqIndex has been
             ' written.
             NewSeqRecord.LenText = CShort(NewComment.Length)
+
+            '-------------------------------------------
+            'Add 1 to NewFirstRecord.EndSeqIndex
+            '-------------------------------------------
+            NewSeqIndex = NewFirstRecord.EndSeqIndex + 1
+            NewFirstRecord.EndSeqIndex = NewSeqIndex
+            SeqIoRoutX.SeqDbFirstRecPut(TextName, NewFirstRecord)
             SeqIoRoutX.SeqDbDataRecPut(TextName, NewSeqIndex, NewSeqRecord)
 
             'SUBTLE: I do not understand why this line of code is needed to show
