@@ -37,11 +37,13 @@ Module PreviousVersionRout
             If Btn <> MsgBoxResult.Ok Then Exit Sub
 
             Dim ItemX As String
-            With New frmPreviousVersionSelect
-                .Init(FolderX, FilesX2, nX)
-                .ShowDialog(frmMain)
-                ItemX = .SelectedItem
-            End With
+            Using SelectFormX As New frmPreviousVersionSelect
+                With SelectFormX
+                    .Init(FolderX, FilesX2, nX)
+                    .ShowDialog(frmMain)
+                    ItemX = .SelectedItem
+                End With
+            End Using
             If ItemX.Length <= 0 Then Exit Sub
 
             ' The chosen copy starts before this window closes.
