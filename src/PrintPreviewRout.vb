@@ -112,6 +112,8 @@ Module PrintPreviewRout
 
             Call HandlerRemoveCloseFormOnEscapeOrControlQ(dlgPrintPreview, 0)
 
+            dlgPrintPreview.Dispose()
+            MyImageList.Dispose()
             dlgPrintPreview = Nothing
             PrintDocument1 = Nothing
 
