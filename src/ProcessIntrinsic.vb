@@ -334,7 +334,7 @@ Module ProcessIntrinsic
                             If _ExecutionOkay Then
 
                                 AllInListActiveFlag = True
-                                For Ix = 1 To HandleCount
+                                For Ix = IndexOfHandle To IndexOfHandle + HandleCount - 1
                                     If ModHandleAry(Ix) <> CheckHandleAry(Ix) Then AllInListActiveFlag = False
                                 Next Ix
                                 If AllInListActiveFlag Then
@@ -658,7 +658,7 @@ SkipProcessAsNotAllInSubCallFlag:
                                 HandleCount = 2
                                 IntrinsicCallId = EnumIntrinsicCall.REVERSE_TRUCK
                             Case csdsC.HP_FINISH
-                                If LocalHandl(HandlIndex + 2) = csdsC.HP_TRUCK Then
+                                If HandlIndex + 2 <= LocalNHandl AndAlso LocalHandl(HandlIndex + 2) = csdsC.HP_TRUCK Then
                                     HalfWayFlag = True
                                     HandleCount = 2
                                     IntrinsicCallId = EnumIntrinsicCall.REVERSE_TRUCK
@@ -985,7 +985,7 @@ SkipProcessAsNotAllInSubCallFlag:
                             Case csdsC.WEST
                                 NewFacingDir = csdsC.NORTH
                             Case 131
-                                NewFacingDir = 131
+                                NewFacingDir = 130
                             Case 130
                                 NewFacingDir = 131
                             Case Else
