@@ -90,6 +90,7 @@ Module ProofSequencesX
 
             If (GenerateWebDataFlag = True) Then
                 GenerateWebDataPathname = FileRoutX.FolderAndFilename(CSDS1.OutputFolder, "GenerateWebData.txt")
+                If (File.Exists(GenerateWebDataPathname) = True) Then Call FileRoutX.FileDelete(GenerateWebDataPathname, 0)
                 GenerateWebDataActiveFlag = True
                 GenerateWebDataLinesAdded = 0
             End If
@@ -304,8 +305,9 @@ Module ProofSequencesX
 
         ' This is outside the Try, so the flag is cleared even after an exception.
         ProofreadSequencesViaListIpFlag = False
+        GenerateWebDataActiveFlag = False
 
-        If (GenerateWebDataFlag = True) Then
+        If (GenerateWebDataFlag = True) AndAlso (File.Exists(GenerateWebDataPathname) = True) Then
             Dim LinesBeforeSort As Integer = 0
             Dim LinesAfterSort As Integer = 0
             Dim s1 As StreamReader = New StreamReader(GenerateWebDataPathname)
@@ -512,10 +514,14 @@ Module ProofSequencesX
 
                             Dim DbPathname As String = FolderAndFilename(CSDS1.SeqFolder, SeqDbName & ".SeqMdb")
                             WriteDb = MdbDatabaseOpen(DbPathname, OpenErrorFlag)
-                            If (OpenErrorFlag = True) Then Exit Sub
+                            If (OpenErrorFlag = True) Then
+                                ErrorStr = "Unable to open picture table " & DbPathname
+                                Exit Sub
+                            End If
 
                             WriteRS = RecordsetOpenTable(WriteDb, "PictRec", OpenErrorFlag, 0)
                             If (OpenErrorFlag = True) Then
+                                ErrorStr = "Unable to open picture table " & DbPathname
                                 Call MdbDatabaseClose(WriteDb)
                                 Exit Sub
                             End If
