@@ -80,9 +80,9 @@ Module RtfRoutX
 
             'build output string
             Dim RtfStr As String
-            ' The format depends on whether the path contains ".rtf" anywhere, not on the filter
-            ' chosen. The comparison is case-sensitive, so ".RTF" is written as plain text.
-            If DefaultFn.Contains(".rtf") Then
+            ' The format depends on whether the path's extension is ".rtf", compared without
+            ' regard to case, not on the filter chosen.
+            If String.Equals(System.IO.Path.GetExtension(DefaultFn), ".rtf", StringComparison.OrdinalIgnoreCase) Then
                 If SaveRegionFlag Then
                     RtfStr = RichTextBox1.Rtf
                 Else
@@ -231,12 +231,11 @@ StrToFind
 
             'bail if search string not found
             Dim MC As System.Text.RegularExpressions.MatchCollection
-            ' StrToFind is used as a regular expression, so characters such as "." or "(" keep
-            ' their pattern meaning. An invalid pattern throws into the Catch. With
+            ' StrToFind is escaped, so characters such as "." or "(" are matched literally. With
             ' Option_Backward 0 the match is RightToLeft, so the collection runs from the last
             ' match in the text to the first.
             MC = System.Text.RegularExpressions.Regex.Matches(RichTextBox1.Text, _
-                    StrToFind, RegexOptions Or If(Option_Backward = 0, System.Text.RegularExpressions.RegexOptions.RightToLeft, System.Text.RegularExpressions.RegexOptions.None))
+                    System.Text.RegularExpressions.Regex.Escape(StrToFind), RegexOptions Or If(Option_Backward = 0, System.Text.RegularExpressions.RegexOptions.RightToLeft, System.Text.RegularExpressions.RegexOptions.None))
             ' No match resets OneTimeOnlyFlag before reporting.
             If MC.Count = 0 Then
                 OneTimeOnlyFlag = True
@@ -482,13 +481,13 @@ StrToFind
             Else
                 'little trick to save other formats in the clipboard
                 Dim ido As IDataObject = Clipboard.GetDataObject()
-                ' Only the "DeviceIndependentBitmap" entry is captured for restoring once the
-                ' picture has been pasted.
+                ' Every format entry is captured for restoring once the picture has been
+                ' pasted.
                 Dim allf As String() = ido.GetFormats()
                 Dim curf As Dictionary(Of String, Object) = New Dictionary(Of String, Object)
                 Dim s As String
                 For Each s In allf
-                    If s.ToString = "DeviceIndependentBitmap" Then curf.Add(s, ido.GetData(s))
+                    curf.Add(s, ido.GetData(s))
                 Next
 
                 'set picture box image in clipboard
@@ -627,12 +626,14 @@ StrToFind
         Try
             With RichTextBox1
                 ' The selection is saved, the font is applied to the whole text, and the selection
-                ' is then restored. Style and unit come from the font of the whole-text selection.
+                ' is then restored. Style and unit come from the font of the whole-text selection,
+                ' or from the control font when the text mixes fonts.
                 Dim startIdx As Int32 = .SelectionStart
                 Dim selLen As Int32 = .SelectionLength
                 .SelectionStart = 0
                 .SelectionLength = .TextLength
-                .SelectionFont = New Drawing.Font(FontName, FontSize, .SelectionFont.Style, .SelectionFont.Unit)
+                Dim baseFont As Drawing.Font = If(.SelectionFont, .Font)
+                .SelectionFont = New Drawing.Font(FontName, FontSize, baseFont.Style, baseFont.Unit)
                 .SelectionStart = startIdx
                 .SelectionLength = selLen
             End With
@@ -680,10 +681,10 @@ StrToFind
     ''' </summary>
     Public Sub RtfClearUndoList(ByVal RichTextBox1 As RichTextBox)
         Try
-            ' Repeats ClearUndo until the reported undo action name is no longer "Unknown".
-            Do While RichTextBox1.UndoActionName.Equals("Unknown")
+            ' Calls ClearUndo, repeating while the reported undo action name is "Unknown".
+            Do
                 RichTextBox1.ClearUndo()
-            Loop
+            Loop While RichTextBox1.UndoActionName.Equals("Unknown")
         Catch ex As Exception
             ExceptionMessage(ex, "")
         End Try
@@ -736,7 +737,7 @@ StrToFind
                 .SelectionBackColor = SelectionForeColor
 
                 'clear selection
-                .SelectionStart = SelLength
+                .SelectionStart = SelStart + SelLength
                 .SelectionLength = 0
             End With
         Catch ex As Exception
