@@ -34,6 +34,7 @@ Module SQDBEDITX
          ModifiedFlag = F.ModifiedFlag
          ' Nothing is read back or written when the dialog reports no change.
          If ModifiedFlag Then F.GetSqdbRec(NewRec)
+         F.Dispose()
          F = Nothing
 
          If ModifiedFlag Then
@@ -78,6 +79,7 @@ Module SQDBEDITX
             F.ShowDialog()
             ModifiedFlag = F.ModifiedFlag
             If ModifiedFlag Then F.GetSqdbRec(NewRec)
+            F.Dispose()
             F = Nothing
 
             If ModifiedFlag Then
