@@ -42,6 +42,7 @@ Module SQDBRT2X
 		'*** Opens Getin/Getout database file and permutation index file
 		
         Dim CreatePERMIndexFileFlag As Boolean
+        Dim FilesOpenFlag As Boolean
         Dim CurrentProgressPercent, PreviousProgressPercent As Short
         Dim DatabaseFilename As String
         Dim DatabaseVersion4 As Short
@@ -129,7 +130,11 @@ Module SQDBRT2X
             ' The .PNA file uses 4-byte records. Record 1 holds SqdbLastRecSorted4, and the perm
             ' of data record n is kept at record 20 + n.
             Call OpenFile(IndexFilename, SqdbIndexFile, 513, 4, OpenErrorFlag, 0)
-			If OpenErrorFlag Then Exit Sub
+			If OpenErrorFlag Then
+				FileClose(SqdbFile)
+				Exit Sub
+			End If
+			FilesOpenFlag = True
 			
 			If Not CreatePERMIndexFileFlag Then
 				'*** Index file exists (it wasn't created here); check for validity
@@ -166,7 +171,7 @@ Module SQDBRT2X
 						PreviousProgressPercent = 0
 						DeltaPercent = GetDeltaPercent(SqdbDatabaseNRec4)
 					Else
-                        FormCurrent.Enabled = False
+                        If FormCurrent IsNot Nothing Then FormCurrent.Enabled = False
                         sMsg = "Index file for database " & DatabaseName & " will be created."
                         MyMsgBoxInfo(sMsg)
 						MainProcessAbortFlag = False
@@ -224,7 +229,7 @@ Module SQDBRT2X
 					Else
                         sMsg = "Creation of " + DatabaseName + " index file is complete."
                         MyMsgBoxInfo(sMsg)
-                        FormCurrent.Enabled = True
+                        If FormCurrent IsNot Nothing Then FormCurrent.Enabled = True
                     End If
 				End If
 			End If
@@ -253,6 +258,10 @@ Module SQDBRT2X
 		Catch ex As Exception 
             Call ExceptionMessage(ex, "Database = " & DatabaseName)
             OpenErrorFlag = True
+            If FilesOpenFlag Then
+                FileClose(SqdbFile)
+                FileClose(SqdbIndexFile)
+            End If
 		End Try
 	End Sub
 	Private Sub SqdbDatabaseFlush()
@@ -580,6 +589,8 @@ Module SQDBRT2X
 				Exit Sub
 			End If
 			
+			' Converting first stops the write before anything is stored when the use count is out of range.
+			Dim ShortUseCount16 As Short = Convert.ToInt16(SqdbRec.ShortUseCount)
 			SqdbRecordWriteByFileUnitAndRecIndex(SqdbFile, SqdbRec, IRec4)
             FilePut(SqdbIndexFile, SqdbRec.Perm, 20 + IRec4)
 			If IRec4 = SqdbDatabaseNRec4 + 1 Then
@@ -588,7 +599,13 @@ Module SQDBRT2X
 
                 InOrderFlag = True
                 If IRec4 > 1 Then
-                    If SqdbRecordReadByFileUnitAndRecIndex(SqdbFile, IRec4 - 1).Perm > SqdbRec.Perm Then InOrderFlag = False
+                    Dim PrevRec As DatabaseCsdsX.SquaredbRecord
+                    Dim PrevRec4 As Integer = IRec4
+                    Do
+                        PrevRec4 -= 1
+                        PrevRec = SqdbRecordReadByFileUnitAndRecIndex(SqdbFile, PrevRec4)
+                    Loop While PrevRec4 > 1 AndAlso SqdbRecordIsDeleted(PrevRec)
+                    If Not SqdbRecordIsDeleted(PrevRec) AndAlso PrevRec.Perm > SqdbRec.Perm Then InOrderFlag = False
                 End If
                 ' The next neighbour matters only while it is inside the sorted prefix.
                 If InOrderFlag And IRec4 < SqdbLastRecSorted4 Then
