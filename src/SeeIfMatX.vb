@@ -78,7 +78,7 @@ Module SEEIFMATX
 				CurY = SnapData.BefY(J)
 				CurFacing = SnapData.BefHexCcwRot(J)
 				For K = 1 To CurStateData.NDancer
-					If CurX = CurStateData.X(K) Then
+					If CurX = CurStateData.X(K) AndAlso ptr(K) = -1 AndAlso Not SpotFoundFlag(J) Then
 						If CurY = CurStateData.Y(K) Then
 							If SnapData.HexFlag Then
 								If CurFacing = CurStateData.HexCcwRot(K) Then
