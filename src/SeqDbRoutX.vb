@@ -366,7 +366,7 @@ Module SeqDbRoutX
 
       PropertiesFrm = New frmSeqDbProperties
       PropertiesFrm.SeqDatabaseName = PassedSeqDbName
-      PropertiesFrm.ShowDialog()
+      PropertiesFrm.ShowDialog(OwnerForm)
       EditedFlag = PropertiesFrm.PropertiesEditedFlag
       PropertiesFrm = Nothing
 
