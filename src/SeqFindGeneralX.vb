@@ -23,6 +23,7 @@ Module SeqFindGeneralX
                 ' The loop repeats only when SeqFindGeneral2 sets InputLoopFlag through its
                 ' AnotherSearchflag argument.
                 InputLoopFlag = False
+                WhatStr = String.Empty
                 'get the range of sequences and what to search for
                 Dim SeqOneOrAllOKFlag As Boolean
                 SeqRout2X.SeqSelectOneOrAll(Srch, SeqRout2X.EnumOneOrAllFrom.SeqFindGeneral, SeqOneOrAllOKFlag, TotalNSeq4)
