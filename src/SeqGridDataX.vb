@@ -94,7 +94,8 @@ Module SeqGridDataX
               .Tlm = Tlm
               .DatabaseName = aSeqdBName
               .Description = SeqFirstRec.Description.Trim
-              .IsMdbFlag = .MaxLevelIndex = LEVROUTX.LevelIndexFromLevelStr(SeqFirstRec.MaxLevel)
+              .IsMdbFlag = True
+              .MaxLevelIndex = LEVROUTX.LevelIndexFromLevelStr(SeqFirstRec.MaxLevel)
               .StartSeqIndex = SeqFirstRec.StartSeqIndex
               .EndSeqIndex = SeqFirstRec.EndSeqIndex
               .SeqFirstRec = SeqFirstRec
