@@ -473,10 +473,12 @@ Module SeqImportX
                   Dim SplitStringMaxIndex As Integer = SplitString.Length - 1
                   If SplitStringMaxIndex >= 5 Then
                     If NetMisc.ValInt16(SplitString(3)) >= 1 And NetMisc.ValInt16(SplitString(3)) <= 31 Then
-                      TodayDay = 1
+                      TodayDay = NetMisc.ValInt16(SplitString(3))
                     End If
                     TodayMonth = DateTimeRoutX.MonthStrToMonthIndex(SplitString(2).ToUpper)
-                    If NetMisc.ValInt16(SplitString(5)) >= 1960 And NetMisc.ValInt16(SplitString(3)) <= 2200 Then
+                    If NetMisc.ValInt16(SplitString(5)) >= 1960 And NetMisc.ValInt16(SplitString(5)) <= 2200 Then
+                      TodayYear = NetMisc.ValInt16(SplitString(5))
+                    Else
                       TodayYear = 1960 'default for some Sd databases, for dates which were beyond DateSerial range 1/1/1960 to 2/28/2151
                     End If
 
@@ -833,7 +835,7 @@ CloseFile:
       DESTSEQRecord.ParseFlag = False
 
       DESTSEQRecord.FlagMask = PassedFlags
-      DESTSEQRecord.Difficulty = CType(RangeLimitX.RangeLimitInt16(PassedDifficulty, 4, 64), Byte)
+      DESTSEQRecord.Difficulty = CType(RangeLimitX.RangeLimitInt16(PassedDifficulty, 0, 64), Byte)
       ' Rating is clamped to 0-5 and PromHomeDistance to 0-8 before being stored as bytes.
       DESTSEQRecord.Rating = CType(RangeLimitX.RangeLimitInt32(PassedRating, 0, 5), Byte)
       DESTSEQRecord.ListName = ListFilename
@@ -970,7 +972,7 @@ CloseFile:
 
       If SeqImportSkipDuplicatesFlag Then
         'check for duplicate
-        I = FirstRec.StartSeqIndex
+        I = FirstRec.StartSeqIndex - 1
         ' Scans the records before the new one and stops at the first match.
         While I < SaveLevel1RecordNumber - 1
           refreshX.TryDoEvents()
@@ -1190,6 +1192,7 @@ ExitArea:
         Prompt = Prompt & "Destination database  (" & DestDbName.ToUpper & ")  is type '" & SeqRout3X.SeqFirstRecGetTypeStr(DestDbFirstRec) & "' and " & CStr(DestDbFirstRec.NDancer) & " dancers." & vbCrLf & vbCrLf & "Import sequences anyway?"
         ButtonClicked = MyMsgBox2X.MyMsgBox2(Prompt, MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Import sequences", MyMsgBox2X.MMB2.DOCUMENT, 0, 0, 0, "", "", "")
         If ButtonClicked <> MsgBoxResult.Yes Then
+          Call SourceDatabase.DatabaseClose()
           Exit Try
         End If
       End If
