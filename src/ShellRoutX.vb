@@ -107,7 +107,7 @@ Module ShellRoutX
             '
             '---
             '
-            Dim p As New Process()
+            Using p As New Process()
             ' An empty Executable starts the file itself through its shell association.
             If Executable.Length <= 0 Then
                 p.StartInfo = New ProcessStartInfo(FilePathname)
@@ -126,9 +126,9 @@ Module ShellRoutX
             '
             '---
             '
-            p.Start()
+            Dim Started As Boolean = p.Start()
             '
-            If (OptionMask And 1) <> 0 Then
+            If Started AndAlso (OptionMask And 1) <> 0 Then
                 '
                 '--- Get the process name, which will be the executable name without the .exe portion.
                 '
@@ -145,10 +145,12 @@ Module ShellRoutX
                     ' 3 is the Win32 show-maximized command. It is applied to every running
                     ' process with the same name, not only the new one.
                     ShowWindow(theprocess.MainWindowHandle, 3)
+                    theprocess.Dispose()
                 Next
                 '
                 WindowMaximize(p.MainWindowHandle)
             End If
+            End Using
 
         Catch ex As Exception
             ' Any failure above, including a failed wait or a missing program, shows the Open With
@@ -170,7 +172,8 @@ Module ShellRoutX
         Try
             ' An empty path returns without showing a dialog.
             If (String.IsNullOrEmpty(FilePathname)) Then Exit Sub
-            Process.Start("rundll32.exe", "shell32.dll, OpenAs_RunDLL " & FilePathname)
+            Using Process.Start("rundll32.exe", "shell32.dll, OpenAs_RunDLL " & FilePathname)
+            End Using
         Catch EX As Exception
             ExceptionRout.ExceptionMessage(EX, "")
         End Try
@@ -189,7 +192,8 @@ Module ShellRoutX
             ' The URL is started through the shell, so the default handler for its scheme opens
             ' it.
             Url = WebMiscRout.WebUrlMap(Url)
-            Process.Start(Url)
+            Using Process.Start(Url)
+            End Using
         Catch EX As Exception
             ExceptionRout.ExceptionMessage(EX, "")
         End Try
@@ -206,10 +210,11 @@ Module ShellRoutX
         '
         Try
             Dim MailTo As String = "mailto:" & EmailAddress & _
-                                   "?Subject=" & EmailSubject
+                                   "?Subject=" & Uri.EscapeDataString(If(EmailSubject, String.Empty))
             ' The default mail handler opens a new message addressed and titled from the mailto
             ' text.
-            Process.Start(MailTo)
+            Using Process.Start(MailTo)
+            End Using
         Catch EX As Exception
             ExceptionRout.ExceptionMessage(EX, "")
         End Try
@@ -226,7 +231,8 @@ Module ShellRoutX
         Try
             ' The default "tel:" handler receives the number as given.
             Dim CallPhone As String = "tel:" & PhoneNumber
-            Process.Start(CallPhone)
+            Using Process.Start(CallPhone)
+            End Using
         Catch EX As Exception
             ExceptionRout.ExceptionMessage(EX, "")
         End Try
@@ -278,13 +284,13 @@ Module ShellRoutX
                 OpenOkay = MsgBox("Folder not found." & ControlChars.CrLf & ControlChars.CrLf & _
                                   FolderPathname & ControlChars.CrLf & ControlChars.CrLf & _
                                   "Open a File Explorer anyway?", _
-                                  MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2 Or MsgBoxStyle.Question)
+                                  MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2 Or MsgBoxStyle.Question)
                 If OpenOkay <> MsgBoxResult.Yes Then Exit Sub
             End If
             '
             '--- Set up to start Windows Explorer
             '
-            Dim p As Process = Process.Start("explorer.exe", FolderPathname)
+            Using p As Process = Process.Start("explorer.exe", FolderPathname)
             '
             If (OptionMask And 8) <> 0 Then
                 ' With bit 8 set, the code waits 2 seconds and then for input idle. Errors from
@@ -295,6 +301,7 @@ Module ShellRoutX
                 Catch EX As Exception
                 End Try
             End If
+            End Using
             '
         Catch EX As Exception
             ExceptionRout.ExceptionMessage(EX, "")
@@ -335,7 +342,7 @@ Module ShellRoutX
                 .Arguments = CommandLine
             End With
             '
-            Dim p As Process = Process.Start(EventViewer)
+            Using p As Process = Process.Start(EventViewer)
             ' The name is read right after start, while the process is still running.
             Dim ProgramName As String = p.ProcessName
             If (OptionMask And 8) <> 0 Then
@@ -362,6 +369,7 @@ Module ShellRoutX
                         ' 3 is the Win32 show-maximized command, applied to every running instance
                         ' with this name.
                         ShowWindow(theprocess.MainWindowHandle, 3)
+                        theprocess.Dispose()
                     Next
                     '
                 Catch EX As Exception
@@ -369,6 +377,7 @@ Module ShellRoutX
                 ' This call sits outside the inner Try, so its errors reach the outer handler.
                 WindowMaximize(p.MainWindowHandle)
             End If
+            End Using
         Catch EX As Exception
             ExceptionRout.ExceptionMessage(EX, "")
         End Try
