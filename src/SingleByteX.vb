@@ -28,7 +28,7 @@ Module SingleByteX
         '===============================================================================
         '
         '--- Convert to Word, given Hi- and LoByte
-        Return BitConverter.ToInt16(New Byte() {HiByte, LoByte}, 0)
+        Return BitConverter.ToInt16(New Byte() {LoByte, HiByte}, 0)
     End Function
     '
     Public Function SingleWordToString(ByVal Word2 As Int16) As String
@@ -55,8 +55,8 @@ Module SingleByteX
         ' ToInt16 reads index 0 as the low byte, so the first character becomes the low byte. "BA"
         ' gives &H4142, the reverse of SingleWordToString. A string shorter than two characters
         ' throws, and a character code above 255 overflows in ToByte.
-        HiByte = Convert.ToByte(Asc(PassedStr.Chars(0)))    ' Convert first character to a byte
-        LoByte = Convert.ToByte(Asc(PassedStr.Chars(1)))    ' Convert second character to a byte
+        LoByte = Convert.ToByte(Asc(PassedStr.Chars(0)))    ' Convert first character to a byte
+        HiByte = Convert.ToByte(Asc(PassedStr.Chars(1)))    ' Convert second character to a byte
         StringToSingleWord = HiLoByteToSingleWord(HiByte, LoByte)
     End Function
 End Module
