@@ -273,6 +273,7 @@ RetCode0:
                     MirrorWasUsedFlag = MirroredFound
                 Else
                     SnapData = CopyOfSnapDataRecord(SaveSnapDataRecord)
+                    MirrorWasUsedFlag = False
                 End If
             End If
 
