@@ -17,6 +17,7 @@ Module SnapDbRout
     Public SnapLastRecProcessed4 As Int32   ' shows the last snapshot database record that was processed (written out)
 
     Public SnapDbFile As Integer            ' the actual SnapshotDatabase file number
+    Private SnapWriteFailed As Boolean = False  ' set when the last WriteSnapshotRecord call did not write its record
 
     Const REG_SNAP_SHOULD_BE_NREC As String = "SnapShouldBeNRec"
     Const REG_SNAP_LAST_REC_PROCESSSED As String = "SnapLastRecProcessed"
@@ -363,6 +364,7 @@ Module SnapDbRout
             End If
 
             WriteSnapshotRecord(SnapDbFile, SnapRec, IRec4)
+            If SnapWriteFailed Then Exit Sub
 
             WriteCount8 += 1
             ' Every 8th write closes and reopens the file. Closing flushes buffered data to disk,
@@ -394,6 +396,7 @@ Module SnapDbRout
         ' Writes a snapshot record into to the SnapshotDatabase
 
         Try
+            SnapWriteFailed = True
             ' Record numbers in random-access files start at 1.
             If IRec < 1 Then
                 MsgBox("WriteSnapshotRecord - IRec=" & CStr(IRec))
@@ -492,6 +495,7 @@ Module SnapDbRout
             ByteArrayInsertStringAdvance(SaveBuffer, Offset, SnapshotRec.Tag, 40)
 
             FilePut(FileUnit, SaveBuffer, IRec)
+            SnapWriteFailed = False
 
             If Offset <> 516 Then
                 CsdsMsgBoxSanityCheck("WriteSnapshotRecord", Offset, 516)
