@@ -37,6 +37,7 @@ Module SnapEditRecX
             fEditRec.FormCaption = FormCaption
             fEditRec.ShowDialog()
             ModifiedFlag = fEditRec.PassedModifiedFlag
+            fEditRec.Dispose()
             fEditRec = Nothing
 
             If ModifiedFlag Then
