@@ -80,7 +80,12 @@ Module SnapExportX
             End With
 
             OpenFile(ExportPathname, OutputFileNum, 1, 516, ExitSub, 0)
-            If ExitSub = True Then GoTo ExitSnapExport
+            If ExitSub = True Then
+                FormPx.EndForm()
+                FormPx = Nothing
+                If AutomaticFlag = True Then SnapSearchRecClear(CSDS1.SnapExportRec)
+                GoTo ExitSnapExport
+            End If
             ' The output file is opened with 516-byte records, and the count starts at the number
             ' of whole records already in it, so new records are appended after them. For example,
             ' an existing 5160-byte file holds 10 records, and the first match is written as
