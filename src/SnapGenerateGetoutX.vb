@@ -53,6 +53,7 @@ Module SnapGenerateGetoutX
         Dim I As Integer
         Dim KA As Integer
         Dim ICall1 As Integer
+        Dim NGroup As Integer
         Dim J2 As Integer
         Dim IPerson As Integer
         Dim IZ15 As Integer
@@ -161,6 +162,7 @@ Module SnapGenerateGetoutX
             ' Layout as read: a Short count, and when the count is 1 to 5, a Boolean enable flag
             ' followed by that many Short handles. A count of -1 stops reading. Any other count
             ' consumes only itself.
+            Try
             Do While Not EOF(LastRecordRead) And Not (GTemp = -1)
                 FileGet(LastRecordRead, GTemp, -1)
                 If GTemp >= 1 And GTemp <= 5 Then
@@ -192,7 +194,9 @@ Module SnapGenerateGetoutX
                     Next I
                 End If
             Loop
-            FileClose(LastRecordRead)
+            Finally
+                FileClose(LastRecordRead)
+            End Try
 
             Outfilename = FolderAndFilename(GetoutFolder, "NEWGO.DAT")
 
@@ -589,6 +593,7 @@ Module SnapGenerateGetoutX
                                                 ' of three.
                                                 ICall = Ip2IindexArray(NTIFZ1)
                                                 ICall1 = 0
+                                                NGroup = 0
                                                 WriteFlag = True
                                                 Do While ICall1 < ICall And Not FrmInProgress2Obj.Ip2CancelFlag
                                                     ICall1 = ICall1 + 1
@@ -643,13 +648,14 @@ Module SnapGenerateGetoutX
                                                     If Not Pa.FoundFlag Then
                                                         ICall1 = ICall ' no match was found
                                                     Else
+                                                        NGroup = NGroup + 1
                                                         Select Case CallList(1)
                                                             Case 1356 ' Rearrange output a little.
-                                                                CallListx(ICall1) = "R.L.G."
+                                                                CallListx(NGroup) = "R.L.G."
                                                             Case 1429
-                                                                CallListx(ICall1) = "L.A."
+                                                                CallListx(NGroup) = "L.A."
                                                             Case Else
-                                                                CallListx(ICall1) = HandleListToCallName(CallList, I2)
+                                                                CallListx(NGroup) = HandleListToCallName(CallList, I2)
                                                         End Select
                                                         For I = 1 To I2 ' Add on all the elements of the call.
                                                             ICount3 = ICount3 + 1
@@ -671,6 +677,13 @@ Module SnapGenerateGetoutX
                                                             ' SnapLastRecProcessed4 was set to it at 203.
                                                             SR2 = SnapDbRout.SnapshotRecordRead(SnapDbRout.SnapDbFile, SnapDbRout.SnapLastRecProcessed4)
                                                             NewSd = SnapRecToSnapData(SR2)
+                                                            For I = 1 To 8
+                                                                DS3.Couple(I) = SD.Couple(I)
+                                                                DS3.Sex(I) = SD.Sex(I)
+                                                                DS3.X(I) = SD.BefX(I)
+                                                                DS3.Y(I) = SD.BefY(I)
+                                                                DS3.Facing(I) = KE(I)
+                                                            Next I
                                                             '
                                                             ' Load the AFT couple numbers from the
                                                             ' next higher context.
@@ -681,19 +694,12 @@ Module SnapGenerateGetoutX
                                                                     J2 = J2 + 1
                                                                     If DR2.X(I) = NewSd.AftX(J2) Then
                                                                         If DR2.Y(I) = NewSd.AftY(J2) Then
-                                                                            SD.Couple(I) = NewSd.Couple(J2)
-                                                                            SD.Sex(I) = NewSd.Sex(J2)
+                                                                            DS3.Couple(I) = NewSd.Couple(J2)
+                                                                            DS3.Sex(I) = NewSd.Sex(J2)
                                                                             J2 = 8
                                                                         End If
                                                                     End If
                                                                 Loop
-                                                            Next I
-                                                            For I = 1 To 8
-                                                                DS3.Couple(I) = SD.Couple(I)
-                                                                DS3.Sex(I) = SD.Sex(I)
-                                                                DS3.X(I) = SD.BefX(I)
-                                                                DS3.Y(I) = SD.BefY(I)
-                                                                DS3.Facing(I) = KE(I)
                                                             Next I
                                                             ' The perm number is recomputed with the matched
                                                             ' couple and sex numbers. It is stored as the
@@ -772,10 +778,10 @@ Module SnapGenerateGetoutX
                                                             '
                                                             SQDBrecord = SqdbRecordInitialize()
                                                             ' CallM(1) holds the header name, followed by
-                                                            ' entries 1 to ICall of CallListx.
+                                                            ' one CallListx entry per group.
                                                             TextCount = 1
                                                             CallM(TextCount) = Temp2
-                                                            For I = 1 To ICall
+                                                            For I = 1 To NGroup
                                                                 TextCount = TextCount + 1
                                                                 CallM(TextCount) = CallListx(I)
                                                             Next I
@@ -868,7 +874,13 @@ Module SnapGenerateGetoutX
 
             Exit Sub
         Catch TempException
+            If OutFile <> 0 Then FileClose(OutFile)
             ExceptionMessage(TempException, "")
+        Finally
+            If FrmInProgress2Obj IsNot Nothing Then
+                FrmInProgress2Obj.ControlEnd()
+                FrmInProgress2Obj.Close()
+            End If
         End Try
 
     End Sub
