@@ -24,6 +24,12 @@ Module SNAPSORTX
 	Private LocalInProgress As clsInProgress
 	
 	''' <summary>
+	''' Set by SnapSortPointers when the pointer sort ends on an exception, so the caller does not
+	''' rewrite the database in a partial link order.
+	''' </summary>
+	Private SortPointersFailed As Boolean
+	
+	''' <summary>
 	''' Non-deleted records go to SQPROOF.NEW in sorted order. The old file then becomes SQPROOF.DBU
 	''' and the new one takes its name. AutomaticFlag only suppresses the closing message.
 	''' </summary>
@@ -133,11 +139,12 @@ Module SNAPSORTX
 			
 			'If the sort of the pointer array has been canceled, give up.
 			
+			SortPointersFailed = False
 			SnapSortPointers(SnapshotDatabaseNRec4)
 			
 			' A cancelled pointer sort leaves the database file untouched; only the in-memory
 			' order is dropped.
-			If LocalInProgress.IsCancelled Then
+			If LocalInProgress.IsCancelled Or SortPointersFailed Then
 				GoTo SnapDatabaseSortx_Exit
 			End If
 			
@@ -155,6 +162,7 @@ Module SNAPSORTX
 			
 			Call OpenFile(DestinationFilename, FileNumber, 1025, 516, OpenErrorFlag, 0)
 			If OpenErrorFlag Then
+				FileNumber = 0
 				GoTo SnapDatabaseSortx_Exit
 			End If
 			
@@ -212,6 +220,8 @@ Module SNAPSORTX
 			ReDim Bptr(0)
 			ReDim Fptr(0)
 			
+			Dim OldLastRecSorted4 As Integer = SnapLastRecSorted4
+			Dim OldNRec4 As Integer = SnapshotDatabaseNRec4
 			' Deleted records were not written, so the record count shrinks to what was written.
 			SnapLastRecSorted4 = NewRecNum4
 			
@@ -219,11 +229,25 @@ Module SNAPSORTX
 			' The source must be closed before its file is renamed below.
 			SnapDatabaseClose()
 			FileClose(FileNumber)
+			FileNumber = 0
 			
 			' Rename order matters here. The current file becomes the SQPROOF.DBU backup first,
 			' which frees its name for the sorted file.
 			FileRename(SnapDatabasePathname, Filename, RenameErrorFlag, 16)    '04 Oct 2007
-			FileRename(DestinationFilename, SnapDatabasePathname, RenameErrorFlag, 0)
+			If Not RenameErrorFlag Then
+				FileRename(DestinationFilename, SnapDatabasePathname, RenameErrorFlag, 0)
+				If RenameErrorFlag Then
+					Dim RestoreErrorFlag As Boolean
+					FileRename(Filename, SnapDatabasePathname, RestoreErrorFlag, 0)
+				End If
+			End If
+			If RenameErrorFlag Then
+				SnapLastRecSorted4 = OldLastRecSorted4
+				SnapshotDatabaseNRec4 = OldNRec4
+				SnapDatabaseOpen()
+				MyMsgBoxExclamation("Snapshot database could not be replaced by the sorted file.")
+				GoTo SnapDatabaseSortx_Exit
+			End If
 			
 			Call CsdsRegistryWrite()    '04 Oct 2007
 			
@@ -249,6 +273,10 @@ SnapDatabaseSortx_Exit:
 		
 		'Clean up the user interface.
 		
+		
+		If FileNumber <> 0 Then
+			FileClose(FileNumber)
+		End If
 		
 		If Not LocalInProgress Is Nothing Then
 			LocalInProgress.EndForm()
@@ -583,6 +611,7 @@ SnapDatabaseSortx_Exit:
 			
 		Catch ex As Exception
 			ExceptionMessage(ex, "")
+			SortPointersFailed = True
 		End Try
 		
 	End Sub
