@@ -194,6 +194,7 @@ Module SnapTryMatchX
                 End If
             Loop
             NHandlesMatched = CShort(I - 1)
+            If HandleListMatch Then NHandlesMatched = I
             ' Only 20 slots are held and compared, so a longer list never matches.
             If NHandl > 20 Then HandleListMatch = False
             If Not HandleListMatch Then Exit Sub
@@ -315,7 +316,7 @@ Module SnapTryMatchX
                     ' Once the comparison succeeds no further pass runs, even if the priority test
                     ' has just refused the match.
                     I = NRot
-                ElseIf NRot = 1 Then
+                Else
                     HandlesArePartFlag = False
                     If snapRec.NPosition = 4 Then
                         TempStateData = SnapRecToStateData(snapRec, EnumBeforeAfter.BEFORE)
