@@ -607,6 +607,7 @@ Module SqdbGenerateMoreGetoutsX
                 ResultsForm.ResultsArray = ResultsArray
                 ResultsForm.LevelIndArray = LevelIndArray
                 ResultsForm.ShowDialog(CallingForm)
+                ResultsForm.Dispose()
                 ResultsForm = Nothing
                 If ProcessAll Then
                     MessageStr = "Perm # " & PermNumberToPermStr(PermNumber4) & vbCrLf & vbCrLf & "Add to the "
