@@ -113,6 +113,7 @@ Module SqdbHardcopyX
             If (OptionMask And 1) Then HcIndent = 3
 
             SqdbHardcopyUpdateHeader(0)
+            If Writer Is Nothing Then Exit Sub
 
             If HcNewLineBetweenPermsFlag Then
                 ' HcLastUsedPerm4 is set only here and carries over between reports.
@@ -211,6 +212,7 @@ Module SqdbHardcopyX
         If OptionMask And 1 Then HcIndent = 3
 
         SqdbHardcopyUpdateHeader(2)
+        If Writer Is Nothing Then Exit Sub
 
         Writer.WriteLine(OutStr)
         HcLpp = HcLpp + 1
