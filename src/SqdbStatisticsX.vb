@@ -10,6 +10,7 @@ Module SqdbStatisticsX
     Public Sub SqdbStatistics()
         Dim LevelStrToDisplay As String = String.Empty
         Dim SBuf As New System.Text.StringBuilder
+        Dim Gg As clsInProgress = Nothing
         Try
             Dim DeleteCount As Integer
             Dim LastPerm As Integer
@@ -40,7 +41,7 @@ Module SqdbStatisticsX
 
             ' A true SendComplete from the prompt ends the run before the gauge exists.
             If SendComplete Then Exit Sub
-            Dim Gg As New clsInProgress
+            Gg = New clsInProgress
             Gg.SetCallingForm(frmMain)
             With Gg
                 .GaugeValue = 0
@@ -296,6 +297,11 @@ Module SqdbStatisticsX
                 MYMSGBOXX.MyTextViewerOwner(frmMain, 666, -1, MyMsgBox2X.MMB2.ME, "Statistics for " & SQDBRT2X.SqdbDatabaseName & " database", "", SBuf.ToString, "", 12800, 0, 0)
             End If
         Catch exErr As Exception
+            If Gg IsNot Nothing Then
+                SQDBRT2X.SqdbDatabaseClose()
+                Gg.EndForm()
+                Gg = Nothing
+            End If
             ExceptionRout.ExceptionMessage(exErr, "")
         End Try
     End Sub
