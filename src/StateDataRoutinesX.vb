@@ -230,10 +230,10 @@ Module StateDataRoutinesX
             ' compared.
             For I = 1 To StateDataOne.NDancer
                 OneMatchFlag = True
-                ' The partner search runs to StateDataOne.NDancer, so the second record must hold
-                ' at least that many dancers. The dancer counts are not compared, and two dancers
+                ' The partner search runs over every dancer of the second record, up to
+                ' StateDataTwo.NDancer. The dancer counts are not compared, and two dancers
                 ' may share one partner.
-                For J = 1 To StateDataOne.NDancer
+                For J = 1 To StateDataTwo.NDancer
                     If StateDataOne.X(I) = StateDataTwo.X(J) Then
                         If StateDataOne.Y(I) = StateDataTwo.Y(J) Then
                             If StateDataOne.Facing(I) = StateDataTwo.Facing(J) Then
@@ -570,6 +570,7 @@ Module StateDataRoutinesX
             ClipboardX.ClipboardImageSetFromPictureBox(ClipPict)
             ' The temporary box's image is released only after the clipboard call.
             ClipPict.Image = Nothing
+            ClipPict.Dispose()
 
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
@@ -599,6 +600,10 @@ Module StateDataRoutinesX
                     ByVal FoundFlag As Boolean, ByVal IconSize4 As Integer, ByVal OptionMask As Short)
         Dim BefPict As New Windows.Forms.PictureBox
         Dim AftPict As New Windows.Forms.PictureBox
+        Dim FontObj As System.Drawing.Font = Nothing
+        Dim BrushObj As System.Drawing.Brush = Nothing
+        Dim FormatObj As StringFormat = Nothing
+        Dim GraphicsObj As Graphics = Nothing
         Try
             Dim ToStr2 As String
             Dim FromStr2 As String
@@ -642,16 +647,15 @@ Module StateDataRoutinesX
             ' out.
             Dim NewWidth As Integer = BefPict.Width + 40 + AftPict.Width
 
-            Dim FontObj As New System.Drawing.Font("Arial", 8, System.Drawing.FontStyle.Regular)
-            Dim BrushObj As System.Drawing.Brush
+            FontObj = New System.Drawing.Font("Arial", 8, System.Drawing.FontStyle.Regular)
             BrushObj = New System.Drawing.SolidBrush(Color.Black)
-            Dim FormatObj As New StringFormat()
+            FormatObj = New StringFormat()
             FormatObj.Alignment = StringAlignment.Near
             FormatObj.LineAlignment = StringAlignment.Near
             Dim YPlPrtHt2 As Integer = NewHeight + 4
 
             Dim MyBitmap As New System.Drawing.Bitmap(NewWidth, NewHeight + 20)
-            Dim GraphicsObj As Graphics = Graphics.FromImage(MyBitmap)
+            GraphicsObj = Graphics.FromImage(MyBitmap)
             GraphicsObj.Clear(Drawing.Color.White)
 
             ' Each picture is centred vertically; with heights 120 and 80, the shorter one starts
@@ -688,6 +692,13 @@ Module StateDataRoutinesX
 
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
+        Finally
+            If GraphicsObj IsNot Nothing Then GraphicsObj.Dispose()
+            If FontObj IsNot Nothing Then FontObj.Dispose()
+            If BrushObj IsNot Nothing Then BrushObj.Dispose()
+            If FormatObj IsNot Nothing Then FormatObj.Dispose()
+            BefPict.Dispose()
+            AftPict.Dispose()
         End Try
     End Sub
 
@@ -1874,6 +1885,9 @@ Module StateDataRoutinesX
     Public Sub StateDataPictureToPictureBox(ByRef NewPict As Windows.Forms.PictureBox, ByRef StateData As DatabaseCsdsX.StateDataRecord, _
             ByVal CaptionStr As String, ByVal IconSize4 As Integer, ByVal OptionMask As Short)
         Dim TmpPict As New Windows.Forms.PictureBox
+        Dim FontObj As System.Drawing.Font = Nothing
+        Dim BrushObj As System.Drawing.Brush = Nothing
+        Dim FormatObj As StringFormat = Nothing
         Try
             Dim PictHeight As Integer
             Dim PictWidth As Integer
@@ -1900,10 +1914,9 @@ Module StateDataRoutinesX
             PictHeight = TmpPict.Height
             PictWidth = TmpPict.Width
 
-            Dim FontObj As New System.Drawing.Font("Arial", 8, System.Drawing.FontStyle.Regular)
-            Dim BrushObj As System.Drawing.Brush
+            FontObj = New System.Drawing.Font("Arial", 8, System.Drawing.FontStyle.Regular)
             BrushObj = New System.Drawing.SolidBrush(Color.Black)
-            Dim FormatObj As New StringFormat()
+            FormatObj = New StringFormat()
             FormatObj.Alignment = StringAlignment.Near
             FormatObj.LineAlignment = StringAlignment.Near
             Dim YPlPrtHt2 As Integer = PictHeight + 4
@@ -1923,6 +1936,11 @@ Module StateDataRoutinesX
 
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
+        Finally
+            If FontObj IsNot Nothing Then FontObj.Dispose()
+            If BrushObj IsNot Nothing Then BrushObj.Dispose()
+            If FormatObj IsNot Nothing Then FormatObj.Dispose()
+            TmpPict.Dispose()
         End Try
     End Sub
 
