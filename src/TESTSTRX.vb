@@ -19,13 +19,13 @@ Module TESTSTRX
    Public Sub DatabaseValidateString(ByVal StringToTest As String, ByRef OkayFlag As Boolean, _
          ByVal OptionMask As Int16)
       Try
-         Dim Code As Int16
+         Dim Code As Int32
          ' An empty string passes.
          OkayFlag = True
          ' Every character is checked. OkayFlag is never set back to True, so one bad character
          ' anywhere fails the string.
          For k As Int32 = 0 To StringToTest.Length - 1
-            Code = Convert.ToInt16(StringToTest.Chars(k))
+            Code = Convert.ToInt32(StringToTest.Chars(k))
             ' Codes 32 to 127 always pass. Tab (9) always fails. With OptionMask 3, zero, CR and
             ' LF also pass. With 0, they fail.
             If Code < 32 Or Code > 127 Then
