@@ -12,6 +12,7 @@ Module TreeViewFontSizeX
             If WDialog.ReturnValue = MsgBoxResult.Ok Then
                 TreeView1.Font = FontChangeSize(TreeView1.Font, WDialog.FontSize)
             End If
+            WDialog.Dispose()
             WDialog = Nothing
         Catch ex As Exception
             ExceptionMessage(ex)
