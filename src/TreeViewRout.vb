@@ -405,9 +405,11 @@ Module TreeViewRout
          ' RemoveByKey looks only at root-level nodes, so a child node with this key is not
          ' removed.
          TreeView1.Nodes.RemoveByKey(KeyToFind)
-         With TreeView1.SelectedNode
-            .EnsureVisible()
-         End With
+         If TreeView1.SelectedNode IsNot Nothing Then
+            With TreeView1.SelectedNode
+               .EnsureVisible()
+            End With
+         End If
 
       Catch ex1 As Exception
          ExceptionMessage(ex1, "")
@@ -773,11 +775,11 @@ Module TreeViewRout
 
       Try
          If Not (ParentNode.Tag Is Nothing) Then
-            MsgBox("ParentNode.Tag = " & ParentNode.Tag.ToString)
+            System.Diagnostics.Debug.WriteLine("ParentNode.Tag = " & ParentNode.Tag.ToString)
             ' The Tag match ignores case. A node with no Tag is skipped, but its children are
             ' still searched.
             If ParentNode.Tag.ToString.Equals(TagTextToFind, StringComparison.OrdinalIgnoreCase) Then
-               MsgBox("FOUND " & ParentNode.Tag.ToString)
+               System.Diagnostics.Debug.WriteLine("FOUND " & ParentNode.Tag.ToString)
                Return (ParentNode)
             End If
          End If
