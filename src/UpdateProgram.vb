@@ -109,6 +109,7 @@ Module UpdateProgram
                 End If
             Next i
 
+            RegistryWriteDate(REG_DATE_LAST_CHECKED, Now)
             CanUpdateFlag = True
 
         Catch ex As Exception
@@ -192,6 +193,7 @@ Module UpdateProgram
 
             FileRename(sNewPathname, sCurPathname, FileErr, 1)
             If FileErr Then
+                FileRename(sOldPathname, sCurPathname, FileErr, 17)
                 CancelEnum = EnumCancel.UNABLE_TO_RENAME_DOWNLOADED_FILE
                 Exit Try
             End If
