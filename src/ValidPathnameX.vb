@@ -104,7 +104,7 @@ Friend Module ValidPathnameX
             FileRoutX.FileDelete(OutputPathname, 0S)    'quietly remove the file
           Catch ex As Exception
             MsgStr = OutputPathname & vbCrLf & vbCrLf
-            If Err.Number = 5 Then
+            If Err.Number = 70 OrElse TypeOf ex Is UnauthorizedAccessException Then
               MsgStr &= "Access to path is denied."
             Else
               MsgStr &= "'" & ProseName & "' contains invalid filename characters."
