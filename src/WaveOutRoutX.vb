@@ -17,14 +17,15 @@ Friend Module WaveOutRoutX
     Dim HiWord As Short, LoWord As Short, HiDWord As UInteger
     Dim ErrorCD As Integer
 
-    ' Only exceptions, such as a failed DLL load, reach the handler. A nonzero MMSYSERR return
-    ' code raises nothing.
+    ' Exceptions, such as a failed DLL load, reach the handler. A nonzero MMSYSERR return
+    ' code is raised as an exception so it reaches the handler too.
     Try
       ' IntPtr.Zero selects the first waveform output device.
       ErrorCD = NativeMethods.waveOutGetVolume(IntPtr.Zero, HiDWord)
+      If ErrorCD <> 0 Then Throw New InvalidOperationException("waveOutGetVolume returned " & ErrorCD.ToString())
       SNGLWORDX.SingleWordUInt(HiDWord, HiWord, LoWord)         '
-      LeftVal4 = DoubleWordX.DoubleWord(0, HiWord)
-      RightVal4 = DoubleWordX.DoubleWord(0, LoWord)
+      LeftVal4 = DoubleWordX.DoubleWord(0, LoWord)
+      RightVal4 = DoubleWordX.DoubleWord(0, HiWord)
     Catch ex As Exception
       ExceptionRout.ExceptionMessage(ex, "")
     End Try
@@ -42,10 +43,11 @@ Friend Module WaveOutRoutX
     Try
       SNGLWORDX.SingleWord(LeftVal4, DWord, LoWord)          'move LEFT to LoWord
       SNGLWORDX.SingleWord(RightVal4, DWord, HiWord)         'Move RIGHT to HiWord
-      HiDWord = DoubleWordX.DoubleWordUInt(LoWord, HiWord)      'Pack LEFT = RIGHT in HiDword
+      HiDWord = DoubleWordX.DoubleWordUInt(HiWord, LoWord)      'Pack LEFT = RIGHT in HiDword
       ' The same device is used as in WaveOutVolumeGet, so a get followed by a put acts on one
       ' device.
       ErrorCD = NativeMethods.waveOutSetVolume(IntPtr.Zero, HiDWord)
+      If ErrorCD <> 0UI Then Throw New InvalidOperationException("waveOutSetVolume returned " & ErrorCD.ToString())
     Catch ex As Exception When TypeOf ex Is DllNotFoundException OrElse TypeOf ex Is EntryPointNotFoundException
       ' no winmm here: no wave-out device, the players' own volume serves
     Catch ex As Exception
