@@ -111,6 +111,7 @@ Module WebBrowserX
 
         If DoModal Then
 
+          .MdiParent = Nothing
           .ShowDialog()
           .Close()
 
