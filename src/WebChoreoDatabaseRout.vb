@@ -233,6 +233,7 @@ Module WebChoreoDatabaseRout
                 LevelInd = .LevelInd
                 AnonymousFlag = .AnonymousFlag
             End With
+            SeqUploadDataForm.Dispose()
             SeqUploadDataForm = Nothing
 
             ' Leaving the first form without OK uploads nothing and leaves SuccessFlag False.
@@ -253,6 +254,7 @@ Module WebChoreoDatabaseRout
                 ' it on the web.
                 InsertIndex = .RecordId
             End With
+            SeqUploadForm.Dispose()
             SeqUploadForm = Nothing
 
             ' Only a confirmed upload marks the local record in FlagMask and writes it back,
