@@ -27,10 +27,15 @@ Module WebGetImageFromUrlX
             ' This setting is process-wide and affects every later request, so it must be set
             ' before GetResponse.
             System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls12
-            Dim WebRes As System.Net.WebResponse = WebReq.GetResponse
-            If WebReq.HaveResponse Then
-                RetImage = Image.FromStream(WebRes.GetResponseStream)
-            End If
+            Using WebRes As System.Net.WebResponse = WebReq.GetResponse
+                If WebReq.HaveResponse Then
+                    ' The image keeps reading its source stream, so give it a copy that outlives the response.
+                    Dim MemStream As New System.IO.MemoryStream
+                    WebRes.GetResponseStream.CopyTo(MemStream)
+                    MemStream.Position = 0
+                    RetImage = Image.FromStream(MemStream)
+                End If
+            End Using
 
 
         Catch ex As System.Net.WebException
