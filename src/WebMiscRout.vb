@@ -202,7 +202,7 @@ Public Module WebMiscRout
             End If
             ' The default 100 s gives 100000 ms. This limits stream reads, not the GetResponse
             ' wait.
-            HttpReq.ReadWriteTimeout = TimeOutSeconds * 1000
+            If TimeOutSeconds <> -1 Then HttpReq.ReadWriteTimeout = TimeOutSeconds * 1000
 
             System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls12
 
