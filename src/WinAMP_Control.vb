@@ -110,9 +110,9 @@ Module WinAMP_Control
 
     '    Structure for Winamp 1.x only
     Private Structure COPYDATASTRUCT
-        Dim dwData As Integer
+        Dim dwData As IntPtr
         Dim cbData As Integer
-        Dim lpData As Integer
+        Dim lpData As IntPtr
     End Structure
 
 
@@ -350,7 +350,7 @@ Module WinAMP_Control
             If VolumePercent > 100 Then
                 VolumePercent = 100
             ElseIf VolumePercent < 0 Then
-                VolumePercent = -10000
+                VolumePercent = 0
             End If
 
             ' Scales 0..100 to the 0..255 range: 100 gives 255, and 50 gives CInt(127.5) = 128
@@ -597,14 +597,19 @@ Module WinAMP_Control
 
                 'Build up a COPYDATASTRUCT
                 'Length of string plus trailing null byte
-                cpd.dwData = IPC_PLAYFILE
-                cpd.lpData = lstrcpy(szData, szData)  'lpData = VB Structure Pointer Function
+                cpd.dwData = New IntPtr(IPC_PLAYFILE)
+                Dim pData As IntPtr = System.Runtime.InteropServices.Marshal.StringToHGlobalAnsi(szData)
+                cpd.lpData = pData  'lpData = unmanaged null-terminated copy of the string
                 ' The count includes the trailing null byte after the string.
                 cpd.cbData = szData.Length + 1
 
                 'SendMessage returns 0 on failure, any other number on success
-                ReturnValue = CopyDataSendMessage(hWndWinamp, WM_COPYDATA, _
-                    POSITION_CURRENT, cpd)
+                Try
+                    ReturnValue = CopyDataSendMessage(hWndWinamp, WM_COPYDATA, _
+                        POSITION_CURRENT, cpd)
+                Finally
+                    System.Runtime.InteropServices.Marshal.FreeHGlobal(pData)
+                End Try
 
                 If WinampDebugFlag Then _
                     WinampDebug("LOADFILE CopyDataSendMessage ReturnValue = " & CStr(ReturnValue))
