@@ -587,7 +587,7 @@ Module XYZTOXYZX
             ' is active. Slots past NDancer keep their previous contents.
             SnapData.NPosition = StateData.NDancer
             SnapData.HexFlag = StateData.HexFlag
-            SnapData.AftHexCcwRot = StateData.HexCcwRot
+            Array.Copy(StateData.HexCcwRot, 1, SnapData.AftHexCcwRot, 1, SnapData.NPosition)
 
             For J = 1 To SnapData.NPosition
                 SnapData.Couple(J) = StateData.Couple(J)
