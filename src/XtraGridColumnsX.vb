@@ -10,6 +10,7 @@ Module XtraGridColumnsX
             Cols.PassedGridControl = GridControl
             Cols.GridName = GridName
             Cols.ShowDialog(ParentForm)
+            Cols.Dispose()
             Cols = Nothing
 
         Catch ex As Exception
