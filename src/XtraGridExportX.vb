@@ -199,6 +199,7 @@ Module XtraGridExportX
             frm.ShowDialog()
             ExportType = frm.ExportType
             Pathname = frm.OutputPathname
+            frm.Dispose()
             frm = Nothing
             DoEvents()
 
