@@ -75,6 +75,7 @@ Module XtraGridQuicKReportX
             MsgBoxResult = Frm.ReturnValue
             ' Read back after the modal dialog closes, because it holds the user's ticks.
             SaveSelectedFlag = Frm.SelectedFlag
+            Frm.Dispose()
             Frm = Nothing
 
             If (MsgBoxResult <> MsgBoxResult.Ok) Then Exit Sub
