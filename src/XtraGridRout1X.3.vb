@@ -68,14 +68,17 @@ Partial Module XtraGridRout1X
             If (ColumnView Is Nothing) Then Exit Sub
 
             GridControl.BeginUpdate()
-            With ColumnView
-                If (ModifyFindPanelFlag) Then
-                    .ApplyFindFilter(FindStr)
-                End If
-                .ActiveFilterString = ColumnFilterStr
-                XtraGridSortByColumn(GridControl, SortFieldname, SortOrder, True)
-            End With
-            GridControl.EndUpdate()
+            Try
+                With ColumnView
+                    If (ModifyFindPanelFlag) Then
+                        .ApplyFindFilter(FindStr)
+                    End If
+                    .ActiveFilterString = ColumnFilterStr
+                    XtraGridSortByColumn(GridControl, SortFieldname, SortOrder, True)
+                End With
+            Finally
+                GridControl.EndUpdate()
+            End Try
 
         Catch Ex As Exception
             ExceptionMessage(Ex, "")
@@ -93,10 +96,13 @@ Partial Module XtraGridRout1X
             If (ColumnView Is Nothing) Then Exit Sub
 
             GridControl.BeginUpdate()
-            With ColumnView
-                .ActiveFilterString = ColumnFilterStr
-            End With
-            GridControl.EndUpdate()
+            Try
+                With ColumnView
+                    .ActiveFilterString = ColumnFilterStr
+                End With
+            Finally
+                GridControl.EndUpdate()
+            End Try
 
         Catch Ex As Exception
             ExceptionMessage(Ex, "")
