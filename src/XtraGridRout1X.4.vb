@@ -300,7 +300,7 @@ ExitSub:
             With e.Appearance
                 .BackColor = ColorGridFilterPanelBack
                 .ForeColor = ColorGridFilterPanelFore
-                .Font = New System.Drawing.Font("Tahoma", 10)
+                .Font = FilterPanelFont
             End With
 
             ' The default panel is drawn with the changed appearance first, then the border on
@@ -314,6 +314,7 @@ ExitSub:
     End Sub
 
     Public ColorGridFilterPanelBack, ColorGridFilterPanelFore As System.Drawing.Color
+    Private FilterPanelFont As New System.Drawing.Font("Tahoma", 10)
 #End Region
 
     '****************************************************************************************************************
@@ -405,7 +406,7 @@ ExitSub:
                     XtraGridGroupsCollapseAll(GridControl)
                     ParentRow = .GetParentRowHandle(intRow)
                     If .IsValidRowHandle(ParentRow) Then .ExpandGroupRow(ParentRow)
-                    .TopRowIndex = .GetVisibleIndex(ParentRow)
+                    If .IsValidRowHandle(ParentRow) Then .TopRowIndex = .GetVisibleIndex(ParentRow)
                 End If
             End With
 
@@ -436,7 +437,7 @@ ExitSub:
                     XtraGridGroupsCollapseAll(GridControl)
                     ParentRow = .GetParentRowHandle(intRow)
                     If .IsValidRowHandle(ParentRow) Then .ExpandGroupRow(ParentRow)
-                    .TopRowIndex = .GetVisibleIndex(ParentRow)
+                    If .IsValidRowHandle(ParentRow) Then .TopRowIndex = .GetVisibleIndex(ParentRow)
                 End If
             End With
 
