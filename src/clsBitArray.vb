@@ -79,10 +79,21 @@ Public Class clsBitArray
             Return LocalMaxBitIndex
         End Get
         Set(ByVal Value As Integer)
+            Dim OldMaxBitIndex As Integer = LocalMaxBitIndex
+            Dim lcvBit As Integer
+
             ' A maximum below the current minimum drags the minimum down with it.
             If Value < LocalMinBitIndex Then LocalMinBitIndex = Value
             LocalMaxBitIndex = Value
             UpdateLongArrayMaxIndex()
+
+            ' Spare bits of the old last word may hold ones from SetAll or InvertAll, so any that
+            ' become valid indices start cleared.
+            If Value > OldMaxBitIndex Then
+                For lcvBit = OldMaxBitIndex + 1 To CInt(Math.Min(CLng(Value), CLng(OldMaxBitIndex) + 31))
+                    BitModify(lcvBit, 0)
+                Next
+            End If
         End Set
     End Property
 
