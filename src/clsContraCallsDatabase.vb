@@ -48,6 +48,7 @@ Friend Class clsContraCallsDatabase
             frm.ContraPermStr = ContraPermStr
             frm.ShowDialog()
             ModifiedFlag = frm.ModifiedFlag
+            frm.Dispose()
             frm = Nothing
         Catch ex As Exception
             ExceptionMessage(ex, "")
@@ -489,7 +490,9 @@ Friend Class clsContraCallsDatabase
                     End If
                 Loop
             Catch ex As Exception
-                ExceptionMessage(ex, "")
+                FileClose(FileNumber)
+                MeReadData()
+                Throw
             End Try
             FileClose(FileNumber)
             FileDelete(UpgradePathname, 9)
@@ -526,7 +529,9 @@ Friend Class clsContraCallsDatabase
                 ApplyUpgrade(pathname)
 
                 'Set Registry to show that this item has been updated today
-                RegistryWriteString(RegUpgradedDate("ContraCalls.mdb"), Format(Now(), "yyyy-MM-dd"))
+                If Not ExistFile(pathname) Then
+                    RegistryWriteString(RegUpgradedDate("ContraCalls.mdb"), Format(Now(), "yyyy-MM-dd"))
+                End If
             End If
         Catch ex As Exception
             ExceptionMessage(ex, "")
