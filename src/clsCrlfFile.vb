@@ -12,7 +12,7 @@ Class clsCrlfFile : Implements IDisposable
     Private BytesProcessed As Long = 0
     '
     Public Overloads Sub Dispose() Implements IDisposable.Dispose
-        Reader.Dispose()
+        If Reader IsNot Nothing Then Reader.Dispose()
         GC.SuppressFinalize(Me)
     End Sub
     '
@@ -88,6 +88,7 @@ Class clsCrlfFile : Implements IDisposable
             ' An empty file reports end of file immediately after Open.
             If Reader.EndOfStream Then LocalEofFlag = True
         Catch ex As Exception
+            OpenErrorFlag = True
             ExceptionRout.ExceptionMessage(ex, "")
         End Try
     End Sub
