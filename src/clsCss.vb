@@ -95,7 +95,7 @@ Class clsCss
                     ' found font
                     '
                     CharPosn = I + "font-size:".Length - 1
-                    Token = NetMisc.ValInt32(CssContents.Substring(CharPosn))
+                    Token = NetMisc.ValSingle(CssContents.Substring(CharPosn))
                     If Token > 0 Then
                         If CssMinFontSize = -1 Then
                             CssMinFontSize = Token
@@ -133,6 +133,7 @@ Class clsCss
             Dim I As Integer
             Dim CharPosn As Integer
             Dim SemiColonPosn As Integer
+            Dim BracePosn As Integer
             '
             CssTotalPercent = CssTotalPercent + DeltaPercent
             CssNewContents = CssContents
@@ -150,6 +151,11 @@ Class clsCss
                     '   SemiColonPosn is position of semicolon to end
                     '
                     SemiColonPosn = InStr(I, CssNewContents, ";")
+                    BracePosn = InStr(I, CssNewContents, "}")
+                    If BracePosn > 0 AndAlso (SemiColonPosn = 0 OrElse BracePosn < SemiColonPosn) Then
+                        SemiColonPosn = BracePosn - 1
+                    End If
+                    If SemiColonPosn = 0 Then SemiColonPosn = CssNewContents.Length
                     CharPosn = I + "font-size:".Length - 1
                     NewSize = NetMisc.ValSingle(CssNewContents.Substring(CharPosn))
                     If NewSize > 0 Then
