@@ -238,6 +238,8 @@ Friend Class clsDanceDatabase
 
         SqlString = "DELETE FROM " & TABLE_TEMPLATE & " WHERE " & TEMPLATE_TEMPLATE_ID & " = " & TemplateId
         SqlExecute(dbs, SqlString, 0)
+        SqlString = "DELETE FROM " & TABLE_FRAME & " WHERE " & TEMPLATE_TEMPLATE_ID & " = " & TemplateId
+        SqlExecute(dbs, SqlString, 0)
     End Sub
 
     Public Sub ShowFileProperties()
