@@ -328,6 +328,9 @@ Friend Class clsDanceManager
         SqlString = "DELETE FROM TemplateTable " & _
             "WHERE TemplateId = " & TemplateId
         DatabaseRout2X.SqlExecute(dbs, SqlString, 0)
+        SqlString = "DELETE FROM FrameTable " & _
+            "WHERE TemplateId = " & TemplateId
+        DatabaseRout2X.SqlExecute(dbs, SqlString, 0)
     End Sub
 
     Public Sub ShowFileProperties()
@@ -346,8 +349,8 @@ Friend Class clsDanceManager
 
         Dim ErrorFlag As Boolean
         Dim SqlString As String
-        Dim rst1 As dao.Recordset
-        Dim rst2 As dao.Recordset
+        Dim rst1 As dao.Recordset = Nothing
+        Dim rst2 As dao.Recordset = Nothing
         Dim FrameIndex As Integer
 
         Try
@@ -387,6 +390,7 @@ Friend Class clsDanceManager
                 End If
             End With
             DatabaseRout2X.RecordsetClose(rst1)
+            rst1 = Nothing
 
             ' delete existing frame records
             SqlString = "DELETE FROM FrameTable " & _
@@ -421,8 +425,11 @@ Friend Class clsDanceManager
                 End With
             Next FrameIndex
             DatabaseRout2X.RecordsetClose(rst2)
+            rst2 = Nothing
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
+            If rst1 IsNot Nothing Then DatabaseRout2X.RecordsetClose(rst1)
+            If rst2 IsNot Nothing Then DatabaseRout2X.RecordsetClose(rst2)
         End Try
 
     End Sub
