@@ -19,6 +19,7 @@ Class clsDataTable
                 .EndEdit()
             End With
         Catch ex As Exception
+            If DataRow IsNot Nothing Then DataRow.CancelEdit()
             Dim ExtraInfo As String = "FieldName = " & FieldName
             ExceptionRout.ExceptionMessage(ex, ExtraInfo)
         End Try
@@ -33,6 +34,7 @@ Class clsDataTable
                 ' written. The same applies to the other AllRows methods.
                 For RowIndex = 0 To .Rows.Count - 1
                     DataRow = .Rows(RowIndex)
+                    If DataRow.RowState = DataRowState.Deleted Then Continue For
                     With DataRow
                         .BeginEdit()
                         .Item(FieldName) = NewValue
@@ -41,6 +43,7 @@ Class clsDataTable
                 Next
             End With
         Catch ex As Exception
+            If DataRow IsNot Nothing Then DataRow.CancelEdit()
             Dim ExtraInfo As String = "FieldName = " & FieldName
             ExceptionRout.ExceptionMessage(ex, ExtraInfo)
         End Try
@@ -53,6 +56,7 @@ Class clsDataTable
             With DataTable
                 For RowIndex = 0 To .Rows.Count - 1
                     DataRow = .Rows(RowIndex)
+                    If DataRow.RowState = DataRowState.Deleted Then Continue For
                     With DataRow
                         .BeginEdit()
                         .Item(FieldName) = NewValue
@@ -61,6 +65,7 @@ Class clsDataTable
                 Next
             End With
         Catch ex As Exception
+            If DataRow IsNot Nothing Then DataRow.CancelEdit()
             Dim ExtraInfo As String = "FieldName = " & FieldName
             ExceptionRout.ExceptionMessage(ex, ExtraInfo)
         End Try
@@ -73,6 +78,7 @@ Class clsDataTable
             With DataTable
                 For RowIndex = 0 To .Rows.Count - 1
                     DataRow = .Rows(RowIndex)
+                    If DataRow.RowState = DataRowState.Deleted Then Continue For
                     With DataRow
                         .BeginEdit()
                         .Item(FieldName) = NewValue
@@ -81,6 +87,7 @@ Class clsDataTable
                 Next
             End With
         Catch ex As Exception
+            If DataRow IsNot Nothing Then DataRow.CancelEdit()
             Dim ExtraInfo As String = "FieldName = " & FieldName
             ExceptionRout.ExceptionMessage(ex, ExtraInfo)
         End Try
@@ -94,6 +101,7 @@ Class clsDataTable
             With DataTable
                 For RowIndex = 0 To .Rows.Count - 1
                     DataRow = .Rows(RowIndex)
+                    If DataRow.RowState = DataRowState.Deleted Then Continue For
                     ' The cell is compared through ToString, so a non-string column is matched by
                     ' its text form.
                     DataValue = DataRow.Item(FieldName).ToString
@@ -116,6 +124,7 @@ Class clsDataTable
                 Next
             End With
         Catch ex As Exception
+            If DataRow IsNot Nothing Then DataRow.CancelEdit()
             Dim ExtraInfo As String = "FieldName = " & FieldName
             ExceptionRout.ExceptionMessage(ex, ExtraInfo)
         End Try
@@ -128,6 +137,7 @@ Class clsDataTable
             With DataTable
                 For RowIndex = 0 To .Rows.Count - 1
                     DataRow = .Rows(RowIndex)
+                    If DataRow.RowState = DataRowState.Deleted Then Continue For
                     With DataRow
                         .BeginEdit()
                         ' Convert.ToBoolean throws on a DBNull cell. The loop then stops, and the
@@ -138,6 +148,7 @@ Class clsDataTable
                 Next
             End With
         Catch ex As Exception
+            If DataRow IsNot Nothing Then DataRow.CancelEdit()
             Dim ExtraInfo As String = "FieldName = " & FieldName
             ExceptionRout.ExceptionMessage(ex, ExtraInfo)
         End Try
@@ -155,6 +166,7 @@ Class clsDataTable
                 .EndEdit()
             End With
         Catch ex As Exception
+            If DataRow IsNot Nothing Then DataRow.CancelEdit()
             Dim ExtraInfo As String = "FieldName = " & FieldName
             ExceptionRout.ExceptionMessage(ex, ExtraInfo)
         End Try
@@ -174,6 +186,7 @@ Class clsDataTable
                 .EndEdit()
             End With
         Catch ex As Exception
+            If DataRow IsNot Nothing Then DataRow.CancelEdit()
             Dim ExtraInfo As String = "FieldName = " & FieldName
             ExceptionRout.ExceptionMessage(ex, ExtraInfo)
         End Try
@@ -192,6 +205,7 @@ Class clsDataTable
                 .EndEdit()
             End With
         Catch ex As Exception
+            If DataRow IsNot Nothing Then DataRow.CancelEdit()
             Dim ExtraInfo As String = "FieldName = " & FieldName
             ExceptionRout.ExceptionMessage(ex, ExtraInfo)
         End Try
@@ -209,6 +223,7 @@ Class clsDataTable
                 .EndEdit()
             End With
         Catch ex As Exception
+            If DataRow IsNot Nothing Then DataRow.CancelEdit()
             Dim ExtraInfo As String = "FieldName = " & FieldName
             ExceptionRout.ExceptionMessage(ex, ExtraInfo)
         End Try
@@ -226,6 +241,7 @@ Class clsDataTable
                 .EndEdit()
             End With
         Catch ex As Exception
+            If DataRow IsNot Nothing Then DataRow.CancelEdit()
             Dim ExtraInfo As String = "FieldName = " & FieldName
             ExceptionRout.ExceptionMessage(ex, ExtraInfo)
         End Try
@@ -243,6 +259,7 @@ Class clsDataTable
                 .EndEdit()
             End With
         Catch ex As Exception
+            If DataRow IsNot Nothing Then DataRow.CancelEdit()
             Dim ExtraInfo As String = "FieldName = " & FieldName
             ExceptionRout.ExceptionMessage(ex, ExtraInfo)
         End Try
@@ -260,6 +277,7 @@ Class clsDataTable
                 .EndEdit()
             End With
         Catch ex As Exception
+            If DataRow IsNot Nothing Then DataRow.CancelEdit()
             Dim ExtraInfo As String = "FieldName = " & FieldName
             ExceptionRout.ExceptionMessage(ex, ExtraInfo)
         End Try
@@ -288,6 +306,7 @@ Class clsDataTable
         Try
             With DataTable
                 For RowIndex = 0 To .Rows.Count - 1
+                    If .Rows(RowIndex).RowState = DataRowState.Deleted Then Continue For
                     CurrentValue = NetMisc.ValInt32(.Rows(RowIndex).Item(FieldName).ToString)
                     If CurrentValue = Value Then
                         ' For a row that came from the data source, Delete() only marks it
@@ -440,6 +459,7 @@ Class clsDataTable
         Try
             With DataTable
                 For RowIndex = 0 To .Rows.Count - 1
+                    If .Rows(RowIndex).RowState = DataRowState.Deleted Then Continue For
                     ' A DBNull cell throws here. The count of checked rows found before that row
                     ' is still returned, after the error is reported. An empty table gives 0.
                     If Convert.ToBoolean(.Rows(RowIndex).Item(FieldName)) Then CountChecked += 1
