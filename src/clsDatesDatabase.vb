@@ -1886,6 +1886,7 @@ Friend Class clsDatesDatabase
 
                 If RebuildFlag = False Then Exit Do
                 PrintList.Clear()
+                DateIndex = 0
             Loop
 
             ' The gauge and Cancel are hidden while AfterMultipleChanges runs, because it reports
