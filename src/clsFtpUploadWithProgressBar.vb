@@ -77,6 +77,7 @@ Public Class clsFtpUploadWithProgressBar
         Else
             '
             LocalIsActiveFlag = True
+            LocalSuccessFlag = False
             Try
                 LocalOptionMask = OptionMask
                 MeUserName = Username
@@ -124,6 +125,10 @@ Public Class clsFtpUploadWithProgressBar
                 ' Clearing the flag lets a new upload start and ends WaitForCompletion.
                 Dim MsgStr As String = "Target URL = " & MeTargetUrl & vbCrLf & _
                   "File Pathname = " & MeSourcePathname
+                If MeInProgress IsNot Nothing Then
+                    Call MeInProgress.EndForm()
+                    MeInProgress = Nothing
+                End If
                 Call ExceptionMessage(Ex, MsgStr)
                 LocalIsActiveFlag = False
             End Try
@@ -225,9 +230,7 @@ DoneSection:
             End If
             With MeInProgress
                 .GaugeValue = Percent
-                ' Byte counts above Int32.MaxValue throw OverflowException here, which the Catch
-                ' below reports.
-                .CounterValue = Convert.ToInt32(UploadedByte)
+                .CounterValue = Convert.ToInt32(Math.Min(UploadedByte, Integer.MaxValue))
             End With
             ' CancelAsync ends the upload with e.Cancelled set, which the completion handler
             ' reports as "Cancelled".
@@ -355,7 +358,7 @@ DoneSection:
             MeInProgress = New clsInProgress
             With MeInProgress
                 .FormCaption = LocalCaption
-                .IpMessage = "Downloading " & MeSourcePathname
+                .IpMessage = "Downloading " & URI
                 .CancelButtonVisible = False    ' No cancel button until upload complete
                 .ParentHourglassCursor = False
                 .MakeModal = False
@@ -408,6 +411,11 @@ DoneSection:
                             ' Keeps the progress form responsive while this loop blocks the UI
                             ' thread.
                             MeInProgress.TryDoEvents()
+                            If MeInProgress.IsCancelled Then
+                                Call ftpRequest.Abort()
+                                LocalIsActiveFlag = False
+                                Return False
+                            End If
                             ' Race condition caused when Appcation.DoEvents appears in event handler (below)
                             '   also called in .TryDoEvents()
                             '
@@ -445,6 +453,11 @@ DoneSection:
             Call ExceptionMessage(Ex, "")
             LocalIsActiveFlag = False
             Return False
+        Finally
+            If MeInProgress IsNot Nothing Then
+                Call MeInProgress.EndForm()
+                MeInProgress = Nothing
+            End If
         End Try
         LocalIsActiveFlag = False
         Return True
@@ -483,7 +496,7 @@ DoneSection:
             MeInProgress = New clsInProgress
             With MeInProgress
                 .FormCaption = LocalCaption
-                .IpMessage = "Uploading " & MeSourcePathname
+                .IpMessage = "Uploading " & SourceFilePathname
                 .CancelButtonVisible = False    ' No cancel button until upload complete
                 .ParentHourglassCursor = False
                 .MakeModal = False
@@ -526,6 +539,11 @@ DoneSection:
                 ' 2048, 2048 and 904 bytes. The loop ends when the counter reaches 6144.
                 Do While intTotalBytesRead <= fSize ' End of file
                     MeInProgress.TryDoEvents()
+                    If MeInProgress.IsCancelled Then
+                        Call ftpRequest.Abort()
+                        LocalIsActiveFlag = False
+                        Return False
+                    End If
                     ' <Read>  Read from local file to buffer
                     LocalFileStream.Read(ReadBuf, 0, ReadBuf.Length)
                     ' ResidSize caps the write at the bytes still remaining, so the last segment
@@ -538,7 +556,11 @@ DoneSection:
                     ' <Write>  Write from buffer out to ftp stream
                     RequestStream.Write(ReadBuf, 0, Convert.ToInt32(ResidSize))
                     ' Scale reported transfer by file size
-                    New_percent = CType(((((intTotalBytesRead + ResidSize) * 100) / fSize)), Integer)
+                    If fSize > 0 Then
+                        New_percent = CType(((((intTotalBytesRead + ResidSize) * 100) / fSize)), Integer)
+                    Else
+                        New_percent = 100
+                    End If
                     If Old_percent <> New_percent Then
                         Old_percent = New_percent
                         MeInProgress.GaugePercent = Convert.ToInt16(New_percent)
@@ -553,9 +575,17 @@ DoneSection:
             RequestStream.Close()
             '
         Catch Ex As Exception
+            If ftpRequest IsNot Nothing Then
+                Call ftpRequest.Abort()
+            End If
             Call ExceptionMessage(Ex, "")
             LocalIsActiveFlag = False
             Return False
+        Finally
+            If MeInProgress IsNot Nothing Then
+                Call MeInProgress.EndForm()
+                MeInProgress = Nothing
+            End If
         End Try
         '
         LocalIsActiveFlag = False
