@@ -518,7 +518,7 @@ Public Class clsHelpDatabase
                         UniqueId = RsGet_Int32OrNegOne(rst, "UniqueId")
 
                         ' process multiple skipped items
-                        While (ii1 < (UniqueId - 1))
+                        While (ii1 < (UniqueId - 1)) And (ii1 < iNumInfo)
                             ' Ids skipped between two local records exist only on the server. They
                             ' are fetched and added here, before the current record is compared.
                             ii1 += 1
@@ -534,13 +534,15 @@ Public Class clsHelpDatabase
                                 If DataOkayFlag Then
                                     .AddNew()
                                     MePutFieldsToRecordSet(1, rst, DataType, ProgramId, ii1, ImageWidth, ImageHeight, DoneFlag, HelpTitle, ModDateTimeStr, DataBlob)
-                                    ' MePutFieldsToRecordSet never writes UniqueId, so every
-                                    ' AddNew caller has to set it before Update.
-                                    RsUpdate_Int32(rst, "UniqueId", ii1)
-                                    .Update(dao.UpdateTypeEnum.dbUpdateRegular, False)
+                                    If .EditMode <> dao.EditModeEnum.dbEditNone Then
+                                        ' MePutFieldsToRecordSet never writes UniqueId, so every
+                                        ' AddNew caller has to set it before Update.
+                                        RsUpdate_Int32(rst, "UniqueId", ii1)
+                                        .Update(dao.UpdateTypeEnum.dbUpdateRegular, False)
 
-                                    iAdded += 1
-                                    ipp.CounterValue = iAdded + iReplaced
+                                        iAdded += 1
+                                        ipp.CounterValue = iAdded + iReplaced
+                                    End If
                                 End If
                             End If
                             ipp.GaugeValue = ii1
@@ -572,9 +574,11 @@ Public Class clsHelpDatabase
                             If DataOkayFlag Then
                                 .Edit()
                                 MePutFieldsToRecordSet(2, rst, DataType, ProgramId, UniqueId, ImageWidth, ImageHeight, DoneFlag, HelpTitle, ModDateTimeStr, DataBlob)
-                                .Update(dao.UpdateTypeEnum.dbUpdateRegular, False)
-                                iReplaced += 1
-                                ipp.CounterValue = iAdded + iReplaced
+                                If .EditMode <> dao.EditModeEnum.dbEditNone Then
+                                    .Update(dao.UpdateTypeEnum.dbUpdateRegular, False)
+                                    iReplaced += 1
+                                    ipp.CounterValue = iAdded + iReplaced
+                                End If
                             End If
 
                         ElseIf ModDateTimes(UniqueId).Length <= 0 Then
@@ -601,10 +605,12 @@ Public Class clsHelpDatabase
                         If DataOkayFlag Then
                             .AddNew()
                             MePutFieldsToRecordSet(3, rst, DataType, ProgramId, ii1, ImageWidth, ImageHeight, DoneFlag, HelpTitle, ModDateTimeStr, DataBlob)
-                            RsUpdate_Int32(rst, "UniqueId", ii1)
-                            .Update(dao.UpdateTypeEnum.dbUpdateRegular, False)
-                            iAdded += 1
-                            ipp.CounterValue = iAdded + iReplaced
+                            If .EditMode <> dao.EditModeEnum.dbEditNone Then
+                                RsUpdate_Int32(rst, "UniqueId", ii1)
+                                .Update(dao.UpdateTypeEnum.dbUpdateRegular, False)
+                                iAdded += 1
+                                ipp.CounterValue = iAdded + iReplaced
+                            End If
                         End If
                     End If
                     ipp.GaugeValue = ii1
@@ -616,6 +622,7 @@ Public Class clsHelpDatabase
 
             ' close recordset after "loop loop" before dropping down into "delete loop"
             RecordsetClose(rst)
+            rst = Nothing
 
             ' Now loop through marked-for delete records
             For i1 = 1 To iNumInfo
@@ -658,6 +665,10 @@ Public Class clsHelpDatabase
 
         Catch ex As Exception
             ExceptionMessage(ex, "")
+            If rst IsNot Nothing Then
+                RecordsetClose(rst)
+                rst = Nothing
+            End If
         End Try
 
 ' Normal completion, the Catch and every GoTo all end here, so the progress form is closed and the
@@ -966,6 +977,7 @@ Err_Trap:
                         "  ProgramId=" & CStr(ProgramId) & _
                         "  FromWhere=" & CStr(FromWhere)
             ExceptionMessage(ex, SaveErrorMsg)
+            Rst.CancelUpdate()
         End Try
     End Sub
 #End Region
@@ -1088,8 +1100,10 @@ Err_Trap:
                         .Edit()
                         MePutFieldsToRecordSet(4, rst, RcvdDataType, RcvdProgramId, UniqueId, RcvdImageWidth, RcvdImageHeight, RcvdDoneFlag, RcvdHelpTitle, RcvdModDateTime, RcvdDataBlob)
 
-                        .Update(dao.UpdateTypeEnum.dbUpdateRegular, False)
-                        RecordChangedFlag = True
+                        If .EditMode <> dao.EditModeEnum.dbEditNone Then
+                            .Update(dao.UpdateTypeEnum.dbUpdateRegular, False)
+                            RecordChangedFlag = True
+                        End If
                     End If
 
                 End If  ' If .RecordCount > 0 Then
