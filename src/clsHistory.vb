@@ -490,7 +490,7 @@ Class clsHistory
         ' Delete the entry at position ItemIndex
         '-----------------------------------------------------
         Dim i As Integer
-        If ItemIndex < 0 Then
+        If ItemIndex < 1 Then
             Exit Sub
         End If
         If ItemIndex > LocalNHistory Then
