@@ -143,6 +143,7 @@ Partial Friend Class clsMusicDatabase
             End With
             Call DatabaseRout2X.RecordsetClose(rs)
         Catch ex
+            If rs IsNot Nothing Then Call DatabaseRout2X.RecordsetClose(rs)
             Call ExceptionRout.ExceptionMessage(ex)
         End Try
     End Sub
@@ -184,6 +185,7 @@ Partial Friend Class clsMusicDatabase
             End With
             Call DatabaseRout2X.RecordsetClose(rs)
         Catch ex
+            If rs IsNot Nothing Then Call DatabaseRout2X.RecordsetClose(rs)
             Call ExceptionRout.ExceptionMessage(ex)
         End Try
 
@@ -281,7 +283,9 @@ Partial Friend Class clsMusicDatabase
 
                             NItem = DatabaseRoutX.RsGet_Int32OrZero(rs, "NItem")
                             If NItem > 0 Then ItemBlob = DatabaseRoutX.RsGet_ByteArrayLongBinary(rs, "ItemBlob")
-                        Catch
+                        Catch ex
+                            NItem = 0
+                            Call ExceptionRout.ExceptionMessage(ex)
                         End Try
                     End If
                 End With
