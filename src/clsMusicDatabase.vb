@@ -427,6 +427,7 @@ Partial Friend Class clsMusicDatabase
         SuccessFlag = IsOpenFlag
         If (Not SuccessFlag) Then Exit Sub
         Dim FailureFlag As Boolean
+        Dim rs As DAO.Recordset = Nothing
         Try
             ' When bit 1 is set and the caller supplies a positive id, that id is kept and only
             ' raises LastUniqueId. Otherwise the next id after LastUniqueId is assigned.
@@ -441,7 +442,7 @@ Partial Friend Class clsMusicDatabase
                 End If
                 MusicRec.UniqueId = LastUniqueId
             End If
-            Dim rs As DAO.Recordset = DatabaseRout2X.RecordsetOpenTable(dbs, TABLE_MUSIC, FailureFlag, 0)
+            rs = DatabaseRout2X.RecordsetOpenTable(dbs, TABLE_MUSIC, FailureFlag, 0)
             If (FailureFlag) Then
                 SuccessFlag = False
                 Exit Sub
@@ -450,6 +451,8 @@ Partial Friend Class clsMusicDatabase
             DatabaseRout2X.RecordsetClose(rs)
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
+            SuccessFlag = False
+            If (rs IsNot Nothing) Then DatabaseRout2X.RecordsetClose(rs)
         End Try
     End Sub
 
@@ -602,15 +605,19 @@ done:
             ' entries, indices 0 to 10.
             Dim filterButtons(10) As MusicDatabaseRoutX.MusicFilterRecordNew
             FilterButtonGetAll(filterButtons)
+            Dim TempPathname As String = IO.Path.GetTempFileName()
+            FileCopy(EditDatabasePathname, TempPathname)
             MeDatabaseClose()
             ' The current file is renamed aside as a backup before the new file takes its name.
             CsdsX.RenameDbOrDatAsDotBu(DatabasePathname, 1)
-            FileCopy(EditDatabasePathname, DatabasePathname)
+            FileCopy(TempPathname, DatabasePathname)
+            IO.File.Delete(TempPathname)
             ' Reopening rebuilds the index array from the replacement file.
             MeDatabaseOpen()
             FilterButtonPutAll(filterButtons)
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
+            If (Not IsOpenFlag) Then MeDatabaseOpen()
         End Try
     End Sub
 
