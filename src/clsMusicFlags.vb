@@ -397,6 +397,7 @@ Friend Class clsMusicFlags
                 Next Ind
             End If
 
+            EditForm.Dispose()
             EditForm = Nothing
 
             If ReturnValue = MsgBoxResult.Ok Then
@@ -542,6 +543,8 @@ Friend Class clsMusicFlags
             ' Deleting the last slot only lowers the count.
             If FlagIndex < NMusicFlag Then
                 MusicFlag(FlagIndex) = MusicFlag(NMusicFlag)
+                MusicFlag(NMusicFlag) = Nothing
+                MusicFlag(NMusicFlag).Initialize()
             End If
             NMusicFlag = NMusicFlag - 1
             ' The whole table is written at once. DatabaseUpdateByBitIndex, by contrast, changes
