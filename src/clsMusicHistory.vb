@@ -32,6 +32,7 @@ Friend Class clsMusicHistory
             HistoryArray = Csds2X.MusicDatabase.ListDataRead(EnumMusicListType.MusicHistory, "", NHistory)
             IOActiveFlag = False
         Catch ex As Exception
+            IOActiveFlag = False
             ExceptionMessage(ex, "")
         End Try
     End Sub
@@ -45,6 +46,7 @@ Friend Class clsMusicHistory
             Csds2X.MusicDatabase.ListDataWrite(EnumMusicListType.MusicHistory, "", NHistory, HistoryArray)
             IOActiveFlag = False
         Catch ex As Exception
+            IOActiveFlag = False
             ExceptionMessage(ex, "")
         End Try
     End Sub
