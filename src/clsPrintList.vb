@@ -447,17 +447,16 @@ Friend Class clsPrintList
             If FirstRecIndex >= .FirstRecIndex And LastRecIndex <= .LastRecIndex Then
               'Simple case of index exists wholly with current range, split it into two
               ModifiedFlag = True
-              ' The tail piece is appended only into a slot that already exists; this method does
-              ' not grow the array.
-              If NPrintList < MaxNPrintList Then
-                NPrintList = NPrintList + 1
-                With PrintList(NPrintList)
-                  .DatabaseName = PrintList(I).DatabaseName
-                  .FirstRecIndex = LastRecIndex + 1
-                  .LastRecIndex = PrintList(I).LastRecIndex
-                End With
-              End If
-              .LastRecIndex = FirstRecIndex - 1
+              ' The tail piece is appended through MeIncrementNPrintList, which grows the array
+              ' when needed. The head is then written through PrintList(I), since the With block
+              ' may still refer to the array that existed before any growth.
+              Call MeIncrementNPrintList()
+              With PrintList(NPrintList)
+                .DatabaseName = PrintList(I).DatabaseName
+                .FirstRecIndex = LastRecIndex + 1
+                .LastRecIndex = PrintList(I).LastRecIndex
+              End With
+              PrintList(I).LastRecIndex = FirstRecIndex - 1
             ElseIf FirstRecIndex < .FirstRecIndex And LastRecIndex > .LastRecIndex Then
               'Whole range is deleted, set range to invalid value
               ModifiedFlag = True
@@ -962,6 +961,7 @@ Friend Class clsPrintList
           End If
         End If
       End While
+      If ValidatedAlreadyUpdatedList Then Call AfterMultipleChanges()
 
     Catch ex As Exception
       ExceptionRout.ExceptionMessage(ex, "")
@@ -1378,6 +1378,7 @@ Friend Class clsPrintList
           End If
         End If
       End While
+      If ValidatedAlreadyUpdatedList Then Call AfterMultipleChanges()
 
     Catch ex As Exception
       ExceptionRout.ExceptionMessage(ex, "")
