@@ -77,9 +77,10 @@ Friend Class clsSeqDatabaseList
          If LocalSeqNDatabase > 1 Then
             MeSort()
          End If
-         MousePopOld()
       Catch ex As Exception
          ExceptionMessage(ex, "")
+      Finally
+         MousePopOld()
       End Try
       ' This runs after the Try, so the guard is cleared even when an exception was caught.
       RefreshIpFlag = False
