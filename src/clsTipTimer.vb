@@ -136,6 +136,11 @@ Friend Class clsTipTimer
             If TempInt <= 0 Then
                 LocalIsActiveFlag = True
                 StatusChange()
+                If TipTimerSeconds > 0 Then
+                    If DanceViewLoadedFlag Then FormDanceView.TimerBlinkOff()
+                    If MusicPlayerLoadedFlag Then FormMusicPlayer.TimerBlinkOff()
+                    If SeqViewLoadedFlag Then FormSeqView.TimerBlinkOff()
+                End If
             End If
         Catch ex As Exception
             Call ExceptionMessage(ex, "")
@@ -426,7 +431,7 @@ Friend Class clsTipTimer
                 .PlayFileFlag = True
                 .UniqueId = UniqueId
             End With
-            UpdateActive()
+            If TimerType = TipTimerActiveType Then UpdateActive()
         Catch ex As Exception
             Call ExceptionMessage(ex, "")
         End Try
