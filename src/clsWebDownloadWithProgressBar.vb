@@ -187,7 +187,7 @@ Cleanup:
             Else
                 With MeInProgress
                     .GaugeValue = Pct
-                    .CounterValue = CInt(BytesReceived)
+                    .CounterValue = CInt(Math.Min(BytesReceived, Integer.MaxValue))
                 End With
             End If
 
