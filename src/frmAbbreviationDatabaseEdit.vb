@@ -287,6 +287,9 @@ Public Class frmAbbreviationDatabaseEdit
                             SaveVar(Wcnt) = WVar(Wcnt) ' save contents of Seek values (WVar) for later compare
                         End If
                     Next Wcnt
+                    If NumOnesFst = -1 Then
+                        NumOnesFst = OeMaxVar
+                    End If
                     '
                     ParseTextString(ParsTemp1Str, Parse_IpString, Ccolx, ChartVar, 0)
                     ErrFlag = False
@@ -573,6 +576,7 @@ Public Class frmAbbreviationDatabaseEdit
             Call FileRoutX.FileCopyX(Abbrev1DbPathname, Temp1Pathname, LastFlag, FileIo_ErrorLevel.WARNING)
             If LastFlag = False Then
                 Call Csds2X.AbbreviationDatabase.DatabaseOpen(CS.OpenFlagEnum.NORMAL)
+                ipform.EndForm()
                 Exit Sub
             End If
 
@@ -582,7 +586,10 @@ Public Class frmAbbreviationDatabaseEdit
 
             Dim OpenErrorFlag As Boolean
             Call OpenFile(Temp1Pathname, MASTERX.MasterEditFile, 1, AbbrevRecLen, OpenErrorFlag, FileRoutX.OpenFileWarningLevelEnum.MESSAGE)
-            If OpenErrorFlag Then Exit Sub
+            If OpenErrorFlag Then
+                ipform.EndForm()
+                Exit Sub
+            End If
 
             ' MasterInit must run after the edit file is open and before LoadData, which walks the
             ' chain.
