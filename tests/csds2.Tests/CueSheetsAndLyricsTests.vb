@@ -66,6 +66,13 @@ Public Class CueSheetsAndLyricsTests
         Assert.Equal(0, Db.NRec)
     End Sub
 
+    <Fact> Public Sub TheNamedEntitiesOfACueSheetAreShownAsTheirCharacters()
+        Dim R As DatabaseCsdsX.CueSheetRecord = NewCueSheet()
+        R.Title = "Don&rsquo;t Stop &ndash; &euro;5"
+        Dim Text As String = CueSheetsX.CueSheetTextFromRec(R, CueSheetsX.CUESHEET_TYPE_TEXT, 0, 0)
+        Assert.Contains("Don" & ChrW(8217) & "t Stop " & ChrW(8211) & " " & ChrW(8364) & "5", Text)
+    End Sub
+
     <Fact> Public Sub CueSheetLookupsAndTheirMisses()
         Dim Db As clsCueSheetDatabase = Csds2X.CueSheetDatabase
         Dim R As DatabaseCsdsX.CueSheetRecord = NewCueSheet()

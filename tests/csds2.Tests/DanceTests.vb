@@ -171,6 +171,34 @@ Public Class DanceTests
         Assert.Equal(1, Used)
     End Sub
 
+    ' Job: a sequence already in the frame is added again (Last), and the question is answered with
+    ' "Yes, and remove duplicate(s)"; the frame then holds it once.
+    <Fact> Public Sub ASequenceAddedAgainWithItsDuplicateRemovedStaysInTheFrame()
+        Dim Rec As New DanceInfoRout.DanceInfoRecord
+        DanceInfoRout.DanceInfoRecInit(Rec)
+        Dim Ok As Boolean
+        DanceInfoRout.DanceInfoRecWrite("CLUB", Rec, Ok)
+        Dim NAdded As Integer
+        DanceFileRoutX.DanceSequenceAdd("CLUB", 0, 4, False, 1, New String() {"", "PLUS"}, New Integer() {0, 1}, NAdded)
+        Assert.Equal(1, NAdded)
+        ' The duplicate question gets its second button; any other window is closed.
+        Dim Asked As Boolean
+        Dim Answer As New Windows.Forms.Timer With {.Interval = 150}
+        AddHandler Answer.Tick, Sub()
+                                    For Each F As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+                                        Dim Remove As Windows.Forms.Button = F.Controls.OfType(Of Windows.Forms.Button).FirstOrDefault(Function(B) B.Text = "Yes, and remove duplicate(s)")
+                                        If Remove IsNot Nothing Then Asked = True : Remove.PerformClick() Else F.Close()
+                                    Next
+                                End Sub
+        Answer.Start()
+        DanceFileRoutX.DanceSequenceAdd("CLUB", 0, 4, False, 1, New String() {"", "PLUS"}, New Integer() {0, 1}, NAdded)
+        Answer.Stop()
+        Assert.True(Asked)
+        Assert.Equal(1, NAdded)
+        DanceInfoRout.DanceInfoRecRead("CLUB", Rec, Ok)
+        Assert.Equal("PLUS" & vbCrLf & "   1", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, DanceInfoRout.DanceFrmRead("CLUB"), 0))
+    End Sub
+
     ' Job: a date is added with its group and location, and a used sequence is recorded on it.
     <Fact> Public Sub ADateKeepsItsGroupLocationAndSequences()
         Dim SaveMdbFolder As String = CSDS1.MdbFolder
@@ -235,6 +263,12 @@ Public Class DanceTests
             Assert.Equal("PLUS" & vbCrLf & "   1-3", Back.Frame(0).SeqList)
             Manager.TemplateDeleteByTemplateId(Id)
             Assert.Equal(-1, Manager.TemplateNameToTemplateId("Saturday"))
+            ' Its twenty frame rows go with it.
+            Dim Failed As Boolean
+            Dim Dbs As DAO.Database = DatabaseRout2X.MdbDatabaseOpen(IO.Path.Combine(Folder, "Dance.mdb"), Failed)
+            Assert.False(Failed)
+            Assert.Equal(0, DatabaseRout2X.DbTableRecordCount(Dbs, "FrameTable", "TemplateId", " WHERE TemplateId = " & Id))
+            DatabaseRout2X.MdbDatabaseClose(Dbs)
         Finally
             Manager.MyDispose()
             CSDS1.MdbFolder = SaveMdbFolder

@@ -312,6 +312,36 @@ Public Class MusicJobsTests
         Assert.Equal("HD", Again.BitIndexToAbbreviation(Bit))
     End Sub
 
+    <Fact> Public Sub AGenreFlagDeletedAndANewOneAddedLeaveTheOtherFlagsTheirBits()
+        Dim Before = Enumerable.Range(0, Csds2X.MusicFlags.MaxNFlag).Where(Function(B) Csds2X.MusicFlags.BitIndexToProseName(B).Length > 0) _
+                     .ToDictionary(Function(B) B, Function(B) Csds2X.MusicFlags.BitIndexToProseName(B))
+        Dim Modified As Boolean, [Step] As Integer
+        Answering(Sub() MusicX.MusicGenreFlagsEdit(Modified),            ' Music > Genre flags: delete Line, add Contra
+                  Function(F)
+                      If TypeOf F Is frmMusicFlagItemEdit Then
+                          CType(F, frmMusicFlagItemEdit).txtName.Text = "Contra"
+                          CType(F, frmMusicFlagItemEdit).txtAbbreviation.Text = "CO"
+                          [Step] = 3
+                          Return Press(F, "OK")
+                      End If
+                      If TypeOf F Is frmMyMsgBox2 Then Return Press(F, "Delete Genre Flag")
+                      Dim L As frmMusicFlags = TryCast(F, frmMusicFlags)
+                      If L Is Nothing Then Return False
+                      Dim LineAt As Integer = L.lstFlags.Items.Cast(Of String).ToList.FindIndex(Function(X) X.StartsWith("Line  ("))
+                      If [Step] = 0 Then L.lstFlags.SelectedIndex = LineAt : [Step] = 1 : Press(L, "Delete") : Return False
+                      If [Step] = 1 AndAlso LineAt < 0 Then [Step] = 2 : Press(L, "Add...") : Return False
+                      Return [Step] = 3 AndAlso Press(L, "Close")
+                  End Function)
+        Assert.True(Modified)
+        Dim Again As New clsMusicFlags                                 ' as the next start reads them
+        Again.DatabaseInit()
+        For Each Flag In Before.Where(Function(X) X.Value <> "Line")
+            Assert.Equal(Flag.Value, Csds2X.MusicFlags.BitIndexToProseName(Flag.Key))
+            Assert.Equal(Flag.Value, Again.BitIndexToProseName(Flag.Key))
+        Next
+        Assert.Contains("Contra", Enumerable.Range(0, Again.MaxNFlag).Select(Function(B) Again.BitIndexToProseName(B)))
+    End Sub
+
     <Fact> Public Sub APrivateLabelAddedIsKnownAndListedInTheLabelsWindowAfterTheNextStart()
         Dim Clicked As Boolean
         Answering(Sub() Csds2X.MusicLabels.PrivateEdit(),               ' Music > Private labels

@@ -229,6 +229,76 @@ Public Class SequenceTests
                      SeqRecordRoutX.SeqRecordToSeqText(SeqIoRoutX.SeqDbDataRecGet("QTEST", 1, 1, Ier)))
     End Sub
 
+    ' Edits in the text editor are saved (answer Yes) before it goes to a sequence picked from the history list.
+    <Fact> Public Sub ASequenceEditedInTheTextEditorIsSavedBeforeTheHistoryListGoesToAnother()
+        CSDS1.MdbFolder = Folder
+        CSDS1.AbbrevFolder = Folder
+        Dim KeepCapFlag As Boolean = CSDS1.ConsistentCapitalizationFlag
+        Dim KeepFormatFlag As Boolean = CSDS1.ConsistentFormatFlag
+        CSDS1.ConsistentCapitalizationFlag = False
+        CSDS1.ConsistentFormatFlag = True
+        Dim Asked As New List(Of String)
+        Try
+            RunJob(Sub(Keep)
+                       Csds2X.ListDatabase = New clsListDatabase
+                       Csds2X.ListDatabase.DatabaseOpen(0)
+                       If Csds2X.AbbreviationDatabase Is Nothing Then Csds2X.AbbreviationDatabase = New clsAbbreviationDatabase
+                       Csds2X.SeqHistory = New clsHistory
+                       MakeDatabase("Heads square thru 4")
+                       Dim SeqIndex As Integer, ErrorFlag As Boolean, Ier As SeqIoRoutX.EnumSeqIoError
+                       SEQEDITX.SeqEditCreateNewSequence("QTEST", SeqIndex, ErrorFlag)
+                       Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet("QTEST", SeqIndex, 1, Ier)
+                       SeqRecordRoutX.SeqRecordInsertText(R, "Sides pass the ocean")
+                       SeqIoRoutX.SeqDbDataRecPut("QTEST", SeqIndex, R)
+                       Csds2X.SeqHistory.Add("QTEST@2", "", "")
+                       Dim Frm As New frmSeqEditText With {.SeqDbName = "QTEST", .SeqIndex = 1, .OptionMask = 7}
+                       Keep(Frm)
+                       Dim Stage As Integer = 0
+                       Dim Act As New Timer With {.Interval = 300}
+                       AddHandler Act.Tick,
+                           Sub()
+                               For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If F Is Frm OrElse Not F.Visible Then Continue For
+                                   If F.Text = "Sequence History" Then ' the history list: QTEST-2
+                                       Dim L As ListBox = F.Controls.OfType(Of ListBox).Single()
+                                       L.SelectedIndex = L.Items.IndexOf("QTEST-2")
+                                       Dim OK As Button = F.Controls.OfType(Of Button).First(Function(B) B.Text = "&OK")
+                                       F.BeginInvoke(New MethodInvoker(AddressOf OK.PerformClick))
+                                   ElseIf TypeOf F Is frmMyMsgBox2 AndAlso CType(F, frmMyMsgBox2).lblMessage.Text.EndsWith("Do you want to save the changes?") Then
+                                       Dim M As frmMyMsgBox2 = CType(F, frmMyMsgBox2)
+                                       Asked.Add(M.lblMessage.Text)
+                                       Dim Yes As Button = New Button() {M.cmdButton1, M.cmdButton2, M.cmdButton3}.First(Function(B) B.Text.Replace("&", "") = "Yes")
+                                       F.BeginInvoke(New MethodInvoker(AddressOf Yes.PerformClick))
+                                   Else
+                                       F.Close()
+                                   End If
+                               Next
+                               If Not Frm.Visible Then Exit Sub
+                               Stage += 1
+                               If Stage = 1 Then
+                                   Frm.RichTextBox1.Text = "Heads square thru 4" & vbCrLf & "Swing thru"
+                                   Frm.BeginInvoke(New MethodInvoker(AddressOf Frm.mnuSeqHistoryList.PerformClick))
+                               ElseIf Frm.Text.StartsWith("QTEST-2") OrElse Stage > 40 Then
+                                   Frm.Close()
+                               End If
+                           End Sub
+                       Act.Start()
+                       Frm.ShowDialog()
+                       Act.Stop()
+                       Act.Dispose()
+                       Frm.Dispose()
+                       Csds2X.ListDatabase.DatabaseClose()
+                   End Sub, GetType(Form))
+        Finally
+            CSDS1.ConsistentCapitalizationFlag = KeepCapFlag
+            CSDS1.ConsistentFormatFlag = KeepFormatFlag
+        End Try
+        Assert.Equal(New String() {"Sequence QTEST-1 modified." & vbCrLf & vbCrLf & "Do you want to save the changes?"}, Asked.ToArray)
+        Dim Ier2 As SeqIoRoutX.EnumSeqIoError
+        Assert.Equal("Heads square thru 4" & vbCrLf & "Swing thru",
+                     SeqRecordRoutX.SeqRecordToSeqText(SeqIoRoutX.SeqDbDataRecGet("QTEST", 1, 1, Ier2)))
+    End Sub
+
     <Fact> Public Sub AnSdSequencePastedIsAddedWithItsHardAndTimeLinesInParentheses()
         CSDS1.MdbFolder = Folder
         CSDS1.AbbrevFolder = Folder
@@ -318,7 +388,7 @@ Public Class SequenceTests
 
     <Fact> Public Sub SequencesAreImportedFromATextFile()
         Dim Source As String = IO.Path.Combine(Folder, "import.txt")
-        IO.File.WriteAllText(Source, "Heads lead right" & vbCrLf & "Veer left" & vbCrLf & vbCrLf & "Sides roll away" & vbCrLf)
+        IO.File.WriteAllText(Source, "#HARD#" & vbCrLf & "Heads lead right" & vbCrLf & "Veer left" & vbCrLf & vbCrLf & "Sides roll away" & vbCrLf)
         CSDS1.MdbFolder = Folder
         RunJob(Sub(Keep)
                    Csds2X.ListDatabase = New clsListDatabase
@@ -345,6 +415,9 @@ Public Class SequenceTests
         Dim Ier As SeqIoRoutX.EnumSeqIoError
         Assert.Equal("Heads lead right" & vbCrLf & "Veer left", SeqRecordRoutX.SeqRecordToSeqText(SeqIoRoutX.SeqDbDataRecGet("QTEST", 2, 1, Ier)))
         Assert.Equal("Sides roll away", SeqRecordRoutX.SeqRecordToSeqText(SeqIoRoutX.SeqDbDataRecGet("QTEST", 3, 1, Ier)))
+        ' #HARD# marks the sequence after it; the next one takes the default, medium.
+        Assert.Equal(DatabaseCsdsX.SEQ_DL_HARD, CShort(SeqIoRoutX.SeqDbDataRecGet("QTEST", 2, 1, Ier).Difficulty))
+        Assert.Equal(DatabaseCsdsX.SEQ_DL_MEDIUM, CShort(SeqIoRoutX.SeqDbDataRecGet("QTEST", 3, 1, Ier).Difficulty))
     End Sub
 
     <Fact> Public Sub ADatabaseNameTypedInLowerCaseFindsItsFile()

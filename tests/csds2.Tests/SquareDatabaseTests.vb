@@ -292,8 +292,23 @@ Public Class SquareDatabaseTests
     End Sub
 
     <Fact> Public Sub AShortSequenceJoinsTheGetinsAndGetoutsOfAPerm()
+        Dim Text As String = AutoGenText("Heads square thru 4")
+        Assert.True(Text.IndexOf("Heads square thru 4") > 0 AndAlso Text.IndexOf("Right and left grand") > Text.IndexOf("Heads square thru 4"), Text)
+    End Sub
+
+    <Fact> Public Sub AShortSequenceBreaksALongRunWithoutSpaces()
+        Const LongRun As String = "Heads-square-thru-4,swing-thru,boys-run,bend-the-line,pass-the-ocean"
+        Dim Text As String = AutoGenText(LongRun)
+        ' The run is cut at 57 characters and goes on in the next line.
+        Assert.Contains(LongRun.Substring(0, 57) & Environment.NewLine, Text)
+        Assert.Contains("   " & LongRun.Substring(57) & Environment.NewLine, Text)
+        Assert.True(Text.IndexOf("Right and left grand") > Text.IndexOf(LongRun.Substring(57)), Text)
+    End Sub
+
+    ' Runs Auto generate on a getin and a getout record marked for quick use; returns GENBIG.TXT.
+    Private Function AutoGenText(ByVal GetinText As String) As String
         Dim Closed = RunJob(Sub()
-                                MakeSqdb("GETIN", "Heads square thru 4")
+                                MakeSqdb("GETIN", GetinText)
                                 MakeSqdb("GETOUT", "Right and left grand")
                                 ' Only records marked for quick use (the proofread bit) are used.
                                 SqdbRewrite("GETIN", 1, 134545743, DatabaseCsdsX.SQDB_PROOFREAD_BIT)
@@ -306,9 +321,8 @@ Public Class SquareDatabaseTests
                                 Return True
                             End Function)
         Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
-        Dim Text As String = IO.File.ReadAllText(IO.Path.Combine(Folder, "GENBIG.TXT"))
-        Assert.True(Text.IndexOf("Heads square thru 4") > 0 AndAlso Text.IndexOf("Right and left grand") > Text.IndexOf("Heads square thru 4"), Text)
-    End Sub
+        Return IO.File.ReadAllText(IO.Path.Combine(Folder, "GENBIG.TXT"))
+    End Function
 
     ' Types the next of Texts into an input box (a plain form titled Getin/Getout Database) and presses OK.
     Private Shared Function AnswerInputBox(ByVal F As Form, ByVal Texts As Queue(Of String)) As Boolean
