@@ -100,9 +100,10 @@ Public Class SequenceGraphicsTests
     ' Shows Frm modally and runs Act once it is visible, then closes it.
     Private Shared Sub ShowAndDo(ByVal Frm As Form, ByVal Act As Action)
         Dim T As New Timer With {.Interval = 300}
-        Dim Done As Boolean = False
+        Dim Done As Boolean = False, Shown As Boolean = False
+        AddHandler Frm.Shown, Sub() Shown = True
         AddHandler T.Tick, Sub()
-                               If Not Frm.Visible OrElse Done Then Exit Sub
+                               If Not Shown OrElse Not Frm.Visible OrElse Done Then Exit Sub
                                Done = True
                                Act()
                                If Frm.Visible Then Frm.Close()
@@ -156,9 +157,12 @@ Public Class SequenceGraphicsTests
         RunJob(Sub(Keep)
                    MakeData()
                    Dim T As New Timer With {.Interval = 300}
+                   Dim Waited As Boolean = False
                    AddHandler T.Tick, Sub()
                                           Dim Sel As frmSeqSelectDb = Application.OpenForms.OfType(Of frmSeqSelectDb).FirstOrDefault
                                           If Sel Is Nothing OrElse Not Sel.Visible Then Exit Sub
+                                          ' One tick more, for its Shown work to be done.
+                                          If Not Waited Then Waited = True : Exit Sub
                                           T.Stop()
                                           Shown = Sel.lblSeqId.Text
                                           Sel.cmdOK.PerformClick()

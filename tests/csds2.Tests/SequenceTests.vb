@@ -197,11 +197,12 @@ Public Class SequenceTests
                        MakeDatabase("Heads square thru 4" & vbCrLf & "Swing thru")
                        Dim Frm As New frmSeqEditText With {.SeqDbName = "QTEST", .SeqIndex = 1, .OptionMask = 7}
                        Keep(Frm)
-                       Dim Stage As Integer = 0
+                       Dim Stage As Integer = 0, ShownDone As Boolean = False
+                       AddHandler Frm.Shown, Sub() ShownDone = True
                        Dim Act As New Timer With {.Interval = 300}
                        AddHandler Act.Tick,
                            Sub()
-                               If Not Frm.Visible Then Exit Sub
+                               If Not ShownDone OrElse Not Frm.Visible Then Exit Sub
                                Stage += 1
                                If Stage = 1 Then
                                    Shown = Frm.RichTextBox1.Text
@@ -253,10 +254,12 @@ Public Class SequenceTests
                        Csds2X.SeqHistory.Add("QTEST@2", "", "")
                        Dim Frm As New frmSeqEditText With {.SeqDbName = "QTEST", .SeqIndex = 1, .OptionMask = 7}
                        Keep(Frm)
-                       Dim Stage As Integer = 0
+                       Dim Stage As Integer = 0, ShownDone As Boolean = False
+                       AddHandler Frm.Shown, Sub() ShownDone = True
                        Dim Act As New Timer With {.Interval = 300}
                        AddHandler Act.Tick,
                            Sub()
+                               If Not ShownDone Then Exit Sub
                                For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
                                    If F Is Frm OrElse Not F.Visible Then Continue For
                                    If F.Text = "Sequence History" Then ' the history list: QTEST-2

@@ -511,7 +511,8 @@ Public Class WebJobsTests
         Do While (Not IO.File.Exists(Log) OrElse IO.File.ReadAllLines(Log).Length < 2) AndAlso Now < Until
             Threading.Thread.Sleep(100)
         Loop
-        Assert.Equal({"how-to-upgrade.html", "revision-history.html"}, IO.File.ReadAllLines(Log))
+        ' Both pages are opened, each by a process of its own; which is first to write is not fixed.
+        Assert.Equal({"how-to-upgrade.html", "revision-history.html"}, IO.File.ReadAllLines(Log).OrderBy(Function(L) L))
         Dim Failed As Boolean
         Assert.Equal("Upgrade steps", WebMiscRout.GetUrlContentsText(WebMiscRout.WebUrlMap("https://www.csds2.example/how-to-upgrade.html"), Failed, 8))
         Assert.Empty(Messages)
