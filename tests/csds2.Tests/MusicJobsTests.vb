@@ -162,7 +162,9 @@ Public Class MusicJobsTests
                       Dim S As frmMusicDbSelectItem = TryCast(F, frmMusicDbSelectItem)
                       If S Is Nothing OrElse S.GridView1.RowCount = 0 Then Return False
                       XtraGridRout1X.XtraGridSelectByArrayUniqueId(S.GridControl1, {0, Id, Id2}, 1, 1, -1)
-                      Return Press(S, "OK")
+                      ' A press while the window still loads its rows is ignored: it is pressed on each tick until it closes.
+                      Press(S, "OK")
+                      Return False
                   End Function)
         Assert.Equal({"Birthday Song", "Jobs Song"}, W.lvItems.Items.Cast(Of ListViewItem).Select(Function(X) X.Text).OrderBy(Function(X) X).ToArray)
         Assert.Equal(" 2 items", W.lblCount.Text)
