@@ -127,7 +127,6 @@ Module GetPathX
 	''' instead of prefixing "Select ". OptionMask &amp;H2 keeps an existing file at the chosen path.
 	''' </summary>
 	Public Sub GetOutputPathname(ByVal ProseName As String, ByRef Pathname As String, ByVal Template As String, ByVal TemplateIndex As Integer, ByRef SelectedFlag As Boolean, ByVal OptionMask As Short)
-		Dim M As String
 		Dim TempPathname As String
 
 		Try
@@ -173,19 +172,7 @@ Module GetPathX
 				' Unless &H2 is set, an existing file at the chosen path is deleted here, before the
 				' caller writes anything. If it cannot be deleted, SelectedFlag is reset so the caller
 				' does not go on to use that path.
-				If SelectedFlag AndAlso (OptionMask And &H2US) = 0US AndAlso NorleniaMisc.ExistFile(Pathname) Then
-					Try
-						System.IO.File.Delete(Pathname)
-					Catch ex As System.Exception
-						If FileRoutX.FileIsReadonly(Pathname) Then
-							M = "File is read-only" & ControlChars.NewLine & ControlChars.NewLine & Pathname
-						Else
-							M = ex.Message & ControlChars.NewLine & ControlChars.NewLine & Pathname
-						End If
-						MsgBox(M, MsgBoxStyle.Critical, "File Delete Error")
-						SelectedFlag = False
-					End Try
-				End If
+				If (OptionMask And &H2US) = 0US Then MeDeleteChosenFile(Pathname, SelectedFlag)
 			End Using
 
 			' Lets pending paint messages run after the dialog closes, before the caller
@@ -359,6 +346,27 @@ Module GetPathX
 	End Sub
 
 	''' <summary>
+	''' Deletes an existing file at a chosen output path. If it cannot be deleted, SelectedFlag is
+	''' reset so the caller does not go on to use that path.
+	''' </summary>
+	Private Sub MeDeleteChosenFile(ByVal Pathname As String, ByRef SelectedFlag As Boolean)
+		Dim M As String
+		If SelectedFlag AndAlso NorleniaMisc.ExistFile(Pathname) Then
+			Try
+				System.IO.File.Delete(Pathname)
+			Catch ex As System.Exception
+				If FileRoutX.FileIsReadonly(Pathname) Then
+					M = "File is read-only" & ControlChars.NewLine & ControlChars.NewLine & Pathname
+				Else
+					M = ex.Message & ControlChars.NewLine & ControlChars.NewLine & Pathname
+				End If
+				MsgBox(M, MsgBoxStyle.Critical, "File Delete Error")
+				SelectedFlag = False
+			End Try
+		End If
+	End Sub
+
+	''' <summary>
 	''' Reopens the dialog until the extension is accepted or the user cancels. Each retry starts
 	''' from the path rejected last time. ".jpeg" is accepted, ".tif" is not.
 	''' </summary>
@@ -390,14 +398,7 @@ Module GetPathX
 						KeepGoing = True
 				End Select
 			Loop
-			If SelectedFlag AndAlso NorleniaMisc.ExistFile(OutputPathname) Then
-				Try
-					System.IO.File.Delete(OutputPathname)
-				Catch ex As System.Exception
-					MsgBox(ex.Message & ControlChars.NewLine & ControlChars.NewLine & OutputPathname, MsgBoxStyle.Critical, "File Delete Error")
-					SelectedFlag = False
-				End Try
-			End If
+			MeDeleteChosenFile(OutputPathname, SelectedFlag)
 		Catch ex As System.Exception
 			ExceptionRout.ExceptionMessage(ex, "")
 		End Try
