@@ -503,7 +503,8 @@ Public Class MainJobsTests
     ' L5: List | Change levels of calls: a call picked gets the level chosen, kept in the list
     ' database; the calls are offered again until Cancel.
     <Fact> Public Sub ACallGetsTheLevelChosen()
-        Dim NOffered As Integer
+        ' Counted by window: a close asked for while a window still loads is not taken, and it is met again.
+        Dim Offered As New HashSet(Of Form)
         RunJob(Sub(Main)
                    AddCalls()
                    Main.mnuLevelsChange.PerformClick()
@@ -512,8 +513,8 @@ Public Class MainJobsTests
                 If TypeOf F Is frmCollectionSelectItem Then
                     Dim C As frmCollectionSelectItem = CType(F, frmCollectionSelectItem)
                     If C.GridView1.RowCount = 0 OrElse C.SelectedFlag Then Return True
-                    NOffered += 1
-                    If NOffered > 1 Then Return False ' closed: Cancel
+                    Offered.Add(C)
+                    If Offered.Count > 1 Then Return False ' closed: Cancel
                     XtraGridRout1X.XtraGridSelectByFieldAndValue(C.GridControl1, "Text", "PL    Swing Thru", 1)
                     Return Later(F, Sub() C.cmdOK.PerformClick())
                 ElseIf TypeOf F Is frmLevelSelect Then
@@ -524,7 +525,7 @@ Public Class MainJobsTests
                 End If
                 Return False
             End Function)
-        Assert.Equal(2, NOffered)
+        Assert.Equal(2, Offered.Count)
         Csds2X.ListDatabase.DatabaseClose()
         Csds2X.ListDatabase.DatabaseOpen(0)
         Assert.Equal(LEVROUTX.LevelIndexFromLevelStr("A1"), Csds2X.ListDatabase.HandleToLevelIndex(20001))
@@ -533,7 +534,7 @@ Public Class MainJobsTests
 
     ' L6: List | View level: the calls of the level chosen; the level is asked again until Cancel.
     <Fact> Public Sub AViewedLevelShowsItsCallsOnly()
-        Dim Shown As String = Nothing, NAsked As Integer
+        Dim Shown As String = Nothing, Asked As New HashSet(Of Form)
         RunJob(Sub(Main)
                    AddCalls()
                    Main.mnuListLevelView.PerformClick()
@@ -541,15 +542,15 @@ Public Class MainJobsTests
             Function(F)
                 Dim L As frmLevelSelect = TryCast(F, frmLevelSelect)
                 If L IsNot Nothing Then
-                    NAsked += 1
-                    If NAsked > 1 Then Return False ' closed: Cancel
+                    Asked.Add(L)
+                    If Asked.Count > 1 Then Return False ' closed: Cancel
                     L.comboLevel.SelectedIndex = L.comboLevel.Items.Cast(Of Object).ToList.FindIndex(Function(I) I.ToString = "PL")
                     Return Later(F, Sub() L.cmdOK.PerformClick())
                 End If
                 If TypeOf F Is frmMyMsgBox Then Shown = Viewed(F)
                 Return False
             End Function)
-        Assert.Equal(2, NAsked)
+        Assert.Equal(2, Asked.Count)
         Assert.Contains("Swing Thru", Shown)
         Assert.DoesNotContain("Circulate", Shown)
     End Sub
