@@ -53,7 +53,6 @@ Module GENBIGX
     ' Looping
     Dim I4 As Integer                              ' Looping
     Dim ii As Integer
-    Dim NChar As Integer
     Dim WasError As Boolean
     Dim IncludeFlag As Boolean
 
@@ -587,36 +586,7 @@ Module GENBIGX
                     Next
 
                     OutputWork = QarWork.ToString()
-                    ' Wraps at 57 characters, breaking at the last space at or before column 57.
-                    ' The space is dropped, and the remainder gets three leading spaces and is
-                    ' printed after a 20-column indent. For example, 70 characters with a space at
-                    ' 50 print characters 1 to 49, then "   " plus characters 51 to 70.
-                    Do Until OutputWork.Length = 0
-
-                      If OutputWork.Length <= 57 Then
-                        ' This remaining line is short enough that we can display it
-                        ' and get out.
-                        TextWriter.WriteLine(OutputWork)
-                        OutputWork = ""
-
-                      Else
-                        ' Break it out on a blank.
-                        NChar = 57
-                        Do Until NChar <= 3 OrElse Mid(OutputWork, NChar, 1) = " "
-                          NChar -= 1
-                        Loop
-                        If NChar <= 3 Then
-                          TextWriter.WriteLine(Mid(OutputWork, 1, 57))
-                          OutputWork = "   " & Mid(OutputWork, 58)
-                        Else
-                          TextWriter.WriteLine(Mid(OutputWork, 1, NChar - 1))
-                          OutputWork = "   " & Mid(OutputWork, NChar + 1)
-                        End If
-                        ' Indentation for next pass
-                        TextWriter.Write(Space(20))
-                      End If
-
-                    Loop
+                    MeWriteWrapped(TextWriter, OutputWork)
 
                   End If
 
@@ -737,32 +707,7 @@ Module GENBIGX
                     Next
 
                     OutputWork = QarWork.ToString()
-                    Do Until OutputWork.Length = 0
-
-                      If OutputWork.Length <= 57 Then
-                        ' This remaining line is short enough that we can display it
-                        ' and get out.
-                        TextWriter.WriteLine(OutputWork)
-                        OutputWork = ""
-
-                      Else
-                        ' Break it out on a blank.
-                        NChar = 57
-                        Do Until NChar <= 3 OrElse Mid(OutputWork, NChar, 1) = " "
-                          NChar -= 1
-                        Loop
-                        If NChar <= 3 Then
-                          TextWriter.WriteLine(Mid(OutputWork, 1, 57))
-                          OutputWork = "   " & Mid(OutputWork, 58)
-                        Else
-                          TextWriter.WriteLine(Mid(OutputWork, 1, NChar - 1))
-                          OutputWork = "   " & Mid(OutputWork, NChar + 1)
-                        End If
-                        ' Indentation for next pass
-                        TextWriter.Write(Space(20))
-                      End If
-
-                    Loop
+                    MeWriteWrapped(TextWriter, OutputWork)
 
                   End If
 
@@ -911,5 +856,39 @@ Module GENBIGX
     Return Rec
 
   End Function
+
+  ' Writes OutputWork wrapped at 57 characters, breaking at the last space at or before column 57.
+  ' The space is dropped, and the remainder gets three leading spaces and is printed after a
+  ' 20-column indent. For example, 70 characters with a space at 50 print characters 1 to 49, then
+  ' "   " plus characters 51 to 70. A run with no space is cut at column 57.
+  Private Sub MeWriteWrapped(ByVal TextWriter As System.IO.TextWriter, ByVal OutputWork As String)
+    Dim NChar As Integer
+    Do Until OutputWork.Length = 0
+
+      If OutputWork.Length <= 57 Then
+        ' This remaining line is short enough that we can display it
+        ' and get out.
+        TextWriter.WriteLine(OutputWork)
+        OutputWork = ""
+
+      Else
+        ' Break it out on a blank.
+        NChar = 57
+        Do Until NChar <= 3 OrElse Mid(OutputWork, NChar, 1) = " "
+          NChar -= 1
+        Loop
+        If NChar <= 3 Then
+          TextWriter.WriteLine(Mid(OutputWork, 1, 57))
+          OutputWork = "   " & Mid(OutputWork, 58)
+        Else
+          TextWriter.WriteLine(Mid(OutputWork, 1, NChar - 1))
+          OutputWork = "   " & Mid(OutputWork, NChar + 1)
+        End If
+        ' Indentation for next pass
+        TextWriter.Write(Space(20))
+      End If
+
+    Loop
+  End Sub
 
 End Module
