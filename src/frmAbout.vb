@@ -76,14 +76,18 @@ Friend Class frmAbout
             Handles MyBase.Paint
         Try
             Dim rect As Rectangle = New Rectangle(EllipseLeft, EllipseTop, EllipseWidth, EllipseHeight)
-            e.Graphics.FillEllipse(New SolidBrush(Color.White), rect)
-            e.Graphics.DrawEllipse(New Pen(Color.Black, 1), rect)
+            Using brushWhite As New SolidBrush(Color.White), penBlack As New Pen(Color.Black, 1),
+                    penRed As New Pen(Color.Red, 4), penLime As New Pen(Color.Lime, 4),
+                    penYellow As New Pen(Color.Yellow, 4), penCyan As New Pen(Color.Cyan, 4)
+                e.Graphics.FillEllipse(brushWhite, rect)
+                e.Graphics.DrawEllipse(penBlack, rect)
 
-            e.Graphics.DrawRectangle(New Pen(Color.Red, 4), 24, 8, 33, 33)
-            e.Graphics.DrawRectangle(New Pen(Color.Lime, 4), 40, 24, 33, 33)
+                e.Graphics.DrawRectangle(penRed, 24, 8, 33, 33)
+                e.Graphics.DrawRectangle(penLime, 40, 24, 33, 33)
 
-            e.Graphics.DrawRectangle(New Pen(Color.Yellow, 4), 448, 8, 33, 33)
-            e.Graphics.DrawRectangle(New Pen(Color.Cyan, 4), 432, 24, 33, 33)
+                e.Graphics.DrawRectangle(penYellow, 448, 8, 33, 33)
+                e.Graphics.DrawRectangle(penCyan, 432, 24, 33, 33)
+            End Using
 
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
