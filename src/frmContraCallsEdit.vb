@@ -120,6 +120,10 @@ Public Class frmContraCallsEdit
                 MsgBox("Execution Text not specified.")
                 Exit Sub
             End If
+            If (ContraNumberOfBeats <= 0) Then
+                MsgBox("Number of Beats not specified.")
+                Exit Sub
+            End If
             ' Only Display Text and Execution Text are converted; the abbreviation and notes keep
             ' any semicolons.
             If (InStr(ContraDisplayText, ";") > 0) Then
