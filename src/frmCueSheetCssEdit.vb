@@ -285,7 +285,7 @@ Friend Class frmCueSheetCssEdit
 						FontStrItalic = "normal"
 					End If
 					'
-					ColorsStr = "font-family: " & .Name & "; " & "font-size: " & .SizeInPoints & "pt; " & "font-weight: " & FontStrBold & "; " & "font-style: " & FontStrItalic & "; " & "color: " & HtmlRoutX.HtmlColorStrFromColor(ForeColor) & "; " & "background-color: " & HtmlRoutX.HtmlColorStrFromColor(BackColor) & "; "
+					ColorsStr = "font-family: " & .Name & "; " & "font-size: " & .SizeInPoints.ToString(System.Globalization.CultureInfo.InvariantCulture) & "pt; " & "font-weight: " & FontStrBold & "; " & "font-style: " & FontStrItalic & "; " & "color: " & HtmlRoutX.HtmlColorStrFromColor(ForeColor) & "; " & "background-color: " & HtmlRoutX.HtmlColorStrFromColor(BackColor) & "; "
 					'
 					If (I = 5) Then
 						If (CheckBoxRoutX.CheckBoxIsChecked(Me.chkCallsInUppercase)) Then
