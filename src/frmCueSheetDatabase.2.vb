@@ -217,8 +217,8 @@ Partial Friend Class frmCueSheetDatabase
                         ' "s" would be left behind as "headss".
                         ReplaceSubstring(TextLine, "Head pairs", "heads", 2)        'fix bug in original text
                         ReplaceSubstring(TextLine, "Head pair", "heads", 2)        'fix bug in original text
-                        ReplaceSubstring(TextLine, "side pair", "sides", 2)        'fix bug in original text
                         ReplaceSubstring(TextLine, "side pairs", "sides", 2)        'fix bug in original text
+                        ReplaceSubstring(TextLine, "side pair", "sides", 2)        'fix bug in original text
                         ReplaceSubstring(TextLine, "Do si do", "dosado", 2)        'fix bug in original text
                         ReplaceSubstring(TextLine, "Do-si-do", "dosado", 2)        'fix bug in original text
 
@@ -325,6 +325,8 @@ Partial Friend Class frmCueSheetDatabase
                                     newStateDef = CopyOfStateDataRecord(FoundDef)
                                 Else
                                     If ExecRec.AbortFlag Then
+                                        EncounteredErrorFlag = True
+                                        ErrorCount += 1
                                         OutStr &= CueSheetId & "  --  " & TalentSuperStr & "  (" & FigureList(Section) & ")" & vbCrLf & "CALL EXECUTION TIMEOUT" & vbCrLf & vbCrLf
                                     Else
                                         ' TryCenter4Flag is a shared setting. It is saved, forced
@@ -659,6 +661,8 @@ Partial Friend Class frmCueSheetDatabase
                 .BeginControl()
             End With
 
+            Try
+
             'Update the selected item from the web but don't show unchanged items.
             CueSheetDatabase.UpdateOneItemFromWeb(CueSheetRec.WebRecordId, False, -1)
 
@@ -668,7 +672,9 @@ Partial Friend Class frmCueSheetDatabase
             'Update the grid
             GridRowUpdate(False, CueSheetRec, False)
 
+            Finally
             InProgressControl1.EndControl()
+            End Try
 
             'User may want to proofread the item
             RefreshPreview(1)
