@@ -519,7 +519,7 @@ Partial Friend Class frmDanceEdit
                             Rating = SeqRec.Rating
                             ' The range check keeps ratings outside 0..5 from indexing
                             ' ExcludeByRating, so those ratings are never excluded.
-                            If (Rating >= 0 And Rating <= 5) AndAlso ExcludeByRating(Rating) Then
+                            If Include AndAlso (Rating >= 0 And Rating <= 5) AndAlso ExcludeByRating(Rating) Then
                                 Include = False
                                 NExcludedRating += 1
                             End If
@@ -976,6 +976,11 @@ Partial Friend Class frmDanceEdit
             ' The dance information is written before the frame records. SuccessFlag is set True
             ' only after both writes complete.
             DanceFileRoutX.DanceSaveDance(DanceEditDanceName, DanceInfoRec, DocPathname, DocTitle, CheckedDateIds, NCheckedDates, SuccessFlag)
+            If Not SuccessFlag Then
+                ShowMost()
+                Exit Try
+            End If
+            SuccessFlag = False
 
             ErrLocation = 180
             DanceInfoRout.DanceFrmWrite(DanceEditDanceName, NFrameRec, FrameRecArray, WriteOk)
