@@ -358,6 +358,7 @@ skip_test:
 Cleanup:
 
         Catch ex As Exception
+            If InProgress IsNot Nothing Then InProgress.EndForm()
             ExceptionMessage(ex, "")
 
         End Try
@@ -662,6 +663,7 @@ Cleanup:
             If Not downloaded_successfully Then
                 ' Cleared before Close so the failed load is not treated as unsaved edits.
                 ModifiedFlag = False
+                InProgress.EndForm()
                 Me.Close()
                 GoTo Cleanup
             End If
