@@ -521,6 +521,7 @@ Partial Friend Class frmDanceEdit
                         txtUsedList.Text = .ContentsStr
                     End If
                 End With
+                frmSeqGrid.Dispose()
                 frmSeqGrid = Nothing
 
                 If modified Then
