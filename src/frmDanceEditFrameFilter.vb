@@ -47,6 +47,7 @@ Friend Class frmDanceEditFrameFilter
         Dim PrintList1 As clsPrintList
 
         Dim TempSeqDb As New clsSeqDatabase
+        Dim TempInProgress As clsInProgress = Nothing
 
         Try
 
@@ -159,7 +160,7 @@ Friend Class frmDanceEditFrameFilter
 
             GroupBoxApplyingNow.Visible = True
 
-            Dim TempInProgress As New clsInProgress
+            TempInProgress = New clsInProgress
             With TempInProgress
 
                 .SetCallingForm(Me)
@@ -199,6 +200,8 @@ Friend Class frmDanceEditFrameFilter
                 ' range is written back.
                 If Status <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then
 
+                    TempInProgress.EndForm()
+                    TempInProgress = Nothing
                     ApplyCleanUp()
                     Exit Try
                 End If
@@ -363,6 +366,8 @@ Friend Class frmDanceEditFrameFilter
                 "")
 
         Catch ex As Exception
+            If TempInProgress IsNot Nothing Then TempInProgress.EndForm()
+            TempInProgress = Nothing
             ExceptionRout.ExceptionMessage(ex, "")
 		End Try
 
