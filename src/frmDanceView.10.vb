@@ -1028,6 +1028,7 @@ Partial Public Class frmDanceView
                     Else
 
                         .Font = FontChangeSize(.Font, 14)
+                        lblHiddenSightCall.Font = FontChangeSize(lblHiddenSightCall.Font, 14)
                         If lblHiddenSightCall.Width <= .Width Then
                             lblHiddenSightCall.Text = "W" & vbCrLf & "W"
                         Else
