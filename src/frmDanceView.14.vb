@@ -112,11 +112,11 @@ Partial Public Class frmDanceView
                 ' height plus the bottom gap.
                 PanelW = WidthExtra + DvL + PanelW
                 PanelH = HeightExtra + DvT + PanelH + ToolbarGap
-                ' The new left and top are shifted by the size change so the right and bottom
-                ' edges stay put. With Left 100, old width 200 and new width 250, Left becomes 50
-                ' and the right edge stays at 300.
-                DvcpLx = PanelCurrentPosition.Left + PanelWmin - PanelW
-                DvcpLy = PanelCurrentPosition.Top + PanelHmin - PanelH
+                ' The left and top stay as they are, so the upper left corner keeps its place.
+                ' With Left 100, old width 200 and new width 250, Left stays 100 and the right
+                ' edge moves to 350.
+                DvcpLx = PanelCurrentPosition.Left
+                DvcpLy = PanelCurrentPosition.Top
                 'Optionally maintain the lower right
                 If DvcpRec.LowerX <> 0 AndAlso DvcpRec.LowerY <> -1 Then
                     DvcpLx = DvcpRec.LowerX - PanelW
