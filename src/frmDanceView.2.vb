@@ -139,11 +139,11 @@ Partial Public Class frmDanceView
 				' SDFORMAT text is round-tripped through a temporary RichTextBox so
 				' RtfSdFormatting can rewrite the RTF before it is stored.
 				If seqrec.FlagMask And VTPRTF.EnumSeqFlagMask.SDFORMAT Then
-					Dim rtb As New RichTextBox
-					rtb.Rtf = FrameInfoRec(PassedFrameIndex).SmallRtfStr
-					SeqRout2X.RtfSdFormatting(rtb, SeqToRtfStyleRec.SdFormatFontSize)	'Convert SDFORMAT to carriage returns
-					FrameInfoRec(PassedFrameIndex).SmallRtfStr = rtb.Rtf
-					rtb = Nothing
+					Using rtb As New RichTextBox
+						rtb.Rtf = FrameInfoRec(PassedFrameIndex).SmallRtfStr
+						SeqRout2X.RtfSdFormatting(rtb, SeqToRtfStyleRec.SdFormatFontSize)	'Convert SDFORMAT to carriage returns
+						FrameInfoRec(PassedFrameIndex).SmallRtfStr = rtb.Rtf
+					End Using
 				End If
 
 				'Fill in the title string
