@@ -191,9 +191,10 @@ Partial Public Class frmDanceView
                 IxFrameLoopX = 0
                 RowTop = 0
                 HeightSplitToolbar = 0
-                ' Packs the visible buttons into centred rows. A button joins the row only while
-                ' the running width plus its own width stays below WidthAvailFinal, and each
-                ' button adds its width plus a 16 gap. On a wrap the index is not advanced, so
+                ' Packs the visible buttons into centred rows. A button joins the row when it is
+                ' the first in the row, or while the running width plus its own width stays below
+                ' WidthAvailFinal, and each button adds its width plus a 16 gap. On a wrap the
+                ' index is not advanced, so
                 ' that button starts the next row. Example: with 600 available and buttons of 200,
                 ' two fit (432); 432 + 200 is not below 600, so the third wraps.
                 Do While IxFrameLoopX <= 37
@@ -209,7 +210,7 @@ Partial Public Class frmDanceView
                             ' check if column would wrap
                             WidthColAvail = cmdSplitScreen(IxFrameLoopX).Width
 
-                            If WidthSplitToolbar + WidthColAvail < WidthAvailFinal Then
+                            If IxRowPlusOneLast = -1 OrElse WidthSplitToolbar + WidthColAvail < WidthAvailFinal Then
                                 ' did not wrap so try this one
                                 ' if this is the first good one set index of last one with good column count
                                 If IxRowPlusOneLast = -1 Then IxRowPlusOneLast = IxFrameLoopX
