@@ -905,6 +905,7 @@ FindTextExit:
             Refresher = Nothing
             FindTextEnd(8)
          Catch ex As Exception
+            FindTextEnd(8)
             ExceptionMessage(ex, "")
             'end catch
          End Try
