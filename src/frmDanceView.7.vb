@@ -494,6 +494,7 @@ Partial Public Class frmDanceView
                 MoveToFrameIndex = Dlg.DestFrameIndex
                 MoveToInd = Dlg.MoveToInd
             End If
+            Dlg.Dispose()
             Dlg = Nothing
 
             'If user selected OK then
