@@ -320,6 +320,7 @@ Partial Public Class frmDanceView
 
 			GiveFocus(1)
 		Catch ex As Exception
+			Me.Enabled = True
 			ExceptionMessage(ex, "")
 		End Try
 	End Sub
@@ -458,17 +459,17 @@ Partial Public Class frmDanceView
         Try
             MessagePanelHide()
 
-            With New frmSeqFindById
+            Using Dlg As New frmSeqFindById
+            With Dlg
                 If IsSequenceFrame(DvActiveFrameIndex) Then
                     If FrameInfoRec(DvActiveFrameIndex).NSeqInFrame > 0 Then
                         ' Preselect the sequence tied to the active tab
                         SeqDbAndSeqIndexFromDvActiveFrameIndex(OldSeqDbName, OldSeqIndex)
-                        ' With no sequence selected, the rest of this Try block is skipped.
-                        If OldSeqIndex <= -1 Then
-                            Exit Try
+                        ' With no sequence selected, nothing is preselected.
+                        If OldSeqIndex > -1 Then
+                            .SeqDbName = OldSeqDbName
+                            .SeqIndex = OldSeqIndex
                         End If
-                        .SeqDbName = OldSeqDbName
-                        .SeqIndex = OldSeqIndex
                     End If
                 End If
 
@@ -479,6 +480,7 @@ Partial Public Class frmDanceView
                     OldSeqIndex = .SeqIndex
                 End If
             End With
+            End Using
 
             If ReturnValue <> MsgBoxResult.Ok Then
                 Exit Sub
@@ -544,7 +546,8 @@ Partial Public Class frmDanceView
 				Exit Try
 			End If
 
-			With New frmDanceMoveSeq
+			Using Dlg As New frmDanceMoveSeq
+			With Dlg
 				.FormCaption = SeqIdStr & " -- Add to Dance"
 				.HeaderStr = "Add sequence " & SeqIdStr
 				.FromStr = ""
@@ -560,6 +563,7 @@ Partial Public Class frmDanceView
 					MoveToInd = .MoveToInd
 				End If
 			End With
+			End Using
 
 			If ReturnValue <> MsgBoxResult.Ok Then
 				Exit Try
