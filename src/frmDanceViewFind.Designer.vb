@@ -42,7 +42,8 @@ Partial Class frmDanceViewFind
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.ToolTip1 = New System.Windows.Forms.ToolTip()
+        Me.components = New System.ComponentModel.Container()
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.cmdFindNext = New System.Windows.Forms.Button()
         Me.comboDifficulty = New System.Windows.Forms.ComboBox()
         Me.comboRating = New System.Windows.Forms.ComboBox()
@@ -72,7 +73,7 @@ Partial Class frmDanceViewFind
         Me.lblFKey1 = New System.Windows.Forms.Label()
         Me.lblFindWhat = New System.Windows.Forms.Label()
         Me.cmdCancel = New System.Windows.Forms.Button()
-        Me.TimerClose = New System.Windows.Forms.Timer()
+        Me.TimerClose = New System.Windows.Forms.Timer(Me.components)
         Me.ToolbarFindWhat = New System.Windows.Forms.ToolStrip()
         Me.txtHandle = New System.Windows.Forms.TextBox()
         Me.lblHandle = New System.Windows.Forms.Label()
