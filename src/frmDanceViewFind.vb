@@ -99,6 +99,7 @@ Friend Class frmDanceViewFind
             Select Case .KeyCode
                 Case Keys.Return 'Carriage return.
                     .Handled = True
+                    .SuppressKeyPress = True
                     If cmdFindNext.Enabled Then
                         MeFindNext()
                     End If
@@ -183,11 +184,11 @@ Friend Class frmDanceViewFind
 
                 Case Keys.F10
                     .Handled = True
-                    optUsedFrame.Checked = True
+                    If optUsedFrame.Enabled Then optUsedFrame.Checked = True
 
                 Case Keys.F11
                     .Handled = True
-                    optHeldFrame.Checked = True
+                    If optHeldFrame.Enabled Then optHeldFrame.Checked = True
 
                 ' The key is not marked handled here. Me_KeyPress sees DoItFlag, swallows the
                 ' control character Ctrl+N produces, and runs the search, so that character never
@@ -834,10 +835,10 @@ Friend Class frmDanceViewFind
 
         KeyAscii = Asc(e.KeyChar)
         ' Enter and Escape are marked handled here so the box does not beep. Enter also starts a
-        ' search.
+        ' search while Find Next is enabled.
         If KeyAscii = 13 Then
             e.Handled = True 'stops beep.
-            Call MeFindNext()
+            If cmdFindNext.Enabled Then Call MeFindNext()
 
         ElseIf KeyAscii = 27 Then
             e.Handled = True 'stops beep.
