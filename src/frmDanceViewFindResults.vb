@@ -675,6 +675,9 @@ EarlyExit:
        LoadDataIpFlag = False
 EarlyExit:
      Catch ex As Exception
+       If MeInProgress IsNot Nothing Then MeInProgress.EndForm()
+       MeInProgress = Nothing
+       LoadDataIpFlag = False
        ExceptionRout.ExceptionMessage(ex, "")
      End Try
    End Sub
@@ -1125,6 +1128,11 @@ EarlyExit:
      Try
        UpdatePreviewVisibility()
 
+       If Not XtraGridNothingIsSelected(GridControl1) Then
+         CurId = XtraGridGetUniqueIdOfFocusedRow(GridControl1)
+         CurSeqDb = FoundSeqDb(CurId)
+         CurSeqIndex = FoundSeqIndex(CurId)
+       End If
        If ShowPreviewFlag Then
          If XtraGridNothingIsSelected(GridControl1) Then
            rtfPreview.Text = ""
@@ -1428,6 +1436,7 @@ EarlyExit:
        End If
        ' The result has already been read, so the dialog reference can be dropped before the form
        ' closes.
+       TheMoveDialog.Dispose()
        TheMoveDialog = Nothing
        If Result = MsgBoxResult.Ok Then
          DvFtAction = DvFtActionEnum.MoveToAnotherFrame
