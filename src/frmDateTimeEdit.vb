@@ -50,7 +50,11 @@ Friend Class frmDateTimeEdit
                 End If
 			End With
             With dtTime
-                .Value = CurDate
+                Try
+                    .Value = CurDate
+                Catch ex As Exception
+                    .Value = MonthCalendar1.SelectionStart
+                End Try
                 .Visible = (OptionMask And IsDateOnly) = 0
                 If OptionMask And UseCustomTimeFmt Then
                     DateTimePickerRout.DateTimePickerSetCustomFormat(dtTime, "HH:mm:ss")
