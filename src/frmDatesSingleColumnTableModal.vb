@@ -367,6 +367,7 @@ Friend Class frmDatesSingleColumnTableModal
             If Not ConfirmDelete(Text, MyMsgBox2X.MMB2.NONE, 4098, "Record", 0, "") Then Exit Sub
 
             MousePush(Me, True)
+            Try
 
             ' The record is located again after the confirmation so the recordset's current record
             ' is the one deleted, whatever moved the cursor while the dialog was open.
@@ -384,7 +385,9 @@ Friend Class frmDatesSingleColumnTableModal
 
             Me.ChangesMadeFlag = True
 
-            MousePop(Me)
+            Finally
+                MousePop(Me)
+            End Try
 
             AfterNavigate()
 
@@ -407,9 +410,14 @@ Friend Class frmDatesSingleColumnTableModal
             Dim rs_vb6 As dao.Recordset = RecordsetOpenTable(Me.dbs, TableName, LocalBFail, 0)
             If LocalBFail Then Exit Sub
             With rs_vb6
-                .AddNew()
-                RsUpdate_Text(rs_vb6, Me.TextFieldName, S1)
-                .Update(, False)
+                Try
+                    .AddNew()
+                    RsUpdate_Text(rs_vb6, Me.TextFieldName, S1)
+                    .Update(, False)
+                Catch
+                    RecordsetClose(rs_vb6)
+                    Throw
+                End Try
                 ' The new ID is read back from the database after Update and is used to focus the
                 ' new row once the grid is reloaded.
                 Dim Id As Integer = DbLastAutoIncrementValue(Me.dbs, TableName, IdFieldName)
@@ -570,6 +578,7 @@ Friend Class frmDatesSingleColumnTableModal
                     Next
                 End If
             End With
+            RecordsetClose(rs_vb6)
         Catch ex As System.Exception
             ExceptionMessage(ex, "")
         End Try
