@@ -227,6 +227,9 @@ Friend Class frmDef2
     ''' </summary>
     Private Sub LoadData()
         Dim r As New EllavanChestDefX.Def2Record
+        Dim IP As clsInProgress = Nothing
+        Dim x As clsEllavanChestDatabase = Nothing
+        Dim rs As dao.Recordset = Nothing
 		
         ' TryDoEvents lets events run during the load, and the backup reload also calls this
         ' method. This flag makes any second call return at once.
@@ -246,7 +249,7 @@ Friend Class frmDef2
                 SaveTopRowIndex = XtraGridRout1X.XtraGridTopRowIndexGet(GridControl1)
             End If
 
-            Dim IP As New clsInProgress
+            IP = New clsInProgress
             With IP
                 .SetCallingForm(Me)
                 .FormCaption = "Def2 Table"
@@ -262,8 +265,8 @@ Friend Class frmDef2
 
             Call XtraGridRout1X.XtraGridPopulateBefore(GridControl1, GridDataTable)
 
-            Dim x As New clsEllavanChestDatabase
-            Dim rs As dao.Recordset = x.Def2GetAllRecords()
+            x = New clsEllavanChestDatabase
+            rs = x.Def2GetAllRecords()
             If rs.RecordCount > 0 Then
                 Dim counter As Integer = 0
                 Dim TotalCount As Integer = rs.RecordCount
@@ -346,6 +349,7 @@ Friend Class frmDef2
             End If
 
             DatabaseRout2X.RecordsetClose(rs)
+            rs = Nothing
 
             x.MyDispose()
             x = Nothing
@@ -360,10 +364,14 @@ Friend Class frmDef2
             IP = Nothing
             Call MeUpdateButtons()
         Catch excep As System.Exception
+            If rs IsNot Nothing Then DatabaseRout2X.RecordsetClose(rs)
+            If x IsNot Nothing Then x.MyDispose()
+            If IP IsNot Nothing Then IP.EndForm()
             ExceptionRout.ExceptionMessage(excep, "")
         End Try
         ' Cleared outside the Try so that a failed load does not block later loads or closing.
         LoadDataIpFlag = False
+        SkipAfterNavigateFlag = False
         If UnloadMeFlag Then
             Close()
         End If
@@ -597,14 +605,20 @@ Friend Class frmDef2
         InProcess = False
     End Sub
     ''' <summary>
-    ''' Opens the file that RefreshPreview last wrote, with PreviewId in the caption. It does not
-    ''' build a new file for the focused row.
+    ''' Writes the preview file for the focused row and opens it, with the record ID in the
+    ''' caption.
     ''' </summary>
     Private Sub MeViewSeparateWindow()
 		Try
-			Dim Caption As String = "Def2 ID: " & PreviewId
+			Dim RecordId As Integer = XtraGridRout1X.XtraGridGetUniqueIdOfFocusedRow(GridControl1)
+			If RecordId <= 0 Then Exit Sub
+			Dim Pathname As String = FileRoutX.FolderAndFilename(CSDS1.HtmlTempFolder, "preview_def2.html")
+			Dim PreviewError As Boolean
+			DefRoutX.Def2GetHtml(RecordId, Pathname, PreviewError)
+			If PreviewError Then Exit Sub
+			Dim Caption As String = "Def2 ID: " & RecordId
 
-            Call WebBrowserX.MyWebBrowser(MyMsgBox2X.MMB2.NONE, PreviewPathname, Caption, GRID_SAVE, GRID_SAVE, "", "", 43)
+            Call WebBrowserX.MyWebBrowser(MyMsgBox2X.MMB2.NONE, Pathname, Caption, GRID_SAVE, GRID_SAVE, "", "", 43)
 			
 		Catch excep As System.Exception
 			ExceptionRout.ExceptionMessage(excep, "")
