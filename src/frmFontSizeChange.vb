@@ -19,6 +19,18 @@ Friend Class frmFontSizeChange
     ''' </summary>
     Private ThisFormFtt As Boolean = True
 
+    ''' <summary>
+    ''' Preview font created by this form for lblSample; disposed when replaced or when the form is disposed.
+    ''' </summary>
+    Private SampleFont As Font = Nothing
+
+    Private Sub Me_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        If SampleFont IsNot Nothing Then
+            SampleFont.Dispose()
+            SampleFont = Nothing
+        End If
+    End Sub
+
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         MeOk()
     End Sub
@@ -82,7 +94,10 @@ Friend Class frmFontSizeChange
     End Sub
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
         Dim NewFontSize As Int32 = NetMisc.ValInt32(ComboBoxRoutX.ListBoxGetSelectedItemText(ListBox1))
-        lblSample.Font = New Font(FontName, CSng(NewFontSize), FontStyle.Regular)
+        Dim OldFont As Font = SampleFont
+        SampleFont = New Font(FontName, CSng(NewFontSize), FontStyle.Regular)
+        lblSample.Font = SampleFont
+        If OldFont IsNot Nothing Then OldFont.Dispose()
         ' Save and Reset are disabled while the selection equals the starting size. Double-click
         ' and Enter call MeOk whatever the selection.
         Dim EnableFlag As Boolean = CBool(NewFontSize <> FontSize)
