@@ -232,6 +232,7 @@ Friend Class frmFreqCount
         ' so an exception does not leave it stuck.
         If LoadDataIpFlag Then Exit Sub
         LoadDataIpFlag = True
+        MousePush(Me, True)
         Try
             Dim DataRow As DataRow
             Dim OK As Boolean
@@ -242,7 +243,6 @@ Friend Class frmFreqCount
             Dim ShowZeroCounts As Boolean
 
             Refresh()
-            MousePush(Me, True)
             ShowLevelMisc = CheckBoxIsChecked(chkShowLevelMisc)
             ShowZeroCounts = CheckBoxIsChecked(chkShowZeroCounts)
             MiscLevel = LevelIndexFromLevelStr("MISC")
@@ -285,9 +285,10 @@ Friend Class frmFreqCount
             Else
                 XtraGridSelectByUniqueId(GridControl1, HandleCurrent, 1)
             End If
-            MousePop(Me)
         Catch ex As Exception
             ExceptionMessage(ex, "")
+        Finally
+            MousePop(Me)
         End Try
         LoadDataIpFlag = False
     End Sub
