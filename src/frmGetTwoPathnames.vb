@@ -124,24 +124,24 @@ Friend Class frmGetTwoPathnames
             ToolTip1.SetToolTip(cmdBrowseTwo, "Browse for " & ProsenameTwo & "...")
 
             'set ampersand in the name, in order to use keyboard shortcut for label
-            ProsenameOne = "&" & ProsenameOne
-            ProsenameTwo = "&" & ProsenameTwo
+            Dim labelOne As String = "&" & ProsenameOne
+            Dim labelTwo As String = "&" & ProsenameTwo
 
             'form formTitle
-            FormTitleOne = ProsenameOne.Replace(vbCrLf, " - ")
+            FormTitleOne = labelOne.Replace(vbCrLf, " - ")
             ' The ampersand added for the keyboard shortcut is stripped again for titles used in
             ' messages and browse dialogs, and line breaks become " - " so the title stays on one
             ' line.
             If FormTitleOne.StartsWith("&") Then FormTitleOne = FormTitleOne.Substring(1)
 
-            FormTitleTwo = ProsenameTwo.Replace(vbCrLf, " - ")
+            FormTitleTwo = labelTwo.Replace(vbCrLf, " - ")
             If FormTitleTwo.StartsWith("&") Then FormTitleTwo = FormTitleTwo.Substring(1)
 
 
 			Me.Text = FormCaption
 
-			lblPathnameOne.Text = ProsenameOne
-			lblPathnameTwo.Text = ProsenameTwo
+			lblPathnameOne.Text = labelOne
+			lblPathnameTwo.Text = labelTwo
 
             txtPathnameOne.Text = PathnameOne
             txtPathnameTwo.Text = PathnameTwo
@@ -159,8 +159,8 @@ Friend Class frmGetTwoPathnames
 
             'get max width of the labels
             Dim widthOne As Integer, widthTwo As Integer
-            Call FontGetTextWidthAndHeight(lblPathnameOne.Font, ProsenameOne, widthOne, HeightOne)
-            Call FontGetTextWidthAndHeight(lblPathnameTwo.Font, ProsenameTwo, widthTwo, HeightTwo)
+            Call FontGetTextWidthAndHeight(lblPathnameOne.Font, labelOne, widthOne, HeightOne)
+            Call FontGetTextWidthAndHeight(lblPathnameTwo.Font, labelTwo, widthTwo, HeightTwo)
 
             Me.MaxWidth = System.Math.Max(widthOne, widthTwo)
 
