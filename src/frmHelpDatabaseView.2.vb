@@ -563,6 +563,7 @@ Partial Friend Class frmHelpDatabaseView
 
         Dim Busy2 As Boolean
         Dim SqlWhere As String
+        Dim RsOpen As Boolean = False
 
         Try
             If AllowEditFlag = False Then Exit Sub
@@ -575,6 +576,7 @@ Partial Friend Class frmHelpDatabaseView
             If Busy2 = True Then
                 Exit Try
             End If
+            RsOpen = True
             If EditHtmlRecordset.RecordCount > 0 Then
                 EditHtmlRecordset.MoveFirst()
                 Dim DataType As Int32 = RsGet_Int32OrNegOne(EditHtmlRecordset, "DataType")
@@ -630,9 +632,13 @@ Partial Friend Class frmHelpDatabaseView
                 End If
             End If
             RecordsetClose(EditHtmlRecordset)
+            RsOpen = False
             WebBrowserSetFocus(WebBrowser1)
         Catch ex As Exception
+            HistoryMoveIpFlag = False
             ExceptionMessage(ex, "")
+        Finally
+            If RsOpen Then RecordsetClose(EditHtmlRecordset)
         End Try
 
     End Sub
