@@ -350,6 +350,8 @@ Friend Class frmInProgress
     Public Sub UpdateCountByText(ByVal TextStr As String)
         Try
 
+            Me.OldCountValue = Integer.MinValue
+
             With lblCount
                 .Text = TextStr
                 .Refresh()
