@@ -90,7 +90,7 @@ Friend Class frmInsertedFormationSize
             With Me.NumericUpDown1
                 .Minimum = DancerSizeMin
                 .Maximum = DancerSizeMax
-                .Value = FormationSize4
+                .Value = Math.Min(Math.Max(FormationSize4, DancerSizeMin), DancerSizeMax)
             End With
 
             MeReset()
