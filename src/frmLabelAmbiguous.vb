@@ -138,9 +138,7 @@ Friend Class frmLabelAmbiguous
     End Sub
 
     Private Sub optSelect_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optSelect.CheckedChanged
-        If optSelect.Checked Then
-            MeUpdateColor()
-        End If
+        MeUpdateColor()
     End Sub
 	
 	Private Sub cmdHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHelp.Click
