@@ -297,7 +297,6 @@ Friend Class frmListEditByItem
                             Case Else
                                 ' Normal count
                         End Select
-                        If I = 556 And (CurrentUserId = -21846 Or CurrentUserId = 79) Then .CheckedFlag = False
                         Dim Ldr As DatabaseCsdsX.ListDbRecord = DatabaseCsdsX.MasterListData(SaveData(I).ListDbRecIndex)
                         Dim Text As String = Ldr.Text
                         Dim LevelStr As String = Ldr.LevelStr
@@ -742,6 +741,7 @@ NextRow:
     End Sub
 
     Private Sub txtDescription_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDescription.TextChanged
+        If InitIpFlag Then Exit Sub
         SetDirtyFlag()
         UpdateFormCaption()
     End Sub
@@ -760,8 +760,8 @@ NextRow:
     Private Sub SetDirtyFlag()
         Dim OldFlag As Boolean = DirtyFlag
         DirtyFlag = True
-        ' The caption is refreshed here only when the flag was already set before this call.
-        If OldFlag = False Then Exit Sub
+        ' The caption is refreshed here only when the flag was not set before this call.
+        If OldFlag Then Exit Sub
         UpdateFormCaption()
     End Sub
 
