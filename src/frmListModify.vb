@@ -162,11 +162,13 @@ Friend Class frmListModify
 		End Try
 	End Sub
 	Private Sub MeReset()
+		If ComboListName.SelectedIndex <= 0 Then Exit Sub
 		Dim ListName As String
 		ListName = ComboListName.Text
 		LISTROUTX.ListUseCountsClear(ListName, 1)
 	End Sub
 	Private Sub MeUseEdit()
+		If ComboListName.SelectedIndex <= 0 Then Exit Sub
 		Dim ListName As String
 		ListName = ComboListName.Text
 		Dim DataChanges As Boolean
