@@ -477,7 +477,7 @@ Friend Class frmLookup
         ByVal sender As Object, _
         ByVal e As System.EventArgs _
         ) Handles GridControl1.DoubleClick
-        If FormLoadIpFlag Then Exit Sub
+        If FormLoadIpFlag OrElse UnloadFlag Then Exit Sub
         If XtraGridDoubleClickOkay(GridControl1) Then
             MeOk()
         End If
