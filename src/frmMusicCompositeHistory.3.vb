@@ -226,9 +226,12 @@ Partial Public Class frmMusicCompositeHistory
     Public Sub LoadData(ByVal PassedUniqueId As Integer, ByVal OptionMask As Short)
         If LoadDataIpFlag = True Then Exit Sub
         LoadDataIpFlag = True
+        Dim DisabledFlag As Boolean = False
+        Dim Rs As dao.Recordset = Nothing
 
         Try
             MeEnable(False)
+            DisabledFlag = True
 
             If (OptionMask And 1) Then XtraGridRout1X.XtraGridFiltersClear(GridControl1, True)
             Dim GridEmpty As Boolean = False
@@ -241,7 +244,6 @@ Partial Public Class frmMusicCompositeHistory
                 CurrentUniqueId = XtraGridRout1X.XtraGridGetUniqueIdOfOnlySelectedRow(GridControl1)
             End If
 
-            Dim Rs As dao.Recordset
             Rs = Csds2X.MusicDatabase.MusicCompositeHistoryScanBegin()
 
             ' DAO's RecordCount counts only records accessed so far unless the recordset is
@@ -260,8 +262,8 @@ Partial Public Class frmMusicCompositeHistory
                 End If
             End With
 
-            ' Any exception before EndControl leaves the progress control running and the form
-            ' disabled by MeEnable.
+            ' Any exception before EndControl is handled in the Catch block, which ends the
+            ' progress control and re-enables the form.
             Dim Ref As New clsRefresh
 
             XtraGridRout1X.XtraGridPopulateBefore(GridControl1, GridDataTable)
@@ -289,6 +291,7 @@ Partial Public Class frmMusicCompositeHistory
             End With
 
             Csds2X.MusicDatabase.MusicCompositeHistoryScanEnd(Rs)
+            Rs = Nothing
 
             XtraGridRout1X.XtraGridPopulateAfter(GridControl1, GridDataTable)
 
@@ -296,6 +299,7 @@ Partial Public Class frmMusicCompositeHistory
             XtraGridRout1X.XtraGridSelectByUniqueId(GridControl1, CurrentUniqueId, 1)
             XtraGridRout1X.XtraGridSelectNodeIfNoneSelected(GridControl1)
             MeEnable(True)
+            DisabledFlag = False
             InProgressControl1.EndControl()
 
             Ref = Nothing
@@ -303,6 +307,11 @@ Partial Public Class frmMusicCompositeHistory
             If (OptionMask And 2) Then Misc.SetFocusTo(GridControl1)
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
+            If DisabledFlag Then
+                MeEnable(True)
+                InProgressControl1.EndControl()
+            End If
+            If Rs IsNot Nothing Then Csds2X.MusicDatabase.MusicCompositeHistoryScanEnd(Rs)
         End Try
 
         LoadDataIpFlag = False
@@ -507,7 +516,7 @@ Partial Public Class frmMusicCompositeHistory
             ExceptionRout.ExceptionMessage(ex, "")
         End Try
 
-        Csds2X.FormMusicCompositeHistory = Nothing
+        If Not eventArgs.Cancel Then Csds2X.FormMusicCompositeHistory = Nothing
     End Sub
 
     Private Sub cmdAddToQueue_Click(ByVal eventSender As System.Object, ByVal eventArgs As EventArgs) Handles cmdAddToQueue.Click
