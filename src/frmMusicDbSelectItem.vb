@@ -28,7 +28,7 @@ Friend Class frmMusicDbSelectItem
 	Private LoadDataIpFlag As Boolean = False
 	Private ThisFormFtt As Boolean = True
 
-	Private SaveTopIndex As Integer
+	Private SaveTopIndex As Integer = -1
 
 	Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
 		Me.Close()
