@@ -677,7 +677,7 @@ Partial Friend Class frmMusicEditDb
     ' Purpose:  navigate to first record
     '---------------------------------------------------------------------------------------
     Private Sub NavigateToFirst()
-        XtraGridRout3X.XtraGridNavigateTo(GridControl1, XtraGridRout3X.EnumXtraGridNavigate.LAST, 2)
+        XtraGridRout3X.XtraGridNavigateTo(GridControl1, XtraGridRout3X.EnumXtraGridNavigate.FIRST, 2)
         AfterNavigate()
     End Sub
 
