@@ -133,7 +133,7 @@ Partial Friend Class frmMusicEditDb
     Private Sub panelCurrentItem_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles panelCurrentItem.MouseUp
         ' A right click on the current-item panel opens the same context menu as the grid.
         If eventArgs.Button = MouseButtons.Right Then
-            ContextMenuGrid.Show(GridControl1, eventArgs.Location)
+            ContextMenuGrid.Show(panelCurrentItem, eventArgs.Location)
         End If
     End Sub
     Private Sub Toolbar1_ItemClicked(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles Toolbar1.ItemClicked
@@ -713,6 +713,7 @@ Partial Friend Class frmMusicEditDb
             'loop thru all database records
             SCT = 0 : CRT = 0 : LRT = 0 : GridCounter = 0
             row1 = Csds2X.EditMusicDatabase.ScanBegin(0, False)
+            Try
             ' Cancel is checked only between records. Records already written before the cancel
             ' keep their converted paths.
             Do Until row1.EOF Or InProgressControl1.IsCancelled
@@ -783,10 +784,12 @@ Partial Friend Class frmMusicEditDb
 
             Loop
 
+            Finally
             'finish
             Call Csds2X.EditMusicDatabase.ScanEnd(row1)
             Call IpEnd()
             Call MeEnable(True)
+            End Try
 
             ' The counts are never negative, so the bitwise Or is nonzero exactly when at least
             ' one pathname was converted. The grid is reloaded only in that case.
