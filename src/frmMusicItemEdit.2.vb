@@ -346,7 +346,9 @@ Partial Friend Class frmMusicItemEdit
 					' Image.FromFile keeps the picture file open for as long as the image is in
 					' use. The box is hidden while the image and tooltip change, and stays hidden
 					' when no logo file exists.
+					Dim OldImage As System.Drawing.Image = .Image
 					.Image = System.Drawing.Image.FromFile(PicPath)
+					If OldImage IsNot Nothing Then OldImage.Dispose()
 					Call ToolTip1.SetToolTip(pictureLabelLogo, "Label ID = " & LabelId)
 					.Visible = True
 				End With
@@ -575,6 +577,9 @@ Partial Friend Class frmMusicItemEdit
                     ' copied there only after the user confirms below.
                     Call ReplaceSubstringX.ReplaceSubstring(CueSheetPathname, "_temp_", "", 0)
 
+				Else
+					NotFoundFlag = NorleniaMisc.FileNotFound("", cs, "Cue Sheet", 0)
+					Exit Sub
 				End If
 
 			End If
@@ -636,7 +641,7 @@ Partial Friend Class frmMusicItemEdit
 
 				' The old file is deleted and rewritten only when the editor returned True. On
 				' cancel the file is left as it was.
-				Call FileRoutX.FileDelete(cs, 9)
+				Call FileRoutX.FileDelete(CsPathname, 9)
 
 				DATAIN = txtHidden.Text
 
@@ -652,7 +657,7 @@ Partial Friend Class frmMusicItemEdit
 					DATAIN = DATAIN.Replace(" " & vbCrLf, vbCrLf)
 				Loop
 
-				FileRoutX.FileContentsWriteString(cs, DATAIN, BoolFlag)
+				FileRoutX.FileContentsWriteString(CsPathname, DATAIN, BoolFlag)
 
 			End If
 
@@ -760,7 +765,7 @@ Partial Friend Class frmMusicItemEdit
 
 			If BigEditreturn Then
 
-				Call FileRoutX.FileDelete(Lys, 9)
+				Call FileRoutX.FileDelete(LyricsFilePathname, 9)
 				DATAIN = txtHidden.Text
 
 				'-- 3/29/2005 Enh 48 delete OK due to space at end of line
@@ -773,7 +778,7 @@ Partial Friend Class frmMusicItemEdit
 					DATAIN = DATAIN.Replace(" " & vbCrLf, vbCrLf)
 				Loop
 
-                FileRoutX.FileContentsWriteString(Lys, DATAIN, BoolFlag)
+                FileRoutX.FileContentsWriteString(LyricsFilePathname, DATAIN, BoolFlag)
 
 			End If
 
