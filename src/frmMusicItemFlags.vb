@@ -172,13 +172,14 @@ Friend Class frmMusicItemFlags
             Next
 
             'get WideMax, the width of the widest CheckBox
-            Dim F As Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, FontStyle.Bold)
+            Using F As Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, FontStyle.Bold)
             TempWideMax = 0
             For i As Integer = 1 To NFlag
                 ' The text width is measured with a bold 8.25 font, and 24 is added for each box.
                 TempDim = 24 + FontGetTextWidth(F, TextArray(i))
                 If TempDim > TempWideMax Then TempWideMax = TempDim
             Next i
+            End Using
             'add margin
             Wide = TempWideMax + 16
 
