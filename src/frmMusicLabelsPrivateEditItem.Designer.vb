@@ -32,7 +32,8 @@ Partial Class frmMusicLabelsPrivateEditItem
         Me.cmdOK = New System.Windows.Forms.Button()
         Me.cmdCancel = New System.Windows.Forms.Button()
         Me.cmdMsie = New System.Windows.Forms.Button()
-        Me.ToolTip1 = New System.Windows.Forms.ToolTip()
+        Me.components = New System.ComponentModel.Container()
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.lblHelpAbbrevList = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '
