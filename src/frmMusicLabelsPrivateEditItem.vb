@@ -114,7 +114,7 @@ Public Class frmMusicLabelsPrivateEditItem
         With eventArgs
             If Asc(.KeyChar) = Keys.Enter Then
                 .Handled = True
-                MeOk()
+                If (cmdOK.Enabled) Then MeOk()
             End If
         End With
     End Sub
