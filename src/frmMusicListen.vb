@@ -1026,6 +1026,7 @@ Friend Class frmMusicListen
             If ChangedFlag Then
                 MePlayerClose()
                 MePlayerOpen(OpenedFlag)
+                MeOpenFlag = OpenedFlag
                 If OpenedFlag = False Then
                     MsgBox("Unable to open selected player")
                 End If
