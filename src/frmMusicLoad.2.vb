@@ -156,10 +156,10 @@ Partial Friend Class frmMusicLoad
                 Call XtraGridFilterRegistryRestore(GridControl1, REG_SAVE_FILTER)
 
                 Call LoadData(UniqueId, 2)
+                MousePop(Me)
                 If UnloadMeFlag Then Exit Try
 
                 ThisFormFtt = False
-                MousePop(Me)
 
             End If
 
