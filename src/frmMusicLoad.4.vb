@@ -138,6 +138,7 @@ Partial Friend Class frmMusicLoad
             ' untouched, but the selection is still reset to the focused row.
             Dim ReturnValue As Boolean = (Frm.ReturnValue = 1)
             RatingVal = Frm.RatingVal
+            Frm.Dispose()
             Frm = Nothing
 
             If ReturnValue = True Then ChangeRating(RatingVal)
