@@ -95,7 +95,6 @@ Partial Friend Class frmMusicPlayer
             '-  Load music rec with fields that are missing above
             MusicX.MusicInitializeMusicRec(CSDS1.MusicToLoadRec)
             CSDS1.MusicToLoadRec.MusicPathname = PathnameOriginal
-            CSDS1.MusicToLoadRec.LoopEndTimeSec = CSDS1.MusicToLoadRec.DurationSec
             CSDS1.MusicToLoadRec.Title = Title2
             ' Convert.ToInt16 throws OverflowException outside -32768 to 32767. The outer Catch
             ' then skips every remaining step, including ClearModifiedFlags.
@@ -108,6 +107,7 @@ Partial Friend Class frmMusicPlayer
             CSDS1.MusicToLoadRec.Comments = Comments
             CSDS1.MusicToLoadRec.Track = Convert.ToInt16(Track)
             CSDS1.MusicToLoadRec.DurationSec = DurationSecFromMusicPathname(PathnameOriginal)
+            CSDS1.MusicToLoadRec.LoopEndTimeSec = CSDS1.MusicToLoadRec.DurationSec
 
             '-  Load Cue Sheet Filename and Lyrics Filename
             MusicX.MusicRecAddCueSheetAndLyrics(CSDS1.MusicToLoadRec)
@@ -313,7 +313,7 @@ Partial Friend Class frmMusicPlayer
 
             '-  Get sound type (ie file type) from music pathname
             EL = 20140
-            CSDS1.SoundType = MusicX.MusicGetSoundTypeFromFileExtension(MusicX.MpSound.Title, 0)
+            CSDS1.SoundType = MusicX.MusicGetSoundTypeFromFileExtension(Pathname, 0)
 
             '-  Set default sound rate
             EL = 20145
