@@ -115,7 +115,7 @@ Partial Friend Class frmMusicPlayer
 				Const BYE As String = "Stop music and close music player?"
 				' DefaultButton2 makes No the default. Any answer other than Yes, including
 				' dismissing the box, keeps the player open.
-				ANS = MyMsgBox2(BYE, MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, CSDS_MUSIC_PLAYER__TITLE, MMB2.MUSIC, 2, 0, 0, "", "", "")
+				ANS = MyMsgBox2(BYE, MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, CSDS_MUSIC_PLAYER__TITLE, MMB2.MUSIC, 2, 0, 0, "", "", "")
 				If (ANS <> MsgBoxResult.Yes) Then
 					eventArgs.Cancel = True
 					FormClosingIpFlag = False
@@ -344,7 +344,7 @@ Partial Friend Class frmMusicPlayer
 			'CLOSE MIXER
 			MyMixerClose()
 			
-			'IF WE MUTED ON CLOSE, TURN OFF MUTE
+			'MUTE ON CLOSE WHEN THE USER CHOSE IT (PREFERENCES: "ON CLOSE MUSIC PLAYER - SET MUTE ON")
 			If (CSDS1.MusicSettings.MuteOnFlag) Then MyMixerMute(True)
 			
 			MusicPlayerLoadedFlag = False
@@ -765,7 +765,7 @@ Partial Friend Class frmMusicPlayer
 			' A ReturnValue other than 1 or 2 leaves Action unchanged, so no loop point is set.
 			' The loop update and focus below still run.
 			If (Action = MSP.DISPLAY_FORM) Then
-				Dim frmPos As New frmMusicPosition
+				Using frmPos As New frmMusicPosition
 				With frmPos
 					.CurPositionSec = CurPositionSec
 					.ShowDialog(Me)
@@ -776,6 +776,7 @@ Partial Friend Class frmMusicPlayer
 							Action = MSP.POSITION_END
 					End Select
 				End With
+				End Using
 			End If
 			
 			Select Case Action
