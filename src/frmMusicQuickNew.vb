@@ -167,7 +167,7 @@ Friend Class frmMusicQuickNew
                 lblHeader.Text = "Edit information for quick list"
             End If
 
-            If QuickListName = "" And Description = "" Then
+            If QuickListName = "" And Description = NO_DESCRIPTION Then
                 cmdReset.Visible = False
             End If
 
