@@ -190,6 +190,7 @@ Friend Class frmMusicQuickSelect
 		
 		Dim FirstRec_Renamed As MusicQuickListRoutX.QuickListFirstRecord
 		Dim Ok_Renamed As Boolean
+		Dim EditResult As MsgBoxResult
 		
 		Try
 			If NotOneSelected("Edit") Then Exit Sub
@@ -213,9 +214,9 @@ Friend Class frmMusicQuickSelect
 			FormQuickNew.RemoveWhenLoadedFlag = FirstRec_Renamed.RemoveWhenLoadedFlag
 			FormQuickNew.CloseWindowWhenLoadedFlag = FirstRec_Renamed.CloseWindowWhenLoadedFlag
 			FormQuickNew.ShowDialog()
-			ReturnValue = FormQuickNew.ReturnValue
-			' Stores ReturnValue in the form's own field, which MeOk also uses.
-			If ReturnValue = MsgBoxResult.Ok Then
+			EditResult = FormQuickNew.ReturnValue
+			' Kept in a local, so the form's own ReturnValue, which MeOk sets, is left as it is.
+			If EditResult = MsgBoxResult.Ok Then
 				NewListName = FormQuickNew.QuickListName
 				FirstRec_Renamed.Description = FormQuickNew.Description
 				FirstRec_Renamed.RemoveWhenLoadedFlag = FormQuickNew.RemoveWhenLoadedFlag
@@ -223,7 +224,7 @@ Friend Class frmMusicQuickSelect
 			End If
 			FormQuickNew = Nothing
 			
-			If ReturnValue <> MsgBoxResult.Ok Then
+			If EditResult <> MsgBoxResult.Ok Then
 				' Didn't edit.
 				Exit Sub
 			End If
@@ -462,6 +463,7 @@ Friend Class frmMusicQuickSelect
             Call XtraGridSelectNodeIfNoneSelected(Me.GridControl1)
             Call AfterNavigate()
         Catch ex As Exception
+            LoadDataIpFlag = False
             Call ExceptionMessage(ex, "")
         End Try
 
