@@ -757,11 +757,16 @@ Partial Friend Class frmMyMsgBox
             txtHidden.Text = OriginalText
             Call BigEditX.BigEditTextBox("Edit " & FormCaption, txtHidden, BigEditX.EnumBigEditIconIndex.PENCIL, IsOK, 1, "")
             If IsOK Then
+                ' A copy of the old contents is kept until the new text is written, so a failed
+                ' write can put the old file back.
+                Dim BackupName As String = System.IO.Path.GetTempFileName()
+                System.IO.File.Copy(MessageStr, BackupName, True)
                 ' The file is deleted first and the edit is abandoned if it still exists. The new
                 ' text is then written only to a file that was just removed, never on top of the
                 ' old contents.
                 Call FileDelete(MessageStr, 1)
                 If ExistFile(MessageStr) Then
+                    Call FileDelete(BackupName, 0)
                     Exit Sub
                 End If
 
@@ -771,8 +776,11 @@ Partial Friend Class frmMyMsgBox
                 ' A True flag from the write skips the refresh, so the viewer keeps the text it
                 ' already had.
                 If EditSourceOK Then
+                    System.IO.File.Copy(BackupName, MessageStr, True)
+                    Call FileDelete(BackupName, 0)
                     Exit Sub
                 End If
+                Call FileDelete(BackupName, 0)
 
                 Call MeRefresh()
             End If
