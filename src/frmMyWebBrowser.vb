@@ -1019,7 +1019,7 @@ Friend Class frmMyWebBrowser
 
     Private Sub MeText100()
         ZoomPercent = 100
-        WebBrowserRoutX.WebBrowserZoomOut(WebBrowser1, ZoomPercent)
+        WebBrowserRoutX.WebBrowserZoom100(WebBrowser1, ZoomPercent)
     End Sub
 
 
