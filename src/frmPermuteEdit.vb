@@ -812,6 +812,8 @@ Friend Class frmPermuteEdit
 
     End Sub
 
+    Private Shared ReadOnly RowChFont As New Font("Tahoma", 8.25!, FontStyle.Bold)
+
     Private Sub GridView2_CustomDrawCell(ByVal sender As Object, ByVal e As RowCellCustomDrawEventArgs) Handles GridView2.CustomDrawCell
 
         Try
@@ -822,7 +824,7 @@ Friend Class frmPermuteEdit
                 Case FFIELDNAME_ROWCH
 
                     With e.Appearance
-                        .Font = New Font("Tahoma", 8.25!, FontStyle.Bold)
+                        .Font = RowChFont
                         .BackColor = System.Drawing.SystemColors.Control
                         .ForeColor = System.Drawing.SystemColors.ControlText
                     End With
