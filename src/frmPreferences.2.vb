@@ -230,6 +230,7 @@ Partial Friend Class frmPreferences
 			' The ratings form is modal, so this handler waits until it is closed.
 			f = New frmRatings
 			f.ShowDialog()
+			f.Dispose()
 			f = Nothing
 
 		Catch exp As System.Exception
