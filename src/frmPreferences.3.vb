@@ -51,6 +51,7 @@ Partial Friend Class frmPreferences
                 End If
 
             End With
+            frm.Dispose()
             frm = Nothing
 
 			' Continues only when exactly one song came back. Cancel gives 0, and a multiple
