@@ -290,6 +290,7 @@ Friend Class frmSeqFindGeneralResults
         Dim FindPos As Integer
         Dim FindStr As String
         Dim SeqErr As SeqIoRoutX.EnumSeqIoError
+        Dim SeqErrFirst As SeqIoRoutX.EnumSeqIoError
         Dim Level As Integer
         Dim Holdm As clsInProgress
         Dim SelRecData As XtraGridRout1X.XtraGridSelectRecord = New XtraGridRout1X.XtraGridSelectRecord
@@ -337,7 +338,7 @@ Friend Class frmSeqFindGeneralResults
                 SeqDb2 = FoundSeqDb(CurRow)
                 SeqIndex2 = FoundSeqIndex(CurRow)
                 SeqRec = SeqIoRoutX.SeqDbDataRecGet(SeqDb2, SeqIndex2, 1, SeqErr)
-                SegFirst = Csds2X.SeqDatabaseList.FirstRecGet(SeqDb2, SeqErr)
+                SegFirst = Csds2X.SeqDatabaseList.FirstRecGet(SeqDb2, SeqErrFirst)
                 SeqIoRoutX.SeqDbMaxLevelGet(SeqDb2, MaxLevel, MaxDivision, 0)
 
                 If SeqErr = SeqIoRoutX.EnumSeqIoError.SUCCESS Then
@@ -847,8 +848,7 @@ Friend Class frmSeqFindGeneralResults
             cmdPreviewClose.Visible = ShowPreviewFlag And ItemSelected
             cmdPreviewOpen.Visible = Not ShowPreviewFlag And ItemSelected
             If panelContainer.Visible Then panelContainer.BringToFront()
-            ' With the preview off, CurId and the current sequence are left unchanged here.
-            If Not ShowPreviewFlag Then Exit Sub
+            ' With the preview off, only CurId and the current sequence are refreshed here.
 
             ' Falls back from the only selected row, to the focused row if it is selected, then to
             ' the first selected row. CurId, CurSeqDb and CurSeqIndex set here are what the
@@ -872,6 +872,7 @@ Friend Class frmSeqFindGeneralResults
                 ' CurId is used directly as the array slot.
                 CurSeqDb = FoundSeqDb(CurId)
                 CurSeqIndex = FoundSeqIndex(CurId)
+                If Not ShowPreviewFlag Then Exit Sub
                 SeqRec = SeqIoRoutX.SeqDbDataRecGet(CurSeqDb, CurSeqIndex, 0, SeqErr)
                 ' On a read failure the preview shows the error text instead of the sequence.
                 If SeqErr <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then
