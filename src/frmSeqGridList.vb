@@ -416,6 +416,7 @@ Friend Class frmSeqGridList
             LDst.EndForm()
             LDst = Nothing
         Catch ex As Exception
+            If LDst IsNot Nothing Then LDst.EndForm()
             ExceptionMessage(ex, "")
         End Try
         ' These are cleared outside the Try so a failed load does not block later loads.
@@ -901,6 +902,7 @@ Friend Class frmSeqGridList
                                 'sequence, not to copy the entire contents of one sequence for use in (multiple) other sequences.
                                 XtraGridSelectNone(GridControl1)
                                 XtraGridSelectByFocusedRow(GridControl1)
+                                MeUpdateButtons()
                             End If
                             NotOneSelected = False
                         End If
@@ -989,6 +991,7 @@ Friend Class frmSeqGridList
                 NewDb = .NewSeqDb
                 NewIndex = .NewSeqIndex
             End With
+            Frm.Dispose()
             Frm = Nothing
             If CurSeqDb <> NewDb Or CurSeqIndex <> NewIndex Then
                 Dim I As Integer = 0
