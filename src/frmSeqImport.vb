@@ -366,6 +366,7 @@ Friend Class frmSeqImport
                 SeqImportReturnedDestStartIndex = -1
                 If CancelImportFlag Then
                     Msg = "No sequences imported."
+                    MyMsgBox2NoReturn(Msg, MsgBoxStyle.Information, "Import Sequences", MMB2.DOCUMENT, 0, 0, 0, "", "", "")
                     GoTo exit_sub
                 End If
             Else
@@ -379,6 +380,7 @@ Friend Class frmSeqImport
             ExceptionMessage(ex, "")
         End Try
 exit_sub:
+        CurrentSeqDatabase.DatabaseClose()
         EnableControls()
     End Sub
 
