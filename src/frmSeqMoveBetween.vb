@@ -784,11 +784,11 @@ MyExit:
             Case TD(ISS.FIRST)
                 Me.UpDownDestIndex.Value = Me.UpDownDestIndex.Minimum
             Case TD(ISS.PREVIOUS)
-                ' Previous and Next rely on UpdateDestSeq having disabled these buttons at the
-                ' ends, because NumericUpDown throws for a Value outside its range.
-                Me.UpDownDestIndex.Value = Me.UpDownDestIndex.Value - 1
+                ' Previous and Next step only while inside the range, because NumericUpDown
+                ' throws for a Value outside its range.
+                If Me.UpDownDestIndex.Value > Me.UpDownDestIndex.Minimum Then Me.UpDownDestIndex.Value = Me.UpDownDestIndex.Value - 1
             Case TD(ISS.NEXT)
-                Me.UpDownDestIndex.Value = Me.UpDownDestIndex.Value + 1
+                If Me.UpDownDestIndex.Value < Me.UpDownDestIndex.Maximum Then Me.UpDownDestIndex.Value = Me.UpDownDestIndex.Value + 1
             Case TD(ISS.LAST)
                 Me.UpDownDestIndex.Value = Me.UpDownDestIndex.Maximum
         End Select
