@@ -129,6 +129,7 @@ Partial Friend Class frmSeqMoveWithin
     Private Sub comboDatabaseSource_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comboDatabaseSource.SelectedIndexChanged
         UpdateAfterComboChange()
         UpdateSourceSeq()
+        UpdateDestSeq()
     End Sub
 
     Private Sub Me_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
@@ -229,6 +230,10 @@ Partial Friend Class frmSeqMoveWithin
             If enaF Then
                 Dim Err As SeqIoRoutX.EnumSeqIoError
                 SeqFirstRec = Csds2X.SeqDatabaseList.FirstRecGet(SeqDbName, Err)
+                If Err <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then
+                    MyMsgBox2X.MyMsgBox2NoReturn("Error with database (" & SeqDbName & ")", MsgBoxStyle.Exclamation, Text, MyMsgBox2X.MMB2.DOCUMENT, 0, 0, 0, "", "", "")
+                    Exit Try
+                End If
 
                 Dim StartSeqIndex As Integer = SeqFirstRec.StartSeqIndex
                 Dim EndSeqIndex As Integer = SeqFirstRec.EndSeqIndex
@@ -334,7 +339,11 @@ Partial Friend Class frmSeqMoveWithin
             If DestSeqIndex <= 0 Then Exit Try
 
             SeqRec = SeqIoRoutX.SeqDbDataRecGet(SeqDbName, DestSeqIndex, 1, Err)
-            If Err <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then Exit Try
+            If Err <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then
+                rtfDest.Text = SeqIoRoutX.SeqReadErrorText(Err, SeqDbName & "-" & DestSeqIndex)
+                lblDateStrDest.Text = ""
+                Exit Try
+            End If
 
             Pset.FontName = "Microsoft Sans Serif"
             Pset.FontSize = SEQ_FONT_SIZE
