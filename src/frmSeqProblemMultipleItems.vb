@@ -309,7 +309,7 @@ Friend Class frmSeqProblemMultipleItems
             ' NewFlag comes back True only when the description was changed, and only then is the
             ' box caption refreshed.
             Call SeqProblem.SeqProblemEditDescription(FlagArray(Index), NewFlag)
-            If NewFlag = True Then chkArray(Index).Text = SeqProblem.SeqProblemText(FlagArray(Index))
+            If NewFlag = True Then chkArray(Index).Text = AmpersandX.Ampersand(SeqProblem.SeqProblemText(FlagArray(Index)))
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
         End Try
