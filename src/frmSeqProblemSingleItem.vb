@@ -217,7 +217,7 @@ Friend Class frmSeqProblemSingleItem
                     .UseVisualStyleBackColor = False
                 End With
                 ' Placed after adding to GroupBox1, so coordinates are inside the group box; Top
-                ' steps by 24, so box 14 sits at 24 + 14 * 24 = 360.
+                ' steps by 30, so box 14 sits at 24 + 14 * 30 = 444.
                 Me.GroupBox1.Controls.Add(chkArray(J))
                 With chkArray(J)
                     .Location = New System.Drawing.Point(Left_Renamed, Top)
@@ -225,7 +225,7 @@ Friend Class frmSeqProblemSingleItem
 
                 Call BlueOrBlackX.BlueOrBlackInitCheckBox(chkArray(J), 1)
 
-                Top = Top + 24
+                Top = Top + 30
 
             Next J
 
@@ -252,7 +252,7 @@ Friend Class frmSeqProblemSingleItem
                 With lblFn(J)
                     .Location = New System.Drawing.Point(Left_Renamed, Top)
                 End With
-                Top = Top + 24
+                Top = Top + 30
             Next J
 
             Me.ResumeLayout()
