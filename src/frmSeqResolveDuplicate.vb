@@ -91,12 +91,11 @@ Public Class frmSeqResolveDuplicate
                     NumericUpDown1.Value = StartSeqIndex
                 End If
 
+                i = CInt(NumericUpDown2.Value)
                 With NumericUpDown2
                     .Minimum = StartSeqIndex
                     .Maximum = EndSeqIndex
                 End With
-
-                i = CInt(NumericUpDown2.Value)
                 If i < StartSeqIndex Or i > EndSeqIndex Then
                     NumericUpDown2.Value = EndSeqIndex
                 End If
