@@ -37,7 +37,7 @@ Friend Class frmSnapEditExecuteCall
                 End If
             Case System.Windows.Forms.Keys.Enter
                 If cmdExecute.Enabled Then
-                    eventArgs.Handled = True
+                    eventArgs.SuppressKeyPress = True
                     Me.MeExecute()
                 End If
         End Select
