@@ -521,9 +521,10 @@ Partial Friend Class frmSnapEditRec
                             End If
                         Next J
                         ' Past a distance of 101 units, the search starts again from two units out
-                        ' in the opposite direction on both axes. The loop ends only when a free
-                        ' spot is found.
+                        ' in the opposite direction on both axes. The loop ends when a free spot
+                        ' is found, or after both directions are searched, leaving the dancer in place.
                         If I > 100 Then
+                            If (XI < 0) = (XCoord(Dancer) >= 0) Then [Try] = False
                             I = 1
                             XI = -XI
                             YI = -YI
