@@ -761,6 +761,8 @@ Partial Friend Class frmSnapEditRec
 
         Try
 
+            SaveChanges()
+
             For DancerIndex = 1 To SnapData.NPosition
                 SnapData.AftFacing(DancerIndex) = SnapData.BefFacing(DancerIndex)
                 ' Roll is not copied, so the after roll keeps its own value.
