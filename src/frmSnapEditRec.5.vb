@@ -566,7 +566,6 @@ Partial Friend Class frmSnapEditRec
         Dim I As Integer
 
         Try
-            If Not EditMode = EnumSnapEditMode.EditSnapshot Then Exit Sub
             With SnapData
                 If Not EditMode = EnumSnapEditMode.EditSnapshot Then
                     For I = 1 To .NPosition
