@@ -520,7 +520,7 @@ GoTo LBL_DONE
                 Next I
             End If
 
-            ' The call's rotation adds to the current one. Only -1 and 1 select an option button;
+            ' The call's rotation adds to the current one. Only -1, 0 and 1 select an option button;
             ' any other sum leaves the buttons as they were.
             RotationValue += SourceFormation.RotationValue
             Redisplay(0)
@@ -530,6 +530,7 @@ GoTo LBL_DONE
 
             Select Case RotationValue
                 Case -1 : opt45Minus.Checked = True
+                Case 0 : opt45Zero.Checked = True
                 Case 1 : opt45Plus.Checked = True
             End Select
 
