@@ -204,11 +204,13 @@ Partial Friend Class frmSnapEditRec
 			IDancer = ComboBoxRoutX.ComboBoxGetItemId(ComboDancer, Index)
 
 			Call e.DrawBackground()
-			e.Graphics.DrawString("F" & IDancer.ToString, SmallFont, New SolidBrush(e.ForeColor), New PointF(XC, YC + 5))
-			' Image list position matches combo item position. UpdateImageList2 adds one image per
-			' position starting from position 1, so image 0 belongs to position 1.
-			e.Graphics.DrawImage(Me.ImageList2.Images(Index), XC + 20, YC - 1)
-			e.Graphics.DrawString(ComboBoxRoutX.ComboBoxGetItemText(ComboDancer, Index), ComboDancer.Font, New SolidBrush(e.ForeColor), New PointF(XC + 48, YC))
+			Using TextBrush As New SolidBrush(e.ForeColor)
+				e.Graphics.DrawString("F" & IDancer.ToString, SmallFont, TextBrush, New PointF(XC, YC + 5))
+				' Image list position matches combo item position. UpdateImageList2 adds one image per
+				' position starting from position 1, so image 0 belongs to position 1.
+				e.Graphics.DrawImage(Me.ImageList2.Images(Index), XC + 20, YC - 1)
+				e.Graphics.DrawString(ComboBoxRoutX.ComboBoxGetItemText(ComboDancer, Index), ComboDancer.Font, TextBrush, New PointF(XC + 48, YC))
+			End Using
 			Call e.DrawFocusRectangle()
 		Catch ex As Exception
 			ExceptionRout.ExceptionMessage(ex, "")
@@ -470,7 +472,7 @@ Partial Friend Class frmSnapEditRec
 			If ShowAfterFormationFlag Then
 				BefAft = SNAPROUTX.EnumBeforeAfter.AFTER
 			Else
-				BefAft = SNAPROUTX.EnumBeforeAfter.AFTER
+				BefAft = SNAPROUTX.EnumBeforeAfter.BEFORE
 			End If
 
 			Snapshot.Initialize()
