@@ -126,7 +126,7 @@ Friend Class frmSnapEditRec2
             Select Case eventArgs.KeyCode
                 Case System.Windows.Forms.Keys.Y
                     eventArgs.Handled = True
-                    MeYes()
+                    If cmdYes.Enabled Then MeYes()
                 Case System.Windows.Forms.Keys.N
                     eventArgs.Handled = True
                     MeNo()
