@@ -43,6 +43,7 @@ Friend Class frmSnapShowMe3
     Private Const GRID_SAVE As String = "SnapShow3"
 
     Private AfterPictIsValidFlag As Boolean = False
+    Private AfterNavigateResetFlag As Boolean = False
 
     Private FormLoadedFlag As Boolean = False    '++Sub Form_Load has been executed, possibly more than once
     Private LoadDataIpFlag As Boolean = False
@@ -259,6 +260,7 @@ Friend Class frmSnapShowMe3
                 PictureBoxClear(PictureAfter)
                 PictureAfter.SendToBack()
                 lblAfter.Visible = False
+                AfterNavigateResetFlag = True
                 NRecords = 0
                 cmdExecute.Enabled = False
 
@@ -449,6 +451,7 @@ Friend Class frmSnapShowMe3
                                             Call LoadData(PassedDepth + 1, StateData, CallName & ", .. ", NewLevelIndex)
                                         End If
                                     End If
+                                    FuzzyCount = NTryMax             '++Exit loop
                                 End If
                             End While
                         Next iVersion
@@ -716,8 +719,8 @@ Friend Class frmSnapShowMe3
             SnapShowMaxLevelIndex = RegistryReadInt32WithRange("SnapShowMaxLevelIndex", 1, LevelsMaxLevelIndex(), LevelsMaxLevelIndex())
             SnapShowFuzzyFlag = RegistryReadBoolean("SnapShowFuzzyFlag", False)
 
-            ' Depth is read back within 1 to 3, with 2 as the default.
-            SnapShow3Depth = RegistryReadInt32WithRange(REG_DEPTH, 1, 3, 2)
+            ' Depth is read back within 1 to 4, with 2 as the default.
+            SnapShow3Depth = RegistryReadInt32WithRange(REG_DEPTH, 1, 4, 2)
 
             lblNMatch.Text = ""
             panelDefinitions.Visible = False
@@ -924,6 +927,10 @@ Friend Class frmSnapShowMe3
 
             ' SavedUniqueId starts at -123, which no row ID (starting at 1) can equal. The first
             ' navigation therefore always redraws.
+            If (AfterNavigateResetFlag) Then
+                AfterNavigateResetFlag = False
+                SavedUniqueId = -123
+            End If
             If (NewUniqueId = SavedUniqueId) Then Exit Sub
 
             SavedUniqueId = NewUniqueId
