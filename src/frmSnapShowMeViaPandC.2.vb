@@ -80,6 +80,7 @@ Partial Friend Class frmSnapShowMeViaPandC
                 '
                 PictureBoxRout.PictureBoxClear(PictureAfter)
                 PictureAfter.SendToBack()
+                AfterPictIsValidFlag = False
                 '
                 cmdExecute.Enabled = FALSE
                 '

@@ -57,7 +57,7 @@ Partial Friend Class frmSnapShowMeViaPandC
             SetPictureRout.ButtonSetPicture(cmdUseRangeEdit, 266, 0)
 
             SetPictureRout.ButtonSetPicture(cmdGetout, 186, 0)
-            SetPictureRout.ButtonSetPicture(cmdExecute, 126, 0)
+            SetPictureRout.ButtonSetPicture(cmdStartSearch, 126, 0)
 
             'set all label colors to either blue or black
             BlueOrBlackX.BlueOrBlackInitAll(Me, 1)
@@ -424,9 +424,6 @@ Partial Friend Class frmSnapShowMeViaPandC
 
         Try
 
-            'set the flag to show if the 'after' picture has something in it
-            AfterPictIsValidFlag = False
-
             'stop if not yet loaded
             If FormLoadIpFlag Then Exit Sub
             If UnloadRequestedFlag Then Exit Sub
@@ -441,6 +438,9 @@ Partial Friend Class frmSnapShowMeViaPandC
             'Only proceed if something different has been selected
             If CurrentRow = LastSelectedRow Then Exit Sub
             LastSelectedRow = CurrentRow
+
+            'set the flag to show if the 'after' picture has something in it
+            AfterPictIsValidFlag = False
 
             If XtraGridNothingIsSelected(GridControl1) Then
                 For J3 = 0 To 3
