@@ -257,6 +257,7 @@ Partial Public Class frmSpecialtySquares
 				flags = flags Or 1S
 			End If
 			RtfSaveAs(co, OutputFolder, WhatStr, SuccessFlag, CancelFlag2, flags)
+			co.Dispose()
 			If SuccessFlag Then
 				' Updated only after a successful save, and stored trimmed.
 				LastSavedText = GetAllText.Trim
@@ -326,6 +327,7 @@ Partial Public Class frmSpecialtySquares
 				For i_Renamed = 1 To NRow
 					For j_Renamed = 1 To NCol
 						Me.Controls.Remove(ProgPicture(i_Renamed, j_Renamed))
+						If ProgPicture(i_Renamed, j_Renamed) IsNot Nothing Then ProgPicture(i_Renamed, j_Renamed).Dispose()
 						ProgPicture(i_Renamed, j_Renamed) = Nothing
 					Next j_Renamed
 				Next i_Renamed
@@ -676,6 +678,7 @@ Partial Public Class frmSpecialtySquares
 					.ShowDialog()
 					ExtraCallName = .ExtraCallName
 					SelectedIRec4 = .SelectedIRec4
+					.Dispose()
 				End With
 			End If
 
