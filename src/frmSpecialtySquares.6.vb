@@ -676,7 +676,7 @@ ContinueSub:
                 Select Case UserResp
                     Case Is = MsgBoxResult.Yes
                         SeqRecord = SeqDbDataRecGet(PassedSeqDbName, PassedSeqIndex, 5, IoError)
-                        If (IoError <> SeqIoRoutX.EnumSeqIoError.SUCCESS) Then GoTo ContinueSub
+                        If (IoError <> SeqIoRoutX.EnumSeqIoError.SUCCESS) Then Return True
                         SS = (GetAllText())
                         SeqRecord.Text = SS
                         ' Same CShort limit as a new save: more than 32767 characters throws and
@@ -723,6 +723,7 @@ ContinueSub:
 
         Catch ex As Exception
             ExceptionMessage(ex, "")
+            Return True
         End Try
 ContinueSub:
 
@@ -756,6 +757,7 @@ ContinueSub:
             DialogBox1.ShowDialog()
             CallName = DialogBox1.SelectedCallName
             FindOtherVal = DialogBox1.FindOtherVal
+            DialogBox1.Dispose()
             DialogBox1 = Nothing
 
             If (CallName.Length > 0) Then
@@ -795,6 +797,7 @@ ContinueSub:
             DialogBox1.ShowDialog()
             CallName = DialogBox1.SelectedCallName
             FindOtherVal = DialogBox1.FindOtherVal
+            DialogBox1.Dispose()
             DialogBox1 = Nothing
 
             If (CallName.Length > 0) Then
