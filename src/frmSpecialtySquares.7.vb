@@ -405,6 +405,7 @@ Partial Public Class frmSpecialtySquares
                 .Height = BBitmap - TBitmap
                 ' A width or height of zero or less makes New Bitmap throw, and the handler below
                 ' reports it.
+                If .Image IsNot Nothing Then .Image.Dispose()
                 .Image = New Bitmap(.Width, .Height)
                 ' A new Bitmap starts fully transparent, so it is filled white to keep gaps
                 ' between panels from showing as transparent.
@@ -487,6 +488,7 @@ Partial Public Class frmSpecialtySquares
                 .Top = 48
                 .Width = RBitmap - LBitmap
                 .Height = BBitmap - TBitmap
+                If .Image IsNot Nothing Then .Image.Dispose()
                 .Image = New Bitmap(.Width, .Height)
                 PictureBoxFillRectangle(PictureComposite, 0, 0, .Width, .Height, Color.White)
             End With
