@@ -210,6 +210,7 @@ Partial Public Class frmSpecialtySquares
             ' bitmap. BitmapCrop then trims away the unused rest.
             g1.DrawImage(b1, 0, 0, New Rectangle(dx, dy, width2, height2), GraphicsUnit.Pixel)
             g1.Dispose()
+            b1.Dispose()
 
             Dim cropArea = New Rectangle(0, 0, width2, height2)
             b2 = ImageResizeX.BitmapCrop(b2, cropArea)
