@@ -59,6 +59,8 @@ Friend Class frmSpecifyRange
             lblHeader.Text = AmpersandX.Ampersand(HeaderStr)
             If LowerVal4 < AbsoluteMin4 Then
                 LowerVal4 = AbsoluteMin4
+            ElseIf LowerVal4 > AbsoluteMax4 Then
+                LowerVal4 = AbsoluteMax4
             End If
             If UpperVal4 > AbsoluteMax4 Then
                 UpperVal4 = AbsoluteMax4
