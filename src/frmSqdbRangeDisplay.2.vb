@@ -122,6 +122,7 @@ Partial Friend Class frmSqdbRangeDisplay
                         ' afterwards.
                         .Text = ""
                     End With
+                    rtb.Dispose()
 
                     'alternative of same thing from dirpicturedisplay
                     If MsgResponse = MyMsgboxResponseEnum.YES Then
