@@ -201,7 +201,10 @@ Partial Friend Class frmSqdbRangeDisplay
                 Else
                     SingleState = PermNumberToStateData(PassedPerm4, NoSuchPerm)
                     ' An unknown perm leaves the previous picture and caption untouched.
-                    If NoSuchPerm Then Return
+                    If NoSuchPerm Then
+                        AltDisplayFlag = SaveAltDisplayFlag
+                        Return
+                    End If
                 End If
 
                 If PassedPerm4 = -1 Then
@@ -218,8 +221,10 @@ Partial Friend Class frmSqdbRangeDisplay
                 AltDisplayFlag = SaveAltDisplayFlag
             End If
 
-            PictureBefore.Visible = True
-            PictureBefore.BringToFront()
+            If PassedPerm4 <> -1 Then
+                PictureBefore.Visible = True
+                PictureBefore.BringToFront()
+            End If
 
         Catch ex As Exception
             ExceptionMessage(ex, "")
