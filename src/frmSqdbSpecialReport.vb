@@ -88,9 +88,10 @@ Friend Class frmSqdbSpecialReport
 			' Abbreviations are expanded before parsing, the same way txtHandle_Leave does it, so
 			' both see the same handle.
 			Csds2X.AbbreviationDatabase.AbbreviationsExpandInsideString(Tstr, 0, 1)
-			Dim Handle As Short = EXTHANX.FirstHandleFromString(Tstr)
-			' An empty box also yields no handle and is rejected here.
-			If Handle <= 0 Then
+			Dim Handle As Short = 0
+			If Tstr <> "" Then Handle = EXTHANX.FirstHandleFromString(Tstr)
+			' An empty box means no additional call (handle 0). Other entries must yield a handle.
+			If Tstr <> "" AndAlso Handle <= 0 Then
 				Tstr = "Bad value for call (or handle): " & Tstr
 				MyMsgBox2X.MyMsgBoxExclamation(Tstr)
 				Misc.SetFocusTo((txtHandle))
