@@ -22,6 +22,7 @@ Partial Class frmToolbarColors
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmToolbarColors))
         Me.cmdCancel = New System.Windows.Forms.Button
         Me.cmdOK = New System.Windows.Forms.Button
@@ -31,10 +32,10 @@ Partial Class frmToolbarColors
         Me.ComboBox1 = New System.Windows.Forms.ComboBox
         Me.ToolbarL = New System.Windows.Forms.ToolStrip
         Me.ToolbarB = New System.Windows.Forms.ToolStrip
-        Me.ToolTip1 = New System.Windows.Forms.ToolTip
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.cmdBackground = New System.Windows.Forms.Button
         Me.cmdForeground = New System.Windows.Forms.Button
-        Me.ImageList1 = New System.Windows.Forms.ImageList
+        Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
         Me.SuspendLayout()
         '
         'cmdCancel
