@@ -222,6 +222,7 @@ Public Class frmToolbarColors
             ' back.
             LocalColorB = ToolbarRoutX.ColorToolbarBackground
             LocalColorF = ToolbarRoutX.ColorToolbarForeground
+            MeResetIndex()
             MeUpdate()
             SetFocusTo(ComboBox1)
             cmdReset.Enabled = False
