@@ -46,6 +46,7 @@ Friend Class frmWebUpdate
             Dim SeqStr As String
             Dim Ip As Integer
 
+            ProgressBarShow(CurrentName)
             SqlStr = "SELECT RecordId, Phrase FROM Phrases WHERE Handle <= 0"
             ' When output goes only to the trace file, LocalWebExec does not run the query, so
             ' ResultStr stays empty and the loop below never runs. A trace-only run writes just
@@ -62,7 +63,6 @@ Friend Class frmWebUpdate
             End If
             Dim LengthStr As Integer = SeqStr.Length
             Dim DeltaPercent As Single = NorleniaMisc.GetDeltaPercent(LengthStr)
-            ProgressBarShow(CurrentName)
 
             Dim SuccessCount As Integer
             Dim NProcessed As Integer
@@ -169,7 +169,8 @@ ExitSub:
         Dim SeqArr() As Short
         Const NArrMax As Integer = 500
         Dim SeqList As System.Text.StringBuilder
-        Dim rs As dao.Recordset
+        Dim rs As dao.Recordset = Nothing
+        Dim DbIsOpen As Boolean = False
 
         Try
 
@@ -221,6 +222,7 @@ ExitSub:
 
             '''Open and scan Cue Sheet database.
             Csds2X.CueSheetDatabase.DatabaseOpen()
+            DbIsOpen = True
             ListCount = 0
             UpdateCount = 0
 
@@ -325,6 +327,7 @@ ExitSub:
 
             DatabaseRout2X.RecordsetClose(rs)
             Csds2X.CueSheetDatabase.DatabaseClose()
+            DbIsOpen = False
 
             ''End of cue sheet code.
 
@@ -340,6 +343,14 @@ ExitSub:
         End Try ' Main Try...Catch...Finally...
 
 ExitSub:
+        If DbIsOpen Then
+            Try
+                If rs IsNot Nothing Then DatabaseRout2X.RecordsetClose(rs)
+                Csds2X.CueSheetDatabase.DatabaseClose()
+            Catch ex As Exception
+                ExceptionRout.ExceptionMessage(ex, "")
+            End Try
+        End If
         SetMeActive(CurrentName, False) 'Enable other users of this database.
         ProgressBarHide()
 
@@ -450,6 +461,7 @@ ExitSub:
         Dim TrackEnum As MusicX.EnumMusicTrack
         Dim SideChar As String
         Dim LabelAndRecordNumber As String
+        Dim Rs As dao.Recordset = Nothing
 
         Dim ResultStr As String = ""
 
@@ -469,7 +481,6 @@ ExitSub:
             LocalWebExec(CurrentName, SeqCmd, ErrorFlag, ResultStr, 0)
             If ErrorFlag Then GoTo ExitSub
 
-            Dim Rs As dao.Recordset
             Dim MusicRecord As DatabaseCsdsX.MusicRecord
             Dim NProcessed As Integer
 
@@ -526,6 +537,7 @@ ExitSub:
                 LocalInProgress.GaugeValue = NProcessed
             Loop
             Csds2X.MusicDatabase.ScanEnd(Rs)
+            Rs = Nothing
             If Not LocalInProgress.IsCancelled Then
                 If OutputTo <> 2 Then
                     SeqStr = "Done"
@@ -539,6 +551,13 @@ ExitSub:
         End Try ' Main Try...Catch...Finally...
 
 ExitSub:
+        If Rs IsNot Nothing Then
+            Try
+                Csds2X.MusicDatabase.ScanEnd(Rs)
+            Catch ex As Exception
+                ExceptionRout.ExceptionMessage(ex, "")
+            End Try
+        End If
         SetMeActive(CurrentName, False) 'Enable other users of this database.
         ProgressBarHide()
 
@@ -603,6 +622,7 @@ ExitSub:
         ' Static so the closing call can read and show the same file the opening call created.
         Static TraceFile As String = ""
 
+        Dim WasActive As Boolean = UpdateIsActiveFlag
         UpdateIsActiveFlag = BoolVal 'True if being updated.
 
         Try
@@ -623,7 +643,7 @@ ExitSub:
 
                 Me.Text = OrigCaption
                 Me.EnableMe(True)
-                If (OutputTo And 2) <> 0 Then
+                If WasActive AndAlso (OutputTo And 2) <> 0 Then
                     TextWriterRout.TextWriterClose(Me.TraceWriter)
                     Dim TraceAppend As Boolean
                     Dim TraceString As String
