@@ -104,7 +104,9 @@ Friend Class frmXtraGridColumns
 			XtraGridSortByColumn(Me.GridControl1, FIELDNAME_POSITION, XtraGridSort.Ascending, True)
 			UpdateMoveToButtons()
 			ChangeWasMade()
+			NavIpFlag = True
 			UpdateWidth()
+			NavIpFlag = False
 			Call SetFocusTo(Me.GridControl1)
 		Catch ex As Exception
 			ExceptionMessage(ex, "")
@@ -348,7 +350,7 @@ Friend Class frmXtraGridColumns
 			If newvalue <= 0 Then Exit Sub
 			
 			Dim hid As Integer = ArraySearchX.IndexOfValueInInt32Array(uniqueid, SaveHiddenId, 0, NCols - 1)
-			If hid > 0 Then SaveWidth(hid) = newvalue
+			If hid >= 0 Then SaveWidth(hid) = newvalue
 			
 			With LocalGridDataTable.Rows.Find(uniqueid)
 				.BeginEdit()
@@ -429,9 +431,10 @@ Friend Class frmXtraGridColumns
 			
 			DirtyFlag = False
 			UpdateButtons()
-			MousePointerX.MousePop((Me))
 		Catch ex As Exception
 			ExceptionMessage(ex, "")
+		Finally
+			MousePointerX.MousePop((Me))
 		End Try		
 	End Sub
 	
@@ -864,7 +867,7 @@ Friend Class frmXtraGridColumns
 				Dim hid As Integer = ArraySearchX.IndexOfValueInInt32Array(uniqueid, SaveHiddenId, 0, NCols - 1)
 				' A newly shown column gets its width from load time if one was saved, and
 				' otherwise its GridInfo default.
-				If hid > 0 Then
+				If hid >= 0 Then
 					defaultwidth = SaveWidth(hid)
 				Else
 					defaultwidth = GridInfo.DefaultWidthFromFieldId(uniqueid)
@@ -904,7 +907,7 @@ Friend Class frmXtraGridColumns
                     Dim defaultwidth As Integer = 0
                     If newvalue Then
                         Dim hid As Integer = ArraySearchX.IndexOfValueInInt32Array(uniqueid, SaveHiddenId, 0, NCols - 1)
-                        If hid > 0 Then
+                        If hid >= 0 Then
                             defaultwidth = SaveWidth(hid)
                         Else
                             defaultwidth = GridInfo.DefaultWidthFromFieldId(uniqueid)
