@@ -139,6 +139,7 @@ Public Class frmXtraGridSelectFields
                 End If
 
             Next I
+            clbFont.Dispose()
 
             LeftFix = MaxWidth + UPPER_LEFT
 
