@@ -60,6 +60,7 @@ Friend Module AskIntTwoValuesX
         Value2 = frm.Value2
       End If
 
+      frm.Dispose()
       frm = Nothing
     Catch ex As Exception
       Call ExceptionMessage(ex, "")
@@ -109,6 +110,7 @@ Friend Module AskIntTwoValuesX
         Value2 = frm.Value2
       End If
 
+      frm.Dispose()
       frm = Nothing
     Catch ex As Exception
       Call ExceptionMessage(ex, "")
@@ -166,6 +168,7 @@ Friend Module AskIntTwoValuesX
         CheckBoxValue = frm.CheckBoxValue
       End If
 
+      frm.Dispose()
       frm = Nothing
     Catch ex As Exception
       Call ExceptionMessage(ex, "")
