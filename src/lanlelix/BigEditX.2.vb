@@ -73,6 +73,7 @@ Partial Module BigEditX
                 FormX.Show()
             Else
                 ValidMask = CShort(ValidMask Or 8)
+                FormX.OptionMask = ValidMask
                 ' ShowDialog blocks until the form is hidden, so ReturnValue is read only after
                 ' the user has finished.
                 FormX.ShowDialog()
@@ -149,6 +150,7 @@ Partial Module BigEditX
                 StringToModify = FormX.TextToEdit
             End If
 
+            FormX.Dispose()
             FormX = Nothing
 
         Catch ex As Exception
@@ -199,6 +201,7 @@ Partial Module BigEditX
                 TextBoxToModify.Text = FormX.TextToEdit
             End If
 
+            FormX.Dispose()
             FormX = Nothing
 
         Catch ex As Exception
@@ -247,6 +250,7 @@ Partial Module BigEditX
                 TextBoxToModify.Text = FormX.TextToEdit
             End If
 
+            FormX.Dispose()
             FormX = Nothing
 
         Catch ex As Exception
@@ -300,6 +304,7 @@ Partial Module BigEditX
                 TextBoxToModify.Text = FormX.TextToEdit
             End If
 
+            FormX.Dispose()
             FormX = Nothing
 
         Catch ex As Exception
@@ -355,6 +360,7 @@ Partial Module BigEditX
                 ' When passing a control you shouldn't pass as ByRef. Pass normally.
             End If
 
+            FormX.Dispose()
             FormX = Nothing
 
         Catch ex As Exception
@@ -409,6 +415,7 @@ Partial Module BigEditX
                 ' When passing a control you shouldn't pass as ByRef. Pass normally.
             End If
 
+            FormX.Dispose()
             FormX = Nothing
 
         Catch ex As Exception
