@@ -109,6 +109,7 @@ Module FRMOVEINX
 
                 'LETS SEE IF WE CAN IDENTIFY WHICH HANDLES ARE IDENTIFIERS AND WHICH ARE DANCER CALLED THINGS
                 MODHANDLX.IdDancersFromHandleList(SaveIncludeX, SaveNHandl, CurStateData, DancerList, HandlIndex1, HandlIndex2)
+                NFoundDancers = HandlIndex1
                 If HandlIndex2 <= 0 Then
                     If NFoundDancers >= 1 Then
                         FirstHandlCount = 1
