@@ -22,6 +22,7 @@ Friend Class Id3TagReader
     Public Key As String = ""
     Public TrackNumber As String = ""
     Public CompactDiscId As String = ""
+    Public Composer As String = ""
     Public Comment As String = ""
     Public BeatsPerMinute As String = ""
     ''' <summary>
@@ -179,6 +180,7 @@ Friend Class Id3TagReader
                     Case "TKEY", "TKE" : Key = S
                     Case "TRCK", "TRK" : TrackNumber = S
                     Case "TBPM", "TBP" : BeatsPerMinute = S
+                    Case "TCOM", "TCM" : Composer = S
                 End Select
         End Select
     End Sub

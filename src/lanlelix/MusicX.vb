@@ -157,7 +157,7 @@ Module MusicX
             NRec += 1 : C(NRec) = CStr(NRec) & ":Key:" & Id3taginfo.Key
             NRec += 1 : C(NRec) = CStr(NRec) & ":TrackNumber:" & Id3taginfo.TrackNumber
             NRec += 1 : C(NRec) = CStr(NRec) & ":CompactDiscId:" & Id3taginfo.CompactDiscId
-            NRec += 1 : C(NRec) = CStr(NRec) & ":Composer:" & Id3taginfo.Comment
+            NRec += 1 : C(NRec) = CStr(NRec) & ":Composer:" & Id3taginfo.Composer
             NRec += 1 : C(NRec) = CStr(NRec) & ":BeatsPerMinute:" & Id3taginfo.BeatsPerMinute
             NRec += 1 : C(NRec) = CStr(NRec) & ":OriginalArtist:" & Id3taginfo.OriginalArtist
             NRec += 1 : C(NRec) = CStr(NRec) & ":Comment:" & Id3taginfo.Comment
