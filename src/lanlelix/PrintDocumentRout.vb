@@ -38,8 +38,8 @@ Module PrintDocumentRout
                 PdGetPageInfo.PageWidth = s.Height
                 PdGetPageInfo.PageHeight = s.Width
                 s = Nothing
-                PdGetPageInfo.PrintWidth = PdGetPageInfo.PageWidth - PdGetPageInfo.MarginTop - PdGetPageInfo.MarginBottom
-                PdGetPageInfo.PrintHeight = PdGetPageInfo.PageHeight - PdGetPageInfo.MarginLeft - PdGetPageInfo.MarginRight
+                PdGetPageInfo.PrintWidth = PdGetPageInfo.PageWidth - PdGetPageInfo.MarginLeft - PdGetPageInfo.MarginRight
+                PdGetPageInfo.PrintHeight = PdGetPageInfo.PageHeight - PdGetPageInfo.MarginTop - PdGetPageInfo.MarginBottom
             Else
                 s = ds.PaperSize
                 PdGetPageInfo.PageWidth = s.Width
@@ -68,7 +68,7 @@ Module PrintDocumentRout
         Try
             Dim sngStrHeight As Single, sngStrLength As Single
             Dim sngTranslateX As Single, sngTranslateY As Single
-            Dim sb As SolidBrush = New SolidBrush(ColorToUse)
+            Using sb As SolidBrush = New SolidBrush(ColorToUse)
             Select Case MarginId
                 Case 1  ' draw caption on top margin
                     sngStrLength = e.Graphics.MeasureString(StrToOutput, FontToUse).Width
@@ -137,7 +137,7 @@ Module PrintDocumentRout
             ' This is also reached after an unknown MarginId. Resetting here keeps later drawing
             ' on the same page from being moved or rotated.
             e.Graphics.ResetTransform()
-            sb = Nothing
+            End Using
         Catch ex As Exception
             ExceptionMessage(ex, "")
         End Try
@@ -225,13 +225,13 @@ Module PrintDocumentRout
             ' PenWidth pen; when it is set, the rectangle is filled with PenColor and PenWidth is
             ' ignored.
             If (OptionMask And 1) = 0 Then
-                Dim p As Pen = New Pen(PenColor, PenWidth)
+                Using p As Pen = New Pen(PenColor, PenWidth)
                 e.Graphics.DrawRectangle(p, rect)
-                p = Nothing
+                End Using
             Else
-                Dim sb As SolidBrush = New SolidBrush(PenColor)
+                Using sb As SolidBrush = New SolidBrush(PenColor)
                 e.Graphics.FillRectangle(sb, rect)
-                sb = Nothing
+                End Using
             End If
         Catch ex As Exception
             ExceptionMessage(ex, "")
@@ -243,9 +243,9 @@ Module PrintDocumentRout
                    ByVal X2 As Single, ByVal Y2 As Single, _
                    ByVal PenColor As Color, ByVal PenWidth As Integer)
         Try
-            Dim p As Pen = New Pen(PenColor, PenWidth)
+            Using p As Pen = New Pen(PenColor, PenWidth)
             e.Graphics.DrawLine(p, X1, Y1, X2, Y2)
-            p = Nothing
+            End Using
         Catch ex As Exception
             ExceptionMessage(ex, "")
         End Try
@@ -295,13 +295,13 @@ Module PrintDocumentRout
             ' This follows the same OptionMask rule as PdDrawRect: bit 0 set fills, bit 0 clear
             ' outlines.
             If (OptionMask And 1) = 0 Then
-                Dim p As Pen = New Pen(PenColor, PenWidth)
+                Using p As Pen = New Pen(PenColor, PenWidth)
                 e.Graphics.DrawEllipse(p, X, Y, Width, Height)
-                p = Nothing
+                End Using
             Else
-                Dim sb As SolidBrush = New SolidBrush(PenColor)
+                Using sb As SolidBrush = New SolidBrush(PenColor)
                 e.Graphics.FillEllipse(sb, X, Y, Width, Height)
-                sb = Nothing
+                End Using
             End If
         Catch ex As Exception
             ExceptionMessage(ex, "")
