@@ -29,6 +29,14 @@ Public Module UploadDatabase
         Catch ex As Exception
             ' Errors are shown and not rethrown, so the caller carries on either way.
             ExceptionRout.ExceptionMessage(ex, "")
+            If ContraCallsDatabase Is Nothing Then
+                Try
+                    ContraCallsDatabase = New clsContraCallsDatabase
+                    ContraCallsDatabase.Init()
+                Catch ex2 As Exception
+                    ExceptionRout.ExceptionMessage(ex2, "")
+                End Try
+            End If
         End Try
     End Sub
     Public Sub UploadDatabaseFaq(ByVal CurForm As System.Windows.Forms.Form)
@@ -76,27 +84,29 @@ Public Module UploadDatabase
         Dim Db As dao.DATABASE
         Dim JetReindex As Boolean
         Dim JetError As Boolean
+        Dim FileOrig As String = ""
+        Dim Filepath As String = ""
 
         Try
             'Close database
             ListDatabase.DatabaseClose()
 
-            Dim FileOrig As String
             Dim Sql As String
 
-            Dim Filepath As String
             Filepath = FileRoutX.FolderAndFilename(CSDS1.MdbFolder, "List.mdb")
 
             DatabaseCompactAndRepairX.DatabaseCompactAndRepair(CurForm, Filepath, 0)
 
-            FileOrig = Filepath & ".ORIG"
             ' The copy is taken after the compact and before any delete, so the restored file is
-            ' compacted but still keeps every user entry.
-            FileCopy(Filepath, FileOrig)
+            ' compacted but still keeps every user entry. FileOrig is set once the copy is whole.
+            FileCopy(Filepath, Filepath & ".ORIG")
+            FileOrig = Filepath & ".ORIG"
 
             Db = DatabaseRout2X.MdbDatabaseOpen(Filepath, JetError)
             If JetError Then
                 MsgBox("Error A")
+                FileRoutX.FileDelete(FileOrig, 0)
+                ListDatabase.DatabaseOpen(0) 'Reopen
                 Exit Sub
             End If
 
@@ -118,6 +128,7 @@ Public Module UploadDatabase
 
             ' The database is closed before the upload so the file sent already holds the deletes.
             DatabaseRout2X.MdbDatabaseClose(Db)
+            Db = Nothing
 
             CsdsX.NorleniaUploadMdb("List.mdb")
 
@@ -129,6 +140,16 @@ Public Module UploadDatabase
 
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
+            Try
+                If Db IsNot Nothing Then DatabaseRout2X.MdbDatabaseClose(Db)
+                If FileOrig <> "" AndAlso System.IO.File.Exists(FileOrig) Then
+                    FileRoutX.FileDelete(Filepath, 0)
+                    FileRoutX.FileRename(FileOrig, Filepath, JetReindex, 0)
+                End If
+                ListDatabase.DatabaseOpen(0) 'Reopen
+            Catch ex2 As Exception
+                ExceptionRout.ExceptionMessage(ex2, "")
+            End Try
         End Try
     End Sub
     Public Sub UploadDatabaseParts(ByVal CurForm As System.Windows.Forms.Form)
