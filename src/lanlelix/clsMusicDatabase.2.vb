@@ -391,12 +391,15 @@ ReadAhead1:
                 For kindex As Integer = 1 To NRecArray
                     .AddNew()
                     With LabelRecArray(kindex)
-                        ' Only LabelId, name, abbreviation list and URL are written. FamilyId,
-                        ' Owner and Blurb in the new rows take the table defaults.
+                        ' LabelId, name, abbreviation list, URL, FamilyId, Owner and Blurb are
+                        ' written.
                         DatabaseRoutX.RsUpdate_Int32(RsTemp, "LabelId", .LabelId)
                         DatabaseRoutX.RsUpdate_Text(RsTemp, LABEL_NAME, .LabelName.Trim())
                         DatabaseRoutX.RsUpdate_Text(RsTemp, LABEL_ABBREVIATION_LIST, .AbbreviationList.Trim())
                         DatabaseRoutX.RsUpdate_Text(RsTemp, LABEL_WEB_SITE_URL, .WebSiteUrl.Trim())
+                        DatabaseRoutX.RsUpdate_Int32(RsTemp, LABEL_FAMILY_ID, .FamilyId)
+                        DatabaseRoutX.RsUpdate_Text(RsTemp, LABEL_OWNER, .Owner)
+                        DatabaseRoutX.RsUpdate_Text(RsTemp, LABEL_BLURB, .Blurb)
                     End With
                     .Update()
                 Next
