@@ -37,9 +37,9 @@ Friend Class clsPlayerApi
             End If
 
             LocalName = Name
-            BalanceValue = 100
-            BalanceLeftRatio = 50.0F
-            BalanceRightRatio = 50.0F
+            BalanceValue = 50
+            BalanceLeftRatio = 1.0F
+            BalanceRightRatio = 1.0F
             LocalIsInitializedFlag = True
 		Catch ex As Exception
 			ExceptionMessage(ex, "")
@@ -247,12 +247,12 @@ Friend Class clsPlayerApi
                 If BalanceValue >= 50 Then
                     BalanceLeftRatio = 1.0F
                 Else
-                    BalanceLeftRatio = (Value * 0.02)
+                    BalanceLeftRatio = (BalanceValue * 0.02)
                 End If
                 If BalanceValue <= 50 Then
                     BalanceRightRatio = 1.0F
                 Else
-                    BalanceRightRatio = ((100 - Value) * 0.02)
+                    BalanceRightRatio = ((100 - BalanceValue) * 0.02)
                 End If
 
                 MmSetVolumeAndBalance(LocalName, Value, ApiCdFlag, BalanceLeftRatio, BalanceRightRatio)
