@@ -110,26 +110,31 @@ Friend Class clsPlayerWindowsMedia
 
                     Dim OldMuteFlag As Boolean = LocalPlayer.settings.mute
                     ' Plays muted so that the duration gets filled in. The loop polls while it
-                    ' reads 0, up to 30 times at 200 ms (about 6 seconds), then stops and restores
-                    ' the old mute setting.
-                    LocalPlayer.settings.mute = True
-                    LocalPlayer.controls.play()
-                    Dim I As Integer = 0
-                    Do While DurationInSec = 0 And I < 30
-                        I += 1
-                        ' DoEvents lets queued events run during the wait, including ones that may
-                        ' release the player, hence the check below.
-                        System.Windows.Forms.Application.DoEvents()
-                        Threading.Thread.Sleep(200)
-                        ' Or evaluates both sides. If LocalPlayer is Nothing, the second test
-                        ' raises error 91, and the catch turns that into 0.
-                        If LocalPlayer Is Nothing Or LocalPlayer.currentMedia Is Nothing Then
-                            Return 0
+                    ' reads 0 or less, up to 30 times at 200 ms (about 6 seconds), then stops and
+                    ' restores the old mute setting.
+                    Try
+                        LocalPlayer.settings.mute = True
+                        LocalPlayer.controls.play()
+                        Dim I As Integer = 0
+                        Do While DurationInSec <= 0 And I < 30
+                            I += 1
+                            ' DoEvents lets queued events run during the wait, including ones that may
+                            ' release the player, hence the check below.
+                            System.Windows.Forms.Application.DoEvents()
+                            Threading.Thread.Sleep(200)
+                            ' Or evaluates both sides. If LocalPlayer is Nothing, the second test
+                            ' raises error 91, and the catch turns that into 0.
+                            If LocalPlayer Is Nothing Or LocalPlayer.currentMedia Is Nothing Then
+                                Return 0
+                            End If
+                            DurationInSec = LocalPlayer.currentMedia.duration
+                        Loop
+                    Finally
+                        If LocalPlayer IsNot Nothing Then
+                            LocalPlayer.controls.stop()
+                            LocalPlayer.settings.mute = OldMuteFlag
                         End If
-                        DurationInSec = LocalPlayer.currentMedia.duration
-                    Loop
-                    LocalPlayer.controls.stop()
-                    LocalPlayer.settings.mute = OldMuteFlag
+                    End Try
 
                 End If
 
