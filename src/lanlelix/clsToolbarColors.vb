@@ -30,6 +30,7 @@ Class clsToolbarColors
         With New frmToolbarColors
             ' This is modal and returns only once the dialog closes.
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -72,9 +73,7 @@ Class clsToolbarColors
                                 Dim ctlTabControl As TabControl = CType(ctl, TabControl)
                                 ' TabPages holds every page, including those not currently shown.
                                 For Each ctlTabPage As TabPage In ctlTabControl.TabPages
-                                    For Each c As Control In ctlTabPage.Controls
-                                        UpdateAllFormsRecursion(c)
-                                    Next
+                                    UpdateAllFormsRecursion(ctlTabPage)
                                 Next
                                 ctlTabControl = Nothing
                             Else
@@ -110,9 +109,7 @@ Class clsToolbarColors
                 ElseIf TypeOf ctl Is TabControl Then
                     Dim ctlTabControl As TabControl = CType(ctl, TabControl)
                     For Each ctlTabPage As TabPage In ctlTabControl.TabPages
-                        For Each c As Control In ctlTabPage.Controls
-                            UpdateAllFormsRecursion(c)
-                        Next
+                        UpdateAllFormsRecursion(ctlTabPage)
                     Next
                     ctlTabControl = Nothing
                 Else
