@@ -680,7 +680,7 @@ Friend Class clsWebChoreoDatabase
                     Data = GetUrlContentsText(Url, GeneralFault, 0, 100, "", "")
                     If GeneralFault Then
                         ' A failed fetch ends the whole pass; later ids are not tried.
-                        Exit Sub
+                        Exit Do
                     End If
 
                     L = InStr(Data, "Caller and Cuer Database --")
@@ -1007,11 +1007,13 @@ Friend Class clsWebChoreoDatabase
 
             MeInProgress.GaugeValue = NewId
 
-            ' An exception skips this re-queue, so processing stops at the current entry.
+            ' An exception skips this re-queue, so processing stops at the current entry and the
+            ' handler below ends the update.
             Me.BeginInvoke(New MyNextIteration(AddressOf AutoUpdateFromWebWork))
 
         Catch ex As System.Exception
             Call ExceptionMessage(ex, "")
+            Call AutoUpdateFromWebEnd()
         End Try
     End Sub
 
@@ -1135,7 +1137,9 @@ Friend Class clsWebChoreoDatabase
 
                             Else
 
-                                NewModDateTime = Convert.ToDateTime(LolModDateStr)
+                                If Mid(LolModDateStr, 1, 4) <> "0000" Then
+                                    NewModDateTime = Convert.ToDateTime(LolModDateStr)
+                                End If
                                 NewTextFlag = (NewModDateTime > LolChoreoRec.ModDateTime)
                             End If
 
