@@ -299,9 +299,9 @@ Partial Public Class frmDanceView
 
             IncrementAmount = 60
 
-            ' A restore takes no record out of the active frame, so that frame's count is not
-            ' decremented.
-            If Not DestIsNone Then
+            ' A restore or via move takes no record out of the active frame, so that frame's
+            ' count is not decremented.
+            If Not (DestIsNone Or DestIsVia) Then
                 With FrameInfoRec(DvActiveFrameIndex)
                     .NSeqInFrame = .NSeqInFrame - 1
                 End With
@@ -374,7 +374,7 @@ Partial Public Class frmDanceView
             OldBptr = DanceFrameRecArray(Seqi).Bptr
             OldFptr = DanceFrameRecArray(Seqi).Fptr
 
-            If (DestIsNone = False) Then
+            If (DestIsNone = False) AndAlso (DestIsVia = False) Then
                 IncrementAmount = DVCP_DANCER_SIZE_MAX
 
                 ' Frames are doubly linked lists through Bptr/Fptr, with -1 as the end marker.
@@ -622,6 +622,10 @@ Partial Public Class frmDanceView
             WasMovedFlag = True
 
         Catch ex As Exception
+            If (MyDanceData IsNot Nothing) Then
+                Call MyDanceData.DatabaseClose()
+                MyDanceData = Nothing
+            End If
             Call ExceptionMessage(ex, "ErrorSpot = " & IncrementAmount)
         End Try
 
@@ -868,8 +872,10 @@ ExitSub:
                 Call MoveSequenceFromActiveFrame(-3, 2, tempRefParam)
                 ' Only one remove is remembered. Clearing the index disables the menu, so the same
                 ' sequence cannot be restored twice.
-                RemovedSeqSeqIndex = -1 ' prevent repeats
-                mnuUndoLastRemove.Enabled = Not (RemovedSeqSeqIndex = -1)
+                If (tempRefParam) Then
+                    RemovedSeqSeqIndex = -1 ' prevent repeats
+                    mnuUndoLastRemove.Enabled = Not (RemovedSeqSeqIndex = -1)
+                End If
                 Call RefreshDisplay(0)
             End If
 
