@@ -9,7 +9,7 @@ Partial Class frmHelpDatabaseView
   ''' <summary>
   ''' Uploads the blob file, then the parameter file, then calls the update script. On success it
   ''' returns the script's response. On failure it returns a message starting with Fail or Failure,
-  ''' and SuccessFlag carries the result of the last upload attempted.
+  ''' and SuccessFlag is False.
   ''' </summary>
   Private Function MeUploadItem(ByRef FullRec As FullRecord, ByRef SuccessFlag As Boolean) As String
     Const ProcName As String = "MeUploadItem"
@@ -145,6 +145,12 @@ Partial Class frmHelpDatabaseView
 
       Html = GetUrlContentsText(Url, FailFlag, 0, 100, "", "")
 
+      If FailFlag Then
+        SuccessFlag = False
+        MeUploadItem = "Fail - GetUrlContentsText"
+        Exit Function
+      End If
+
       ' FullRec is ByRef, so clearing the flag here also updates the caller's copy, not just the
       ' local table.
       If FullRec.DirtyFlag Then
@@ -242,6 +248,7 @@ Partial Class frmHelpDatabaseView
       FileName = FileRoutX.RemoveFileExtension(FullRec.HelpTitle) & "." & HelpDatabase.DataTypeToMimeType(FullRec.DataType)
 
       ImageView(Me, Pic, FullRec.HelpTitle, FileName, 0)
+      Pic.Dispose()
       ' The temporary copy is deleted once the viewer returns.
       FileDelete(FN, 8)
 
