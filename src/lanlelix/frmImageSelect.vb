@@ -500,6 +500,7 @@ Public Class frmImageSelect
             Busy = False
         End Try
 
+        Busy = False
     End Sub
 
     Private Sub TimerLoad_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles TimerLoad.Tick
