@@ -536,6 +536,7 @@ Partial Public Class frmMusicCompositeHistory
 
         Catch ex As Exception
             ' Re-enables the form so an exception partway through does not leave it disabled.
+            InProgressControl1.EndControl()
             MeEnable(True)
             Call ExceptionMessage(ex, "")
         End Try
