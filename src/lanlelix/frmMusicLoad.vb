@@ -47,7 +47,7 @@ Partial Friend Class frmMusicLoad
             sReadUrl = "https://www.clipsite.example/recorddb/" & "pelsaza_get_clip_filename_list.php"
             ss = WebMiscRout.GetUrlContentsText(sReadUrl, Err, 0, 100, "", "")
             If Err Then
-                sErr.AppendLine("Bad GetUrlContents A")
+                MsgBox("Bad GetUrlContents A")
                 Exit Sub
             End If
 
@@ -161,8 +161,8 @@ Partial Friend Class frmMusicLoad
                         vbCrLf & "OutFilename = " & sOutFilename & vbCrLf & "IC = " & iPos
                     MyMsgBox2X.MyMsgBox2NoReturn(msg, MsgBoxStyle.OkOnly, "", MyMsgBox2X.MMB2.NONE, 0, 0, 0, "", "", "")
                 End If
-                ' Only a result above zero is treated as a name already listed on the server.
-                If iPos > 0 Then
+                ' A result of zero or above is treated as a name already listed on the server.
+                If iPos >= 0 Then
                     bLocalNewer = False
                     ' With AllFlag set, a clip already on the server is always sent again.
                     ' Otherwise it is sent only when the server date is earlier than the local
@@ -183,7 +183,7 @@ Partial Friend Class frmMusicLoad
                         ss = WebMiscRout.GetUrlContentsText(sReadUrl, Err, 0, 100, "", "")
                         If Err Then
                             sErr.AppendLine("Bad GetUrlContents C")
-                            Exit Sub
+                            Exit While
                         End If
 
                         iRs = -1
@@ -220,7 +220,7 @@ Partial Friend Class frmMusicLoad
                     ss = WebMiscRout.GetUrlContentsText(sReadUrl, Err, 0, 100, "", "")
                     If Err Then
                         sErr.AppendLine("Bad GetUrlContents C")
-                        Exit Sub
+                        Exit While
                     End If
                     If Debugx Then
                         MyMsgBox2X.MyMsgBox2NoReturn("URL (2) = " & sReadUrl, MsgBoxStyle.OkOnly, "", MyMsgBox2X.MMB2.NONE, 0, 0, 0, "", "", "")
@@ -314,6 +314,7 @@ Partial Friend Class frmMusicLoad
                 ' This blocks the form thread until the encoder exits, so the progress form does
                 ' not refresh and cannot be cancelled during a cut.
                 proc.WaitForExit()
+                proc.Dispose()
 
                 If Not NorleniaMisc.ExistFile(sOutPathname) Then
                     sErr.AppendLine("OutPathname does not exist  --  " & dr.Title & "  ==  WebRecordId = " & iRs & " -- " & sOutFilename)
