@@ -97,6 +97,7 @@ Partial Friend Class frmSnapViewRec
             End If
             Call EnableAll(True)
         Catch ex As Exception
+            Call EnableAll(True)
             ExceptionMessage(ex)
         End Try
     End Sub
@@ -249,7 +250,7 @@ Partial Friend Class frmSnapViewRec
             ' ended and the form re-enabled first, so the viewer is not shown over a disabled
             ' window.
             If sMessage.Length > 0 Then
-                Dim rtb As New Windows.Forms.RichTextBox
+                Using rtb As New Windows.Forms.RichTextBox
                 With rtb
                     Call RtfRoutX.RtfSetFont(rtb, "Courier New", 10, False, False)
                     .Text = ""
@@ -277,6 +278,7 @@ Partial Friend Class frmSnapViewRec
                     ' cleared once the viewer closes.
                     .Text = ""
                 End With
+                End Using
             Else
                 With InProgressControl1
                     .EndControl()
@@ -286,6 +288,8 @@ Partial Friend Class frmSnapViewRec
             End If
 
         Catch ex As Exception
+            InProgressControl1.EndControl()
+            Me.Enabled = True
             ExceptionMessage(ex)
 
         End Try
