@@ -412,7 +412,9 @@ Partial Public Class frmSpecialtySquares
                                 NTok = 1
                                 AddOk = ContraMoveOn(TokHandl(1))
                                 If Not AddOk Then
-                                    Return AddOk
+                                    InProgressControl1.EndControl()
+                                    InProgressControl1.Visible = False
+                                    Exit Try
                                 End If
                             Else
                                 NTok = NTokLeft
@@ -502,7 +504,6 @@ Partial Public Class frmSpecialtySquares
             End If
             ' Reached only after every set or box has taken the call, so the grid line and the
             ' positions agree.
-            MeGridAddLine(CallName)
             CallName = RemoveParenX.RemoveParentheses(CallName.Replace("$", "").Replace("%", ""), RemoveParenX.ParenType.NORMAL)
             If PassedSeqType = 9 Then
                 ReplaceSubstringX.ReplaceSubstring(CallName, "Couple #1", "Ones", 3)
@@ -529,6 +530,7 @@ Partial Public Class frmSpecialtySquares
                         ReplaceSubstringX.ReplaceSubstring(CallName, "Couple #4", "Fours", 3)
                 End Select
             End If
+            MeGridAddLine(CallName)
             MeDisplayPosition()
             rtfEditBuffer.Text = String.Empty
             UpdateModified(3)
