@@ -53,6 +53,7 @@ Public Class frmXtraGridCustomize
     ''' UpdateAfterChange matches items by their text.
     ''' </summary>
     Private FontSizeArray() As Integer = {7, 8, 9, 10, 11, 12, 14, 16, 18}
+    Private FontSizeLabelFont As System.Drawing.Font
 
     '*
     '****************************************************************
@@ -345,6 +346,8 @@ Public Class frmXtraGridCustomize
                 ' The label shows the size in the grid's own font family at the grid's size, so it
                 ' previews the text size.
                 .Font = New System.Drawing.Font(GridControl.Font.Name, FontSizeL)
+                If FontSizeLabelFont IsNot Nothing Then FontSizeLabelFont.Dispose()
+                FontSizeLabelFont = .Font
                 '
                 '...Position label vertically by centering it within the command button.
                 LocationL = cmdFontSize.Top + (cmdFontSize.Height - .Height) \ 2
@@ -585,6 +588,7 @@ Public Class frmXtraGridCustomize
                         GridControl, FontSizeFormL.FontSize)
                 '
             End If
+            FontSizeFormL.Dispose()
             FontSizeFormL = Nothing
         Catch exc As Exception
             Call ExceptionRout.ExceptionMessage(exc, "")
@@ -614,6 +618,7 @@ Public Class frmXtraGridCustomize
                         GridControl, FontSizeFormL.FontSize)
                 '
             End If
+            FontSizeFormL.Dispose()
             FontSizeFormL = Nothing
         Catch exc As Exception
             Call ExceptionRout.ExceptionMessage(exc, "")
@@ -642,6 +647,7 @@ Public Class frmXtraGridCustomize
                 XtraGridRout1X.XtraGridPreviewFontPut(GridControl, FormL.CurFont)
                 XtraGridRout1X.XtraGridPreviewColorPut(GridControl, FormL.CurForeColor, FormL.CurBackColor)
             End If
+            FormL.Dispose()
             FormL = Nothing
 
         Catch exc As Exception
