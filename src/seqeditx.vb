@@ -219,6 +219,7 @@ Module SEQEDITX
             If Not NotAllHandlesSelectedFlag Then
                 'some calls exceed the maximum level
                 If TextPromName.Length <= 0 AndAlso (OptionMask And 1) = 0 Then
+                    Dim CallList As String = Temp1
                     Temp1 = "Level of call"
                     If NNotAllFound = 1 Then
                         Temp1 = Temp1 & " exceeds "
@@ -227,7 +228,7 @@ Module SEQEDITX
                     End If
                     Temp1 = Temp1 & MaxLevelStr.TrimEnd
                     Temp1 = Temp1 & vbCrLf & vbCrLf
-                    Temp1 = Temp1 & HandleListToCallListFormatted(PromHandleList, NPromHandle1, 15, 1, -1)
+                    Temp1 = Temp1 & CallList
                     Title = "Call Level Too High"
                     MyMsgBox2OwnerNoReturn(Form.ActiveForm, Temp1, MsgBoxStyle.Exclamation, Title, MMB2.CUSTOM, 8394, 0, 0, "", "", "")
                 End If
@@ -848,7 +849,7 @@ NoSeqFile:
         'OUTPUT:
         '   SeqIndex will be new sequence index if created; else unchanged
 
-        ErrorFlag = False
+        ErrorFlag = True
 
         Dim SeqDb As New clsSeqDatabase
         Dim Ier As EnumSeqIoError
@@ -887,6 +888,7 @@ NoSeqFile:
             SeqDb.FirstRecPut(SeqFirstRec, 0)
             SeqDb.DataRecPut(SeqRec, SeqIndex, Ier)
             SeqPrintList.AddItem(SeqDbName, SeqIndex, 0)
+            ErrorFlag = False
 
         Catch ex As Exception
 
