@@ -34,6 +34,7 @@ Module GetTwoPathnamesX
 				PathnameOne = DialogBox.PathnameOne
 				PathnameTwo = DialogBox.PathnameTwo
 			End If
+			DialogBox.Dispose()
 			DialogBox = Nothing
 			NetMisc.OwnerFormBringToFront(OwnerForm)
 		Catch ex As System.Exception

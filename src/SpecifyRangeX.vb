@@ -28,6 +28,7 @@ Module SpecifyRangeX
                 LowerVal4 = SpecifyRangeForm.LowerVal4
                 UpperVal4 = SpecifyRangeForm.UpperVal4
             End If
+            SpecifyRangeForm.Dispose()
             SpecifyRangeForm = Nothing
             Exit Sub
 

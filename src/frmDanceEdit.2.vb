@@ -181,6 +181,7 @@ Partial Friend Class frmDanceEdit
                 Pathname = f.DocumentPathname
             End If
 
+            f.Dispose()
             f = Nothing
 
             ' A document is stored only when the dialog was confirmed with OK. Cancelling leaves
@@ -458,6 +459,7 @@ Partial Friend Class frmDanceEdit
                 ShuffleFlag = f.ShuffleFlag
                 SkipDateFilterFlag = f.SkipDateFilterFlag
                 SkipDuplicateCheckFlag = f.SkipDuplicateCheckFlag
+                f.Dispose()
                 f = Nothing
 
                 ' The three options are written back even when the dialog is cancelled, so the

@@ -278,6 +278,7 @@ Partial Friend Class frmDanceEdit
             .ShowDialog()
             If .ModifiedFlag Then txtSequenceList(Index).Text = .ContentsStr
         End With
+        F.Dispose()
     End Sub
 
     ''' <summary>The list text in a larger editor.</summary>
@@ -572,7 +573,7 @@ Partial Friend Class frmDanceEdit
 
     ''' <summary>Shows frmDanceDocumentSelect for slot Index; True when OK was pressed.</summary>
     Private Function MeDocumentDialog(ByVal Index As Integer, ByVal Caption As String) As Boolean
-        Dim F As New frmDanceDocumentSelect
+        Using F As New frmDanceDocumentSelect
         F.DocumentIndex = Index
         F.FormCaption = Caption
         F.DocumentTitle = If(DocTitle(Index), "")
@@ -584,6 +585,7 @@ Partial Friend Class frmDanceEdit
         UpdateModified(True)
         DocumentsPopulate(Index)
         Return True
+        End Using
     End Function
 
     Private Sub DocumentNew()
@@ -914,6 +916,7 @@ Partial Friend Class frmDanceEdit
                 .ShowDialog()
                 If .ModifiedFlag Then txtHeldList.Text = .ContentsStr
             End With
+            F.Dispose()
         ElseIf V = TSH(1) Then
             If MyMsgBox2X.MyMsgBox2("Clear the 'Held sequences' list?", MsgBoxStyle.Question Or MsgBoxStyle.OkCancel Or MsgBoxStyle.DefaultButton2,
                                     "Confirm Clear", MyMsgBox2X.MMB2.MICROPHONE, 0, 0, 0, "", "", "") = MsgBoxResult.Ok Then txtHeldList.Text = ""

@@ -365,6 +365,7 @@ Partial Public Class frmDanceView
 				NewDocTitle = FormX.DocumentTitle
 				NewDocPathname = FormX.DocumentPathname
 			End If
+			FormX.Dispose()
 			FormX = Nothing
 			' This is computed before LoadDocuments and holds -1 when DocIndex is outside 1..12.
 			' The refresh at the end uses this value.

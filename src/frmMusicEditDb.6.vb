@@ -81,7 +81,7 @@ Partial Friend Class frmMusicEditDb
             Dim Ids() As Integer = XtraGridGetSelectedArrayUniqueId(GridControl1, "ID")
             If Ids.Length <= 1 Then Exit Sub
             Dim Found As Boolean
-            Dim Frm As New frmRatingItem
+            Using Frm As New frmRatingItem
             If Ids.Length = 2 Then
                 Dim Rec As DatabaseCsdsX.MusicRecord = EditMusicDatabase.RecordReadByUniqueId(Ids(1), Found, 0)
                 Frm.ItemTitle = MusicX.MusicGetIdStr(Rec)
@@ -93,6 +93,7 @@ Partial Friend Class frmMusicEditDb
             Frm.ShowDialog()
             If Frm.ReturnValue <> 1 Then Exit Sub
             MeSetField(Ids, "Rating", CStr(Frm.RatingVal))
+            End Using
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
         End Try

@@ -107,6 +107,7 @@ Partial Friend Class frmMusicHistory
                 ' ratings untouched, even if RatingVal was altered in the dialog.
                 bChanged = (.ReturnValue = 1)
                 Rating = .RatingVal
+                .Dispose()
             End With
             '---------------------------------------------------------------------------
             '*** update Rating

@@ -387,6 +387,7 @@ Partial Friend Class frmMusicQuicklist
             ' ratings unchanged.
             Ok = j9.ReturnValue = 1
             rating = j9.RatingVal
+            j9.Dispose()
             j9 = Nothing
 
             If Ok Then

@@ -1134,6 +1134,7 @@ Friend Class frmSeqFindGeneralResults
                 F.ShowDialog()
                 NewSeqDb = F.NewSeqDb
                 NewSeqIndex = F.NewSeqIndex
+                F.Dispose()
                 F = Nothing
                 ' Nothing changes when the dialog returns the same database and index.
                 If CurSeqDb <> NewSeqDb Or CurSeqIndex <> NewSeqIndex Then

@@ -1024,6 +1024,7 @@ Friend Class frmSeqGridList
                 .SeqIndexToMove = CurSeqIndex
                 .ShowDialog()
                 If .SuccessFlag Then LoadData(-1)
+                .Dispose()
             End With
         Catch ex As Exception
             ExceptionMessage(ex, "")

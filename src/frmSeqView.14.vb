@@ -460,12 +460,14 @@ Partial Friend Class frmSeqView
     End Sub
 
     Private Sub mnuFindBySeqId_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFindBySeqId.Click
-        With New frmSeqFindById
+        Using Dlg As New frmSeqFindById
+        With Dlg
             .SeqDbName = SeqViewDatabaseName
             .SeqIndex = SeqViewSeqIndex
             .ShowDialog()
             If .ReturnValue = MsgBoxResult.Ok Then MeChangeSequence(.SeqDbName, .SeqIndex)
         End With
+        End Using
     End Sub
 
 #End Region
@@ -652,6 +654,7 @@ Partial Friend Class frmSeqView
             .ShowDialog()
             NewDb = .NewSeqDb
             NewIndex = .NewSeqIndex
+            .Dispose()
         End With
         If String.IsNullOrEmpty(NewDb) Then MeReopen() Else MeChangeSequence(NewDb, NewIndex)
     End Sub
@@ -662,6 +665,7 @@ Partial Friend Class frmSeqView
             .PassedSeqDb = SeqViewDatabaseName
             .SeqIndexToMove = SeqViewSeqIndex
             .ShowDialog()
+            .Dispose()
         End With
         MeReopen()
     End Sub

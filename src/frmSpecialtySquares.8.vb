@@ -213,9 +213,12 @@ Partial Public Class frmSpecialtySquares
             b1.Dispose()
 
             Dim cropArea = New Rectangle(0, 0, width2, height2)
-            b2 = ImageResizeX.BitmapCrop(b2, cropArea)
+            Dim b3 As Bitmap = ImageResizeX.BitmapCrop(b2, cropArea)
+            If b3 IsNot b2 Then b2.Dispose()
+            b2 = b3
 
             Call ImageViewX.ImageView(Me, b2, "Formation View", "", 1)
+            b2.Dispose()
             b2 = Nothing
 
         Catch ex As Exception
