@@ -985,6 +985,7 @@ Partial Friend Class frmDanceEdit
             ErrLocation = 180
             DanceInfoRout.DanceFrmWrite(DanceEditDanceName, NFrameRec, FrameRecArray, WriteOk)
             If Not WriteOk Then
+                ShowMost()
                 Exit Try
             End If
             ' Drops the records once they are written so the array no longer holds them.

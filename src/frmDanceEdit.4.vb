@@ -906,6 +906,7 @@ Cleanup:
             End If
 
         Catch ex As Exception
+            If InProgress IsNot Nothing Then InProgress.EndForm()
             ExceptionMessage(ex, "")
 
         End Try

@@ -685,7 +685,7 @@ Partial Friend Class frmMusicEditDb
     ' Purpose:  navigate to last (bottom) record
     '---------------------------------------------------------------------------------------
     Private Sub NavigateToLast()
-        XtraGridRout3X.XtraGridNavigateTo(GridControl1, XtraGridRout3X.EnumXtraGridNavigate.FIRST, 2)
+        XtraGridRout3X.XtraGridNavigateTo(GridControl1, XtraGridRout3X.EnumXtraGridNavigate.LAST, 2)
         AfterNavigate()
     End Sub
 

@@ -72,14 +72,14 @@ Partial Friend Class frmMusicLoad
 	
 	Private Sub lblArtist_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblArtist.MouseUp
 		If eventArgs.Button = Windows.Forms.MouseButtons.Right Then
-			ContextMenuGrid.Show(GridControl1, eventArgs.Location)
+			ContextMenuGrid.Show(lblArtist, eventArgs.Location)
 		End If
 	End Sub
 	
 	Private Sub lblCurrentComments_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblCurrentComments.MouseUp
 		
 		If eventArgs.Button = Windows.Forms.MouseButtons.Right Then
-			ContextMenuGrid.Show(GridControl1, eventArgs.Location)
+			ContextMenuGrid.Show(lblCurrentComments, eventArgs.Location)
 		ElseIf eventArgs.Button = Windows.Forms.MouseButtons.Left Then
 			MeEditComments()
 		End If
@@ -88,13 +88,13 @@ Partial Friend Class frmMusicLoad
 	
 	Private Sub lblCurrentItem_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblCurrentItem.MouseUp
 		If eventArgs.Button = Windows.Forms.MouseButtons.Right Then
-			ContextMenuGrid.Show(GridControl1, eventArgs.Location)
+			ContextMenuGrid.Show(lblCurrentItem, eventArgs.Location)
 		End If
 	End Sub
 	
 	Private Sub lblCurrentLabelAndRec_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblCurrentLabelAndRec.MouseUp
 		If eventArgs.Button = Windows.Forms.MouseButtons.Right Then
-			ContextMenuGrid.Show(GridControl1, eventArgs.Location)
+			ContextMenuGrid.Show(lblCurrentLabelAndRec, eventArgs.Location)
 		End If
 	End Sub
 	
@@ -102,10 +102,13 @@ Partial Friend Class frmMusicLoad
 		
 		If LoadDataIpFlag Then Exit Sub
 		LoadDataIpFlag = True
+		Dim DisabledFlag As Boolean = False
+		Dim R1 As dao.Recordset = Nothing
 		
 		Try
 			
 			MeEnable(False)
+			DisabledFlag = True
 			SkipAfterNavigateFlag = True
 			
 			Dim TempUniqueId As Integer
@@ -136,7 +139,6 @@ Partial Friend Class frmMusicLoad
 			End If
 			
 			Dim r As DatabaseCsdsX.MusicRecord
-			Dim R1 As dao.Recordset
 			R1 = MusicDatabase.ScanBegin(0, False)
 			
 			Dim NRec As Integer
@@ -175,6 +177,7 @@ Partial Friend Class frmMusicLoad
 			MeClassRefresh = Nothing
 			MeResize()
 			MeEnable(True)
+			DisabledFlag = False
 			
 			If (OptionMask And 2) <> 0 Then
 				SetFocusTo(GridControl1)
@@ -183,6 +186,12 @@ Partial Friend Class frmMusicLoad
 		Catch excep As System.Exception
 			
 			ExceptionMessage(excep, "")
+			SkipAfterNavigateFlag = False
+			If R1 IsNot Nothing Then MusicDatabase.ScanEnd(R1)
+			If DisabledFlag Then
+				InProgressControl1.EndControl()
+				MeEnable(True)
+			End If
 			
 		End Try
 		
@@ -422,7 +431,7 @@ Partial Friend Class frmMusicLoad
 	
 	Private Sub panelCurrentItem_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles panelCurrentItem.MouseUp
 		If eventArgs.Button = Windows.Forms.MouseButtons.Right Then
-			ContextMenuGrid.Show(GridControl1, eventArgs.Location)
+			ContextMenuGrid.Show(panelCurrentItem, eventArgs.Location)
 		End If
 	End Sub
 	

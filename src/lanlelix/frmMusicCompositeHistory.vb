@@ -96,23 +96,23 @@ Partial Public Class frmMusicCompositeHistory
         ' Right-clicking the current-item labels and panel opens the grid's context menu, so its
         ' actions apply to the grid selection.
         If eventArgs.Button = System.Windows.Forms.MouseButtons.Right Then
-            ContextMenuGrid.Show(GridControl1, eventArgs.Location)
+            ContextMenuGrid.Show(lblArtist, eventArgs.Location)
         End If
 
     End Sub
 
     '***ok
     Private Sub lblCurrentComments_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblCurrentComments.MouseUp
-        If eventArgs.Button = System.Windows.Forms.MouseButtons.Right Then ContextMenuGrid.Show(GridControl1, eventArgs.Location)
+        If eventArgs.Button = System.Windows.Forms.MouseButtons.Right Then ContextMenuGrid.Show(lblCurrentComments, eventArgs.Location)
     End Sub
     '***ok
     Private Sub lblCurrentItem_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblCurrentItem.MouseUp
-        If eventArgs.Button = System.Windows.Forms.MouseButtons.Right Then ContextMenuGrid.Show(GridControl1, eventArgs.Location)
+        If eventArgs.Button = System.Windows.Forms.MouseButtons.Right Then ContextMenuGrid.Show(lblCurrentItem, eventArgs.Location)
     End Sub
 
     '***ok
     Private Sub lblCurrentLabelAndRec_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblCurrentLabelAndRec.MouseUp
-        If eventArgs.Button = System.Windows.Forms.MouseButtons.Right Then ContextMenuGrid.Show(GridControl1, eventArgs.Location)
+        If eventArgs.Button = System.Windows.Forms.MouseButtons.Right Then ContextMenuGrid.Show(lblCurrentLabelAndRec, eventArgs.Location)
     End Sub
 
     '***ok
@@ -275,7 +275,7 @@ Partial Public Class frmMusicCompositeHistory
     '***ok
     Private Sub panelCurrentItem_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles panelCurrentItem.MouseUp
         If eventArgs.Button = System.Windows.Forms.MouseButtons.Right Then
-            ContextMenuGrid.Show(GridControl1, eventArgs.Location)
+            ContextMenuGrid.Show(panelCurrentItem, eventArgs.Location)
         End If
 
     End Sub
