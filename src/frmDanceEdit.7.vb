@@ -56,7 +56,7 @@ Partial Friend Class frmDanceEdit
     Private Sub SetFlagData(ByVal Index As Integer, ByVal FlagValue As Short)
         If Index < 0 OrElse Index > PT_MAX_INDEX Then Exit Sub
         FlagArray(Index) = FlagValue
-        chkProblem(Index).Text = SeqProblem.SeqProblemText(FlagValue)
+        chkProblem(Index).Text = AmpersandX.Ampersand(SeqProblem.SeqProblemText(FlagValue))
     End Sub
 
     Private Sub ToolbarInitialize()

@@ -390,6 +390,10 @@ Friend Class frmSeqMoveBetween
             If EnableFlag Then
                 Dim SeqDbRecord As DatabaseCsdsX.SeqFirstRecord
                 SeqDbRecord = Csds2X.SeqDatabaseList.FirstRecGet(SeqDbName, Status)
+                If Status <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then
+                    MyMsgBox2X.MyMsgBox2NoReturn("Error with database (" & SeqDbName & ")", MsgBoxStyle.Exclamation, Text, MyMsgBox2X.MMB2.DOCUMENT, 0, 0, 0, "", "", "")
+                    Exit Try
+                End If
                 StartIndex = SeqDbRecord.StartSeqIndex
                 EndIndex = SeqDbRecord.EndSeqIndex
                 With Me.UpDownSourceIndex
@@ -410,6 +414,10 @@ Friend Class frmSeqMoveBetween
             If EnableFlag Then
                 Dim SeqDbRecord As DatabaseCsdsX.SeqFirstRecord
                 SeqDbRecord = Csds2X.SeqDatabaseList.FirstRecGet(SeqDbName, Status)
+                If Status <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then
+                    MyMsgBox2X.MyMsgBox2NoReturn("Error with database (" & SeqDbName & ")", MsgBoxStyle.Exclamation, Text, MyMsgBox2X.MMB2.DOCUMENT, 0, 0, 0, "", "", "")
+                    Exit Try
+                End If
                 StartIndex = SeqDbRecord.StartSeqIndex
                 EndIndex = SeqDbRecord.EndSeqIndex
                 With Me.UpDownDestIndex
@@ -516,6 +524,8 @@ MyExit:
             sr = SeqIoRoutX.SeqDbDataRecGet(DestSeqDbName, DestSeqIndex, 0, ReadStatus)
             If ReadStatus <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then
                 Me.rtfDest.Text = SeqIoRoutX.SeqReadErrorText(ReadStatus, DestSeqDbName & "-" & CStr(DestSeqIndex))
+                Me.lblDateStr2.Text = ""
+                Me.lblParse2.Text = ""
                 GoTo MyExit
 
             End If

@@ -224,8 +224,8 @@ Friend Class frmSeqProblemMultipleItems
             LeftOffset = 56
             TopOffset = 24
             Ws = 175 : Hs = 17
-            ' Boxes go down the group box 24 pixels apart, starting at y=24. Box K sits at
-            ' 24+24*K, so box 14 is at y=360.
+            ' Boxes go down the group box 30 pixels apart, starting at y=24. Box K sits at
+            ' 24+30*K, so box 14 is at y=444.
             For K = PT_MIN_INDEX To PT_MAX_INDEX
                 'Load the controls
                 chkArray(K) = New System.Windows.Forms.CheckBox
@@ -248,14 +248,14 @@ Friend Class frmSeqProblemMultipleItems
                 End With
                 Call BlueOrBlackX.BlueOrBlackInitCheckBox(chkArray(K), 1)
 
-                TopOffset = TopOffset + 24
+                TopOffset = TopOffset + 30
             Next K
 
             'with lblFn(0)...
             LeftOffset = 24
             TopOffset = 24
 
-            ' Labels use the same 24-pixel rows as the boxes, so label K ("F" & K+1) sits beside
+            ' Labels use the same 30-pixel rows as the boxes, so label K ("F" & K+1) sits beside
             ' box K.
             For K = PT_MIN_INDEX To PT_MAX_INDEX
                 'Load the controls
@@ -278,7 +278,7 @@ Friend Class frmSeqProblemMultipleItems
                 With lblFn(K)
                     .Location = New System.Drawing.Point(LeftOffset, TopOffset)
                 End With
-                TopOffset = TopOffset + 24
+                TopOffset = TopOffset + 30
 
             Next
 

@@ -469,6 +469,7 @@ Partial Friend Class frmSnapEditRec
 
 		' adjust dancers from hex to square
 		Try
+			SaveChanges()
 			If ShowAfterFormationFlag Then
 				BefAft = SNAPROUTX.EnumBeforeAfter.AFTER
 			Else

@@ -81,6 +81,7 @@ Partial Friend Class frmSnapShowMeViaPandC
                 PictureBoxRout.PictureBoxClear(PictureAfter)
                 PictureAfter.SendToBack()
                 AfterPictIsValidFlag = False
+                AfterNavigateResetFlag = True
                 '
                 cmdExecute.Enabled = FALSE
                 '

@@ -434,6 +434,8 @@ Partial Friend Class frmSnapShowMeViaPandC
             ' row again returns here, before the picture or the definition buttons are rebuilt.
             Static LastSelectedRow As Int32 = -123
             CurrentRow = XtraGridGetUniqueIdOfOnlySelectedRow(GridControl1)
+            ' A new search restarts the row ids, so its first row is taken as a new choice.
+            If AfterNavigateResetFlag Then AfterNavigateResetFlag = False : LastSelectedRow = -123
 
             'Only proceed if something different has been selected
             If CurrentRow = LastSelectedRow Then Exit Sub

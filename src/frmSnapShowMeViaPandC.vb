@@ -131,6 +131,7 @@ Partial Friend Class frmSnapShowMeViaPandC
     ''' </summary>
     Dim ThisFormFtt As Boolean = True 'First Time Through
     Dim AfterPictIsValidFlag As Boolean = False
+    Dim AfterNavigateResetFlag As Boolean = False
     Dim DoneFlag As Boolean
     Dim FormLoadIpFlag As Boolean = True
 

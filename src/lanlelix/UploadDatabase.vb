@@ -54,6 +54,7 @@ Public Module UploadDatabase
 
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
+            FaqDatabaseX.FaqDatabase.DatabaseOpen(FileRoutX.FolderAndFilename(CSDS1.MdbFolder, "faq.mdb")) 'Reopen
         End Try
     End Sub
     Public Sub UploadDatabaseHelp(ByVal CurForm As System.Windows.Forms.Form)
@@ -71,6 +72,7 @@ Public Module UploadDatabase
 
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
+            HelpDatabaseX.HelpDatabase.DatabaseOpen(1, FileRoutX.FolderAndFilename(CSDS1.MdbFolder, "Help.mdb"), 1) 'Reopen
         End Try
     End Sub
     ''' <summary>
@@ -169,6 +171,7 @@ Public Module UploadDatabase
 
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
+            If PartsDatabase Is Nothing Then PartsDatabase = New clsPartsDatabase : PartsDatabase.Init()
         End Try
     End Sub
     Public Sub UploadDatabaseWebChoreo(ByVal CurForm As System.Windows.Forms.Form)
@@ -188,6 +191,7 @@ Public Module UploadDatabase
 
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
+            If WebChoreoDatabase Is Nothing Then WebChoreoDatabase = New clsWebChoreoDatabase
         End Try
     End Sub
     Public Sub UploadDatabaseLyrics(ByVal CurForm As System.Windows.Forms.Form)
@@ -207,6 +211,7 @@ Public Module UploadDatabase
 
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
+            If LyricsDatabase Is Nothing Then LyricsDatabase = New clsLyricsDatabase
         End Try
     End Sub
     Public Sub UploadDatabaseSquareCue(ByVal CurForm As System.Windows.Forms.Form)
@@ -226,6 +231,7 @@ Public Module UploadDatabase
 
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
+            If CueSheetDatabase Is Nothing Then CueSheetDatabase = New clsCueSheetDatabase : CueSheetDatabase.Init()
         End Try
     End Sub
 End Module
