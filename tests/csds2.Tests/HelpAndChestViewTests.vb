@@ -46,7 +46,7 @@ Public Class HelpAndChestViewTests
         Loop
     End Sub
 
-    Private Shared Sub AddHelpPage(ByVal Dbs As DAO.Database, ByVal Id As Integer, ByVal Title As String, ByVal Html As String)
+    Friend Shared Sub AddHelpPage(ByVal Dbs As DAO.Database, ByVal Id As Integer, ByVal Title As String, ByVal Html As String, Optional ByVal Dirty As Boolean = False)
         Dim Failed As Boolean
         Dim Rs As DAO.Recordset = DatabaseRout2X.RecordsetOpenTable(Dbs, "HelpDb", Failed, 0)
         Assert.False(Failed)
@@ -57,7 +57,7 @@ Public Class HelpAndChestViewTests
         DatabaseRoutX.RsUpdate_Text(Rs, "Title", Title)
         DatabaseRoutX.RsUpdate_Text(Rs, "DataBlob", EncodeDecode.EncodeString(Html, HelpDatabaseX.HelpDbPassword))
         DatabaseRoutX.RsUpdate_Date(Rs, "ModDateTime", Now, 0)
-        DatabaseRoutX.RsUpdate_Boolean(Rs, "DirtyFlag", False)
+        DatabaseRoutX.RsUpdate_Boolean(Rs, "DirtyFlag", Dirty)
         DatabaseRoutX.RsUpdate_Boolean(Rs, "DoneFlag", False)
         Rs.Update()
         DatabaseRout2X.RecordsetClose(Rs)

@@ -416,6 +416,39 @@ Public Class WebJobsTests
         Assert.Contains("20002" & vbTab & "Circulate", Result)
     End Sub
 
+    ' W3 > Add Handles to Phrases with the output to the web and the trace file: the trace is open
+    ' before the SELECT of the phrases, which is written to it and sent to the web.
+    <Fact> Public Sub AddHandlesToPhrasesSendsItsSelectToTheWebAndTheTrace()
+        IO.File.WriteAllText(IO.Path.Combine(Web.Store, "admin2", "pin.txt"), "2468")
+        Dim Failed As Boolean, Result As String = "", Clicked As Boolean, Answered As New HashSet(Of Form)
+        WebExecSql.WebExecSql.SetPassword("2468")
+        WebExecSql.WebExecSql.ExecuteSqlStr(Nothing, "", "CREATE TABLE Phrases (RecordId INTEGER PRIMARY KEY, Phrase TEXT, Handle INTEGER, Handle2 INTEGER, " &
+            "Handle3 INTEGER, Handle4 INTEGER)", Failed, Result, 3)
+        Assert.False(Failed, Result)
+        Try
+            RunJob(Sub(Main)
+                       PlainContext()
+                       Main.mnuWebUpdate.PerformClick()
+                   End Sub, Function(F)
+                                If TypeOf F Is frmWebUpdate Then
+                                    If Clicked Then Return Messages.Count = 0
+                                    Clicked = True
+                                    Return Later(F, Sub()
+                                                        CType(F, frmWebUpdate).optToBoth.Checked = True
+                                                        CType(F, frmWebUpdate).cmdAddHandlesToPhrases.PerformClick()
+                                                    End Sub)
+                                ElseIf F.Text = "Password" Then
+                                    If Answered.Add(F) Then Later(F, Sub() CType(F.AcceptButton, Button).PerformClick())
+                                    Return True
+                                End If
+                                Return Told(F)
+                            End Function)
+        Finally
+            RegistryX.RegistryWriteInt32("WebUpdateOutputTo", 1) ' the next web update goes to the web only
+        End Try
+        Assert.StartsWith("SELECT RecordId, Phrase FROM Phrases WHERE Handle <= 0", IO.File.ReadAllText(IO.Path.Combine(CSDS1.OutputFolder, "WebUpdateTrace.sql")))
+    End Sub
+
     ' S5 with the help and FAQ databases ticked: the help item and the FAQ item of the store, in the
     ' form the web databases keep them, reach the help window and the FAQ window.
     <Fact> Public Sub AutoUpdateFromWebBringsTheHelpAndFaqItemsIntoTheirWindows()
@@ -452,6 +485,31 @@ Public Class WebJobsTests
         Assert.Equal("Tip timer", FaqTitle)
         Assert.Equal("In Preferences.", Answer)
         Assert.Equal(2, Messages.Where(Function(M) M.StartsWith("1 added")).Count)
+    End Sub
+
+    ' H1 > Administrator > Upload All, while the web's update after the upload fails (it has no
+    ' folder for its records): the changed item is reported as failed and stays to be uploaded.
+    <Fact> Public Sub AHelpItemWhoseWebUpdateFailsStaysToBeUploaded()
+        Serve("helpdb/records", {})
+        Dim Dirty As Boolean, Log As String = Nothing
+        RunJob(Sub(Main)
+                   PlainContext()
+                   Dim Failed As Boolean
+                   Dim Dbs As DAO.Database = DatabaseRout2X.MdbDatabaseOpen(IO.Path.Combine(CSDS1.MdbFolder, "Help.mdb"), Failed)
+                   HelpAndChestViewTests.AddHelpPage(Dbs, 5, "Getting around", "<P>Use the menus.</P>", True)
+                   Main.mnuHelpDatabase.PerformClick()
+                   Application.OpenForms.OfType(Of frmHelpDatabaseView).Single().mnuAdminUploadAll.PerformClick()
+                   Dim Rs As DAO.Recordset = DatabaseRout2X.RecordsetOpenSql(Dbs, "SELECT DirtyFlag FROM HelpDb WHERE UniqueId = 5", Failed)
+                   Dirty = DatabaseRoutX.RsGet_BooleanOrFalse(Rs, "DirtyFlag")
+                   DatabaseRout2X.RecordsetClose(Rs)
+                   DatabaseRout2X.MdbDatabaseClose(Dbs)
+                   ' The failure is reported (and logged) as the web's.
+                   Log = IO.File.ReadAllText(SystemToolsX.ErrorLogPathname())
+                   IO.File.Delete(SystemToolsX.ErrorLogPathname())
+               End Sub, Function(F) TypeOf F Is frmHelpDatabaseView AndAlso Messages.Count = 0 OrElse Told(F))
+        Assert.True(Dirty)
+        Assert.Contains("update_after_upload.php?UniqueId=5", Log)
+        Assert.Matches("^0 items uploaded\s+U=5  Fail - GetUrlContentsText\s*$", Assert.Single(Messages))
     End Sub
 
     ' C1: the square cue sheet window's auto update brings the web's cue sheet into an empty database.
