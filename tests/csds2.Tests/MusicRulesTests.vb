@@ -55,6 +55,7 @@ Public Class MusicRulesTests
         Tag.AddRange(Frame23("TPE1", New Byte() {0}.Concat(Text.Encoding.ASCII.GetBytes("Test Artist")).ToArray))
         Tag.AddRange(Frame23("COMM", New Byte() {0, 101, 110, 103, 0}.Concat(Text.Encoding.ASCII.GetBytes("A comment")).ToArray))
         Tag.AddRange(Frame23("TBPM", New Byte() {0}.Concat(Text.Encoding.ASCII.GetBytes("128")).ToArray))
+        Tag.AddRange(Frame23("TCOM", New Byte() {0}.Concat(Text.Encoding.ASCII.GetBytes("Some Composer")).ToArray))
         Dim F As New List(Of Byte)(Text.Encoding.ASCII.GetBytes("ID3"))
         F.AddRange({3, 0, 0, 0, 0, CByte(Tag.Count >> 7), CByte(Tag.Count And &H7F)})
         F.AddRange(Tag)
@@ -79,6 +80,23 @@ Public Class MusicRulesTests
         Assert.Equal("128", R.BeatsPerMinute)
         Assert.Equal(-1, R.AttachedPictureType)
         Assert.NotEqual("", New Id3TagReader("").ReturnMetadata(P & ".missing"))
+        ' The field list of the tag (a music list's Id3TagReader Test): the composer in its row
+        Dim Rows As New Dictionary(Of String, String)
+        Dim T As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler T.Tick, Sub()
+                               For Each L As frmCollectionSelectItem In Windows.Forms.Application.OpenForms.OfType(Of frmCollectionSelectItem).ToList()
+                                   If Not L.Visible OrElse L.GridView1.RowCount = 0 Then Continue For
+                                   For Row As Integer = 0 To L.GridView1.RowCount - 1
+                                       Rows(Convert.ToString(L.GridView1.GetRowCellValue(Row, "Text"))) = Convert.ToString(L.GridView1.GetRowCellValue(Row, "Extra2"))
+                                   Next
+                                   L.BeginInvoke(New Windows.Forms.MethodInvoker(AddressOf L.Close))
+                               Next
+                           End Sub
+        T.Start()
+        MusicX.Id3TagReaderTest(P)
+        T.Stop()
+        Assert.Equal("Some Composer", Rows("Composer"))
+        Assert.Equal("A comment", Rows("Comment"))
     End Sub
 
     <Fact> Public Sub MediaControlPlaysPausesAndStopsAtTheEnd()
