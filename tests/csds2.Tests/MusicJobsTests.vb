@@ -99,6 +99,7 @@ Public Class MusicJobsTests
         Assert.True(MusicX.MpSound.FileLoadedFlag)
         Assert.Equal("Jobs Song", MusicX.MpSound.Title)
         Assert.Equal(Id, MusicX.MpSound.UniqueId)
+        Assert.Equal(1, CSDS1.SoundType)                           ' mp3 (MusicInitSoundFileType), from the file, not the title
     End Sub
 
     <Fact> Public Sub PlayAndPauseFromTheMainWindowAndTheHistoryTakesThePlayedItem()
@@ -190,30 +191,44 @@ Public Class MusicJobsTests
         Csds2X.MusicDatabase.RecordWriteByUniqueId(Rec)
     End Sub
 
+    ' The item's cue sheet is an "RD:" reference to no round cue sheet record: Edit cue sheet file
+    ' says so and leaves the field as it was.
     <Fact> Public Sub AnItemChangedAndClosedByTheCloseBoxIsSavedOnYes()
-        Dim Closed As Boolean = False
-        Dim T As New Timer With {.Interval = 100}
-        AddHandler T.Tick, Sub()
-                               For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If TypeOf F Is frmMusicItemEdit AndAlso Not Closed Then
-                                       Closed = True
-                                       CType(F, frmMusicItemEdit).txtTitle.Text = "Jobs Song Closed"
-                                       F.BeginInvoke(New MethodInvoker(AddressOf F.Close)) ' the close box, not OK
-                                   ElseIf TypeOf F Is frmMyMsgBox2 Then
-                                       T.Stop()
-                                       CType(F.AcceptButton, Button).PerformClick()   ' "Save the changes?" Yes
-                                   End If
-                               Next
-                           End Sub
-        T.Start()
+        CSDS1.CueSheetFolder = Folder
+        Assert.NotNull(MainX.MasterImageList)                      ' the main window's images, the editor's toolbars take them
         Dim Found As Boolean
-        MusicX.MusicEditItemByUniqueId(Id, Found, 0)                  ' a list's Edit item
-        T.Stop()
-        Assert.True(Found)
-        Dim Rec As DatabaseCsdsX.MusicRecord = Csds2X.MusicDatabase.RecordReadByUniqueId(Id, Found, 0)
-        Assert.Equal("Jobs Song Closed", Rec.Title)
-        Rec.Title = "Jobs Song"
+        Dim Orig As DatabaseCsdsX.MusicRecord = Csds2X.MusicDatabase.RecordReadByUniqueId(Id, Found, 0)
+        Dim Rec As DatabaseCsdsX.MusicRecord = Orig
+        Rec.CueSheetPathname = "RD: 999   (Nothing)"
         Csds2X.MusicDatabase.RecordWriteByUniqueId(Rec)
+        Dim Edited, CueDone As Boolean, CueField As String = Nothing
+        Dim Msgs = Answering(Sub() MusicX.MusicEditItemByUniqueId(Id, Found, 0),      ' a list's Edit item
+                  Function(F)
+                      Dim E As frmMusicItemEdit = TryCast(F, frmMusicItemEdit)
+                      If E Is Nothing Then Return Press(F, "OK") OrElse Press(F, "Yes")
+                      If Not Edited Then
+                          Edited = True
+                          E.txtTitle.Text = "Jobs Song Closed"
+                          Dim Item As ToolStripItem = E.ToolbarCueSheet.Items.Cast(Of ToolStripItem).First(Function(X) X.ToolTipText = "Edit cue sheet file")
+                          ' As a mouse click on the button: the toolbar's ItemClicked.
+                          E.BeginInvoke(New MethodInvoker(Sub()
+                                                              E.ToolbarCueSheet.GetType.GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(E.ToolbarCueSheet, {New ToolStripItemClickedEventArgs(Item)})
+                                                              CueDone = True
+                                                          End Sub))
+                          Return False
+                      End If
+                      If Not CueDone Then Return False
+                      CueField = E.txtCueSheet.Text
+                      E.BeginInvoke(New MethodInvoker(AddressOf E.Close))     ' the close box, not OK; "Save the changes?" Yes
+                      Return True
+                  End Function)
+        Assert.True(Found)
+        Assert.Equal("RD: 999   (Nothing)", CueField)
+        Assert.StartsWith("Cue Sheet not found.", Msgs(0))
+        Rec = Csds2X.MusicDatabase.RecordReadByUniqueId(Id, Found, 0)
+        Assert.Equal("Jobs Song Closed", Rec.Title)
+        Assert.Equal("RD: 999   (Nothing)", Rec.CueSheetPathname)
+        Csds2X.MusicDatabase.RecordWriteByUniqueId(Orig)
     End Sub
 
     <Fact> Public Sub MusicPlayerOpensThePlayerOnceAndBringsItBack()
@@ -367,6 +382,25 @@ Public Class MusicJobsTests
         Assert.Equal({"Test Records", "TR"}, W.lvLabels.Items.Cast(Of ListViewItem).Select(Function(X) X.SubItems(0).Text & "|" & X.SubItems(1).Text).Single.Split("|"c))
         Assert.Equal("Test Records", Csds2X.MusicLabels.IdToLabelName(20000, 0))
         W.Close()
+        ' A label edited keeps the family, owner and blurb stored with it
+        Dim Failed As Boolean
+        Dim Dbs As DAO.Database = DatabaseRout2X.MdbDatabaseOpen(IO.Path.Combine(Folder, "Music.mdb"), Failed)
+        DatabaseRout2X.SqlExecute(Dbs, "UPDATE LabelTable SET FamilyId = 5, Owner = 'me', Blurb = 'x' WHERE LabelId = 20000", 0)
+        Dim Editing As Boolean
+        Answering(Sub() Csds2X.MusicLabels.PrivateEdit(),
+                  Function(F)
+                      Dim I As frmMusicLabelsPrivateEditItem = TryCast(F, frmMusicLabelsPrivateEditItem)
+                      If I IsNot Nothing Then I.txtAbbreviationList.Text = "TRX" : Return Press(I, "OK")
+                      Dim L As frmMusicLabelsPrivateEdit = TryCast(F, frmMusicLabelsPrivateEdit)
+                      If L Is Nothing Then Return False
+                      If Not Editing Then Editing = Press(L, "Edit...") : Return False
+                      Return L.lstLabels.Items.Contains("Test Records  (TRX)") AndAlso Press(L, "OK")
+                  End Function)
+        Dim Rs As DAO.Recordset = DatabaseRout2X.RecordsetOpenSql(Dbs, "SELECT * FROM LabelTable WHERE LabelId = 20000", Failed)
+        Assert.Equal("TRX", DatabaseRoutX.RsGet_TextOrEmpty(Rs, "AbbreviationList"))
+        Assert.Equal({"5", "me", "x"}, {CStr(DatabaseRoutX.RsGet_Int32OrNegOne(Rs, "FamilyId")), DatabaseRoutX.RsGet_TextOrEmpty(Rs, "Owner"), DatabaseRoutX.RsGet_TextOrEmpty(Rs, "Blurb")})
+        DatabaseRout2X.RecordsetClose(Rs)
+        DatabaseRout2X.MdbDatabaseClose(Dbs)
     End Sub
 
     <Fact> Public Sub TheRecorderListsEachItemThatStartsPlayingOnce()
