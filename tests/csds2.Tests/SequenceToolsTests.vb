@@ -93,6 +93,7 @@ Public Class SequenceToolsTests
     <Fact> Public Sub ADuplicateIsResolvedIntoTheFirst()
         Dim Stage As Integer = 0
         Dim DateId As Integer = -1
+        Dim Defaults As Decimal() = Nothing
         Dim Closed = RunJob(Sub()
                                 MakeSeqDatabase("Heads square thru 4", "Sides roll away", "Heads square thru 4")
                                 Dim Ok As Boolean
@@ -114,7 +115,8 @@ Public Class SequenceToolsTests
                                 If R Is Nothing OrElse Not R.Visible Then Return R IsNot Nothing
                                 If Stage = 0 Then
                                     Stage = 1
-                                    R.NumericUpDown1.Value = 1 : R.NumericUpDown2.Value = 3
+                                    ' The spinners are left at their defaults: the first and the last index.
+                                    Defaults = {R.NumericUpDown1.Value, R.NumericUpDown2.Value}
                                     R.BeginInvoke(New Action(Sub()
                                                                  R.cmdResolveDuplicate.PerformClick()
                                                                  Stage = 2
@@ -123,6 +125,7 @@ Public Class SequenceToolsTests
                                 End If
                                 Return Stage = 1
                             End Function)
+        Assert.Equal(New Decimal() {1, 3}, Defaults)
         Assert.Equal(New String() {"frmMyMsgBox2", "frmSeqResolveDuplicate"}, Closed.ToArray)
         Assert.Contains("Sequence QTEST-3 cleared.", Shown(0))
     End Sub
