@@ -629,7 +629,21 @@ Public Class SquareDatabaseTests
     End Sub
 
     <Fact> Public Sub TheSpecialReportGroupsRecordsByCall()
-        Dim OutFile As String = IO.Path.Combine(Folder, "REPORT.TXT")
+        ' Swing thru is listed with the record holding it and the additional call; record 2 has no other call.
+        Dim Report As String = SpecialReport("Allemande left")
+        Assert.Contains("Swing Thru  [MS]" & vbLf & "   C-1MR-1LU-2ML-2LD   MS        1", Report)
+        Assert.DoesNotContain("MS        2", Report)
+        ' With no additional call every record is listed under each call it holds.
+        Report = SpecialReport("")
+        Assert.DoesNotContain("Additional call:", Report)
+        Assert.Contains("MS        2", Report)
+    End Sub
+
+    ' The special report (G17) of a GETOUT database of two records, with
+    ' HandleText typed as the additional call; the report's text.
+    Private Function SpecialReport(ByVal HandleText As String) As String
+        Dim OutFile As String = IO.Path.Combine(Folder, "REPORT" & HandleText.Length & ".TXT")
+        Dim Clicked As Boolean = False
         Dim Closed = RunJob(Sub()
                                 MakeCallsAndSnapshots()
                                 If Csds2X.AbbreviationDatabase Is Nothing Then Csds2X.AbbreviationDatabase = New clsAbbreviationDatabase
@@ -648,12 +662,13 @@ Public Class SquareDatabaseTests
                             Function(F)
                                 Dim R As frmSqdbSpecialReport = TryCast(F, frmSqdbSpecialReport)
                                 If R Is Nothing Then Return False
-                                If R.Visible AndAlso R.Enabled AndAlso Not IO.File.Exists(OutFile) Then
+                                If R.Visible AndAlso R.Enabled AndAlso Not Clicked Then
+                                    Clicked = True
                                     R.BeginInvoke(New Action(Sub()
                                                                  R.comboDatabase.SelectedIndex = R.comboDatabase.FindStringExact("GETOUT")
                                                                  R.comboMinLevel.SelectedIndex = 0 : R.comboMaxLevel.SelectedIndex = 0
                                                                  R.txtOutputPathname.Text = OutFile
-                                                                 R.txtHandle.Text = "Allemande left"
+                                                                 R.txtHandle.Text = HandleText
                                                                  R.cmdGenerateReport.PerformClick()
                                                              End Sub))
                                 ElseIf R.Visible AndAlso R.Enabled Then
@@ -662,11 +677,9 @@ Public Class SquareDatabaseTests
                                 Return True
                             End Function)
         Assert.Equal(New String() {"frmMyMsgBox2"}, Closed.ToArray)
-        ' Swing thru is listed with the record holding it and the additional call; record 2 has no other call.
-        Dim Report As String = IO.File.ReadAllText(OutFile).Replace(vbCr, "")
-        Assert.Contains("Swing Thru  [MS]" & vbLf & "   C-1MR-1LU-2ML-2LD   MS        1", Report)
-        Assert.DoesNotContain("MS        2", Report)
-    End Sub
+        Assert.True(IO.File.Exists(OutFile), Shown(0))
+        Return IO.File.ReadAllText(OutFile).Replace(vbCr, "")
+    End Function
 
     <Fact> Public Sub GetinsAreGeneratedFromTheGetinTree()
         Dim Closed = RunJob(Sub()
