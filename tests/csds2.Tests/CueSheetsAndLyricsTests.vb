@@ -272,6 +272,74 @@ Public Class CueSheetsAndLyricsTests
                End Sub)
     End Sub
 
+    ' Validate All FIGUREs: a singing call's figure written "Side pairs trade" is read as "sides
+    ' trade", parsed and danced (here a user's identifier Sides and its snapshot from a squared set).
+    <Fact> Public Sub AFigureOfSidePairsIsValidated()
+        Dim R As DatabaseCsdsX.CueSheetRecord = NewCueSheet()
+        R.Text = "FIGURE:" & vbCrLf & "<c>Side pairs trade</c>"
+        Csds2X.CueSheetDatabase.PutRecByUniqueId(0, R)
+        Dim Report As String = ""
+        RunSta(Sub()
+                   CSDS1.ParseFolder = CSDS1.MdbFolder : CSDS1.SnapshotFolder = CSDS1.MdbFolder
+                   Csds2X.ListDatabase = New clsListDatabase
+                   Csds2X.ListDatabase.DatabaseOpen(0)
+                   PARSROUTX.ParseDatabaseOpen(0)
+                   MASTERX.MasterInit(0, MASTERX.EnumMasterWhoInd.LIST)
+                   For Each C In {Tuple.Create(20001S, "Sides", "I"), Tuple.Create(1175S, "Trade", "N")}
+                       Dim P As Integer = MASTERX.MasterGetNewPointer()
+                       Dim L As New DatabaseCsdsX.ListDbRecord
+                       L.Handle = C.Item1 : L.Text = C.Item2 : L.LevelStr = LEVROUTX.LevelLeftJustify("MS") : L.CallType = C.Item3 : L.NDancer = 8
+                       MASTERX.EditListDbMasterRec(P) = L
+                       MASTERX.MasterInsert(P)
+                       Dim PR As New PARSROUTX.ParseRecord
+                       PR.Initialize()
+                       PR.Text = C.Item2.ToUpper : PR.LenText = CShort(C.Item2.Length) : PR.Unused = "" : PR.HandleArray(1) = C.Item1
+                       PARSROUTX.ParseRecordWriteByRecIndex(PARSROUTX.ParseDatabaseGetNRec() + 1, PR)
+                   Next
+                   Csds2X.ListDatabase.UpdateFromEdit()
+                   MASTERX.MasterDeallocateSpace()
+                   ' Sides trade: each side dancer takes his partner's spot, facing out.
+                   IO.File.WriteAllBytes(IO.Path.Combine(CSDS1.SnapshotFolder, "SQPROOF.DB"), New Byte() {})
+                   SnapDbRout.SnapDatabaseOpen()
+                   Dim Home As DatabaseCsdsX.StateDataRecord = StateDataRoutinesX.StateDataSquareUp(8)
+                   Dim SD As New DatabaseCsdsX.SnapDataRecord
+                   SD.Initialize()
+                   XYZTOXYZX.StateDataToSnapData(Home, SD)
+                   For I As Integer = 1 To 8
+                       Dim J As Integer = If(Home.Couple(I) Mod 2 = 1, I, If(I Mod 2 = 1, I + 1, I - 1))
+                       SD.AftX(I) = Home.X(J) : SD.AftY(I) = Home.Y(J) : SD.AftFacing(I) = If(I = J, Home.Facing(I), CShort((Home.Facing(I) + 2) Mod 4)) : SD.AftActive(I) = True
+                   Next I
+                   ADDREC2X.SnapSaveNewRecord(2, New Short() {0, 20001, 1175}, False, 0, New Short(20) {}, 0S, 0S, 0S, 0S, "", SD)
+                   CueSheetsX.CueSheetDatabaseShow()
+                   Dim Frm As frmCueSheetDatabase = Csds2X.FormSquareCueDatabase
+                   PumpUntil(Function() XtraGridDataTableRowCount(Frm.GridControl1) > 0)
+                   ' The report of Validate All is read and closed.
+                   Dim Viewer As New Timer With {.Interval = 100}
+                   AddHandler Viewer.Tick, Sub()
+                                               For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                                   If F Is Frm OrElse Not F.Visible Then Continue For
+                                                   Report &= String.Join(vbLf, Texts(F))
+                                                   F.Close()
+                                               Next
+                                           End Sub
+                   Viewer.Start()
+                   Frm.mnuValidateAllFigures.PerformClick()
+                   Viewer.Stop()
+                   Frm.Close()
+                   PumpUntil(Function() Not Csds2X.SquareCueDatabaseLoadedFlag)
+                   SnapDbRout.SnapDatabaseClose()
+                   PARSROUTX.ParseDatabaseClose()
+                   Csds2X.ListDatabase.DatabaseClose()
+               End Sub)
+        Assert.Contains("1 of 1 cue sheet validated", Report)
+        Assert.Contains("Sides Trade", Report)
+        Assert.Equal("MS", Csds2X.CueSheetDatabase.RecFromUniqueId(R.UniqueId).Figure1Level)
+    End Sub
+
+    Private Shared Function Texts(ByVal C As Control) As IEnumerable(Of String)
+        Return {C.Text}.Concat(C.Controls.Cast(Of Control).SelectMany(AddressOf Texts))
+    End Function
+
     <Fact> Public Sub TheLyricsWindowListsFindsAndPreviews()
         For Each T As String In {"Zebra", "Apple"}
             Dim Ly As New DatabaseCsdsX.LyricsRecord
