@@ -123,8 +123,10 @@ Public Class SequenceJobsTests
         Assert.Equal("Edited here", Csds2X.SeqDatabaseList.FirstRecGet("QTEST", Ier).Description.Trim)
     End Sub
 
+    ' With the preview closed, Show properties takes the row chosen last (QTEST-3).
     <Fact> Public Sub SequencesHoldingATextAreFound()
         Dim Header As String = "", Summary As String = ""
+        Dim Stage As Integer = 0
         RunJob(Sub()
                    MakeSeqDatabase("QTEST", "Heads square thru 4" & vbCrLf & "Swing thru", "Sides pass the ocean", "Heads pass thru" & vbCrLf & "SWING THRU")
                    csds2.My.MyProject.Forms.frmMain.mnuSeqFindGeneral.PerformClick()
@@ -143,12 +145,27 @@ Public Class SequenceJobsTests
                    End If
                    Dim R As frmSeqFindGeneralResults = TryCast(F, frmSeqFindGeneralResults)
                    If R Is Nothing Then Return False
-                   If R.Visible Then Header = R.SummaryHeader : Summary = R.Summary : R.Close()
+                   If Not R.Visible OrElse R.GridView1.RowCount = 0 Then Return True
+                   If Stage = 0 Then
+                       Stage = 1
+                       Header = R.SummaryHeader : Summary = R.Summary
+                       R.cmdPreviewClose.PerformClick()
+                       XtraGridRout1X.XtraGridSelectByUniqueId(R.GridControl1, 2)
+                   ElseIf Stage = 1 AndAlso Not R.TimerAfterNavigate.Enabled Then
+                       ' The grid has taken row 2.
+                       Stage = 2
+                       R.BeginInvoke(New Action(Sub() R.mnuShowProperties.PerformClick()))
+                   ElseIf Stage = 2 AndAlso Shown.Count > 0 AndAlso Not Application.OpenForms.OfType(Of frmMyMsgBox2).Any Then
+                       Stage = 3
+                       R.cmdPreviewOpen.PerformClick()
+                       R.Close()
+                   End If
                    Return True
                End Function)
         Assert.Equal("2 out of 3 sequences match search criteria.", Header)
         ' Found sequences are given as ranges by database.
         Assert.Contains("QTEST" & vbLf & "   1,3", Summary.Replace(vbCr, ""))
+        Assert.Contains("Sequence QTEST-3" & vbCr, Shown.Single)
     End Sub
 
     <Fact> Public Sub TheCallsOfADatabaseAreCounted()
@@ -542,9 +559,11 @@ Public Class SequenceJobsTests
     End Sub
 
     ' Q14: Sequence | Move | Sequences within a database | via Grid: the sequence chosen in the
-    ' grid is moved to another place in its database, and the grid shows the new order.
+    ' grid is moved to another place in its database, and the grid shows the new order. With the
+    ' preview closed, row 3 is chosen, then row 1 added as the focused row: asked which one, the
+    ' move takes row 1 (the focused one), not row 3.
     <Fact> Public Sub ASequenceChosenInTheGridIsMovedWithinItsDatabase()
-        Dim Stage As Integer = 0
+        Dim Stage As Integer = 0, ToMove As Integer = 0
         Dim Listed As List(Of String) = Nothing
         RunJob(Sub()
                    MakeSeqDatabase("QTEST", "Heads square thru 4", "Sides pass the ocean", "Swing thru")
@@ -552,17 +571,25 @@ Public Class SequenceJobsTests
                End Sub,
                Function(F)
                    If AnswerButton(F, "Move It") Then Return True
+                   If F.Text = "Several items selected" Then AnswerButton(F, "OK") : Return True
                    If TypeOf F Is frmSeqSelectDb Then Return AnswerSeqDbSelect(F)
                    Dim G As frmSeqGridList = TryCast(F, frmSeqGridList)
                    If G IsNot Nothing Then
                        If Not G.Visible OrElse G.GridView1.RowCount = 0 Then Return True
                        If Stage = 0 Then
                            Stage = 1
+                           G.cmdPreviewClose.PerformClick()
+                           XtraGridRout1X.XtraGridSelectByUniqueId(G.GridControl1, 3)
+                       ElseIf Stage = 1 AndAlso Not G.TimerAfterNavigate.Enabled Then
+                           ' The grid has taken row 3.
+                           Stage = 2
+                           XtraGridRout1X.XtraGridSelectByUniqueId(G.GridControl1, 1, 0)
                            Dim B As ToolStripItem = G.Toolbar1.Items.Cast(Of ToolStripItem).Single(Function(I) I.ToolTipText = "Move to another place in the database" AndAlso I.Visible)
                            ' As a mouse click on the button: the toolbar's ItemClicked.
                            G.BeginInvoke(New Action(Sub() G.Toolbar1.GetType.GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(G.Toolbar1, {New ToolStripItemClickedEventArgs(B)})))
-                       ElseIf Stage = 4 Then
+                       ElseIf Stage = 5 Then
                            Listed = GridColumn(G.GridView1, "SeqText")
+                           G.cmdPreviewOpen.PerformClick()
                            Return False
                        End If
                        Return True
@@ -570,18 +597,19 @@ Public Class SequenceJobsTests
                    Dim M As frmSeqMoveWithin = TryCast(F, frmSeqMoveWithin)
                    If M Is Nothing Then Return False
                    If Not M.Visible Then Return True
-                   If Stage = 1 Then
-                       Stage = 2
-                       M.UpDownDestIndex.Value = 3
-                   ElseIf Stage = 2 AndAlso M.cmdMoveIt.Enabled Then
-                       Stage = 3
-                       M.BeginInvoke(New Action(Sub() M.cmdMoveIt.PerformClick()))
-                   ElseIf Stage = 3 AndAlso Shown.Count > 0 Then
+                   If Stage = 2 Then
+                       Stage = 3 : ToMove = M.SeqIndexToMove
+                       If ToMove <> 1 Then Stage = 5 : M.Close() Else M.UpDownDestIndex.Value = 3
+                   ElseIf Stage = 3 AndAlso M.cmdMoveIt.Enabled Then
                        Stage = 4
+                       M.BeginInvoke(New Action(Sub() M.cmdMoveIt.PerformClick()))
+                   ElseIf Stage = 4 AndAlso Shown.Count > 0 Then
+                       Stage = 5
                        M.Close()
                    End If
                    Return True
                End Function)
+        Assert.Equal(1, ToMove)
         Assert.Contains("Sequence QTEST-1 moved to 3.", Shown(0))
         Dim Order As String() = {"Sides pass the ocean", "Swing thru", "Heads square thru 4"}
         Assert.Equal(Order, Enumerable.Range(1, 3).Select(Function(I) SeqText("QTEST", I)).ToArray)
