@@ -74,7 +74,7 @@ Public Class SequenceTests
     <Fact> Public Sub OnlyTheIncompleteSequencesOfTheListArePrinted()
         Dim OutFile As String = IO.Path.Combine(Folder, "notdone.txt")
         Dim Caption As String = String.Empty, ListShown As String = String.Empty
-        Dim KeptAfter As Boolean
+        Dim KeptAfter, NoDbError As Boolean
         RunJob(Sub(Keep)
                    MakeDatabase("Heads square thru 4")
                    Dim SeqIndex As Integer, ErrorFlag As Boolean, Ier As SeqIoRoutX.EnumSeqIoError
@@ -87,6 +87,9 @@ Public Class SequenceTests
                    SeqRecordRoutX.SeqRecordInsertText(R, "Sides lead right" & vbCrLf & "Veer left")
                    SeqIoRoutX.SeqDbDataRecPut("QTEST", SeqIndex, R)
                    SEQEDITX.SeqEditCreateNewSequence("QTEST", SeqIndex, ErrorFlag)
+                   ' A database that does not exist gets no new sequence: the error is reported.
+                   SEQEDITX.SeqEditCreateNewSequence("NOSUCHDB", SeqIndex, ErrorFlag)
+                   NoDbError = ErrorFlag
                    Dim Act As New Timer With {.Interval = 200}
                    AddHandler Act.Tick,
                        Sub()
@@ -118,6 +121,7 @@ Public Class SequenceTests
         Assert.Equal(New String() {"QTEST-2", "Sides lead right", "Veer left", ""}, IO.File.ReadAllLines(OutFile))
         ' The print list itself is as it was.
         Assert.True(KeptAfter)
+        Assert.True(NoDbError)
     End Sub
 
     ' A new database QTEST with sequence 1 holding Text (on the thread that runs the job).
