@@ -305,6 +305,58 @@ Public Class ParseAndSpecialtyTests
         Assert.Equal(New Integer() {8, 8, 4, 4, 4, 4, 12, 6, 12, 8}, Counts.ToArray)
     End Sub
 
+    ' X1: a specialty square opened on QTEST-1, one past the end of its database: closed with a line
+    ' typed and "Save changes?" answered Yes, the save cannot read the sequence, so the window stays
+    ' open with the line (the second close is answered No).
+    <Fact> Public Sub ASpecialtySquareWhoseSequenceCannotBeReadStaysOpenOnSave()
+        Dim SaveSeqFolder As String = CSDS1.SeqFolder
+        CSDS1.SeqFolder = IO.Path.Combine(IO.Path.GetTempPath(), "specsq-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(CSDS1.SeqFolder)
+        Dim Asked As Integer = 0, KeptOpen As Boolean, Kept As String = ""
+        Dim Failure As Exception = Nothing
+        Dim Worker As New Threading.Thread(
+            Sub()
+                Dim Answer As New Timer With {.Interval = 150}
+                AddHandler Answer.Tick, Sub()
+                                            For Each M As frmMyMsgBox2 In Application.OpenForms.OfType(Of frmMyMsgBox2).ToList()
+                                                If Not M.Visible OrElse Not M.MsgStr.EndsWith("Save changes ?") Then Continue For
+                                                Asked += 1
+                                                Dim Reply As String = If(Asked = 1, "Yes", "No")
+                                                Dim B As Button = {M.cmdButton1, M.cmdButton2, M.cmdButton3}.First(Function(X) X.Text.Replace("&", "") = Reply)
+                                                M.BeginInvoke(New MethodInvoker(AddressOf B.PerformClick))
+                                            Next
+                                        End Sub
+                Try
+                    Csds2X.SeqDatabaseList = New clsSeqDatabaseList
+                    Dim Ier As SeqIoRoutX.EnumSeqIoError
+                    SeqDbRoutX.SeqDatabaseCreate2("qtest", "Test sequences", Ier, 1)
+                    Csds2X.SeqDatabaseList.Refresh()
+                    Answer.Start()
+                    Using F As New frmSpecialtySquares With {.PassedSeqType = 6, .PassedSeqDbName = "QTEST", .PassedSeqIndex = 1}
+                        F.Show()
+                        Application.DoEvents()
+                        F.rtfEditBuffer.Text = "Heads square thru 4"
+                        F.mnuEditInsertNewLine.PerformClick()
+                        F.Close()
+                        KeptOpen = Not F.IsDisposed AndAlso F.Visible
+                        Kept = F.rtfEditBuffer.Text
+                        If KeptOpen Then F.Close()
+                    End Using
+                Catch ex As Exception
+                    Failure = ex
+                End Try
+                Answer.Stop()
+            End Sub)
+        Worker.SetApartmentState(Threading.ApartmentState.STA)
+        Worker.Start()
+        Assert.True(Worker.Join(60000))
+        CSDS1.SeqFolder = SaveSeqFolder
+        Assert.Null(Failure)
+        Assert.True(Asked >= 1, "Save changes? was not asked")
+        Assert.True(KeptOpen, "the window closed with the line not saved")
+        Assert.Contains("Heads square thru 4", Kept)
+    End Sub
+
     ' A sequence's lines are parsed and danced in turn (P8/P9): Trade swaps partners and turns them
     ' about, Trade again brings them home, and a line with a word the parser does not know is reported.
     <Fact> Public Sub ASequenceIsDancedLineByLineAndAnUnknownLineReported()
