@@ -702,10 +702,18 @@ Public Class DanceAndDateJobsTests
     End Sub
 
     ' D4: Dance | Edit: the dance is picked, its description changed, and the change saved on close.
+    ' Frame F1 lists QTEST-1, which has a problem and a rating both left out: the report counts it
+    ' once, as a problem.
     <Fact> Public Sub AnEditedDanceIsSavedOnClose()
         Dim Done As New HashSet(Of Form)
+        Dim Report As String = Nothing
         Dim Closed = RunJob(Sub(Main)
                                 MakeDance("Club night")
+                                MakeSeqDatabase("Heads square thru 4")
+                                Dim Ier As SeqIoRoutX.EnumSeqIoError
+                                Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet("QTEST", 1, 1, Ier)
+                                R.ProblemTypeMask = SeqProblem.SeqProblemFlagValue(1) : R.Rating = 3
+                                SeqIoRoutX.SeqDbDataRecPut("QTEST", 1, R)
                                 Main.mnuDanceEdit.PerformClick()
                             End Sub,
             Function(F)
@@ -718,15 +726,24 @@ Public Class DanceAndDateJobsTests
                     Case TypeOf F Is frmDanceEdit
                         Dim E As frmDanceEdit = CType(F, frmDanceEdit)
                         If E.txtDanceDescription.Text.Trim = "Saturday club night" Then Return False ' edited: closed
-                        If E.txtDanceDescription.Text.Trim = "Club night" Then E.txtDanceDescription.Text = "Saturday club night"
+                        If E.txtDanceDescription.Text.Trim = "Club night" Then
+                            E.txtDanceDescription.Text = "Saturday club night"
+                            AllControls(E).First(Function(C) C.Name = "txtSequenceList0").Text = "QTEST" & vbCrLf & "   1"
+                            CType(AllControls(E).First(Function(C) C.Name = "chkProblem0"), CheckBox).Checked = True
+                            E.chkRating3.Checked = True
+                        End If
                         Return True
                     Case TypeOf F Is frmDanceEditSaveChanges
                         Done.Add(F)
                         Return Later(F, Sub() CType(F, frmDanceEditSaveChanges).cmdSaveChanges.PerformClick())
+                    Case F.Text.StartsWith("Dance saved - ")
+                        Report = String.Join(vbLf, AllControls(F).Select(Function(C) C.Text))
                 End Select
                 Return False
             End Function)
         Assert.Equal("Saturday club night", DanceDescription("CLUB"))
+        Assert.Contains("with problems:  1", Report)
+        Assert.DoesNotContain("by rating", Report)
     End Sub
 
     ' D7: the recent dances at the end of the Dance menu (those that still exist); one chosen opens
