@@ -663,6 +663,56 @@ Public Class DanceAndDateJobsTests
         Assert.Equal("CLUB", Csds2X.DanceHistory.DanceNameFromIndex(1))
     End Sub
 
+    ' D1: in the dance view, Find by sequence ID adds QTEST-4, not yet in the dance, to frame F2; the
+    ' frame that was active keeps its three sequences.
+    <Fact> Public Sub ASequenceAddedByIdLeavesTheActiveFrameItsSequences()
+        Dim Before As String = Nothing, Opened, FindClicked, MoveAnswered As Boolean
+        Dim Done As New HashSet(Of Form)
+        RunJob(Sub(Main)
+                   MakeSeqDatabase("Heads square thru 4", "Sides square thru 4", "Heads lead right", "Sides lead right")
+                   MakeDance("Club night")
+                   Dim NAdded As Integer, Ok As Boolean, Rec As New DanceInfoRout.DanceInfoRecord
+                   DanceFileRoutX.DanceSequenceAdd("CLUB", 0, 4, True, 3, New String() {"", "QTEST", "QTEST", "QTEST"}, New Integer() {0, 1, 2, 3}, NAdded)
+                   DanceInfoRout.DanceInfoRecRead("CLUB", Rec, Ok)
+                   Before = DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, DanceInfoRout.DanceFrmRead("CLUB"), 0)
+                   CSDS1.DefaultDanceName = "CLUB"
+                   Main.mnuDanceView.PerformClick()
+                   Opened = True ' the view shown and first activated
+               End Sub,
+            Function(F)
+                If Done.Contains(F) Then Return True
+                Select Case True
+                    Case TypeOf F Is frmDanceView
+                        Dim V As frmDanceView = CType(F, frmDanceView)
+                        If MoveAnswered Then Return V.Cursor Is Cursors.WaitCursor ' closed once moved
+                        If FindClicked OrElse Not Opened OrElse Not V.mnuFindBySeqId.Enabled Then Return True
+                        FindClicked = True
+                        Return Later(F, Sub() V.mnuFindBySeqId.PerformClick())
+                    Case TypeOf F Is frmSeqFindById
+                        Done.Add(F)
+                        Dim S As frmSeqFindById = CType(F, frmSeqFindById)
+                        S.NumericUpDown1.Value = 4
+                        Return Later(F, Sub() S.cmdOK.PerformClick())
+                    Case TypeOf F Is frmMyMsgBox2 ' "QTEST-4 not found in dance. Add QTEST-4 to the dance?"
+                        Done.Add(F)
+                        Return Later(F, Sub() AllControls(F).OfType(Of Button).First(Function(B) B.Text.Replace("&", "") = "Add to Dance").PerformClick())
+                    Case TypeOf F Is frmDanceMoveSeq
+                        Done.Add(F)
+                        Dim M As frmDanceMoveSeq = CType(F, frmDanceMoveSeq)
+                        M.listFrames.SelectedIndex = 1 : M.optTop.Checked = True
+                        MoveAnswered = True
+                        Return Later(F, Sub() M.cmdOK.PerformClick())
+                End Select
+                Return False
+            End Function)
+        Dim After As New DanceInfoRout.DanceInfoRecord, Read As Boolean
+        DanceInfoRout.DanceInfoRecRead("CLUB", After, Read)
+        Dim Frm() As DanceInfoRout.DanceFrameRecord = DanceInfoRout.DanceFrmRead("CLUB")
+        Assert.StartsWith("QTEST", Before)
+        Assert.Equal(Before, DanceRout3.FrameSeqListFromFrameIndex("CLUB", After, Frm, 0))
+        Assert.Equal("QTEST" & vbCrLf & "   4", DanceRout3.FrameSeqListFromFrameIndex("CLUB", After, Frm, 1))
+    End Sub
+
     ' D2: Dance | Empty dance: the empty dance is made afresh and opens in the dance view.
     <Fact> Public Sub TheEmptyDanceOpensInTheDanceView()
         Dim Viewed As String = Nothing
