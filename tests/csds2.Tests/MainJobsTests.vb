@@ -713,6 +713,46 @@ Public Class DanceAndDateJobsTests
         Assert.Equal("QTEST" & vbCrLf & "   4", DanceRout3.FrameSeqListFromFrameIndex("CLUB", After, Frm, 1))
     End Sub
 
+    ' D1: the results of the dance view's Find all (QTEST-1 and QTEST-2 hold "Swing thru"): with the
+    ' preview pane hidden, Properties shows the row focused after the load, not the one selected then.
+    <Fact> Public Sub TheFindAllResultsActOnTheFocusedRowWithThePreviewHidden()
+        Dim Focused, PropsClicked As Boolean, Expected As String = Nothing, Props As String = Nothing
+        RunJob(Sub(Main)
+                   MakeSeqDatabase("Heads square thru 4" & vbCrLf & "Swing thru", "Sides square thru 4" & vbCrLf & "Swing thru")
+                   RegistryX.RegistryWriteBoolean("DvfResultsShowPreview", False)
+                   ' As frmDanceView.FindText shows what it found in frame F1.
+                   Using R As New frmDanceViewFindResults With {.FormCaption = "Find All - Results", .PassedSaveId = -1, .StringToFind = "SWING THRU", .HandleToFind = -1}
+                       R.AddData(2, {0, 0, 0}, {"", "QTEST", "QTEST"}, {0, 1, 2}, {0, 1, 2}, {0, 1, 2}, Enumerable.Repeat("F1", 38).ToArray)
+                       R.ShowDialog()
+                   End Using
+               End Sub,
+            Function(F)
+                Select Case True
+                    Case TypeOf F Is frmDanceViewFindResults
+                        Dim R As frmDanceViewFindResults = CType(F, frmDanceViewFindResults)
+                        If Props IsNot Nothing Then Return False ' closed once shown
+                        Dim Field = Function(Name As String) CBool(GetType(frmDanceViewFindResults).GetField(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(R))
+                        If R.GridView1.RowCount < 2 OrElse Field("ThisFormFtt") OrElse Field("LoadDataIpFlag") Then Return True ' loading
+                        If Not Focused Then ' the other row, as a click on it focuses and selects it
+                            Focused = True
+                            Dim Other As Integer = If(R.GridView1.FocusedRowHandle = 0, 1, 0)
+                            Expected = R.GridView1.GetRowCellValue(Other, "Sequence").ToString
+                            R.GridView1.FocusedRowHandle = Other
+                            Return True
+                        End If
+                        If R.TimerAfterNavigate.Enabled OrElse PropsClicked Then Return True
+                        PropsClicked = True
+                        Return Later(F, Sub() R.mnuFileProperties.PerformClick())
+                    Case TypeOf F Is frmMyMsgBox2 AndAlso F.Text = "Sequence Properties"
+                        Props = CType(F, frmMyMsgBox2).MsgStr
+                End Select
+                Return False
+            End Function)
+        RegistryX.RegistryWriteBoolean("DvfResultsShowPreview", True)
+        Assert.StartsWith("QTEST-", Expected)
+        Assert.StartsWith("Sequence " & Expected & vbCrLf, Props)
+    End Sub
+
     ' D2: Dance | Empty dance: the empty dance is made afresh and opens in the dance view.
     <Fact> Public Sub TheEmptyDanceOpensInTheDanceView()
         Dim Viewed As String = Nothing
