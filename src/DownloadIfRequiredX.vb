@@ -100,6 +100,8 @@ Module DownloadIfRequiredX
                 Else
                     'Ask the user what to do
                     Call ButtonBox(Nothing, "Csds2 Initialization Error", Prompt, z, choices, NumChoices, MMB2.NONE, 0, 0)
+                    ' With 2 choices the second one is Cancel/Abort, as the third is with 3.
+                    If z = 2 AndAlso NumChoices = 2 Then NumChoices = 3
                 End If
 
                 Select Case NumChoices
@@ -137,25 +139,15 @@ Module DownloadIfRequiredX
 
                     Case 2
                         'Change the application data folder
-                        If z = 2 Then 'With 2 choices the second one is Cancel/Abort
-                            If ((OptionMask And 1) = 1) Then
-                                'Abort
-                                SuccessIndicator = EnumDlir.ERROR_ABORT_PROGRAM
-                            Else
-                                'Cancel
-                                SuccessIndicator = EnumDlir.ERROR_CANCELLED_BY_USER
-                            End If
+                        ' A changed folder ends the loop with restart-required, and the
+                        ' destination file is not deleted.
+                        Call GetAppDataFolder(frmMain, "Csds2", "", AppFolderChanged, 1)
+                        If AppFolderChanged Then
+                            Prompt = "Program will now exit." & vbCrLf & vbCrLf & "Please restart program now that application data folder has changed."
+                            Call MyMsgBox2NoReturn(Prompt, MsgBoxStyle.OkOnly, "", MMB2.NONE, 0, 0, 0, "", "", "")
+                            SuccessIndicator = EnumDlir.ERROR_APP_FOLDER_CHANGED_RESTART_REQUIRED
                         Else
-                            ' A changed folder ends the loop with restart-required, and the
-                            ' destination file is not deleted.
-                            Call GetAppDataFolder(frmMain, "Csds2", "", AppFolderChanged, 1)
-                            If AppFolderChanged Then
-                                Prompt = "Program will now exit." & vbCrLf & vbCrLf & "Please restart program now that application data folder has changed."
-                                Call MyMsgBox2NoReturn(Prompt, MsgBoxStyle.OkOnly, "", MMB2.NONE, 0, 0, 0, "", "", "")
-                                SuccessIndicator = EnumDlir.ERROR_APP_FOLDER_CHANGED_RESTART_REQUIRED
-                            Else
-                                WaitingForUser = True
-                            End If
+                            WaitingForUser = True
                         End If
 
                     Case Else

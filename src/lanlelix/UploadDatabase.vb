@@ -41,10 +41,10 @@ Public Module UploadDatabase
     End Sub
     Public Sub UploadDatabaseFaq(ByVal CurForm As System.Windows.Forms.Form)
 
+        Dim Filepath As String
+        Filepath = FileRoutX.FolderAndFilename(CSDS1.MdbFolder, "faq.mdb")
         Try
             FaqDatabaseX.FaqDatabase.DatabaseClose()
-            Dim Filepath As String
-            Filepath = FileRoutX.FolderAndFilename(CSDS1.MdbFolder, "faq.mdb")
 
             DatabaseCompactAndRepairX.DatabaseCompactAndRepair(CurForm, Filepath, 0)
 
@@ -54,15 +54,15 @@ Public Module UploadDatabase
 
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
-            FaqDatabaseX.FaqDatabase.DatabaseOpen(FileRoutX.FolderAndFilename(CSDS1.MdbFolder, "faq.mdb")) 'Reopen
+            FaqDatabaseX.FaqDatabase.DatabaseOpen(Filepath) 'Reopen
         End Try
     End Sub
     Public Sub UploadDatabaseHelp(ByVal CurForm As System.Windows.Forms.Form)
 
+        Dim Filepath As String
+        Filepath = FileRoutX.FolderAndFilename(CSDS1.MdbFolder, "Help.mdb")
         Try
             HelpDatabaseX.HelpDatabase.DatabaseClose()
-            Dim Filepath As String
-            Filepath = FileRoutX.FolderAndFilename(CSDS1.MdbFolder, "Help.mdb")
 
             DatabaseCompactAndRepairX.DatabaseCompactAndRepair(CurForm, Filepath, 0)
 
@@ -72,7 +72,7 @@ Public Module UploadDatabase
 
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
-            HelpDatabaseX.HelpDatabase.DatabaseOpen(1, FileRoutX.FolderAndFilename(CSDS1.MdbFolder, "Help.mdb"), 1) 'Reopen
+            HelpDatabaseX.HelpDatabase.DatabaseOpen(1, Filepath, 1) 'Reopen
         End Try
     End Sub
     ''' <summary>
