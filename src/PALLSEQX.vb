@@ -152,7 +152,7 @@ Module PALLSEQX
     End Sub
 
     ''' <summary>
-    ''' Parses several getin/getout records (job P7, PINDSQDBX.ParseIndivSqdb): a database and a
+    ''' Parses several getin/getout records (PINDSQDBX.ParseIndivSqdb): a database and a
     ''' range of records (or all of them) are chosen; the records whose handles or level changed
     ''' are written back. Ends with a summary and the records that failed.
     ''' </summary>

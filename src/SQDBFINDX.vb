@@ -119,7 +119,7 @@ Module SQDBFINDX
     End Sub
 
     ''' <summary>
-    ''' Finds several getin/getout records and shows them (job G3): a database is chosen, the
+    ''' Finds several getin/getout records and shows them: a database is chosen, the
     ''' search asked for, every match collected and shown in frmSqdbRangeDisplay.
     ''' </summary>
     Public Sub SqdbFindRecords(ByVal OwnerForm As Form)

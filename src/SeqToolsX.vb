@@ -1,7 +1,7 @@
 ''' <summary>
-''' The Sequence - Tools jobs that work through whole databases: consistent capitalization (Q16),
-''' duplicate sequences (Q17), optimizing (Q18), sequences above their database's level (Q19) and
-''' moving them (Q14).
+''' The Sequence - Tools jobs that work through whole databases: consistent capitalization,
+''' duplicate sequences, optimizing, sequences above their database's level and
+''' moving them.
 ''' </summary>
 Module SeqToolsX
 

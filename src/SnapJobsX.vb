@@ -25,7 +25,7 @@ Module SnapJobsX
     End Sub
 
     ''' <summary>
-    ''' Job N2: the records of an exported file added to the end of the snapshot database; deleted
+    ''' The records of an exported file added to the end of the snapshot database; deleted
     ''' ones are left out. The database should then be sorted.
     ''' </summary>
     Public Sub SnapImport(ByVal OwnerForm As Form)
@@ -62,7 +62,7 @@ Module SnapJobsX
     End Sub
 
     ''' <summary>
-    ''' Job N4: the handle list of every record not deleted checked (SnapValidateSingleHandleList).
+    ''' The handle list of every record not deleted checked (SnapValidateSingleHandleList).
     ''' </summary>
     Public Sub SnapValidateHandleLists(ByVal OwnerForm As Form)
         Try
@@ -85,7 +85,7 @@ Module SnapJobsX
         End Try
     End Sub
 
-    ''' <summary>Job N4: the deleted mark taken off every record.</summary>
+    ''' <summary>The deleted mark taken off every record.</summary>
     Public Sub SnapUndeleteAllRecords()
         Try
             Dim Msg As String = "Un-delete every deleted record of the snapshot database?"
@@ -114,7 +114,7 @@ Module SnapJobsX
     End Function
 
     ''' <summary>
-    ''' Job N4: for each record of a range chosen in frmSnapValidateRecordAccess, whether its call,
+    ''' For each record of a range chosen in frmSnapValidateRecordAccess, whether its call,
     ''' executed on its before formation, reaches it (SnapValidateIsolatedSingleRecord). A record
     ''' with the handle list and before formation of an earlier one is a duplicate; one not reached
     ''' while the call still gives its after formation is superfluous. Either may be deleted, as

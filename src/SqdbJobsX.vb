@@ -101,7 +101,7 @@ Module SqdbJobsX
         Return True
     End Function
 
-    ''' <summary>Job G4: the records of a range written to a text file (SqdbHardcopyX).</summary>
+    ''' <summary>The records of a range written to a text file (SqdbHardcopyX).</summary>
     Public Sub SqdbDumpRecords()
         Try
             Dim FromRec, ToRec As Integer
@@ -128,7 +128,7 @@ Module SqdbJobsX
     End Sub
 
     ''' <summary>
-    ''' Job G10: every line of every record in a range made consistent with the call list
+    ''' Every line of every record in a range made consistent with the call list
     ''' (ConsistentLine, capitalization on).
     ''' </summary>
     Public Sub SqdbConsistentCapitalization()
@@ -164,7 +164,7 @@ Module SqdbJobsX
     End Sub
 
     ''' <summary>
-    ''' Job G10: a record with the perm and text (ignoring case and spacing) of an earlier one in
+    ''' A record with the perm and text (ignoring case and spacing) of an earlier one in
     ''' the range is marked deleted; the records so marked are listed.
     ''' </summary>
     Public Sub SqdbDeleteDuplicates()
@@ -195,7 +195,7 @@ Module SqdbJobsX
     End Sub
 
     ''' <summary>
-    ''' Job G10 (Remove leading ALL + more): the handle list of each record of a range cleaned up by
+    ''' Remove leading ALL + more: the handle list of each record of a range cleaned up by
     ''' CLEANHANX.HandleListCleanUp (a leading ALL dropped, then its further passes) and written back
     ''' when it changed.
     ''' </summary>
@@ -223,7 +223,7 @@ Module SqdbJobsX
     End Sub
 
     ''' <summary>
-    ''' Job G11: the records of a range (deleted ones left out) copied, as they are stored, to a
+    ''' The records of a range (deleted ones left out) copied, as they are stored, to a
     ''' file that SqdbImportFromFile reads back.
     ''' </summary>
     Public Sub SqdbExport()
@@ -260,7 +260,7 @@ Module SqdbJobsX
     End Sub
 
     ''' <summary>
-    ''' Job G11: the records of a file written by SqdbExport added to the end of a chosen database
+    ''' The records of a file written by SqdbExport added to the end of a chosen database
     ''' (unsorted; the database should then be sorted).
     ''' </summary>
     Public Sub SqdbImportFromFile()
@@ -292,7 +292,7 @@ Module SqdbJobsX
     End Sub
 
     ''' <summary>
-    ''' Job P7: each record of a range parsed into its handles and level (PINDSQDBX.ParseIndivSqdb);
+    ''' Each record of a range parsed into its handles and level (PINDSQDBX.ParseIndivSqdb);
     ''' the records changed and those with lines not understood are reported.
     ''' </summary>
     Public Sub SqdbParseDatabase()
@@ -324,7 +324,7 @@ Module SqdbJobsX
     End Sub
 
     ''' <summary>
-    ''' Job G14: the ending of each sequence of a database that executes and ends in a resolve is
+    ''' The ending of each sequence of a database that executes and ends in a resolve is
     ''' added to XTRCTGO (created when missing), from the earliest position with a perm number from
     ''' which the rest of the sequence fits a record. The records are then proofread and moved
     ''' into GETOUT (SqdbMoveProofreadRecords).

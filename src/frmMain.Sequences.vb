@@ -1,6 +1,6 @@
 ''' <summary>
 ''' frmMain's Sequence menu items not in frmMain.11.vb: move within via grid, move all, print
-''' incomplete sequences (Q13), proofread all databases and the tools of SeqToolsX (jobs Q14-Q19),
+''' incomplete sequences, proofread all databases and the tools of SeqToolsX,
 ''' out-of-range moves and optimizing.
 ''' </summary>
 Partial Friend Class frmMain
