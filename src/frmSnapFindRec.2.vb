@@ -1,4 +1,0 @@
-Partial Friend Class frmSnapFindRec
-    Inherits System.Windows.Forms.Form
-
-End Class
