@@ -1,6 +1,5 @@
 ''' <summary>
-''' frmMain's Sequence menu items that had no handler: redo formation pictures (Q20) and the
-''' checker mover (Q22).
+''' frmMain's Sequence menu items: redo formation pictures and the checker mover.
 ''' </summary>
 Partial Friend Class frmMain
 
