@@ -75,7 +75,7 @@ Namespace DAO
         Friend Const READ_ONLY As Integer = 3027
 
         Friend Sub Raise(ByVal Number As Integer, ByVal Description As String)
-            Throw New COMException(Description, CInt(&H800A0000 Or Number))
+            Throw New COMException(Description, &H800A0000 Or Number)
         End Sub
 
         ''' <summary>Turns a SQLite failure into the Jet error the program tests for.</summary>
@@ -105,7 +105,7 @@ Namespace DAO
             ElseIf lm.Contains("syntax error") Then
                 n = 3075
             End If
-            Return New COMException(m & If(Sql <> "", " [" & Sql & "]", ""), CInt(&H800A0000 Or n))
+            Return New COMException(m & If(Sql <> "", " [" & Sql & "]", ""), &H800A0000 Or n)
         End Function
     End Module
 
