@@ -84,8 +84,8 @@ Public Class CoolPrintPreviewDialog
         Dim NPage As Integer = 0
         Try
             Dim Info() As PreviewPageInfo = Nothing
-            Dim Ctl = TryCast(_preview.GetType.GetField("pageInfo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance), Reflection.FieldInfo)
-            If Ctl IsNot Nothing Then Info = TryCast(Ctl.GetValue(_preview), PreviewPageInfo())
+            Dim PageInfoField = _preview.GetType.GetField("pageInfo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If PageInfoField IsNot Nothing Then Info = TryCast(PageInfoField.GetValue(_preview), PreviewPageInfo())
             If Info IsNot Nothing Then NPage = Info.Length
         Catch ex As Exception
         End Try
