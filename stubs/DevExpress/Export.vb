@@ -187,15 +187,15 @@ Namespace DevExpress.XtraGrid
                     text.Add(String.Join(" ", r.Select(Function(x, j) Left(x, widths(j)).PadRight(widths(j)))))
                 End If
             Next
-            Const PER As Integer = 50
-            Dim pages = Math.Max(1, CInt(Math.Ceiling(text.Count / PER)))
+            Const LINES_PER_PAGE As Integer = 50
+            Dim pages = Math.Max(1, CInt(Math.Ceiling(text.Count / LINES_PER_PAGE)))
             Dim objs As New List(Of String)
             objs.Add("<< /Type /Catalog /Pages 2 0 R >>")
             objs.Add("<< /Type /Pages /Kids [" & String.Join(" ", Enumerable.Range(0, pages).Select(Function(p) (4 + 2 * p) & " 0 R")) & "] /Count " & pages & " >>")
             objs.Add("<< /Type /Font /Subtype /Type1 /BaseFont /Courier >>")
             For p = 0 To pages - 1
                 Dim sb As New StringBuilder("BT /F1 8 Tf 10 TL 30 560 Td" & vbLf)
-                For Each ln In text.Skip(p * PER).Take(PER)
+                For Each ln In text.Skip(p * LINES_PER_PAGE).Take(LINES_PER_PAGE)
                     Dim t = New String(ln.Select(Function(ch) If(AscW(ch) < 32 OrElse AscW(ch) > 126, "?"c, ch)).ToArray)
                     sb.Append("(" & t.Replace("\", "\\").Replace("(", "\(").Replace(")", "\)") & ") Tj T*" & vbLf)
                 Next
