@@ -1568,9 +1568,9 @@ Namespace DevExpress.XtraGrid.Views.Base
                 End If
                 If filterItems.Count > 0 Then
                     If menu.Items.Count > 0 Then menu.Items.Add(New ToolStripSeparator)
-                    Dim sub1 As New ToolStripMenuItem("Filter")
-                    sub1.DropDownItems.AddRange(filterItems.ToArray)
-                    menu.Items.Add(sub1)
+                    Dim filterMenu As New ToolStripMenuItem("Filter")
+                    filterMenu.DropDownItems.AddRange(filterItems.ToArray)
+                    menu.Items.Add(filterMenu)
                 End If
             Else
                 menu.Items.AddRange(filterItems.ToArray)
