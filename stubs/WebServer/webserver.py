@@ -276,9 +276,9 @@ def php(rel, q):
         return ('<html><body><h1>%s</h1><pre>%s</pre></body></html>' % (html.escape(cuesheet_field(t, 'Title')), html.escape(t.split('#TEXT#', 1)[-1]))
                 if t else 'FAIL - NOT FOUND')
     if page == 'pelsaza_get_clip_filename_list.php':
-        d2 = store_path('recorddb/clips')
-        names = sorted(os.listdir(d2)) if os.path.isdir(d2) else []
-        return ''.join('%s, %s;\n' % (n, stamp(os.path.join(d2, n))) for n in names)
+        clips_dir = store_path('recorddb/clips')
+        names = sorted(os.listdir(clips_dir)) if os.path.isdir(clips_dir) else []
+        return ''.join('%s, %s;\n' % (n, stamp(os.path.join(clips_dir, n))) for n in names)
     if page == 'pelsaza_get_clip_pathnames.php':
         return clip_pathnames(q)
     if page.endswith('get_info.php'):
