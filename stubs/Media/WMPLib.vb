@@ -1,5 +1,5 @@
 ' Stands in for WMPLib, the Windows Media Player COM library (wmp.dll): the members that
-' lanlelix/clsPlayerWindowsMedia.vb calls. No sound is made; the player keeps the file, state,
+' clsPlayerWindowsMedia.vb calls. No sound is made; the player keeps the file, state,
 ' position, rate, volume, balance and mute (see MediaClock.vb). A file that cannot be found raises
 ' MediaError as the real player does.
 
