@@ -3,7 +3,7 @@ Imports System.Drawing
 Imports System.Windows.Forms
 Imports System.Linq
 
-' Cue sheets and lyrics (jobs C1-C3): the square cue sheet database (SquareCue.mdb), the lyrics
+' Cue sheets and lyrics: the square cue sheet database (SquareCue.mdb), the lyrics
 ' database (Lyrics.mdb), the round cue sheet database (RoundCue.mdb), cue sheet sections, style
 ' sheet and files, and the lyrics fonts; on new data folders.
 Public Class CueSheetsAndLyricsTests
@@ -198,7 +198,7 @@ Public Class CueSheetsAndLyricsTests
         Assert.Equal("", Title)
     End Sub
 
-    ' D1's cue sheet and lyrics frames: the references a music item stores ("LY: id", "RD: id") are
+    ' The cue sheet and lyrics frames: the references a music item stores ("LY: id", "RD: id") are
     ' written to files holding the lyrics and the round cue sheet, which the dance view loads; a
     ' file name, or lyrics not found, stay as stored.
     <Fact> Public Sub TheLyricsAndRoundCueSheetOfAMusicItemBecomeFiles()
