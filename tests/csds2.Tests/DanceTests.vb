@@ -243,7 +243,7 @@ Public Class DanceTests
         Assert.Equal("", DanceRout3.FrameSeqListFromFrameIndex("X", Rec, Frm, 30))
     End Sub
 
-    ' Job D5: a template saved from a dance is found by its name (any case), read back and deleted.
+    ' A template saved from a dance is found by its name (any case), read back and deleted.
     <Fact> Public Sub ADanceTemplateIsSavedFoundAndDeleted()
         Dim SaveMdbFolder As String = CSDS1.MdbFolder
         CSDS1.MdbFolder = Folder
@@ -275,7 +275,7 @@ Public Class DanceTests
         End Try
     End Sub
 
-    ' Job D6: the used sequences of a dance (its used list, as frmDanceEdit reads it) go to a date.
+    ' The used sequences of a dance (its used list, as frmDanceEdit reads it) go to a date.
     <Fact> Public Sub TheUsedSequencesOfADanceGoToADate()
         Dim SaveMdbFolder As String = CSDS1.MdbFolder
         CSDS1.MdbFolder = Folder
@@ -314,7 +314,7 @@ Public Class DanceTests
         End Try
     End Sub
 
-    ' Jobs D6, D10, D11: the date chooser's New date, OK and Cancel buttons lie inside its window.
+    ' The date chooser's New date, OK and Cancel buttons lie inside its window.
     <Fact> Public Sub TheDateChoosersButtonsAreInsideItsWindow()
         Using F As New frmDateSelect
             For Each B As Windows.Forms.Button In {F.cmdAdd, F.cmdOK, F.cmdCancel}
