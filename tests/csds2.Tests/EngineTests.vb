@@ -3,7 +3,7 @@ Imports csds2
 
 ' The call engine's own rules that need no database: the mirror image of a call, the attributes
 ' of a handle list, the hex layers, and the start of a squared set. Then its databases on a new
-' data folder: the snapshot database viewed (N1), a getout typed in (G1).
+' data folder: the snapshot database viewed, a getout typed in.
 Public Class EngineTests
 
     Private Shared Function List(ByVal ParamArray H() As Short) As Short()
@@ -248,8 +248,8 @@ Public Class EngineTests
     End Sub
 End Class
 
-' Jobs P2/P1 (a call put into the parse database is parsed) and X1 (a new specialty square of each
-' kind starts with its dancers).
+' A call put into the parse database is parsed, and a new specialty square of each
+' kind starts with its dancers.
 Public Class ParseAndSpecialtyTests
     <Fact> Public Sub ACallAddedToTheParseDatabaseIsParsedAndAnUnknownWordReported()
         Dim SaveFolder As String = CSDS1.ParseFolder
@@ -305,7 +305,7 @@ Public Class ParseAndSpecialtyTests
         Assert.Equal(New Integer() {8, 8, 4, 4, 4, 4, 12, 6, 12, 8}, Counts.ToArray)
     End Sub
 
-    ' X1: a specialty square opened on QTEST-1, one past the end of its database: closed with a line
+    ' A specialty square opened on QTEST-1, one past the end of its database: closed with a line
     ' typed and "Save changes?" answered Yes, the save cannot read the sequence, so the window stays
     ' open with the line (the second close is answered No).
     <Fact> Public Sub ASpecialtySquareWhoseSequenceCannotBeReadStaysOpenOnSave()
@@ -357,7 +357,7 @@ Public Class ParseAndSpecialtyTests
         Assert.Contains("Heads square thru 4", Kept)
     End Sub
 
-    ' A sequence's lines are parsed and danced in turn (P8/P9): Trade swaps partners and turns them
+    ' A sequence's lines are parsed and danced in turn: Trade swaps partners and turns them
     ' about, Trade again brings them home, and a line with a word the parser does not know is reported.
     <Fact> Public Sub ASequenceIsDancedLineByLineAndAnUnknownLineReported()
         Dim SaveParse As String = CSDS1.ParseFolder, SaveMdb As String = CSDS1.MdbFolder
@@ -400,7 +400,7 @@ Public Class ParseAndSpecialtyTests
         End Try
     End Sub
 
-    ' X1: a new progressive square draws each of its rows x columns of sets, and its processed
+    ' A new progressive square draws each of its rows x columns of sets, and its processed
     ' text (RTF with the colour table of SEQLINE1X) is read by the text box.
     <Fact> Public Sub AProgressiveSquareIsDrawnInEachOfItsSets()
         Dim Drawn As New List(Of Boolean)
