@@ -2,7 +2,7 @@ Imports csds2
 Imports System.Windows.Forms
 Imports System.Linq
 
-' The help database view (job H1), the chest definitions records it rests on (H5), the column
+' The help database view, the chest definitions records it rests on, the column
 ' types of the older grids, and the grid export dialog; on a new data folder.
 Public Class HelpAndChestViewTests
     Implements IDisposable
