@@ -133,7 +133,7 @@ Public Class ListDatabaseTests
         Assert.Equal("circulate", S)
     End Sub
 
-    ' Job L5: a call's level is changed, and the levels edited; a list keeps its levels by code.
+    ' A call's level is changed, and the levels edited; a list keeps its levels by code.
     <Fact> Public Sub LevelsOfCallsAreChangedAndTheLevelsEdited()
         AddCalls({"20001", "Swing Thru", "PL", "N", "0"}, {"20002", "Circulate", "MS", "N", "0"})
         Csds2X.ListDatabase.HandleLevelStrPut(20002, "a1")
