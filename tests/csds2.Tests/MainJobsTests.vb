@@ -163,11 +163,11 @@ Public MustInherit Class MainJobsBase
     End Function
 End Class
 
-' System (S2, S11, S12, S15, S18), Help (H1-H4, H6-H8) and List (L1-L6) jobs.
+' System, Help and List jobs.
 Public Class MainJobsTests
     Inherits MainJobsBase
 
-    ' S2: System | Status: the report counts the sequence databases and their sequences.
+    ' System | Status: the report counts the sequence databases and their sequences.
     <Fact> Public Sub TheStatusReportCountsTheSequences()
         Dim Report As String = Nothing
         RunJob(Sub(Main)
@@ -182,7 +182,7 @@ Public Class MainJobsTests
         Assert.Contains("Application data folder = " & Folder, Report)
     End Sub
 
-    ' S11: System | Change data folder: the folder dialog is shown even for a usable folder; Cancel,
+    ' System | Change data folder: the folder dialog is shown even for a usable folder; Cancel,
     ' or OK on the same folder, leaves the program running on its folder.
     <Fact> Public Sub TheDataFolderDialogLeavesTheFolderOnCancelOrTheSameFolder()
         Dim Offered As New List(Of String)
@@ -204,7 +204,7 @@ Public Class MainJobsTests
         Assert.NotNull(Csds2X.DatesDatabase) ' the program did not end
     End Sub
 
-    ' S12: System | Run from portable drive: the choice is kept and taken back by a second click.
+    ' System | Run from portable drive: the choice is kept and taken back by a second click.
     <Fact> Public Sub RunFromPortableDriveIsToggledAndKept()
         Dim States As New List(Of Boolean)
         RunJob(Sub(Main)
@@ -218,7 +218,7 @@ Public Class MainJobsTests
         Assert.Equal(New Boolean() {True, True, True, False, False, False}, States.ToArray)
     End Sub
 
-    ' S15: System | Exit (the main window's closing runs CsdsTerm): the settings are written, the
+    ' System | Exit (the main window's closing runs CsdsTerm): the settings are written, the
     ' temporary files deleted and the databases let go.
     <Fact> Public Sub ExitWritesTheSettingsAndDeletesTheTemporaryFiles()
         RegistryX.RegistryWriteString(CSDS1.REG_TEMP_FOLDER, Folder)
@@ -235,7 +235,7 @@ Public Class MainJobsTests
         Assert.Null(HelpDatabaseX.HelpDatabase)
     End Sub
 
-    ' S18: System | Background picture: the picture chosen fills the main window and is kept;
+    ' System | Background picture: the picture chosen fills the main window and is kept;
     ' Clear takes it away.
     <Fact> Public Sub ABackgroundPictureIsShownKeptAndCleared()
         Dim Picture As String = IO.Path.Combine(Folder, "back.png")
@@ -255,7 +255,7 @@ Public Class MainJobsTests
         Assert.True(Cleared)
     End Sub
 
-    ' H2: Help | FAQ: a user who is not the administrator reads an item, and may not edit it.
+    ' Help | FAQ: a user who is not the administrator reads an item, and may not edit it.
     <Fact> Public Sub TheFaqShowsAnItemToReadOnly()
         Dim Question As String = Nothing, Answer As String = Nothing, EditShown As Boolean = True
         RunJob(Sub(Main)
@@ -284,7 +284,7 @@ Public Class MainJobsTests
         Assert.False(EditShown)
     End Sub
 
-    ' H3: Help | Error log: the reports are shown, and Clear (Yes) empties the log.
+    ' Help | Error log: the reports are shown, and Clear (Yes) empties the log.
     <Fact> Public Sub TheErrorLogIsShownAndCleared()
         Dim Shown As String = Nothing
         Dim Done As New HashSet(Of Form)
@@ -308,7 +308,7 @@ Public Class MainJobsTests
         Assert.Contains("first report", Shown)
     End Sub
 
-    ' H4: Help | About: the version and the licensee.
+    ' Help | About: the version and the licensee.
     <Fact> Public Sub TheAboutBoxNamesTheVersionAndTheLicensee()
         Dim Revision As String = Nothing, Licence As String = Nothing
         RunJob(Sub(Main) Main.mnuHelpAbout.PerformClick(),
@@ -320,7 +320,7 @@ Public Class MainJobsTests
         Assert.StartsWith(" Licensed to ", Licence)
     End Sub
 
-    ' H6: Other | <Def2>: the Def2 table in a grid, the call name without its markup and the handles
+    ' Other | <Def2>: the Def2 table in a grid, the call name without its markup and the handles
     ' that are set.
     <Fact> Public Sub TheDef2TableIsListed()
         Dim Row As String = Nothing
@@ -343,7 +343,7 @@ Public Class MainJobsTests
         Assert.Equal("Swing & Thru|512,7", Row)
     End Sub
 
-    ' H7: Other | Definition database: a definition entered and saved is kept, and the database the
+    ' Other | Definition database: a definition entered and saved is kept, and the database the
     ' start opened stays open after the window closes.
     <Fact> Public Sub ADefinitionEnteredIsKept()
         Dim Saved As Boolean
@@ -364,7 +364,7 @@ Public Class MainJobsTests
         Assert.True(Csds2X.DefinitionDatabase.CallerlabDefExistsForHandle(512))
     End Sub
 
-    ' H8: Other | Contra calls database: a call added in its editor is kept (abbreviation in
+    ' Other | Contra calls database: a call added in its editor is kept (abbreviation in
     ' capitals) and read back by the next start.
     <Fact> Public Sub AContraCallAddedIsKept()
         Dim NewClicked As Boolean
@@ -394,7 +394,7 @@ Public Class MainJobsTests
         Again.MyDispose()
     End Sub
 
-    ' L1: List | Manager: a new list is named, its calls chosen in the simplified editor, and it is
+    ' List | Manager: a new list is named, its calls chosen in the simplified editor, and it is
     ' selected as the default list.
     <Fact> Public Sub AListMadeInTheManagerKeepsTheCallsChosen()
         Dim NewClicked As Boolean
@@ -438,7 +438,7 @@ Public Class MainJobsTests
         Assert.Equal("Plus", LISTROUTX.ListDefaultNameGet())
     End Sub
 
-    ' L2: List | Edit list database: calls added one after another (the grid scrolled by then) and
+    ' List | Edit list database: calls added one after another (the grid scrolled by then) and
     ' saved on close (Yes) are in the list database.
     <Fact> Public Sub CallsAddedInTheListDatabaseEditorAreSaved()
         Dim Calls As New Queue(Of String)({"Square Thru", "Swing Thru", "Boys Run", "Bend the Line", "Allemande Left", "Heads", "Spin Chain Thru"})
@@ -461,7 +461,7 @@ Public Class MainJobsTests
         Assert.Equal(20006S, Csds2X.ListDatabase.LastUserHandle)
     End Sub
 
-    ' L3: List | Dump list database: every call, in name order, with its level and handle.
+    ' List | Dump list database: every call, in name order, with its level and handle.
     <Fact> Public Sub TheListDatabaseDumpListsEveryCall()
         Dim Dump As String = Nothing
         RunJob(Sub(Main)
@@ -480,7 +480,7 @@ Public Class MainJobsTests
         Assert.StartsWith("Swing Thru ", Lines(1))
     End Sub
 
-    ' L4: List | All handles: each call of the list database with its handle.
+    ' List | All handles: each call of the list database with its handle.
     <Fact> Public Sub AllHandlesListsEachCallWithItsHandle()
         Dim Rows As New List(Of String)
         RunJob(Sub(Main)
@@ -500,7 +500,7 @@ Public Class MainJobsTests
         Assert.Equal(New String() {"Circulate=20002", "Swing Thru=20001"}, Rows.ToArray)
     End Sub
 
-    ' L5: List | Change levels of calls: a call picked gets the level chosen, kept in the list
+    ' List | Change levels of calls: a call picked gets the level chosen, kept in the list
     ' database; the calls are offered again until Cancel.
     <Fact> Public Sub ACallGetsTheLevelChosen()
         ' Counted by window: a close asked for while a window still loads is not taken, and it is met again.
@@ -532,7 +532,7 @@ Public Class MainJobsTests
         Assert.Equal(LEVROUTX.LevelIndexFromLevelStr("MS"), Csds2X.ListDatabase.HandleToLevelIndex(20002))
     End Sub
 
-    ' L6: List | View level: the calls of the level chosen; the level is asked again until Cancel.
+    ' List | View level: the calls of the level chosen; the level is asked again until Cancel.
     <Fact> Public Sub AViewedLevelShowsItsCallsOnly()
         Dim Shown As String = Nothing, Asked As New HashSet(Of Form)
         RunJob(Sub(Main)
@@ -555,7 +555,7 @@ Public Class MainJobsTests
         Assert.DoesNotContain("Circulate", Shown)
     End Sub
 
-    ' H1: Help | Help database: the viewer opens on the contents, the pages by title.
+    ' Help | Help database: the viewer opens on the contents, the pages by title.
     <Fact> Public Sub TheHelpDatabaseOpensOnItsContents()
         Dim Titles As String() = Nothing
         RunJob(Sub(Main)
@@ -586,7 +586,7 @@ Public Class MainJobsTests
         Assert.Equal(New String() {"About Dances", "Getting Started"}, Titles)
     End Sub
 
-    ' S2: System | Status counts a sequence of a database with a long name once in the print list,
+    ' System | Status counts a sequence of a database with a long name once in the print list,
     ' also after the next start has read the list back from its file and the sequence is ticked
     ' "In print list" again.
     <Fact> Public Sub TheStatusReportCountsThePrintListOfALongDatabaseName()
@@ -616,7 +616,7 @@ Public Class MainJobsTests
         Assert.Contains("2 sequences in print list.", Report)
     End Sub
 
-    ' S13: System | Run previous version offers the other programs of the program's folder by their
+    ' System | Run previous version offers the other programs of the program's folder by their
     ' file names, never the running program (CSDS2.EXE) itself; with none it says so.
     <Fact> Public Sub ThePreviousVersionsOfferedAreTheOtherProgramsOfTheFolder()
         Dim Offered As String() = {}
@@ -640,11 +640,11 @@ Public Class MainJobsTests
     End Sub
 End Class
 
-' Dance (D1, D2, D3, D4, D7, D8) and Date (D9-D14) jobs; D5 and D6 are in DanceTests.
+' Dance and Date jobs; dance templates and the used sequences of a dance going to a date are in DanceTests.
 Public Class DanceAndDateJobsTests
     Inherits MainJobsBase
 
-    ' D1: Dance | Call from screen: with no default dance the dance is picked, and opens in the
+    ' Dance | Call from screen: with no default dance the dance is picked, and opens in the
     ' dance view; it becomes the default and a recent dance.
     <Fact> Public Sub ADancePickedOpensInTheDanceView()
         Dim Viewed As String = Nothing
@@ -663,7 +663,7 @@ Public Class DanceAndDateJobsTests
         Assert.Equal("CLUB", Csds2X.DanceHistory.DanceNameFromIndex(1))
     End Sub
 
-    ' D1: in the dance view, Find by sequence ID adds QTEST-4, not yet in the dance, to frame F2; the
+    ' In the dance view, Find by sequence ID adds QTEST-4, not yet in the dance, to frame F2; the
     ' frame that was active keeps its three sequences.
     <Fact> Public Sub ASequenceAddedByIdLeavesTheActiveFrameItsSequences()
         Dim Before As String = Nothing, Opened, FindClicked, MoveAnswered As Boolean
@@ -713,7 +713,7 @@ Public Class DanceAndDateJobsTests
         Assert.Equal("QTEST" & vbCrLf & "   4", DanceRout3.FrameSeqListFromFrameIndex("CLUB", After, Frm, 1))
     End Sub
 
-    ' D1: the results of the dance view's Find all (QTEST-1 and QTEST-2 hold "Swing thru"): with the
+    ' The results of the dance view's Find all (QTEST-1 and QTEST-2 hold "Swing thru"): with the
     ' preview pane hidden, Properties shows the row focused after the load, not the one selected then.
     <Fact> Public Sub TheFindAllResultsActOnTheFocusedRowWithThePreviewHidden()
         Dim Focused, PropsClicked As Boolean, Expected As String = Nothing, Props As String = Nothing
@@ -753,7 +753,7 @@ Public Class DanceAndDateJobsTests
         Assert.StartsWith("Sequence " & Expected & vbCrLf, Props)
     End Sub
 
-    ' D2: Dance | Empty dance: the empty dance is made afresh and opens in the dance view.
+    ' Dance | Empty dance: the empty dance is made afresh and opens in the dance view.
     <Fact> Public Sub TheEmptyDanceOpensInTheDanceView()
         Dim Viewed As String = Nothing
         RunJob(Sub(Main) Main.mnuDanceViewEmpty.PerformClick(),
@@ -765,7 +765,7 @@ Public Class DanceAndDateJobsTests
         Assert.Equal("EMPTY Dance", DanceDescription("DANCEMPT"))
     End Sub
 
-    ' D3: Dance | New: the heading is entered, the dance is written and opens in the dance editor.
+    ' Dance | New: the heading is entered, the dance is written and opens in the dance editor.
     <Fact> Public Sub ANewDanceIsWrittenAndOpensInTheEditor()
         Dim Edited As String = Nothing
         Dim Done As New HashSet(Of Form)
@@ -791,7 +791,7 @@ Public Class DanceAndDateJobsTests
         Assert.DoesNotContain("frmMyMsgBox2", Closed)
     End Sub
 
-    ' D4: Dance | Edit: the dance is picked, its description changed, and the change saved on close.
+    ' Dance | Edit: the dance is picked, its description changed, and the change saved on close.
     ' Frame F1 lists QTEST-1, which has a problem and a rating both left out: the report counts it
     ' once, as a problem.
     <Fact> Public Sub AnEditedDanceIsSavedOnClose()
@@ -836,7 +836,7 @@ Public Class DanceAndDateJobsTests
         Assert.DoesNotContain("by rating", Report)
     End Sub
 
-    ' D7: the recent dances at the end of the Dance menu (those that still exist); one chosen opens
+    ' The recent dances at the end of the Dance menu (those that still exist); one chosen opens
     ' in the dance view.
     <Fact> Public Sub ARecentDanceFromTheDanceMenuOpens()
         Dim Items As String() = Nothing, Viewed As String = Nothing
@@ -860,7 +860,7 @@ Public Class DanceAndDateJobsTests
         Assert.Equal("CLUB", Viewed)
     End Sub
 
-    ' D9: Date | Add: the new date keeps its group and location, and opens in the date editor.
+    ' Date | Add: the new date keeps its group and location, and opens in the date editor.
     <Fact> Public Sub AnAddedDateKeepsItsGroupAndLocation()
         Dim Done As New HashSet(Of Form)
         Dim EditedId As Integer = -1
@@ -890,7 +890,7 @@ Public Class DanceAndDateJobsTests
         Assert.Equal("Squares", G)
     End Sub
 
-    ' D10: Date | Edit: the date is picked, sequences typed in and the location changed, and saved
+    ' Date | Edit: the date is picked, sequences typed in and the location changed, and saved
     ' on close (Yes).
     <Fact> Public Sub AnEditedDateKeepsItsSequencesAfterSaving()
         Dim Done As New HashSet(Of Form)
@@ -931,7 +931,7 @@ Public Class DanceAndDateJobsTests
         Assert.Equal(0, N)
     End Sub
 
-    ' D11: Date | Proofread sequences used: the sequences listed on the date picked are proofread
+    ' Date | Proofread sequences used: the sequences listed on the date picked are proofread
     ' (on a new data folder no call is known, so the one used is reported).
     <Fact> Public Sub TheSequencesOfADateAreProofread()
         Dim Reports As New List(Of String)
@@ -953,7 +953,7 @@ Public Class DanceAndDateJobsTests
         Assert.DoesNotContain("QTEST-1", Report)
     End Sub
 
-    ' D12: Date | Clean up: a sequence database that no longer exists is taken off the dates; the
+    ' Date | Clean up: a sequence database that no longer exists is taken off the dates; the
     ' sequences of one that exists stay.
     <Fact> Public Sub CleanUpRemovesADatabaseNotFoundFromTheDates()
         Dim Done As New HashSet(Of Form)
@@ -984,7 +984,7 @@ Public Class DanceAndDateJobsTests
         Assert.Equal(1, N)
     End Sub
 
-    ' D13: Date | Group table: a group added there is offered for the dates.
+    ' Date | Group table: a group added there is offered for the dates.
     <Fact> Public Sub AGroupAddedToTheTableIsOffered()
         Dim NewClicked As Boolean
         RunJob(Sub(Main) Main.mnuDateGroupTable.PerformClick(),
@@ -1003,7 +1003,7 @@ Public Class DanceAndDateJobsTests
         Assert.Contains("Squares", Csds2X.DatesDatabase.GetGroupArray())
     End Sub
 
-    ' D14: Date | List dates for a year: only that year's dates are listed.
+    ' Date | List dates for a year: only that year's dates are listed.
     <Fact> Public Sub TheDatesOfTheYearAskedForAreListed()
         Dim Listing As String = Nothing
         RunJob(Sub(Main)
@@ -1024,8 +1024,8 @@ Public Class DanceAndDateJobsTests
         Assert.DoesNotContain("Old hall", Listing)
     End Sub
 
-    ' D8: Dance | Dance music history: two items played in the music player with the dance open in the
-    ' dance view are the dance's music history, and stand in Music | Composite history list (M6) with
+    ' Dance | Dance music history: two items played in the music player with the dance open in the
+    ' dance view are the dance's music history, and stand in Music | Composite history list with
     ' the dance's name.
     <Fact> Public Sub TheDanceMusicHistoryListsThePlaysOfTheDance()
         Dim Ids As New List(Of String), Rows As New List(Of String), Composite As New List(Of String)
