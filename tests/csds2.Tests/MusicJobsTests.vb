@@ -3,9 +3,9 @@ Imports csds2
 
 ' The music jobs as frmMain's Music menu and music controls run them, behind the licence check on a
 ' new data folder: a file added to the music database and loaded into the player, play and pause
-' (history after play), the quick list and the queue, an edited item read back; the player opened
-' (M1), a folder of files added in the database editor (M3), a file loaded (M7), genre flags (M9),
-' labels (M10), the recorder (M11) and the Winamp debug box (M12).
+' (history after play), the quick list and the queue, an edited item read back; the player opened,
+' a folder of files added in the database editor, a file loaded, genre flags,
+' labels, the recorder and the Winamp debug box.
 Public Class MusicJobsTests
 
     Private Shared Id As Integer
@@ -148,7 +148,7 @@ Public Class MusicJobsTests
         Assert.Equal(NQueue + 1, Csds2X.MusicQueue.NRec)
     End Sub
 
-    ' M8: Music > Special events: Add... puts the items chosen from the music database into the list;
+    ' Music > Special events: Add... puts the items chosen from the music database into the list;
     ' one of them loads into the player.
     <Fact> Public Sub ItemsAddedToTheSpecialEventsAreListedAndOneLoads()
         Dim Rec As DatabaseCsdsX.MusicRecord = Nothing, Ok As Boolean
