@@ -2,10 +2,10 @@ Imports System.Windows.Forms
 Imports csds2
 
 ' The Parse menu's jobs on a new data folder, each run from frmMain's menu with its windows
-' answered: P3 dump the parse database, P4 edit the abbreviation database (and check it against
-' the parse database), P5 dump it, P6/P8 parse one getin/getout (and find another from the parse
-' window) or sequence, P7 parse a getin/getout database, P9 parse the sequences of a database, of
-' all databases, of the print list or of a date, and T1 permute.
+' answered: dump the parse database, edit the abbreviation database (and check it against
+' the parse database), dump it, parse one getin/getout (and find another from the parse
+' window) or sequence, parse a getin/getout database, parse the sequences of a database, of
+' all databases, of the print list or of a date, and permute.
 Public Class ParseJobsTests
     Inherits JobTestBase
 
