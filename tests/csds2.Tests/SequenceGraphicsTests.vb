@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports csds2
 
-' Sequences in the graphics editor (Q1/Q2) and the sequence database chooser: a call typed into
+' Sequences in the graphics editor and the sequence database chooser: a call typed into
 ' the edit buffer is danced and drawn, a call the parser does not know stays in the buffer, the
 ' sequence is saved to its database and shown again when reopened; the chooser returns the
 ' database and sequence picked.
@@ -180,7 +180,7 @@ Public Class SequenceGraphicsTests
         Assert.Equal(1, EndIndex)
     End Sub
 
-    ' Q2: a sequence whose lines can't all be danced (the rest stays in the edit buffer) is not
+    ' A sequence whose lines can't all be danced (the rest stays in the edit buffer) is not
     ' offered for saving while unchanged, also with every danced line undone into the buffer; its
     ' difficulty changed and saved, or the editor closed, it keeps every line. A new text saved is
     ' then the unchanged one: undone into the buffer it is not offered for saving again.
