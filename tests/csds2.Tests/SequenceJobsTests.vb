@@ -2,9 +2,9 @@ Imports System.Windows.Forms
 Imports csds2
 
 ' Sequence database jobs run from frmMain's Sequence menu (or the routine it calls) on a new data
-' folder, their windows answered: Q7 view a database's sequences in a grid, Q8 the databases'
-' properties grid, rename and copy, Q9 find several sequences (one database or all), Q10 call
-' frequency count, Q14 move sequences (to another database, within one, all, out-of-range), Q15
+' folder, their windows answered: view a database's sequences in a grid, the databases'
+' properties grid, rename and copy, find several sequences (one database or all), call
+' frequency count, move sequences (to another database, within one, all, out-of-range),
 ' proofread (print list, a range of a database, all databases).
 Public Class SequenceJobsTests
     Inherits JobTestBase
@@ -511,7 +511,7 @@ Public Class SequenceJobsTests
         Assert.Contains("QTEST" & vbLf & "   2", Summary.Replace(vbCr, ""))
     End Sub
 
-    ' Q8: Database > Copy in the sequence chooser: the description given to the copy in the
+    ' Database > Copy in the sequence chooser: the description given to the copy in the
     ' properties it offers is the one the chooser then shows, also after Refresh Grid.
     <Fact> Public Sub TheChooserShowsTheDescriptionGivenToACopy()
         Dim Stage As Integer = 0
@@ -558,7 +558,7 @@ Public Class SequenceJobsTests
         Assert.Equal(Current, Refreshed)
     End Sub
 
-    ' Q14: Sequence | Move | Sequences within a database | via Grid: the sequence chosen in the
+    ' Sequence | Move | Sequences within a database | via Grid: the sequence chosen in the
     ' grid is moved to another place in its database, and the grid shows the new order. With the
     ' preview closed, row 3 is chosen, then row 1 added as the focused row: asked which one, the
     ' move takes row 1 (the focused one), not row 3.
