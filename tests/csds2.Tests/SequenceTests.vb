@@ -2,9 +2,9 @@ Imports System.Windows.Forms
 Imports csds2
 
 ' Sequences: the kinds of sequence database, the call-type names, and the jobs "type a sequence
-' into a new database in the text editor" (Q3/Q4), "view it and the next one" (Q6), "print the
-' print list to a text file" (Q12), "add an SD-formatted sequence" (Q5), "print its incomplete sequences" (Q13), "import from a text
-' file" (Q11) and a database name in any case (Q8).
+' into a new database in the text editor", "view it and the next one", "print the
+' print list to a text file", "add an SD-formatted sequence", "print its incomplete sequences", "import from a text
+' file" and a database name in any case.
 Public Class SequenceTests
     Implements IDisposable
 
