@@ -2,9 +2,9 @@ Imports System.Windows.Forms
 Imports csds2
 
 ' The Sequence - Tools jobs from frmMain's menus on a new data folder, their windows answered by a
-' timer: consistent capitalization (Q16), duplicates found and resolved (Q17), compact and
-' optimize (Q18), sequences above their database's level (Q19), formation pictures redone (Q20),
-' text found and replaced (Q21) and the checker mover (Q22).
+' timer: consistent capitalization, duplicates found and resolved, compact and
+' optimize, sequences above their database's level, formation pictures redone,
+' text found and replaced and the checker mover.
 Public Class SequenceToolsTests
     Inherits JobTestBase
 
@@ -55,7 +55,7 @@ Public Class SequenceToolsTests
         Return True
     End Function
 
-    ' Q16: every call word is spelt as in the list database; an SD-formatted sequence is left alone.
+    ' Every call word is spelt as in the list database; an SD-formatted sequence is left alone.
     <Fact> Public Sub CallWordsAreCapitalizedAsInTheCallList()
         Dim Closed = RunJob(Sub()
                                 AddListCalls(Tuple.Create(1121S, "Swing Thru", "MS"), Tuple.Create(1100S, "Square Thru", "MS"))
@@ -73,7 +73,7 @@ Public Class SequenceToolsTests
         Assert.Contains("1 sequence changed in QTEST.", Shown(0))
     End Sub
 
-    ' Q17: the sequences whose text is the same but for case and spacing are listed.
+    ' The sequences whose text is the same but for case and spacing are listed.
     <Fact> Public Sub DuplicateSequencesAreListed()
         Dim Listed As String = Nothing
         Dim Closed = RunJob(Sub()
@@ -89,7 +89,7 @@ Public Class SequenceToolsTests
         Assert.Equal("QTEST" & vbCrLf & "   1,3", Listed.Trim)
     End Sub
 
-    ' Q17: the dates of the second of two sequences go to the first, and the second is cleared.
+    ' The dates of the second of two sequences go to the first, and the second is cleared.
     <Fact> Public Sub ADuplicateIsResolvedIntoTheFirst()
         Dim Stage As Integer = 0
         Dim DateId As Integer = -1
@@ -130,7 +130,7 @@ Public Class SequenceToolsTests
         Assert.Contains("Sequence QTEST-3 cleared.", Shown(0))
     End Sub
 
-    ' Q18: empty sequences are removed and the later ones renumbered, with their print list entry;
+    ' Empty sequences are removed and the later ones renumbered, with their print list entry;
     ' then every database is optimized (compacted) and still reads.
     <Fact> Public Sub ADatabaseIsCompactedAndOptimized()
         Dim Closed = RunJob(Sub()
@@ -155,7 +155,7 @@ Public Class SequenceToolsTests
         Assert.Contains("1 sequence database compacted.", Shown(1))
     End Sub
 
-    ' Q19: a sequence with a call above its database's level (PLUS database, an A2 call) is listed.
+    ' A sequence with a call above its database's level (PLUS database, an A2 call) is listed.
     <Fact> Public Sub ASequenceAboveItsDatabaseLevelIsListed()
         Dim Listed As String = Nothing
         Dim Closed = RunJob(Sub()
@@ -186,7 +186,7 @@ Public Class SequenceToolsTests
         Assert.Equal("QTEST" & vbCrLf & "   2", Listed.Trim)
     End Sub
 
-    ' Q20: the sequences with a (#formation#) line are proofread again and get their pictures.
+    ' The sequences with a (#formation#) line are proofread again and get their pictures.
     <Fact> Public Sub FormationPicturesAreRedone()
         Dim NPicture As Integer, PictList As String = Nothing
         RunJob(Sub()
@@ -203,7 +203,7 @@ Public Class SequenceToolsTests
         Assert.Equal("1", PictList)
     End Sub
 
-    ' Q21: a text is replaced in every sequence that holds it, which then needs proofreading again.
+    ' A text is replaced in every sequence that holds it, which then needs proofreading again.
     <Fact> Public Sub TextIsReplacedInTheSequenceDatabases()
         Dim Stage As Integer = 0
         Dim Found As New List(Of String)
@@ -243,7 +243,7 @@ Public Class SequenceToolsTests
         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(S.rtfHidden, New Object() {New KeyEventArgs(Keys.Up)})
     End Sub
 
-    ' Q21: a text is found in a getin/getout database the user picks.
+    ' A text is found in a getin/getout database the user picks.
     <Fact> Public Sub TextIsFoundInAGetinGetoutDatabase()
         Dim Stage As Integer = 0
         Dim Found As New List(Of String)
@@ -288,7 +288,7 @@ Public Class SequenceToolsTests
         Assert.Equal(New String() {"TST-1:  Right and left grand", "TST-3:  Allemande LEFT"}, Found.ToArray)
     End Sub
 
-    ' Q22: the checker mover opens on a squared set of eight; a dancer moved, it closes only when the
+    ' The checker mover opens on a squared set of eight; a dancer moved, it closes only when the
     ' user confirms.
     <Fact> Public Sub TheCheckerMoverClosesOnlyWhenConfirmed()
         Dim Asked As Integer = 0, Pending As Boolean = False, Ticks As Integer = 0
