@@ -2,11 +2,11 @@ Imports System.Windows.Forms
 Imports csds2
 
 ' Getin/getout and snapshot database jobs on a new data folder, each run from frmMain's menu (or
-' its routine) with its windows answered: G2 view, G3 find, G4 dump, G5 proofread, G6 create,
-' rename and delete, G7 sort, G8 move proofread records, G9 validate, G10 duplicates, G11 export
-' and import, G12 statistics, G13 getouts from snapshots, G14 getouts from sequences, G15 short
-' sequences, G16 getin tree, G17 special report; N2/N3 snapshot export and import, N4 un-delete,
-' N5 master ids, N6 sort.
+' its routine) with its windows answered: view, find, dump, proofread, create,
+' rename and delete, sort, move proofread records, validate, duplicates, export
+' and import, statistics, getouts from snapshots, getouts from sequences, short
+' sequences, getin tree, special report; snapshot export and import, un-delete,
+' master ids, sort.
 Public Class SquareDatabaseTests
     Inherits JobTestBase
 
@@ -502,7 +502,7 @@ Public Class SquareDatabaseTests
         Return True
     End Function
 
-    ' G3 by perm on a database with records added after its sort: only the records of the perm are
+    ' Find by perm on a database with records added after its sort: only the records of the perm are
     ' found, each row holds its level, and the limit on a level keeps that level's rows.
     <Fact> Public Sub RecordsFoundByPermAreThoseOfThePermWithTheirLevels()
         Dim Names As New Queue(Of String)({"TST"})
@@ -543,7 +543,7 @@ Public Class SquareDatabaseTests
         Assert.Equal(1, Limited)
     End Sub
 
-    ' G3 Find > Next perm # / Previous perm # after a perm search of a sorted database: the window
+    ' Find > Next perm # / Previous perm # after a perm search of a sorted database: the window
     ' shows the records of the perm after or before, and at the first and last perm stays as it is.
     <Fact> Public Sub NextAndPreviousPermNumberShowTheNeighbouringPerms()
         Dim Names As New Queue(Of String)({"TST"})
@@ -639,7 +639,7 @@ Public Class SquareDatabaseTests
         Assert.Contains("MS        2", Report)
     End Sub
 
-    ' The special report (G17) of a GETOUT database of two records, with
+    ' The special report of a GETOUT database of two records, with
     ' HandleText typed as the additional call; the report's text.
     Private Function SpecialReport(ByVal HandleText As String) As String
         Dim OutFile As String = IO.Path.Combine(Folder, "REPORT" & HandleText.Length & ".TXT")
@@ -648,7 +648,7 @@ Public Class SquareDatabaseTests
                                 MakeCallsAndSnapshots()
                                 If Csds2X.AbbreviationDatabase Is Nothing Then Csds2X.AbbreviationDatabase = New clsAbbreviationDatabase
                                 MakeSqdb("GETOUT", "Swing thru" & vbCrLf & "Allemande left", "Allemande left")
-                                ' The records parsed into their handles and level, as job P7 does.
+                                ' The records parsed into their handles and level, as parsing a getin/getout database does.
                                 Dim Er, Changed, Ok As Boolean
                                 Dim Msg As String = ""
                                 SQDBRT2X.SqdbDatabaseOpen("GETOUT", 0S, Er)
