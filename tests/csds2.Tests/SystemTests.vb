@@ -150,7 +150,7 @@ Public Class SystemTests
         Assert.Equal(NImages, IO.Directory.GetFiles(IO.Path.Combine(CSDS1.OutputFolder, "Icons"), "Icon_*.ico").Length)
         Assert.NotEmpty(Seen)
     End Sub
-    ' The Preferences job (S1) from the Music menu, with what the start sets up behind the licence
+    ' The Preferences job from the Music menu, with what the start sets up behind the licence
     ' check: the window opens on Music (1), and a changed option is used and stored on close.
     <Fact> Public Sub MusicPreferencesStoreAChangedSetting()
         Dim Folder As String = NewFolder()
