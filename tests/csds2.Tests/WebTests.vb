@@ -2,8 +2,8 @@ Imports System.Windows.Forms
 Imports csds2
 
 ' The web part against the stand-in server (stubs/WebServer/webserver.py, started here on a free
-' loopback port with a new store): the web choreography auto update (W1), web SQL (W2), an upload
-' and its download (S8, S4), and the error paths: licence file refused, server unreachable.
+' loopback port with a new store): the web choreography auto update, web SQL, an upload
+' and its download, and the error paths: licence file refused, server unreachable.
 Public Class WebTests
     Implements IDisposable
 
@@ -167,8 +167,8 @@ Public Class WebTests
 End Class
 
 ' The web jobs run from frmMain's menu behind the start (MainJobsBase), against the stand-in server
-' WebTests starts: upgrading the program (S3) and the data files (S4), the auto update (S5), the web
-' sequence databases (S6), a database upload (S8), the web choreography window (W1), the web update (W3).
+' WebTests starts: upgrading the program and the data files, the auto update, the web
+' sequence databases, a database upload, the web choreography window, the web update.
 Public Class WebJobsTests
     Inherits MainJobsBase
     Implements IDisposable
@@ -361,8 +361,8 @@ Public Class WebJobsTests
         Assert.Equal(CInt(New IO.FileInfo(Local).Length \ PARSROUTX.LEN_PARSE_RECORD), NRec)
     End Sub
 
-    ' S8 > CONTRA.UPG: the contra calls made here reach the upgrade file sent to the web, and S4
-    ' brings them into an emptied database.
+    ' Upload upgrade files > CONTRA.UPG: the contra calls made here reach the upgrade file sent to
+    ' the web, and Upgrade data files brings them into an emptied database.
     <Fact> Public Sub ContraCallsMadeHereReachTheUpgradeFileAndComeBackThroughS4()
         Dim Emptied As Integer = -1, Upgraded As Integer = -1, Sent As String = ""
         RunJob(Sub(Main)
@@ -416,7 +416,7 @@ Public Class WebJobsTests
         Assert.Contains("20002" & vbTab & "Circulate", Result)
     End Sub
 
-    ' W3 > Add Handles to Phrases with the output to the web and the trace file: the trace is open
+    ' Web Update > Add Handles to Phrases with the output to the web and the trace file: the trace is open
     ' before the SELECT of the phrases, which is written to it and sent to the web.
     <Fact> Public Sub AddHandlesToPhrasesSendsItsSelectToTheWebAndTheTrace()
         IO.File.WriteAllText(IO.Path.Combine(Web.Store, "admin2", "pin.txt"), "2468")
@@ -449,7 +449,7 @@ Public Class WebJobsTests
         Assert.StartsWith("SELECT RecordId, Phrase FROM Phrases WHERE Handle <= 0", IO.File.ReadAllText(IO.Path.Combine(CSDS1.OutputFolder, "WebUpdateTrace.sql")))
     End Sub
 
-    ' S5 with the help and FAQ databases ticked: the help item and the FAQ item of the store, in the
+    ' Auto update from web with the help and FAQ databases ticked: the help item and the FAQ item of the store, in the
     ' form the web databases keep them, reach the help window and the FAQ window.
     <Fact> Public Sub AutoUpdateFromWebBringsTheHelpAndFaqItemsIntoTheirWindows()
         Serve("helpdb/records/2.txt", Text.Encoding.UTF8.GetBytes(String.Join(vbLf, {"#BEGIN#", "#TITLE:Getting around#", "#UNIQUEID:2#", "#PROGRAMID:1#",
@@ -487,7 +487,7 @@ Public Class WebJobsTests
         Assert.Equal(2, Messages.Where(Function(M) M.StartsWith("1 added")).Count)
     End Sub
 
-    ' H1 > Administrator > Upload All, while the web's update after the upload fails (it has no
+    ' Help Database > Administrator > Upload All, while the web's update after the upload fails (it has no
     ' folder for its records): the changed item is reported as failed and stays to be uploaded.
     <Fact> Public Sub AHelpItemWhoseWebUpdateFailsStaysToBeUploaded()
         Serve("helpdb/records", {})
@@ -512,7 +512,7 @@ Public Class WebJobsTests
         Assert.Matches("^0 items uploaded\s+U=5  Fail - GetUrlContentsText\s*$", Assert.Single(Messages))
     End Sub
 
-    ' C1: the square cue sheet window's auto update brings the web's cue sheet into an empty database.
+    ' The square cue sheet window's auto update brings the web's cue sheet into an empty database.
     <Fact> Public Sub TheCueSheetAutoUpdateFillsAnEmptyDatabase()
         Serve("recorddb/cuesheets/5.txt", Text.Encoding.UTF8.GetBytes(String.Join(vbLf, {"Title=Blue Moon", "LabelId=3", "LabelNumber=101",
             "Modified=2026-11-03 10:00:00", "#TEXT#", "OPENER: circle left, promenade"}) & vbLf))
@@ -540,7 +540,7 @@ Public Class WebJobsTests
         Assert.Empty(Messages)
     End Sub
 
-    ' S7: How to upgrade and the revision history hand the system's opener the mapped addresses of
+    ' How to upgrade and the revision history hand the system's opener the mapped addresses of
     ' their pages of the program's site, which the stand-in serves from the store. There is no opener
     ' here; Mono's shell start runs a file that the address names as a path under the current
     ' folder, so a script put there records what it was given.
