@@ -363,7 +363,7 @@ Public Class WebJobsTests
 
     ' Upload upgrade files > CONTRA.UPG: the contra calls made here reach the upgrade file sent to
     ' the web, and Upgrade data files brings them into an emptied database.
-    <Fact> Public Sub ContraCallsMadeHereReachTheUpgradeFileAndComeBackThroughS4()
+    <Fact> Public Sub ContraCallsMadeHereReachTheUpgradeFileAndComeBackThroughTheDataFilesUpgrade()
         Dim Emptied As Integer = -1, Upgraded As Integer = -1, Sent As String = ""
         RunJob(Sub(Main)
                    PlainContext()
