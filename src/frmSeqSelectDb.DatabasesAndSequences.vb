@@ -853,7 +853,7 @@ Partial Friend Class frmSeqSelectDb
     End Sub
 
     Private Sub mnuHiddenDateSettings_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuHiddenDateSettings.Click
-        PreferencesX.ShowPreferences(2048)
+        PreferencesX.ShowPreferences(PreferencesX.PrefDates)
         UpdateSequence()
     End Sub
 

@@ -736,7 +736,7 @@ Partial Friend Class frmSeqView
     End Sub
 
     Private Sub mnuHiddenDateSettings_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuHiddenDateSettings.Click
-        ShowPreferences(2048)
+        ShowPreferences(PrefDates)
         UpdateDisplay()
     End Sub
 
