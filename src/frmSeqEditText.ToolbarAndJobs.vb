@@ -27,7 +27,7 @@ Partial Friend Class frmSeqEditText
 
             Dim OldSdFormatFlag As Boolean = SdFormatFlag
             GetOrig()
-            SdFormatFlag = (OrigSeqEditRec.FlagMask And &H40S) <> 0
+            SdFormatFlag = (OrigSeqEditRec.FlagMask And SEQ_SD_STYLE_BIT) <> 0
             lblSdFormat.Visible = SdFormatFlag
             ' SD text has its own font and word wrap.
             If SdFormatFlag <> OldSdFormatFlag Then
@@ -100,7 +100,7 @@ Partial Friend Class frmSeqEditText
             Dim NotFoundFlag As Boolean
             TextIsRestoredFlag = True
             RichTextBox1.Text = OrigText
-            CheckBoxSetValue(chkStar, (OrigSeqEditRec.FlagMask And &H2S) <> 0)
+            CheckBoxSetValue(chkStar, (OrigSeqEditRec.FlagMask And SEQ_STAR_BIT) <> 0)
             SeqRout2X.SeqFillComboDifficulty(comboDifficulty, OrigSeqEditRec.Difficulty)
             SeqRout2X.SeqFillComboRating(comboRating, OrigSeqEditRec.Rating)
             ComboBoxRoutX.ComboBoxSetListIndexByItem(comboListName, If(OrigListName.Length > 0, OrigListName, "<none>"), NotFoundFlag, 4)

@@ -492,7 +492,7 @@ Partial Friend Class frmSeqPrint
         Dim Ier As SeqIoRoutX.EnumSeqIoError
         Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet(SeqDbName, SeqIndex, 1, Ier)
         If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS OrElse R.LenText <= 0 Then Return False
-        If SeqPrintOnlyProofFlag AndAlso (R.FlagMask And 1) = 0 Then SpNumNotProof += 1 : Return False
+        If SeqPrintOnlyProofFlag AndAlso (R.FlagMask And SEQ_PROOFREAD_BIT) = 0 Then SpNumNotProof += 1 : Return False
         Dim TextArray() As String = SeqRecordRoutX.SeqTextArrayFromSeqRec(R, 0)
         Dim RawFlag As Boolean = SeqPrintRawtextFlag AndAlso (SeqPrintType = SPT_TEXT_FILES OrElse SeqPrintType = SPT_ONE_TEXT_FILE)
         For I As Integer = 1 To TextArray.Length - 1
@@ -568,7 +568,7 @@ Partial Friend Class frmSeqPrint
         Dim Ier As SeqIoRoutX.EnumSeqIoError
         Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet(SeqDbName, SeqIndex, 1, Ier)
         If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS OrElse R.LenText <= 0 Then Return False
-        If SeqPrintOnlyProofFlag AndAlso (R.FlagMask And 1) = 0 Then SpNumNotProof += 1 : Return False
+        If SeqPrintOnlyProofFlag AndAlso (R.FlagMask And SEQ_PROOFREAD_BIT) = 0 Then SpNumNotProof += 1 : Return False
         SeqRout2X.RtfPopulateWithSequence(Rtb, SeqDbName, SeqIndex, R, MeRtfStyle(), 2 Or 64)
         Return True
     End Function

@@ -201,7 +201,7 @@ Partial Friend Class frmSeqView
             UpdateDateVisibility()
             lblNumLines.Text = PluralX.Plural(Math.Max(0, SeqRecordRoutX.SeqTextArrayFromSeqRec(SeqViewSeqRec, 0).Length - 1), "line", 0)
             UpdateAttributesIpFlag = True
-            CheckBoxSetValue(chkStar, (SeqViewSeqRec.FlagMask And 2) <> 0)
+            CheckBoxSetValue(chkStar, (SeqViewSeqRec.FlagMask And SEQ_STAR_BIT) <> 0)
             SeqRout2X.SeqFillComboDifficulty(comboDifficulty, SeqViewSeqRec.Difficulty)
             SeqRout2X.SeqFillComboRating(comboRating, SeqViewSeqRec.Rating)
             UpdateAttributesIpFlag = False
@@ -252,7 +252,7 @@ Partial Friend Class frmSeqView
             Dim Ier As SeqIoRoutX.EnumSeqIoError
             Dim R As SeqRecord = LocalSeqDatabase.DataRecGet(SeqViewSeqIndex, Ier, 1)
             If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then Exit Sub
-            Dim FlagMask As Short = CShort(If(CheckBoxIsChecked(chkStar), R.FlagMask Or 2, R.FlagMask And Not 2S))
+            Dim FlagMask As Short = If(CheckBoxIsChecked(chkStar), R.FlagMask Or SEQ_STAR_BIT, R.FlagMask And Not SEQ_STAR_BIT)
             Dim Difficulty As Integer = Math.Max(0, ComboBoxRoutX.ComboBoxGetSelectedItemId(comboDifficulty))
             Dim Rating As Integer = Math.Max(0, ComboBoxRoutX.ComboBoxGetSelectedItemId(comboRating))
             If FlagMask = R.FlagMask AndAlso Difficulty = R.Difficulty AndAlso Rating = R.Rating Then Exit Sub
@@ -512,8 +512,8 @@ Partial Friend Class frmSeqView
             If .HandleToLimit > 0 AndAlso Array.IndexOf(R.Handl, .HandleToLimit, 1, Math.Max(0, Math.Min(R.NHandl, UBound(R.Handl)))) < 0 Then Return False
             If .ProblemFlag AndAlso R.ProblemTypeMask = 0 Then Return False
             If .WarningFlag AndAlso SeqRecordRoutX.SeqRecordToLevelIndex(R) <= MaxLevelIndex Then Return False
-            If .NotProofFlag AndAlso (R.FlagMask And 1) <> 0 Then Return False
-            If .StarFlag AndAlso (R.FlagMask And 2) = 0 Then Return False
+            If .NotProofFlag AndAlso (R.FlagMask And SEQ_PROOFREAD_BIT) <> 0 Then Return False
+            If .StarFlag AndAlso (R.FlagMask And SEQ_STAR_BIT) = 0 Then Return False
             If .EndsAtHomeFlag AndAlso (R.NHandl <= 0 OrElse R.Handl(R.NHandl) <> 1508) Then Return False
             If .DifficultyFlag AndAlso R.Difficulty <> .DifficultyValue Then Return False
             If .RatingFlag AndAlso R.Rating <> .RatingValue Then Return False
