@@ -157,7 +157,7 @@ Partial Friend Class frmSnapViewRec
                 CheckBoxSetValue(chkSexDependent, (.FlagMask And FLAG_SEX_DEPENDENT) <> 0)
                 CheckBoxSetValue(chkMirrorSame, (.FlagMask And FLAG_MIRROR_SAME) <> 0)
                 panelDeleted.Visible = (.FlagMask And FLAG_DELETED) <> 0
-                lblHex.Visible = (.FlagMask And 1024) <> 0
+                lblHex.Visible = (.FlagMask And SNAP_BIT_HEX) <> 0
                 cmdHexAdjust.Visible = lblHex.Visible
                 lblAsymmetric.Visible = (.FlagMask And (2 Or 256)) <> 0
                 lblResolve.Visible = (.FlagMask And 64) <> 0
@@ -317,7 +317,7 @@ Partial Friend Class frmSnapViewRec
             If .SearchOnNonStandardFlag AndAlso ((Rec.FlagMask And FLAG_NON_STANDARD) <> 0) <> .NonStandardValueFlag Then Return False
             If .SearchOnDeletedFlag AndAlso ((Rec.FlagMask And FLAG_DELETED) <> 0) <> .DeletedValueFlag Then Return False
             If .SearchOnGetoutGenFlag AndAlso ((Rec.FlagMask And FLAG_GETOUT_GENERATED) <> 0) <> .GetoutGenValueFlag Then Return False
-            If .SearchOnHexFlag AndAlso ((Rec.FlagMask And 1024) <> 0) <> .HexValueFlag Then Return False
+            If .SearchOnHexFlag AndAlso ((Rec.FlagMask And SNAP_BIT_HEX) <> 0) <> .HexValueFlag Then Return False
             If .SearchOnMirrorSameFlag AndAlso ((Rec.FlagMask And FLAG_MIRROR_SAME) <> 0) <> .MirrorSameValueFlag Then Return False
             If .SearchOnResolveFlag AndAlso ((Rec.FlagMask And 64) <> 0) <> .ResolveValueFlag Then Return False
             If .SearchOnSexDepFlag AndAlso ((Rec.FlagMask And FLAG_SEX_DEPENDENT) <> 0) <> .SexDepValueFlag Then Return False
