@@ -111,8 +111,8 @@ Partial Friend Class frmSqdbRangeDisplay
         MyRow(FIELDNAME_USED_AT) = If(Rec.UseCount > 0, Rec.LastLevelUsed.Trim, "")
         MyRow(FIELDNAME_DATE) = DateSerialWrapper(Rec.YearUsed, Rec.MonthUsed, Rec.DayUsed)
         MyRow(FIELDNAME_AUTHOR) = UserNameFromUserId(Rec.UserId, 1)
-        MyRow(FIELDNAME_PROOFREAD) = (Rec.FlagMask And 4) <> 0
-        MyRow(FIELDNAME_PRIVATE) = (Rec.FlagMask And 2) <> 0
+        MyRow(FIELDNAME_PROOFREAD) = (Rec.FlagMask And SQDB_PROOFREAD_BIT) <> 0
+        MyRow(FIELDNAME_PRIVATE) = (Rec.FlagMask And SQDB_PRIVATE_BIT) <> 0
         MyRow(FIELDNAME_DELETED) = SqdbRecordIsDeleted(Rec)
         MyRow(FIELDNAME_MASTERID) = Rec.MasterUniqueId
     End Sub
