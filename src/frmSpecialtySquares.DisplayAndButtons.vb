@@ -10,12 +10,12 @@ Partial Public Class frmSpecialtySquares
     ''' </summary>
     Private Sub MeDisplayPosition()
         ' Progressive squares keep their sets in ProgStateData only (StateData stays unset).
-        If Not AllowGraphicsFlag OrElse (StateData Is Nothing AndAlso PassedSeqType <> 7) Then Exit Sub
+        If Not AllowGraphicsFlag OrElse (StateData Is Nothing AndAlso PassedSeqType <> SEQ_TYPE_PROG_CLOVER) Then Exit Sub
         Try
             Dim Size As Integer = If(DancerSize > 0, DancerSize, 24)
             Dim Opt As Integer = DP_EXTEND_BIT
             Select Case PassedSeqType
-                Case 7
+                Case SEQ_TYPE_PROG_CLOVER
                     If ProgPicture Is Nothing OrElse ProgStateData Is Nothing Then Exit Sub
                     Dim W As Integer = 0, H As Integer = 0
                     For i As Integer = 1 To NRow
@@ -29,7 +29,7 @@ Partial Public Class frmSpecialtySquares
                             PlacePicture(ProgPicture(i, j), XCen + (j - 1) * W - (NCol * W) \ 2 + W \ 2, YCen + (i - 1) * H - (NRow * H) \ 2 + H \ 2)
                         Next j
                     Next i
-                Case 10, 11, 12
+                Case SEQ_TYPE_CONTRA_LINE, SEQ_TYPE_CONTRA_LINE_BY_THREES, SEQ_TYPE_SICILIAN_CIRCLE
                     If ContraPicture Is Nothing Then Exit Sub
                     Dim W As Integer = 0
                     For i As Integer = 1 To NSet
@@ -59,7 +59,7 @@ Partial Public Class frmSpecialtySquares
                             PlacePicture(Pics(C), XCen + DX(C) * W, YCen + DY(C) * W)
                         End If
                     Next C
-                    If PassedSeqType = 16 Then
+                    If PassedSeqType = SEQ_TYPE_EXPLODING Then
                         PanelExplodingInner.Visible = (ExplodingState = EnumExplodingState.INNER_SQUARE)
                         If PanelExplodingInner.Visible Then
                             PanelExplodingInner.SetBounds(XCen - W \ 2, YCen - W \ 2, W, W)
