@@ -436,15 +436,15 @@ Partial Public Class frmWebChoreoDatabase
     ''' dancers its type calls for.
     ''' </summary>
     Private Function MeStartState(ByRef Rec As DatabaseCsdsX.ChoreoRecord) As DatabaseCsdsX.StateDataRecord
-        Dim ModuleFrom As Integer = 3
+        Dim ModuleFrom As Integer = MT_STATIC_SET
         Dim NDancer As Integer = 8
         Select Case Rec.SeqTypeInd
-            Case CHOREODB_SEQTYPE_ZL_TO_RESOLVE, CHOREODB_SEQTYPE_ZL_TO_ZL, CHOREODB_SEQTYPE_ZL_TO_ZB : ModuleFrom = 2
-            Case CHOREODB_SEQTYPE_ZB_TO_RESOLVE, CHOREODB_SEQTYPE_ZB_TO_ZL, CHOREODB_SEQTYPE_ZB_TO_ZB : ModuleFrom = 1
+            Case CHOREODB_SEQTYPE_ZL_TO_RESOLVE, CHOREODB_SEQTYPE_ZL_TO_ZL, CHOREODB_SEQTYPE_ZL_TO_ZB : ModuleFrom = MT_ZERO_LINE
+            Case CHOREODB_SEQTYPE_ZB_TO_RESOLVE, CHOREODB_SEQTYPE_ZB_TO_ZL, CHOREODB_SEQTYPE_ZB_TO_ZB : ModuleFrom = MT_ZERO_BOX
             Case CHOREODB_SEQTYPE_SIX_COUPLE_RECTANGLE, CHOREODB_SEQTYPE_HEX : NDancer = 12
             Case CHOREODB_SEQTYPE_TWO_COUPLE : NDancer = 4
         End Select
-        If ModuleFrom = 3 Then Return StateDataRoutinesX.StateDataSquareUp(NDancer, 0, Rec.SeqTypeInd = CHOREODB_SEQTYPE_HEX, False, 0)
+        If ModuleFrom = MT_STATIC_SET Then Return StateDataRoutinesX.StateDataSquareUp(NDancer, 0, Rec.SeqTypeInd = CHOREODB_SEQTYPE_HEX, False, 0)
         Return StateDataRoutinesX.StateDataSquareUp(NDancer, StateDataRoutinesX.SquareUpParameterFromModuleType(ModuleFrom), False, False, 0)
     End Function
 
