@@ -539,8 +539,7 @@ Partial Friend Class frmSeqView
             Dim StepNo As Integer = If(SearchDirection < 0, -1, 1)
             Dim Found As New System.Text.StringBuilder
             Dim NFound As Integer = 0
-            Dim FirstIndex As Integer = If(FindAllFlag, SeqViewFirstRec.StartSeqIndex, SeqViewSeqIndex + StepNo)
-            Dim I As Integer = FirstIndex
+            Dim I As Integer = If(FindAllFlag, SeqViewFirstRec.StartSeqIndex, SeqViewSeqIndex + StepNo)
             Do While I >= SeqViewFirstRec.StartSeqIndex AndAlso I <= SeqViewFirstRec.EndSeqIndex
                 Dim R As SeqRecord = LocalSeqDatabase.DataRecGet(I, Ier, 1)
                 If Ier = SeqIoRoutX.EnumSeqIoError.SUCCESS AndAlso MeFindMatch(R, MaxLevelIndex) Then

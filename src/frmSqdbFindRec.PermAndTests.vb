@@ -283,8 +283,7 @@ Partial Friend Class frmSqdbFindRec
                 MeReadPermText()
                 SqdbFindInitFindByPerm(MePerm4)
             Else
-                Dim AnyFlag As Boolean = TestRows().Any(Function(R) CType(R(0), CheckBox).Checked)
-                If Not AnyFlag Then
+                If Not TestRows().Any(Function(R) CType(R(0), CheckBox).Checked) Then
                     MyMsgBox2X.MyMsgBoxExclamation("Check at least one test (F1 to F12).")
                     Exit Sub
                 End If
