@@ -231,42 +231,42 @@ Partial Module MusicX
             End If
 
 
-            Dim TmpMusicCompositeHistoryLoadedFlag As frmMusicCompositeHistory
+            Dim TmpMusicCompositeHistory As frmMusicCompositeHistory
             If MusicCompositeHistoryLoadedFlag Then
-                TmpMusicCompositeHistoryLoadedFlag = FormMusicCompositeHistory
-                TmpMusicCompositeHistoryLoadedFlag.NowPlayingControl1.UpdateState(TitleStr,
+                TmpMusicCompositeHistory = FormMusicCompositeHistory
+                TmpMusicCompositeHistory.NowPlayingControl1.UpdateState(TitleStr,
                                                                         ArtistStr,
                                                                         IdStr,
                                                                         BackColor,
                                                                         ForeColor,
                                                                         1)
-                TmpMusicCompositeHistoryLoadedFlag.PositionNowPlaying()
-                TmpMusicCompositeHistoryLoadedFlag.MusicControl1.NowPlaying(PlayingFlag,
+                TmpMusicCompositeHistory.PositionNowPlaying()
+                TmpMusicCompositeHistory.MusicControl1.NowPlaying(PlayingFlag,
                                                                                  CueSheetFlag,
                                                                                  LyricsFlag,
                                                                                  True,
                                                                                  BackColor)
-                TmpMusicCompositeHistoryLoadedFlag.Refresh()
-                TmpMusicCompositeHistoryLoadedFlag = Nothing
+                TmpMusicCompositeHistory.Refresh()
+                TmpMusicCompositeHistory = Nothing
             End If
 
-            Dim TmpMusicDanceHistoryLoadedFlag As frmMusicDanceHistory
+            Dim TmpMusicDanceHistory As frmMusicDanceHistory
             If MusicDanceHistoryLoadedFlag Then
-                TmpMusicDanceHistoryLoadedFlag = FormMusicDanceHistory
-                TmpMusicDanceHistoryLoadedFlag.NowPlayingControl1.UpdateState(TitleStr,
+                TmpMusicDanceHistory = FormMusicDanceHistory
+                TmpMusicDanceHistory.NowPlayingControl1.UpdateState(TitleStr,
                                                                         ArtistStr,
                                                                         IdStr,
                                                                         BackColor,
                                                                         ForeColor,
                                                                         1)
-                TmpMusicDanceHistoryLoadedFlag.PositionNowPlaying()
-                TmpMusicDanceHistoryLoadedFlag.MusicControl1.NowPlaying(PlayingFlag,
+                TmpMusicDanceHistory.PositionNowPlaying()
+                TmpMusicDanceHistory.MusicControl1.NowPlaying(PlayingFlag,
                                                                                  CueSheetFlag,
                                                                                  LyricsFlag,
                                                                                  True,
                                                                                  BackColor)
-                TmpMusicDanceHistoryLoadedFlag.Refresh()
-                TmpMusicDanceHistoryLoadedFlag = Nothing
+                TmpMusicDanceHistory.Refresh()
+                TmpMusicDanceHistory = Nothing
             End If
 
 

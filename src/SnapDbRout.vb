@@ -53,9 +53,9 @@ Module SnapDbRout
 
             SnapshotDatabaseUpgrade()
             SnapDatabaseCreate()
-            Dim Ex As Boolean
-            OpenFile(SnapDatabasePathname, SnapDbFile, 1, 516, Ex, 0)
-            If Ex Then Exit Sub
+            Dim OpenErrorFlag As Boolean
+            OpenFile(SnapDatabasePathname, SnapDbFile, 1, 516, OpenErrorFlag, 0)
+            If OpenErrorFlag Then Exit Sub
 
             ' Integer division drops a partial trailing record. For example, 1040 bytes gives 2
             ' records.
@@ -185,9 +185,9 @@ Module SnapDbRout
             Rec.UnusedOne = "" : Rec.Tag = ""
             Rec.TLM = Format(Now, "yyyy-MM-dd")
             Dim FileUnit As Integer
-            Dim Ex As Boolean
-            OpenFile(SnapDatabasePathname, FileUnit, 1 Or &H400, 516, Ex, 0)
-            If Ex Then Exit Sub
+            Dim OpenErrorFlag As Boolean
+            OpenFile(SnapDatabasePathname, FileUnit, 1 Or &H400, 516, OpenErrorFlag, 0)
+            If OpenErrorFlag Then Exit Sub
             WriteSnapshotRecord(FileUnit, Rec, 1)
             FileClose(FileUnit)
         Catch Ex As Exception
@@ -373,9 +373,9 @@ Module SnapDbRout
             If WriteCount8 >= 8 Then
                 WriteCount8 = 0
                 FileClose(SnapDbFile)
-                Dim Ex As Boolean
-                OpenFile(SnapDatabasePathname, SnapDbFile, 1, 516, Ex, 0)
-                If Ex Then Exit Sub
+                Dim OpenErrorFlag As Boolean
+                OpenFile(SnapDatabasePathname, SnapDbFile, 1, 516, OpenErrorFlag, 0)
+                If OpenErrorFlag Then Exit Sub
             End If
 
             SnapLastRecProcessed4 = IRec4

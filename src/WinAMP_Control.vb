@@ -79,7 +79,7 @@ Module WinAMP_Control
     Private Const WA_FASTREWIND As Integer = 40144
     Private Const WA_DIALOG_OPENFILE As Integer = 40029
     Private Const WA_DIALOG_OPENURL As Integer = 40155
-    Private Const WA_DIALOMUSIC_FIELDNAME_FILEINFO As Integer = 40188
+    Private Const WA_DIALOG_FILEINFO As Integer = 40188
     Private Const WA_DIALOG_JUMPTOTIME As Integer = 40193
     Private Const WA_DIALOG_JUMPTOFILE As Integer = 40194
     Private Const WA_DIALOG_SKINSELECTOR As Integer = 40219
