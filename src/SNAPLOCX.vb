@@ -8,11 +8,11 @@ Module SNAPLOCX
     ''' the list.
     ''' </summary>
     Public Sub SnapLocRange(ByRef StartRec4 As Integer, ByRef EndRec4 As Integer, ByRef Handl() As Short, ByVal NHandl As Integer, ByRef LargestMatch As Integer)
-        Dim Key(20) As Short
+        Dim Key(DatabaseCsdsX.SNAP_DB_MAX_N_HANDL) As Short
         Dim I, Lo, Hi, Mid, First As Integer
         StartRec4 = 0 : EndRec4 = -1 : LargestMatch = 0
         Try
-            For I = 1 To Math.Min(NHandl, 20)
+            For I = 1 To Math.Min(NHandl, DatabaseCsdsX.SNAP_DB_MAX_N_HANDL)
                 Key(I) = Handl(I)
             Next I
             ' First record not below the key.
@@ -39,7 +39,7 @@ Module SNAPLOCX
     End Sub
 
     Private Function RecordHandles(ByVal IRec4 As Integer) As Short()
-        Dim H(20) As Short
+        Dim H(DatabaseCsdsX.SNAP_DB_MAX_N_HANDL) As Short
         Dim N As Integer
         XYZTOXYZX.SnapRecExtractHandleList(SnapDbRout.SnapshotRecordRead(SnapDbRout.SnapDbFile, IRec4), N, H)
         Return H
@@ -48,7 +48,7 @@ Module SNAPLOCX
     Private Function CompareToKey(ByVal IRec4 As Integer, ByRef Key() As Short) As Integer
         Dim H() As Short = RecordHandles(IRec4)
         Dim I As Integer
-        For I = 1 To 20
+        For I = 1 To DatabaseCsdsX.SNAP_DB_MAX_N_HANDL
             If H(I) < Key(I) Then Return -1
             If H(I) > Key(I) Then Return 1
         Next I
@@ -58,10 +58,10 @@ Module SNAPLOCX
     Private Function CommonLength(ByVal IRec4 As Integer, ByRef Key() As Short, ByVal NHandl As Integer) As Integer
         Dim H() As Short = RecordHandles(IRec4)
         Dim I As Integer
-        For I = 1 To Math.Min(NHandl, 20)
+        For I = 1 To Math.Min(NHandl, DatabaseCsdsX.SNAP_DB_MAX_N_HANDL)
             If H(I) <> Key(I) Then Return I - 1
         Next I
-        Return Math.Min(NHandl, 20)
+        Return Math.Min(NHandl, DatabaseCsdsX.SNAP_DB_MAX_N_HANDL)
     End Function
 
 End Module

@@ -85,7 +85,7 @@ Module SNAPROUTX
             For I = 0 To SnapRec.BefHexCcwRotPacked.Length - 1
                 If SnapRec.BefHexCcwRotPacked(I) <> 0 OrElse SnapRec.AftHexCcwRotPacked(I) <> 0 Then HexUsed = True
             Next I
-            If HexUsed Then SnapRec.FlagMask = SnapRec.FlagMask Or &H400S
+            If HexUsed Then SnapRec.FlagMask = SnapRec.FlagMask Or DatabaseCsdsX.SNAP_BIT_HEX
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
         End Try
@@ -119,11 +119,11 @@ Module SNAPROUTX
         Dim N As Integer
         ComboMin.Items.Clear()
         ComboMax.Items.Clear()
-        For N = 0 To 64
+        For N = 0 To DatabaseCsdsX.MAX_N_BEAT
             ComboBoxRoutX.ComboBoxAddItem(ComboMin, If(N = 0, "-", CStr(N)), N)
             ComboBoxRoutX.ComboBoxAddItem(ComboMax, If(N = 0, "-", CStr(N)), N)
         Next N
-        TextTag.MaxLength = 40
+        TextTag.MaxLength = DatabaseCsdsX.LEN_SNAPSHOT_TAG
     End Sub
 
     Public Function SnapshotRecordRecIndexToMasterId(ByVal IRec4 As Integer) As Integer
@@ -139,8 +139,8 @@ Module SNAPROUTX
         Try
             If IRec4 < 1 OrElse IRec4 > SnapDbRout.SnapshotDatabaseNRec4 Then Exit Sub
             Rec = SnapDbRout.SnapshotRecordRead(SnapDbRout.SnapDbFile, IRec4)
-            Rec.FlagMask = Rec.FlagMask Xor 4S
-            DeletedFlag = (Rec.FlagMask And 4) <> 0
+            Rec.FlagMask = Rec.FlagMask Xor DatabaseCsdsX.SNAP_BIT_DELETED
+            DeletedFlag = (Rec.FlagMask And DatabaseCsdsX.SNAP_BIT_DELETED) <> 0
             SnapDbRout.SnapshotRecordWrite(IRec4, Rec, 0)
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
@@ -167,7 +167,6 @@ Module SNAPROUTX
     ''' file is then deleted.
     ''' </summary>
     Public Sub SnapshotDatabaseUpgrade()
-        Const LEN_SNAP_RECORD As Integer = 516
         ' FlagMask follows three Int16s, two handle lists (count and 20 handles each), NPosition,
         ' ten 16-byte arrays, three packed hex bytes and UnusedByte (see SnapDbRout).
         Const FLAGMASK_OFFSET As Integer = 6 + 40 + 2 + 40 + 2 + 160 + 3 + 1
@@ -179,11 +178,11 @@ Module SNAPROUTX
             If System.IO.File.Exists(DbPath) AndAlso System.IO.File.GetLastWriteTime(DbPath) >= System.IO.File.GetLastWriteTime(UpgPath) Then Exit Sub
             Dim Result As New System.IO.MemoryStream
             Dim Upg() As Byte = System.IO.File.ReadAllBytes(UpgPath)
-            Result.Write(Upg, 0, (Upg.Length \ LEN_SNAP_RECORD) * LEN_SNAP_RECORD)
+            Result.Write(Upg, 0, (Upg.Length \ DatabaseCsdsX.LEN_SNAPSHOT_RECORD) * DatabaseCsdsX.LEN_SNAPSHOT_RECORD)
             If System.IO.File.Exists(DbPath) Then
                 Dim Db() As Byte = System.IO.File.ReadAllBytes(DbPath)
-                For Off = 0 To Db.Length - LEN_SNAP_RECORD Step LEN_SNAP_RECORD
-                    If (BitConverter.ToInt16(Db, Off + FLAGMASK_OFFSET) And 8) <> 0 Then Result.Write(Db, Off, LEN_SNAP_RECORD)
+                For Off = 0 To Db.Length - DatabaseCsdsX.LEN_SNAPSHOT_RECORD Step DatabaseCsdsX.LEN_SNAPSHOT_RECORD
+                    If (BitConverter.ToInt16(Db, Off + FLAGMASK_OFFSET) And DatabaseCsdsX.SNAP_BIT_PRIVATE) <> 0 Then Result.Write(Db, Off, DatabaseCsdsX.LEN_SNAPSHOT_RECORD)
                 Next Off
             End If
             System.IO.File.WriteAllBytes(DbPath, Result.ToArray)
@@ -207,7 +206,7 @@ Module SNAPROUTX
             Next I
             For I = 1 To SnapDbRout.SnapshotDatabaseNRec4
                 Rec = SnapDbRout.SnapshotRecordRead(SnapDbRout.SnapDbFile, I)
-                If Rec.MasterUniqueId <= 0 AndAlso (Rec.FlagMask And (4 Or 8)) = 0 Then
+                If Rec.MasterUniqueId <= 0 AndAlso (Rec.FlagMask And (DatabaseCsdsX.SNAP_BIT_DELETED Or DatabaseCsdsX.SNAP_BIT_PRIVATE)) = 0 Then
                     LastId += 1
                     Rec.MasterUniqueId = LastId
                     SnapDbRout.SnapshotRecordWrite(I, Rec, 0)
@@ -235,7 +234,7 @@ Module SNAPROUTX
             For I = 1 To SnapDbRout.SnapshotDatabaseNRec4
                 Rec = SnapDbRout.SnapshotRecordRead(SnapDbRout.SnapDbFile, I)
                 Changed = False
-                For J = 1 To 20
+                For J = 1 To DatabaseCsdsX.SNAP_DB_MAX_N_HANDL
                     If Rec.HandleArray(J) = OldH AndAlso J <= Rec.NHandl Then Rec.HandleArray(J) = CShort(NewH) : Changed = True
                     If Rec.MirHandleArray(J) = OldH AndAlso J <= Rec.NMirHandl Then Rec.MirHandleArray(J) = CShort(NewH) : Changed = True
                 Next J

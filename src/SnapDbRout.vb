@@ -175,7 +175,7 @@ Module SnapDbRout
     ''' </summary>
     Private Sub SnapDatabaseCreate()
         Try
-            If System.IO.File.Exists(SnapDatabasePathname) AndAlso New System.IO.FileInfo(SnapDatabasePathname).Length >= 516 Then Exit Sub
+            If System.IO.File.Exists(SnapDatabasePathname) AndAlso New System.IO.FileInfo(SnapDatabasePathname).Length >= DatabaseCsdsX.LEN_SNAPSHOT_RECORD Then Exit Sub
             Dim Rec As New DatabaseCsdsX.SnapshotRecord
             Rec.Initialize()
             Rec.Version = -510S
@@ -186,7 +186,7 @@ Module SnapDbRout
             Rec.TLM = Format(Now, "yyyy-MM-dd")
             Dim FileUnit As Integer
             Dim OpenErrorFlag As Boolean
-            OpenFile(SnapDatabasePathname, FileUnit, 1 Or &H400, 516, OpenErrorFlag, 0)
+            OpenFile(SnapDatabasePathname, FileUnit, 1 Or &H400, DatabaseCsdsX.LEN_SNAPSHOT_RECORD, OpenErrorFlag, 0)
             If OpenErrorFlag Then Exit Sub
             WriteSnapshotRecord(FileUnit, Rec, 1)
             FileClose(FileUnit)

@@ -5,10 +5,6 @@
 ''' </summary>
 Module SnapJobsX
 
-    Private Const LEN_SNAP_RECORD As Integer = 516
-    Private Const SNAP_DELETED_BIT As Short = 4S
-    Private Const SNAP_PRIVATE_BIT As Short = 8S
-
     ' The record access options are kept between runs (the dialog's "IN AND OUT" fields).
     Private AccessHandleToLimit As Short = -1
     Private AccessSkipPrivateFlag As Boolean
@@ -39,14 +35,14 @@ Module SnapJobsX
                 MyMsgBox2X.MyMsgBoxExclamation("The snapshot database can not be imported into itself.")
                 Exit Sub
             End If
-            FileRoutX.OpenFile(InPath, Unit, 4, LEN_SNAP_RECORD, ErrFlag, 0)
+            FileRoutX.OpenFile(InPath, Unit, 4, DatabaseCsdsX.LEN_SNAPSHOT_RECORD, ErrFlag, 0)
             If ErrFlag Then Unit = -1 : Exit Sub
-            Dim NIn As Integer = CInt(LOF(Unit) \ LEN_SNAP_RECORD)
+            Dim NIn As Integer = CInt(LOF(Unit) \ DatabaseCsdsX.LEN_SNAPSHOT_RECORD)
             Dim NAdded As Integer
             MousePush(OwnerForm, True)
             For I As Integer = 1 To NIn
                 Dim Rec As DatabaseCsdsX.SnapshotRecord = SnapDbRout.SnapshotRecordRead(Unit, I)
-                If (Rec.FlagMask And SNAP_DELETED_BIT) <> 0 OrElse Rec.NHandl <= 0 Then Continue For
+                If (Rec.FlagMask And DatabaseCsdsX.SNAP_BIT_DELETED) <> 0 OrElse Rec.NHandl <= 0 Then Continue For
                 SnapDbRout.SnapshotRecordWrite(SnapDbRout.SnapshotDatabaseNRec4 + 1, Rec, 0)
                 SnapDbRout.SnapshotDatabaseNRec4 += 1
                 NAdded += 1
@@ -67,13 +63,13 @@ Module SnapJobsX
     Public Sub SnapValidateHandleLists(ByVal OwnerForm As Form)
         Try
             Dim Sb As New System.Text.StringBuilder
-            Dim Handl(20) As Short
+            Dim Handl(DatabaseCsdsX.SNAP_DB_MAX_N_HANDL) As Short
             Dim NHandl, NBad As Integer
             Dim IsOk As Boolean
             MousePush(OwnerForm, True)
             For I As Integer = 1 To SnapDbRout.SnapshotDatabaseNRec4
                 Dim Rec As DatabaseCsdsX.SnapshotRecord = SnapDbRout.SnapshotRecordRead(SnapDbRout.SnapDbFile, I)
-                If (Rec.FlagMask And SNAP_DELETED_BIT) <> 0 Then Continue For
+                If (Rec.FlagMask And DatabaseCsdsX.SNAP_BIT_DELETED) <> 0 Then Continue For
                 XYZTOXYZX.SnapRecExtractHandleList(Rec, NHandl, Handl)
                 SnapValidateAccess.SnapValidateSingleHandleList(Sb, I, Rec.MasterUniqueId, Handl, NHandl, IsOk)
                 If Not IsOk Then NBad += 1 : Sb.AppendLine()
@@ -93,8 +89,8 @@ Module SnapJobsX
             Dim N As Integer
             For I As Integer = 1 To SnapDbRout.SnapshotDatabaseNRec4
                 Dim Rec As DatabaseCsdsX.SnapshotRecord = SnapDbRout.SnapshotRecordRead(SnapDbRout.SnapDbFile, I)
-                If (Rec.FlagMask And SNAP_DELETED_BIT) = 0 Then Continue For
-                Rec.FlagMask = Rec.FlagMask And Not SNAP_DELETED_BIT
+                If (Rec.FlagMask And DatabaseCsdsX.SNAP_BIT_DELETED) = 0 Then Continue For
+                Rec.FlagMask = Rec.FlagMask And Not DatabaseCsdsX.SNAP_BIT_DELETED
                 SnapDbRout.SnapshotRecordWrite(I, Rec, 0)
                 N += 1
             Next I
@@ -153,7 +149,7 @@ Module SnapJobsX
     Private Sub MeValidateAccessRange(ByVal OwnerForm As Form, ByVal StartRec As Integer, ByVal EndRec As Integer)
         Dim Seen As New Dictionary(Of String, Integer)
         Dim Sb As New System.Text.StringBuilder
-        Dim Handl(20) As Short
+        Dim Handl(DatabaseCsdsX.SNAP_DB_MAX_N_HANDL) As Short
         Dim NHandl, NChecked, NNotReached, NDuplicate, NSuperfluous, NDeleted, I As Integer
         Dim Msg As String = ""
         Dim Gauge As New clsInProgress
@@ -174,8 +170,8 @@ Module SnapJobsX
             Gauge.TryDoEvents()
             Gauge.GaugeValue = I - StartRec + 1
             Dim Rec As DatabaseCsdsX.SnapshotRecord = SnapDbRout.SnapshotRecordRead(SnapDbRout.SnapDbFile, I)
-            If (Rec.FlagMask And SNAP_DELETED_BIT) <> 0 Then Continue For
-            If AccessSkipPrivateFlag AndAlso (Rec.FlagMask And SNAP_PRIVATE_BIT) <> 0 Then Continue For
+            If (Rec.FlagMask And DatabaseCsdsX.SNAP_BIT_DELETED) <> 0 Then Continue For
+            If AccessSkipPrivateFlag AndAlso (Rec.FlagMask And DatabaseCsdsX.SNAP_BIT_PRIVATE) <> 0 Then Continue For
             If AccessSearchOnAuthorFlag AndAlso (Rec.UserId = AccessAuthorUserId) <> AccessAuthorEqualFlag Then Continue For
             XYZTOXYZX.SnapRecExtractHandleList(Rec, NHandl, Handl)
             If AccessHandleToLimit > 0 AndAlso Array.IndexOf(Handl, AccessHandleToLimit, 1, Math.Max(0, NHandl)) < 0 Then Continue For
@@ -203,7 +199,7 @@ Module SnapJobsX
                 End If
             End If
             If DeleteFlag Then
-                Rec.FlagMask = Rec.FlagMask Or SNAP_DELETED_BIT
+                Rec.FlagMask = Rec.FlagMask Or DatabaseCsdsX.SNAP_BIT_DELETED
                 SnapDbRout.SnapshotRecordWrite(I, Rec, 0)
                 NDeleted += 1
             End If

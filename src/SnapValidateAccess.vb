@@ -22,7 +22,7 @@ Module SnapValidateAccess
         Dim Name As String
         Dim I As Integer
         Try
-            If Handl Is Nothing OrElse Handl.Length < 21 Then ReDim Handl(20)
+            If Handl Is Nothing OrElse Handl.Length < DatabaseCsdsX.SNAP_DB_MAX_N_HANDL + 1 Then ReDim Handl(DatabaseCsdsX.SNAP_DB_MAX_N_HANDL)
             XYZTOXYZX.SnapRecExtractHandleList(SnapRec, NHandl, Handl)
             Name = PARSROUTX.HandleListToCallName(Handl, NHandl)
             If NHandl <= 0 Then
@@ -79,7 +79,7 @@ Module SnapValidateAccess
         Dim Head As String = "Record " & CStr(IRec4) & " (master " & CStr(MasterId) & "): "
         Dim N0 As Integer = FillErrors.Length
         Try
-            If NHandl < 1 OrElse NHandl > 20 Then
+            If NHandl < 1 OrElse NHandl > DatabaseCsdsX.SNAP_DB_MAX_N_HANDL Then
                 FillErrors.AppendLine(Head & CStr(NHandl) & " handles (1 to 20 allowed)")
             Else
                 For I = 1 To NHandl
