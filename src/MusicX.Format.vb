@@ -50,7 +50,7 @@ Partial Module MusicX
     ''' The DeltaTempo of a play rate (1 normal): 1.025 gives 105.
     ''' </summary>
     Public Function MpSoundRateToTempo(ByVal SoundRate As Single) As Short
-        Return CShort(Math.Round(100 + (SoundRate - 1) / 0.005))
+        Return CShort(Math.Round(DatabaseCsdsX.TEMPO_CENTER + (SoundRate - 1) / 0.005))
     End Function
 
     ''' <summary>
@@ -72,8 +72,8 @@ Partial Module MusicX
     ''' Balance 0 (left) to 100 (right), 50 the centre: 30 gives "Left 20", 50 "Center".
     ''' </summary>
     Public Function BalanceToStr(ByVal Balance As Integer) As String
-        If Balance < 50 Then Return "Left " & (50 - Balance)
-        If Balance > 50 Then Return "Right " & (Balance - 50)
+        If Balance < DatabaseCsdsX.BALANCE_PRESET_CENTER Then Return "Left " & (DatabaseCsdsX.BALANCE_PRESET_CENTER - Balance)
+        If Balance > DatabaseCsdsX.BALANCE_PRESET_CENTER Then Return "Right " & (Balance - DatabaseCsdsX.BALANCE_PRESET_CENTER)
         Return "Center"
     End Function
 

@@ -63,7 +63,7 @@ Module PARSCNAMX
                 If J < 0 Then J = TextStr.Length
                 Remark = TextStr.Substring(I + 1, J - I - 1).Trim
                 L = LEVROUTX.LevelIndexFromLevelStr(Remark)
-                If Remark.Length > 0 AndAlso Remark.Length <= 4 AndAlso L > LevelIndex Then LevelIndex = L
+                If Remark.Length > 0 AndAlso Remark.Length <= LEVROUTX.MAXLEN_LEVEL AndAlso L > LevelIndex Then LevelIndex = L
                 If Mode = 1 Then Sb.Append("(" & Remark & ")")
                 I = J + 1
             Else
