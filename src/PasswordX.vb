@@ -29,7 +29,7 @@ Module PasswordX
             F.Controls.AddRange(New Control() {lblPassword, txtPassword, cmdOK, cmdCancel})
             F.AcceptButton = cmdOK : F.CancelButton = cmdCancel
             F.ClientSize = New Size(308, Y + 38)
-            F.ActiveControl = If(UserName IsNot Nothing AndAlso UserName.Length = 0, CType(txtUser, Control), txtPassword)
+            F.ActiveControl = If(UserName IsNot Nothing AndAlso UserName.Length = 0, txtUser, txtPassword)
             Dim Result As DialogResult = If(OwnerForm Is Nothing, F.ShowDialog(), F.ShowDialog(OwnerForm))
             If Result <> DialogResult.OK Then Return False
             If UserName IsNot Nothing Then UserName = txtUser.Text.Trim
