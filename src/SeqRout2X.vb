@@ -231,8 +231,7 @@ Module SeqRout2X
   ''' </summary>
   Public Sub RtfInsertFormationStr(ByVal RichTextBox1 As RichTextBox)
     With RichTextBox1
-      Dim LineStart As Integer = .GetFirstCharIndexOfCurrentLine
-      .SelectionStart = LineStart
+      .SelectionStart = .GetFirstCharIndexOfCurrentLine
       .SelectionLength = 0
       .SelectedText = "(#formation#)" & vbLf
     End With
