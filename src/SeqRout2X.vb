@@ -627,7 +627,7 @@ Module SeqRout2X
       DanceSelectX.DanceSelect(DanceName, 0)
       If String.IsNullOrEmpty(DanceName) Then Exit Sub
       Dim Frames As New List(Of String)
-      For i As Integer = 0 To 21
+      For i As Integer = DanceViewX.DV_FRAME_INDEX_SEQ_BEG To DanceViewX.DV_FRAME_INDEX_SEQ_END
         Frames.Add(DanceSelectX.DanceFrameHeaderFromFrameIndex(i))
       Next
       Dim Pick As Integer = MePickFromList("Add to Dance " & DanceName, "Add " & PluralX.Plural(NSeq, "sequence", 0) & " to frame", Frames)
