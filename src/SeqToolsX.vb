@@ -57,7 +57,7 @@ Module SeqToolsX
             Dim NChanged As Integer = 0
             For SeqIndex As Integer = StartIndex To EndIndex
                 Dim R As SeqRecord = Db.DataRecGet(SeqIndex, Ier, 1)
-                If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS OrElse R.LenText <= 0 OrElse (R.FlagMask And &H40S) <> 0 Then Continue For
+                If Ier <> SeqIoRoutX.EnumSeqIoError.SUCCESS OrElse R.LenText <= 0 OrElse (R.FlagMask And SEQ_SD_STYLE_BIT) <> 0 Then Continue For
                 Dim Lines() As String = SeqRecordRoutX.SeqTextArrayFromSeqRec(R, 0)
                 Dim ChangedFlag As Boolean = False
                 For I As Integer = 1 To Lines.Length - 1
