@@ -140,9 +140,9 @@ Module NTimesX
         Dim II As Integer
         Dim PriorHand As Integer
         Dim ListEndedFlag As Integer
-        Dim tpct1 As Boolean
+        Dim KeepScanningFlag As Boolean
         Dim FromWhere As Integer
-        Dim Boofer As Boolean = False
+        Dim DebugDumpFlag As Boolean = False
         Dim StopMode As Boolean
         Dim EndCrawl As Integer
         Dim NewTop As Integer
@@ -157,8 +157,8 @@ Module NTimesX
         Dim StringB As String
 
         Try
-            ' Boofer is fixed False, so the debug dumps at entry and exit do not run.
-            If (Boofer) Then
+            ' DebugDumpFlag is fixed False, so the debug dumps at entry and exit do not run.
+            If (DebugDumpFlag) Then
                 StringA = "BEGIN ExpandNTimes" & vbCrLf & vbCrLf & PARSROUTX.HandleListToCallName(Handl, NHandl)
                 ExecDebug.ExecDebugMsg("ExpandNTimes", StringA)
             End If
@@ -179,15 +179,15 @@ Module NTimesX
                     End Select
                     HexPointer = -1 ' Hex Mods
 
-                    tpct1 = True
+                    KeepScanningFlag = True
                     BeginCrawl = 0
                     ' Scans forward for the first trigger. HexPointer becomes the number of
                     ' copies, NumbTemp the handle to add at the end (-1 for none), and RangeLow
                     ' the number of handles that make up the trigger.
-                    Do While (tpct1 And (HexPointer = -1))
+                    Do While (KeepScanningFlag And (HexPointer = -1))
                         BeginCrawl = BeginCrawl + 1
                         If (BeginCrawl > NHandl) Then
-                            tpct1 = False
+                            KeepScanningFlag = False
                         Else
 
                             CurHand = Handl(BeginCrawl)
@@ -638,7 +638,7 @@ Module NTimesX
         End Try
 ' Every early exit jumps here, as does a caught error, so the exit dump is reached in all cases.
 SeeYaLater:
-        If (Boofer) Then
+        If (DebugDumpFlag) Then
             StringB = "END ExpandNTimes" & vbCrLf & vbCrLf & "Modified = " & ModifiedFlag & vbCrLf & vbCrLf & PARSROUTX.HandleListToCallName(Handl, NHandl)
             ExecDebug.ExecDebugMsg("ExpandNTimes", StringB)
         End If
