@@ -5,7 +5,7 @@ Imports DevExpress.XtraGrid.Columns
 Imports DevExpress.XtraGrid.Views.Base
 Imports DevExpress.XtraGrid.Views.Grid
 
-' The rest of module XtraGridRout1X: columns (visibility, width, layout saved to the Registry),
+' Part of module XtraGridRout1X: columns (visibility, width, layout saved to the Registry),
 ' sorting saved and restored, grouping, the find/group/navigation panels, filters and the grid colours.
 Partial Module XtraGridRout1X
 

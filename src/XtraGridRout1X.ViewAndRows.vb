@@ -6,7 +6,7 @@ Imports DevExpress.XtraGrid.Views.Base
 Imports DevExpress.XtraGrid.Views.Card
 Imports DevExpress.XtraGrid.Views.Grid
 
-' The rest of module XtraGridRout1X: its types, getting the view, building the grid from a
+' Part of module XtraGridRout1X: its types, getting the view, building the grid from a
 ' clsGridDataInformation, and reading, selecting and focusing rows by their unique id (field "ID").
 Partial Module XtraGridRout1X
 
