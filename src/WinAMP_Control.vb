@@ -509,7 +509,7 @@ Module WinAMP_Control
 
             'prompt to start winamp and wait until started or cancelled
 
-            Dim CoreldrawCommand As String = "/class=" & WAClassName
+            Dim WinampArguments As String = "/class=" & WAClassName
             Dim Ip As New clsInProgress
             With Ip
                 .SetCallingForm(Form.ActiveForm)
@@ -517,7 +517,7 @@ Module WinAMP_Control
                 .IpMsgFontSize = 10
                 .IpMessage = "Starting Winamp..." & vbCrLf & _
                         DOUBLE_QUOTE & WinampPathname & DOUBLE_QUOTE & _
-                        " " & CoreldrawCommand
+                        " " & WinampArguments
                 .CancelButtonVisible = True
                 .CancelMsgboxCaption = CallerCaption
                 .CancelPrompt = "Cancel starting Winamp?"
@@ -530,9 +530,9 @@ Module WinAMP_Control
 
                 If WinampDebugFlag Then _
                     WinampDebug("BEFORE START = " & DOUBLE_QUOTE & WinampPathname & DOUBLE_QUOTE & _
-                          " " & CoreldrawCommand)
-                Dim CoreldrawProcess As Process = _
-                    Process.Start(WinampPathname, CoreldrawCommand)
+                          " " & WinampArguments)
+                Dim WinampProcess As Process = _
+                    Process.Start(WinampPathname, WinampArguments)
                 Dim SleepTotal As Integer = 0
                 ' There is no timeout: if the window never appears, only the cancel button ends
                 ' the loop.
