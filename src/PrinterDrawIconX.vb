@@ -58,11 +58,11 @@ Module PrinterDrawIconX
   ''' </summary>
   Private Function MeFacingAngle(ByVal Facing As Integer) As Integer
     Select Case Facing
-      Case 0 To 3 : Return Facing * 90
-      Case 64 : Return 45
-      Case 65 : Return 135
-      Case 66 : Return 225
-      Case 67 : Return 315
+      Case CDSFACE.FACE_PTDIR_0 To CDSFACE.FACE_PTDIR_270 : Return Facing * 90
+      Case CDSFACE.FACE_SWD_0 : Return 45
+      Case CDSFACE.FACE_SWD_90 : Return 135
+      Case CDSFACE.FACE_SWD_180 : Return 225
+      Case CDSFACE.FACE_SWD_270 : Return 315
       Case Else : Return -1
     End Select
   End Function
