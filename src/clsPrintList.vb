@@ -971,14 +971,14 @@ Friend Class clsPrintList
   Sub AddFromTextBuffer(ByVal PassedTextBuffer As String, ByVal PassedListProseName As String, ByVal MsgTitle As String, ByVal Mmb2Value As MyMsgBox2X.MMB2, ByRef SuccessFlag As Boolean)
 
     Dim BufferRem As String
-    Dim ChangedDiscardFlag As String
+    Dim InvalidChars As String
     Dim NewLineStartPoint As Integer
     Dim Ch As String
     Dim DbName As String
     Dim J As Integer
     Dim K As Integer
     Dim LineNum As Integer
-    Dim NoNumericDigitFlag As Boolean
+    Dim DigitFoundFlag As Boolean
     Dim OrigLineStr As String
     Dim ProseStr As String
     Dim ValidatedFlag As Boolean
@@ -1017,8 +1017,8 @@ Friend Class clsPrintList
             DbName = ComboBoxRoutX.RemoveLeftParenAndBeyond(OrigLineStr)
           Else
             OrigLineStr = OrigLineStr.TrimStart
-            ChangedDiscardFlag = ""
-            NoNumericDigitFlag = False
+            InvalidChars = ""
+            DigitFoundFlag = False
             ' Only spaces, commas, digits and dashes are allowed. Each other character is listed
             ' once.
             For K = 0 To OrigLineStr.Length - 1
@@ -1026,19 +1026,19 @@ Friend Class clsPrintList
               If Ch = " " Then
               ElseIf Ch = "," Then
               ElseIf Ch >= "0" AndAlso Ch <= "9" Then
-                NoNumericDigitFlag = True
+                DigitFoundFlag = True
               ElseIf Ch = "-" Then
               Else
-                If InStr(ChangedDiscardFlag, Ch) <= 0 Then ChangedDiscardFlag = ChangedDiscardFlag & Ch & " "
+                If InStr(InvalidChars, Ch) <= 0 Then InvalidChars = InvalidChars & Ch & " "
               End If
             Next K
-            If ChangedDiscardFlag.Length > 0 Then
+            If InvalidChars.Length > 0 Then
               MousePointerX.MousePopOld()
-              ProseStr = "Line " & LineNum & vbNewLine & vbNewLine & "Invalid character(s): " & ChangedDiscardFlag
+              ProseStr = "Line " & LineNum & vbNewLine & vbNewLine & "Invalid character(s): " & InvalidChars
               Call MyMsgBox2X.MyMsgBox2NoReturn(ProseStr, MsgBoxStyle.Exclamation, MsgTitle, Mmb2Value, 8200, 0, 0, "", "", "")
               Exit Sub
             End If
-            If Not NoNumericDigitFlag Then
+            If Not DigitFoundFlag Then
               MousePointerX.MousePopOld()
               ProseStr = "Line " & LineNum & vbNewLine & vbNewLine & "No numeric digits found"
               Call MyMsgBox2X.MyMsgBox2NoReturn(ProseStr, MsgBoxStyle.Exclamation, MsgTitle, Mmb2Value, 8200, 0, 0, "", "", "")
@@ -1148,14 +1148,14 @@ Friend Class clsPrintList
   Sub RemoveFromTextBuffer(ByVal PassedTextBuffer As String, ByVal PassedListProseName As String, ByVal MsgTitle As String, ByVal Mmb2Value As MyMsgBox2X.MMB2, ByRef SuccessFlag As Boolean)
 
     Dim BufferRem As String
-    Dim ChangedDiscardFlag As String
+    Dim InvalidChars As String
     Dim NewLineStartPoint As Integer
     Dim Ch As String
     Dim DbName As String
     Dim J As Integer
     Dim K As Integer
     Dim LineNum As Integer
-    Dim NoNumericDigitFlag As Boolean
+    Dim DigitFoundFlag As Boolean
     Dim OrigLineStr As String
     Dim ProseStr As String
     Dim ValidatedFlag As Boolean
@@ -1189,26 +1189,26 @@ Friend Class clsPrintList
             DbName = ComboBoxRoutX.RemoveLeftParenAndBeyond(OrigLineStr)
           Else
             OrigLineStr = OrigLineStr.TrimStart
-            ChangedDiscardFlag = ""
-            NoNumericDigitFlag = False
+            InvalidChars = ""
+            DigitFoundFlag = False
             For K = 0 To OrigLineStr.Length - 1
               Ch = OrigLineStr.Chars(K)
               If Ch = " " Then
               ElseIf Ch = "," Then
               ElseIf Ch >= "0" AndAlso Ch <= "9" Then
-                NoNumericDigitFlag = True
+                DigitFoundFlag = True
               ElseIf Ch = "-" Then
               Else
-                If InStr(ChangedDiscardFlag, Ch) <= 0 Then ChangedDiscardFlag = ChangedDiscardFlag & Ch & " "
+                If InStr(InvalidChars, Ch) <= 0 Then InvalidChars = InvalidChars & Ch & " "
               End If
             Next K
-            If ChangedDiscardFlag.Length > 0 Then
+            If InvalidChars.Length > 0 Then
               MousePointerX.MousePopOld()
-              ProseStr = "Error on line " & LineNum & " -- Invalid character(s): " & ChangedDiscardFlag
+              ProseStr = "Error on line " & LineNum & " -- Invalid character(s): " & InvalidChars
               Call MyMsgBox2X.MyMsgBox2NoReturn(ProseStr, MsgBoxStyle.Exclamation, MsgTitle, Mmb2Value, 0, 0, 0, "", "", "")
               Exit Sub
             End If
-            If Not NoNumericDigitFlag Then
+            If Not DigitFoundFlag Then
               MousePointerX.MousePopOld()
               ProseStr = "Error on line " & LineNum & " -- No numeric digits found"
               Call MyMsgBox2X.MyMsgBox2NoReturn(ProseStr, MsgBoxStyle.Exclamation, MsgTitle, Mmb2Value, 0, 0, 0, "", "", "")
