@@ -637,7 +637,7 @@ Partial Friend Class frmDanceEdit
 
         Dim Ctr As Integer
         Dim Str As String
-        Dim Flag As System.Drawing.Color
+        Dim SwapColor As System.Drawing.Color
         Dim MaskFlag As Short
 
         ' Frame 0 has no predecessor, so only 1 to 19 can move up.
@@ -659,9 +659,9 @@ Partial Friend Class frmDanceEdit
             txtSequenceList(Index).Text = txtSequenceList(Ctr).Text   'swap
             txtSequenceList(Ctr).Text = Str
 
-            Flag = FrameBackgroundColor(Index)
+            SwapColor = FrameBackgroundColor(Index)
             FrameBackgroundColor(Index) = FrameBackgroundColor(Ctr)
-            FrameBackgroundColor(Ctr) = Flag
+            FrameBackgroundColor(Ctr) = SwapColor
             MaskFlag = DanceInfoRec.Frame(Index).SeqFilterMask
             DanceInfoRec.Frame(Index).SeqFilterMask = DanceInfoRec.Frame(Ctr).SeqFilterMask
             DanceInfoRec.Frame(Ctr).SeqFilterMask = MaskFlag
@@ -682,7 +682,7 @@ Partial Friend Class frmDanceEdit
 
     Private Sub MoveToTop(ByVal Index As Integer)
 
-        Dim Flag As System.Drawing.Color
+        Dim SwapColor As System.Drawing.Color
         Dim MaskFlag As Short
 
         ' Frame 0 is already at the top, so only 1 to 19 are accepted.
@@ -697,7 +697,7 @@ Partial Friend Class frmDanceEdit
             Dim StrTitle As String = txtFrameTitle(Index).Text
             Dim StrSeqList As String = txtSequenceList(Index).Text
             MaskFlag = DanceInfoRec.Frame(Index).SeqFilterMask
-            Flag = FrameBackgroundColor(Index)
+            SwapColor = FrameBackgroundColor(Index)
 
             ' Frames 0 to Index-1 each shift down one slot, walking upward so no frame is
             ' overwritten before it is copied. With Index 3, old frames 0, 1 and 2 land in 1,
@@ -712,7 +712,7 @@ Partial Friend Class frmDanceEdit
             txtFrameTitle(0).Text = StrTitle
             txtSequenceList(0).Text = StrSeqList
             DanceInfoRec.Frame(0).SeqFilterMask = MaskFlag
-            FrameBackgroundColor(0) = Flag
+            FrameBackgroundColor(0) = SwapColor
             RefreshBackgroundColors()
 
             ActiveFrameIndex = 0
@@ -728,7 +728,7 @@ Partial Friend Class frmDanceEdit
 
     Private Sub MoveToBottom(ByVal Index As Integer)
 
-        Dim Flag As System.Drawing.Color
+        Dim SwapColor As System.Drawing.Color
         Dim MaskFlag As Short
 
         ' Frame 19 is already at the bottom, so only 0 to 18 are accepted.
@@ -742,7 +742,7 @@ Partial Friend Class frmDanceEdit
             Dim StrTitle As String = txtFrameTitle(Index).Text
             Dim StrSeqList As String = txtSequenceList(Index).Text
             MaskFlag = DanceInfoRec.Frame(Index).SeqFilterMask
-            Flag = FrameBackgroundColor(Index)
+            SwapColor = FrameBackgroundColor(Index)
 
             ' Frames Index+1 to 19 each shift up one slot; i stops at 18 because it reads i+1.
             ' With Index 5, old frames 6 to 19 land in 5 to 18 and the saved frame 5 becomes
@@ -757,7 +757,7 @@ Partial Friend Class frmDanceEdit
             txtFrameTitle(19).Text = StrTitle
             txtSequenceList(19).Text = StrSeqList
             DanceInfoRec.Frame(19).SeqFilterMask = MaskFlag
-            FrameBackgroundColor(19) = Flag
+            FrameBackgroundColor(19) = SwapColor
             RefreshBackgroundColors()
 
             ActiveFrameIndex = 19
