@@ -904,8 +904,8 @@ Partial Public Class frmDanceView
 
 
                 Dim BorderOffset As Integer
-                Dim TopPizzaPosition As Integer
-                Dim TopPizzaOffset As Integer
+                Dim BorderTop As Integer
+                Dim BorderBottomOffset As Integer
                 Dim LeftDeltaRight As Integer
                 Dim LeftDeltaWidth As Integer
 
@@ -914,49 +914,49 @@ Partial Public Class frmDanceView
                 ' notes to help with border setup
                 ' there are some differences between the 3 frame types
                 '   -the tab positions are different for each
-                Dim pWidth As Size
+                Dim TabItemSize As Size
                 ' Four 3 pixel panels draw a border around the active frame below its tabs. The
                 ' top starts at tab item height + 39, shifted per frame type. Example: a height of
                 ' 20 gives 59, or 43 for a document frame.
-                pWidth = SSTab(DvActiveFrameIndex).ItemSize
-                TopPizzaPosition = pWidth.Height + 39
+                TabItemSize = SSTab(DvActiveFrameIndex).ItemSize
+                BorderTop = TabItemSize.Height + 39
 
 
-                TopPizzaOffset = 0
+                BorderBottomOffset = 0
                 LeftDeltaWidth = 4
                 LeftDeltaRight = 4
 
                 If IsDocCsOrLyFrame(DvActiveFrameIndex) Then
-                    TopPizzaPosition = TopPizzaPosition - 16
+                    BorderTop = BorderTop - 16
                 ElseIf DvActiveFrameIndex = 36 Then
-                    TopPizzaPosition = TopPizzaPosition - 6
+                    BorderTop = BorderTop - 6
                     LeftDeltaWidth = 3
                     LeftDeltaRight = -4
-                    TopPizzaOffset = -1
+                    BorderBottomOffset = -1
                 ElseIf DvActiveFrameIndex = 37 Then
-                    TopPizzaPosition = TopPizzaPosition + 2
+                    BorderTop = BorderTop + 2
                     LeftDeltaWidth = 3
                     LeftDeltaRight = -4
-                    TopPizzaOffset = -1
+                    BorderBottomOffset = -1
                 End If
 
 
                 MoveLeft = AddLeft + LeftDeltaWidth
-                MoveTop = AddTop + TopPizzaPosition
+                MoveTop = AddTop + BorderTop
                 MoveWidth = BorderOffset
-                MoveHeight = AddHeight - TopPizzaPosition - TopPizzaOffset
+                MoveHeight = AddHeight - BorderTop - BorderBottomOffset
                 panelBorderLeft.SetBounds(MoveLeft, MoveTop, MoveWidth, MoveHeight)
 
                 MoveLeft = AddLeft + AddWidth - LeftDeltaRight - BorderOffset
                 panelBorderRight.SetBounds(MoveLeft, MoveTop, MoveWidth, MoveHeight)
 
                 MoveLeft = AddLeft + LeftDeltaWidth
-                MoveTop = AddTop + TopPizzaPosition
+                MoveTop = AddTop + BorderTop
                 MoveWidth = AddWidth - LeftDeltaWidth - LeftDeltaRight
                 MoveHeight = BorderOffset
                 panelBorderTop.SetBounds(MoveLeft, MoveTop, MoveWidth, MoveHeight)
 
-                MoveTop = AddTop + AddHeight - TopPizzaOffset - BorderOffset
+                MoveTop = AddTop + AddHeight - BorderBottomOffset - BorderOffset
                 panelBorderBottom.SetBounds(MoveLeft, MoveTop, MoveWidth, MoveHeight)
 
                 ' split help info if necessary
