@@ -26,7 +26,7 @@ Partial Friend Class frmCueSheetDatabase
         Dim KkFoundInfo As ExecuteCall1X.FoundInfoRecord
         Dim wpResponse As MYMSGBOXX.MyMsgboxResponseEnum
         Dim ListLen As Integer
-        Dim RelaxCallFlag As Boolean
+        Dim ParseOkFlag As Boolean
         Dim ProgressionType As Integer
         Dim CornerFlag, FigureFlag, LadyFlag As Boolean
         Dim FormattedSequenceLen As Integer
@@ -60,7 +60,7 @@ Partial Friend Class frmCueSheetDatabase
         Dim DoWebFlag As Boolean
         Dim WorkLinesTrim() As String
         Dim Head As String
-        Dim TalentSuperStr As String = String.Empty
+        Dim TitleAndLabelStr As String = String.Empty
         Dim CueSheetId As String
         Dim WebLevelStr As String = String.Empty
         Dim FoundDef As New DatabaseCsdsX.StateDataRecord
@@ -121,7 +121,7 @@ Partial Friend Class frmCueSheetDatabase
 
             '-------------------- Extract the sections from the text -------------------
             Head = CueSheetRec.Text.Trim
-            TalentSuperStr = HtmlRoutX.HtmlEntitiesRemove(CueSheetRec.Title.Trim) & "  --  " & MusicLabels.IdToLabelName(CueSheetRec.LabelId, 4) & "-" & CueSheetRec.LabelNumber.Trim
+            TitleAndLabelStr = HtmlRoutX.HtmlEntitiesRemove(CueSheetRec.Title.Trim) & "  --  " & MusicLabels.IdToLabelName(CueSheetRec.LabelId, 4) & "-" & CueSheetRec.LabelNumber.Trim
             '-------------------- If header area in not first, don't process ------------
             If (Not DoWebFlag) AndAlso InStr(Head, "<C></C>", CompareMethod.Text) > 0 Then Exit Sub
 
@@ -136,17 +136,17 @@ Partial Friend Class frmCueSheetDatabase
                 ' captions.
                 TempStr = Mid(TempStr, TempStr.Length, 1).ToUpper
                 If TempStr = "A" Or TempStr = "B" Then
-                    TalentSuperStr = "*Side " & TempStr & "*  --  " & TalentSuperStr
+                    TitleAndLabelStr = "*Side " & TempStr & "*  --  " & TitleAndLabelStr
                 End If
             End If
             '='''''''''''' End patch due to forgetting to add LabelVolume above ''''''''''''''''
 
             If DiagFlag Then
-                MsgBox(TalentSuperStr)
+                MsgBox(TitleAndLabelStr)
             End If
 
             MsgCaption = "Validate Choreography - " & CueSheetId
-            TitleIdStr = TalentSuperStr & "  --  " & CueSheetId
+            TitleIdStr = TitleAndLabelStr & "  --  " & CueSheetId
 
             ' Only web types 1, 4, 13, 14 and 15 are validated. Other types exit silently in batch
             ' mode.
@@ -247,23 +247,23 @@ Partial Friend Class frmCueSheetDatabase
                         ' here before parsing.
                         TextLine = RemoveCharX.RemoveExtraSpaces(TextLine, 0)
 
-                        ParseCallName(TextLine, ListLen, DefFiguresList, FormattedSequenceLen, RelaxCallFlag, DefFigureText, ParseErrorFlag, 8)
-                        ' RelaxCallFlag False means the parse failed. Only this exact parser
+                        ParseCallName(TextLine, ListLen, DefFiguresList, FormattedSequenceLen, ParseOkFlag, DefFigureText, ParseErrorFlag, 8)
+                        ' ParseOkFlag False means the parse failed. Only this exact parser
                         ' message triggers one retry with "left allemande". Any other failure goes
                         ' straight to the error branch.
-                        If (Not RelaxCallFlag) AndAlso DefFigureText = "Unknown tokens: ALLEMANDE" Then
+                        If (Not ParseOkFlag) AndAlso DefFigureText = "Unknown tokens: ALLEMANDE" Then
                             ReplaceSubstring(TextLine, "allemande", "left allemande", 3)
-                            ParseCallName(TextLine, ListLen, DefFiguresList, FormattedSequenceLen, RelaxCallFlag, DefFigureText, ParseErrorFlag, 8)
+                            ParseCallName(TextLine, ListLen, DefFiguresList, FormattedSequenceLen, ParseOkFlag, DefFigureText, ParseErrorFlag, 8)
                         End If
                         ' A parse error ends this section: EncounteredErrorFlag stops the line
                         ' loop, and ErrorCount later forces SuccessFlag False.
-                        If Not RelaxCallFlag Then
+                        If Not ParseOkFlag Then
                             EncounteredErrorFlag = True
                             ErrorCount += 1
                             WebText = Space(4) & "Parse error on line " & ScanIndex & ":"
                             WebText &= vbCrLf & Space(8) & DefFigureText & vbCrLf
                             If DoWebFlag Then
-                                WebText &= vbCrLf & vbCrLf & Space(4) & CueSheetId & "  --  " & TalentSuperStr & vbCrLf
+                                WebText &= vbCrLf & vbCrLf & Space(4) & CueSheetId & "  --  " & TitleAndLabelStr & vbCrLf
                             End If
                             ' The report echoes every line up to and including the failing one,
                             ' using the untouched source text rather than the rewritten TextLine.
@@ -275,11 +275,11 @@ Partial Friend Class frmCueSheetDatabase
                                 WebText &= vbCrLf & vbCrLf & "Proofread this snippet?"
                                 MsgResult = MyMsgBox2X.MyMsgBox2Owner(Me, WebText, MsgBoxStyle.YesNo, "Parse error", MyMsgBox2X.MMB2.ME, 0, 0, 0, "", "", "")
                                 If MsgResult = MsgBoxResult.Yes Then
-                                    ParseErrorHead = "(ID: " & CueSheetRec.WebRecordId & " - " & TalentSuperStr & ")" & vbCrLf & "(" & FigureList(Section) & ")"
+                                    ParseErrorHead = "(ID: " & CueSheetRec.WebRecordId & " - " & TitleAndLabelStr & ")" & vbCrLf & "(" & FigureList(Section) & ")"
                                     PRFROUTX.ProofreadSnippet(ParseErrorHead, WorkLinesTrim, NumLines, -1)
                                 End If
                             Else
-                                OutStr &= CueSheetId & "  --  " & TalentSuperStr & "  (" & FigureList(Section) & ")" & vbCrLf & WebText & vbCrLf
+                                OutStr &= CueSheetId & "  --  " & TitleAndLabelStr & "  (" & FigureList(Section) & ")" & vbCrLf & WebText & vbCrLf
                             End If
                         Else
                             'Successfully parsed the call name
@@ -327,7 +327,7 @@ Partial Friend Class frmCueSheetDatabase
                                     If ExecRec.AbortFlag Then
                                         EncounteredErrorFlag = True
                                         ErrorCount += 1
-                                        OutStr &= CueSheetId & "  --  " & TalentSuperStr & "  (" & FigureList(Section) & ")" & vbCrLf & "CALL EXECUTION TIMEOUT" & vbCrLf & vbCrLf
+                                        OutStr &= CueSheetId & "  --  " & TitleAndLabelStr & "  (" & FigureList(Section) & ")" & vbCrLf & "CALL EXECUTION TIMEOUT" & vbCrLf & vbCrLf
                                     Else
                                         ' TryCenter4Flag is a shared setting. It is saved, forced
                                         ' on for the retry, and restored straight after, so other
@@ -411,14 +411,14 @@ Partial Friend Class frmCueSheetDatabase
                                                     ' formation is put on the clipboard, showing where
                                                     ' execution stopped.
                                                     StateDataPictureToClipboard(newStateDef, 26, 1)
-                                                    MyMsgBoxOwner(Me, -1, -1, MyMsgBox2X.MMB2.ME, FigureList(Section) & " - " & TalentSuperStr, "ID: " & CueSheetRec.WebRecordId, WebText, "Proofread this snippet?", wpResponse, &H1180, 4, &H2010)
+                                                    MyMsgBoxOwner(Me, -1, -1, MyMsgBox2X.MMB2.ME, FigureList(Section) & " - " & TitleAndLabelStr, "ID: " & CueSheetRec.WebRecordId, WebText, "Proofread this snippet?", wpResponse, &H1180, 4, &H2010)
 
                                                     If wpResponse = MYMSGBOXX.MyMsgboxResponseEnum.YES Then
-                                                        NotFoundHead = "(ID: " & CueSheetRec.WebRecordId & " - " & TalentSuperStr & ")" & vbCrLf & "(" & FigureList(Section) & ")"
+                                                        NotFoundHead = "(ID: " & CueSheetRec.WebRecordId & " - " & TitleAndLabelStr & ")" & vbCrLf & "(" & FigureList(Section) & ")"
                                                         PRFROUTX.ProofreadSnippet(NotFoundHead, WorkLinesTrim, NumLines, -1)
                                                     End If
                                                 Else
-                                                    OutStr &= CueSheetId & "  --  " & TalentSuperStr & "  (" & FigureList(Section) & ")" & vbCrLf & WebText & vbCrLf
+                                                    OutStr &= CueSheetId & "  --  " & TitleAndLabelStr & "  (" & FigureList(Section) & ")" & vbCrLf & WebText & vbCrLf
                                                 End If
                                             End If
                                         End If
@@ -564,13 +564,13 @@ Partial Friend Class frmCueSheetDatabase
 
                         WebText = TitleIdStr & vbCrLf & vbCrLf & WorkedLevelStr
                         If DoWebFlag Then
-                            MyMsgBoxOwner(Me, -1, -1, MyMsgBox2X.MMB2.ME, "Success - " & FigureList(Section) & "  --  " & TalentSuperStr, "ID: " & CueSheetRec.WebRecordId, WebText, "Proofread this snippet?", wpResponse, MsgStyle Or &H1180S, 512, &H2000)
+                            MyMsgBoxOwner(Me, -1, -1, MyMsgBox2X.MMB2.ME, "Success - " & FigureList(Section) & "  --  " & TitleAndLabelStr, "ID: " & CueSheetRec.WebRecordId, WebText, "Proofread this snippet?", wpResponse, MsgStyle Or &H1180S, 512, &H2000)
                             If wpResponse = MYMSGBOXX.MyMsgboxResponseEnum.YES Then
-                                Body = "(ID: " & CueSheetRec.WebRecordId & " - " & TalentSuperStr & ")" & vbCrLf & "(" & FigureList(Section) & ")"
+                                Body = "(ID: " & CueSheetRec.WebRecordId & " - " & TitleAndLabelStr & ")" & vbCrLf & "(" & FigureList(Section) & ")"
                                 PRFROUTX.ProofreadSnippet(Body, WorkLinesTrim, NumLines, -1)
                             End If
                         Else
-                            OutStr &= CueSheetId & "  --  " & TalentSuperStr & vbCrLf & WorkedLevelStr & vbCrLf
+                            OutStr &= CueSheetId & "  --  " & TitleAndLabelStr & vbCrLf & WorkedLevelStr & vbCrLf
                         End If
                         SuccessFlag = True
                     End If
