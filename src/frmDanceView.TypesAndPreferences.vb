@@ -185,8 +185,8 @@ Partial Public Class frmDanceView
                         .TipSeconds = Csds2X.TipTimer.TipTotalSeconds
                         .BreakSeconds = Csds2X.TipTimer.BreakTotalSeconds
                     End With
-                    Dim Unsaved2 As Boolean
-                    DanceInfoRout.DanceInfoRecWrite(CSDS1.DvDanceName, DvDanceInfoRec, Unsaved2)
+                    Dim SavedFlag As Boolean
+                    DanceInfoRout.DanceInfoRecWrite(CSDS1.DvDanceName, DvDanceInfoRec, SavedFlag)
                 End If
             End If
 
@@ -209,7 +209,7 @@ Partial Public Class frmDanceView
 
     Private Sub MeFramesEnumerate()
 
-        Dim StopMoving As Boolean
+        Dim WasMovedFlag As Boolean
         Dim LowestFrameAboveMe As Integer
         Dim i As Integer
         Dim j As Integer
@@ -269,10 +269,10 @@ Partial Public Class frmDanceView
                         ' Each call moves the frame one index lower, so the index is decremented
                         ' after it. Example: frame 2 empty and frame 5 the first filled one gives
                         ' 3 moves, from 5, 4 and 3, leaving it in frame 2.
-                        DanceFrameMoveX.DanceFrameMove(DvDanceName, LowestFrameAboveMe, EnumMoveTo.UP_ONE, StopMoving)
-                        ' When StopMoving comes back False, the whole enumeration ends here, not
+                        DanceFrameMoveX.DanceFrameMove(DvDanceName, LowestFrameAboveMe, EnumMoveTo.UP_ONE, WasMovedFlag)
+                        ' When WasMovedFlag comes back False, the whole enumeration ends here, not
                         ' just this gap.
-                        If Not StopMoving Then ' if not done or error
+                        If Not WasMovedFlag Then ' if not done or error
                             GoTo skip1
                         End If
                         LowestFrameAboveMe -= 1
