@@ -102,7 +102,7 @@ Partial Friend Class frmDanceEdit
 		Dim CallHandleArray(200) As Short
 
 		Dim J As Integer
-        Dim CallHandleStr As String = String.Empty
+        Dim UnknownTokensStr As String = String.Empty
         Dim removed_seq_range_str As String = ""
 
         Dim I As Integer
@@ -127,7 +127,7 @@ Partial Friend Class frmDanceEdit
         If CallFilterScanIpCount > 0 Then Exit Sub
 
         CallFilterScanIpCount = CallFilterScanIpCount + 1
-        Dim NResponces As Integer
+        Dim NCallHandle As Integer
 
         Dim start_range As Integer
         Dim End_range As Integer
@@ -141,7 +141,7 @@ Partial Friend Class frmDanceEdit
         Dim seq_id_str As String = String.Empty
         Dim tentative_seq_id_str As String = String.Empty
         Dim NEntry As Integer
-        Dim modified_flag As Integer
+        Dim n_items_in_list As Integer
         Dim seq_range_str As String
         Dim RestoredPrint As clsPrintList
 
@@ -268,9 +268,9 @@ Partial Friend Class frmDanceEdit
                             field_matches = SeqTextArrayFromSeqRec(this_Seq, 5) ' 5 = first sequence field
 
                             For parse_start = 1 To field_matches.Length - 1
-                                PARSROUTX.ParseTextString(field_matches(parse_start), CallHandleStr, NResponces, CallHandleArray, 0)
+                                PARSROUTX.ParseTextString(field_matches(parse_start), UnknownTokensStr, NCallHandle, CallHandleArray, 0)
 
-                                For J_start = 1 To NResponces
+                                For J_start = 1 To NCallHandle
                                     CallNum = CallHandleArray(J_start)
 
                                     For J_end = 1 To EndBy
@@ -332,7 +332,7 @@ skip_test:
                 ' user's range text stays exactly as typed.
                 If tentative_sequence_matches > 0 Then
                     RemovedPrint.AfterMultipleChanges()
-                    RemovedPrint.GetAllDataInStringFormat(seq_range_str, modified_flag)
+                    RemovedPrint.GetAllDataInStringFormat(seq_range_str, n_items_in_list)
 
                     txtSequenceList(J).Text = seq_range_str
                 End If
@@ -471,8 +471,8 @@ Cleanup:
 	End Sub
 	
 	Private Sub SightListEdit()
-		Dim UserCancel As Boolean
-		ListEdit(SightListName, False, UserCancel)
+		Dim ModifiedFlag As Boolean
+		ListEdit(SightListName, False, ModifiedFlag)
 	End Sub
 	
 	Private Sub cmdSightCallHelp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSightCallHelp.Click

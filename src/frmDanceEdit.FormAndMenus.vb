@@ -716,8 +716,8 @@ Partial Friend Class frmDanceEdit
     Private Sub MeSave()
 
         ' SaveEdits is forced here, and ShowMost runs whether or not the save was cancelled.
-        Dim save_cancelled As Boolean
-        SaveEdits(save_cancelled, True, MyMsgboxResponseEnum.FORCESAVE, False, False, False)
+        Dim SavedFlag As Boolean
+        SaveEdits(SavedFlag, True, MyMsgboxResponseEnum.FORCESAVE, False, False, False)
         ShowMost()
 
     End Sub
