@@ -155,7 +155,7 @@ Friend Class frmBrowseForDatabase
             Dim Filter As String
             Dim FilterIndex As Integer
             Dim FileWasSelected As Boolean
-            Dim Multiselect As Boolean
+            Dim ReadonlyFlag As Boolean
 
             DatabasePathname = ComboBox1.Text
             Caption = Me.Text
@@ -174,7 +174,7 @@ Friend Class frmBrowseForDatabase
                 Caption = "Database File"
             End If
 
-            Call GetInputPathname(Caption, DatabasePathname, Filter, FilterIndex, FileWasSelected, Multiselect, 128)
+            Call GetInputPathname(Caption, DatabasePathname, Filter, FilterIndex, FileWasSelected, ReadonlyFlag, 128)
             ' A cancelled dialog leaves the combo text unchanged.
             If Not FileWasSelected Then Return
             ComboBox1.Text = DatabasePathname
