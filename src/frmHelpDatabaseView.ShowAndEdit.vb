@@ -697,7 +697,7 @@ Partial Friend Class frmHelpDatabaseView
     End Sub
 
     Private Sub HistoryBack()
-        Dim NewWindow As Boolean
+        Dim NavErrorFlag As Boolean
         Try
 
             ' Entry 1 is the oldest one the pointer can reach, so Back stops there.
@@ -729,8 +729,8 @@ Partial Friend Class frmHelpDatabaseView
                     ' Tells the navigation handling not to add this page to history again.
                     NavByHistoryFlag = True
 
-                    WebBrowserNavigate(WebBrowser1, HistoryList(HistoryPtr).Url, NewWindow, 1)
-                    If NewWindow Then MsgBox("HistoryBack Navigate Error")
+                    WebBrowserNavigate(WebBrowser1, HistoryList(HistoryPtr).Url, NavErrorFlag, 1)
+                    If NavErrorFlag Then MsgBox("HistoryBack Navigate Error")
 
                 Case Else
                     MsgBox("HistoryBack, NavUniqueId = " & NavUniqueId)

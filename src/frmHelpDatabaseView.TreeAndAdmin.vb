@@ -499,8 +499,8 @@ Partial Friend Class frmHelpDatabaseView
             Case Is > 0 : ShowUniqueId(H.UniqueId)
             Case 0 : MeFindGlobal2(H.SearchStr)
             Case HISTORY_EXTERNAL_LINK
-                Dim NewWindow As Boolean
-                WebBrowserNavigate(WebBrowser1, H.Url, NewWindow, 1)
+                Dim NavErrorFlag As Boolean
+                WebBrowserNavigate(WebBrowser1, H.Url, NavErrorFlag, 1)
         End Select
     End Sub
 
@@ -515,9 +515,9 @@ Partial Friend Class frmHelpDatabaseView
                 Case Is > 0 : ShowUniqueId(NavUniqueId)
                 Case 0 : MeFindGlobal2(HistoryList(HistoryPtr).SearchStr)
                 Case HISTORY_EXTERNAL_LINK
-                    Dim NewWindow As Boolean
+                    Dim NavErrorFlag As Boolean
                     NavByHistoryFlag = True
-                    WebBrowserNavigate(WebBrowser1, HistoryList(HistoryPtr).Url, NewWindow, 1)
+                    WebBrowserNavigate(WebBrowser1, HistoryList(HistoryPtr).Url, NavErrorFlag, 1)
             End Select
             HistoryTopLineRestore()
             HistoryMoveIpFlag = False
