@@ -344,10 +344,10 @@ Partial Friend Class frmEllavanChestDefinitions
     Private Sub MeSearchAll()
         Dim SearchStr As String = txtFind.Text.Trim
         If SearchStr.Length = 0 Then
-            Dim Quit1 As Boolean
-            Dim Quit2 As EnumFindWhatResult
-            FindWhat(Me, SearchStr, "Search All Definitions", "EllavanChestSearchStr", 20, Quit2, Quit1, 4)
-            If Quit2 <> EnumFindWhatResult.NEXT OrElse SearchStr.Trim.Length = 0 Then Exit Sub
+            Dim MatchCaseFlag As Boolean
+            Dim FindResult As EnumFindWhatResult
+            FindWhat(Me, SearchStr, "Search All Definitions", "EllavanChestSearchStr", 20, FindResult, MatchCaseFlag, 4)
+            If FindResult <> EnumFindWhatResult.NEXT OrElse SearchStr.Trim.Length = 0 Then Exit Sub
             txtFind.Text = SearchStr
         End If
         MeSearchAll2(SearchStr)

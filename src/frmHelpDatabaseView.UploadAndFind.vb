@@ -552,15 +552,15 @@ Partial Class frmHelpDatabaseView
       End If
 
       Dim SearchStr As String
-      Dim quit1 As Boolean
-      Dim quit2 As EnumFindWhatResult
+      Dim MatchCaseFlag As Boolean
+      Dim FindResult As EnumFindWhatResult
 
       SearchStr = ""
-      quit1 = False
-      FindWhat(Me, SearchStr, "Find in All Pages", "HelpSearchStr", 20, quit2, quit1, 4)
+      MatchCaseFlag = False
+      FindWhat(Me, SearchStr, "Find in All Pages", "HelpSearchStr", 20, FindResult, MatchCaseFlag, 4)
 
       ' Only proceeds when the user chose Next and entered non-blank text.
-      If quit2 <> EnumFindWhatResult.NEXT Then Exit Sub
+      If FindResult <> EnumFindWhatResult.NEXT Then Exit Sub
       If SearchStr.Trim.Length <= 0 Then Exit Sub
 
       MeFindGlobal2(SearchStr)
