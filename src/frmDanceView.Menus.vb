@@ -533,7 +533,7 @@ Partial Public Class frmDanceView
     ''' quietly when the frame is not a sequence frame, is empty, or has no sequence selected.
     ''' </summary>
     Public Sub DvEditSeq(ByVal GraphicsModeFlag As Boolean)
-        Dim SequenceDefDirectory As String
+        Dim SeqDbName As String
         Dim SeqIndex As Integer
 
         Try
@@ -543,15 +543,15 @@ Partial Public Class frmDanceView
             ' Saves dance data before the editor opens on the sequence.
             DanceSaveData()
 
-            SequenceDefDirectory = String.Empty
-            SeqDbAndSeqIndexFromDvActiveFrameIndex(SequenceDefDirectory, SeqIndex)
+            SeqDbName = String.Empty
+            SeqDbAndSeqIndexFromDvActiveFrameIndex(SeqDbName, SeqIndex)
             ' A SeqIndex of -1 or less means no sequence was resolved for the active frame.
             If SeqIndex <= -1 Then Exit Sub
 
             If GraphicsModeFlag Then
-                SeqEditGraphics2(SequenceDefDirectory, SeqIndex)
+                SeqEditGraphics2(SeqDbName, SeqIndex)
             Else
-                SeqEditTextMode(SequenceDefDirectory, SeqIndex, 0)
+                SeqEditTextMode(SeqDbName, SeqIndex, 0)
             End If
 
             ' Refresh the frame
@@ -701,12 +701,12 @@ Partial Public Class frmDanceView
     ''' </summary>
     Private Sub MeParse()
         Dim SeqIndex As Integer
-        Dim SequenceDefDirectory As String
-        SequenceDefDirectory = String.Empty
-        SeqDbAndSeqIndexFromDvActiveFrameIndex(SequenceDefDirectory, SeqIndex)
+        Dim SeqDbName As String
+        SeqDbName = String.Empty
+        SeqDbAndSeqIndexFromDvActiveFrameIndex(SeqDbName, SeqIndex)
         If SeqIndex <= -1 Then Exit Sub
 
-        ParseSingleSequence(SequenceDefDirectory, SeqIndex, EnumParseOrProof.PARSE_PROOF)
+        ParseSingleSequence(SeqDbName, SeqIndex, EnumParseOrProof.PARSE_PROOF)
 
     End Sub
     Private Sub mnuPrintMain_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintMain.Click

@@ -166,7 +166,7 @@ Partial Public Class frmDanceView
 		Dim RemovedSeqFlag As Boolean
         Dim FrameTabCaption As String = String.Empty
 
-        Dim CurRemovePathname As String = String.Empty
+        Dim FrameTitle As String = String.Empty
 
         WasMovedFlag = False
 
@@ -532,12 +532,12 @@ Partial Public Class frmDanceView
 
                 IncrementAmount = 210
 
-                Call FrameGetTitleInfo(DvActiveFrameIndex, FrameTabCaption, CurRemovePathname, 1)
+                Call FrameGetTitleInfo(DvActiveFrameIndex, FrameTabCaption, FrameTitle, 1)
 
                 If (DvDanceInfoRec.DvShowEmptySeqFramesFlag = True) Then
-                    MeMessagePanelShow("Frame '" & FrameTabCaption & CurRemovePathname.Trim & "' is now empty.")
+                    MeMessagePanelShow("Frame '" & FrameTabCaption & FrameTitle.Trim & "' is now empty.")
                 Else
-                    MeMessagePanelShow("Empty frame '" & FrameTabCaption & CurRemovePathname.Trim & "' removed.")
+                    MeMessagePanelShow("Empty frame '" & FrameTabCaption & FrameTitle.Trim & "' removed.")
                 End If
 
                 With FrameInfoRec(DvActiveFrameIndex)
@@ -577,7 +577,7 @@ Partial Public Class frmDanceView
 
                     DvRedoFormFlag = True
 
-                    FrameGetTitleInfo(DestFrameIndex, SeqStr, CurRemovePathname, 0)
+                    FrameGetTitleInfo(DestFrameIndex, SeqStr, FrameTitle, 0)
                     UpdateTabCaption(DestFrameIndex)
 
                     FrameGetSeqInfo(DestFrameIndex)
