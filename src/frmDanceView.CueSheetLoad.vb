@@ -10,7 +10,7 @@ Partial Public Class frmDanceView
 		Dim mCurUrl As String
 		Dim mPassedUrl As String
 		Dim mIndex As Integer
-		Dim mIgnoreUrlUpdate As Boolean
+		Dim mNavErrorFlag As Boolean
 		Dim mMessage As String
 		
 		Try 
@@ -22,7 +22,7 @@ Partial Public Class frmDanceView
 			If mCurUrl = "about:blank" Then
 				mIndex = DocIndexFromFrameIndex(PassedFrameIndex)
 				mPassedUrl = DocPathname(mIndex)
-				WebBrowserRoutX.WebBrowserNavigate(WebBrowser1(PassedFrameIndex), mPassedUrl, mIgnoreUrlUpdate, 3)
+				WebBrowserRoutX.WebBrowserNavigate(WebBrowser1(PassedFrameIndex), mPassedUrl, mNavErrorFlag, 3)
 				
 				mMessage = "Index = " & PassedFrameIndex & vbCrLf & "File = " & mPassedUrl & vbCrLf & "Url = " & WebBrowser1(PassedFrameIndex).Url.ToString
 				
@@ -754,8 +754,8 @@ Partial Public Class frmDanceView
 						' browser.
 						Case Else
 							mPlainTextFlag = False
-							Dim mIgnoreUrlUpdate As Boolean
-							WebBrowserRoutX.WebBrowserNavigate(WebBrowser1(mFrameIndex), mCueSheetOrLyricSheetPathname, mIgnoreUrlUpdate, 1)
+							Dim mNavErrorFlag As Boolean
+							WebBrowserRoutX.WebBrowserNavigate(WebBrowser1(mFrameIndex), mCueSheetOrLyricSheetPathname, mNavErrorFlag, 1)
 							
 					End Select
 					

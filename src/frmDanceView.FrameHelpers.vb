@@ -138,7 +138,7 @@ Partial Public Class frmDanceView
 	End Sub
 
 	Private Sub WebBrowserDocumentCompleted(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs)
-		Dim navHandledByApp As Boolean
+		Dim NavErrorFlag As Boolean
         Dim Index As Integer
         Dim Url As String
 
@@ -163,7 +163,7 @@ Partial Public Class frmDanceView
             If InStr(Url, "%2520") > 0 Then
                 Url = Url.Replace("%25", "%")
 
-                WebBrowserNavigate(WebBrowser1(Index), Url, navHandledByApp, 1)
+                WebBrowserNavigate(WebBrowser1(Index), Url, NavErrorFlag, 1)
             End If
 
 		Catch ex As Exception
