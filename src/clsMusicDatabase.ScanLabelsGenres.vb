@@ -159,7 +159,7 @@ ReadAhead1:
     ''' </summary>
     Public Function ScanBegin(ByVal OptionMask As Short, Optional ByVal SortByIndexFlag As Boolean = False) As Recordset
 
-        Dim TryOnIndex As Boolean
+        Dim IndexFailedFlag As Boolean
         Dim SqlString As String
         Dim TempOpenFailedFlag As Boolean
 
@@ -197,7 +197,7 @@ ReadAhead1:
 
                 Else
 
-                    TryOnIndex = False
+                    IndexFailedFlag = False
                     ScanBegin = DatabaseRout2X.RecordsetOpenTable(dbs, TABLE_MUSIC, TempOpenFailedFlag, 1)
 
                     Try
@@ -206,10 +206,10 @@ ReadAhead1:
                         ' ORDER BY so callers still get UniqueId order.
                         ScanBegin.Index = MUSIC_UNIQUE_ID
                     Catch ex As Exception
-                        TryOnIndex = True
+                        IndexFailedFlag = True
                     End Try
 
-                    If TryOnIndex Then
+                    If IndexFailedFlag Then
 
                         ' we aren't going to be able to set Index, open RS
                         ' with SQL instead, it lets us sort
