@@ -216,10 +216,10 @@ Partial Public Class frmDanceView
             Dim ShowRequested As Boolean = HandleToShow > 0
             For IndexInList = IndexFirst To IndexLast
                 Dim BestIndexInList As Integer
-                Dim ChoiceIndex As Boolean = False
+                Dim ChoiceMadeFlag As Boolean = False
                 Dim WhileCount As Integer = 0
-                While Not ChoiceIndex
-                    ' If HandleToShow is not among the candidates, ChoiceIndex stays False.
+                While Not ChoiceMadeFlag
+                    ' If HandleToShow is not among the candidates, ChoiceMadeFlag stays False.
                     ' Because ShowRequested is already cleared, the next pass falls through to a
                     ' random pick.
                     If ShowRequested Then
@@ -229,7 +229,7 @@ Partial Public Class frmDanceView
                         While Dum2 < NAvail0
                             Dum2 += 1
                             If MapIndexArray(Dum2) = HandleToShow Then
-                                ChoiceIndex = True
+                                ChoiceMadeFlag = True
                                 BestIndexInList = IndexArray(Dum2) ' Get the best index in the master list.
                                 IndexArray(Dum2) = -1 ' Bad index value so cannot be chosen in the future
                                 Exit While
@@ -246,12 +246,12 @@ Partial Public Class frmDanceView
                             BestIndexInList = IndexArray(NChoose)
                             If BestIndexInList > 0 Then
                                 ' The index in the master list is OK.
-                                ChoiceIndex = True
+                                ChoiceMadeFlag = True
                                 IndexArray(NChoose) = -1 ' bad index value so can't be chosen in the future
                             End If
                             WhileCount += 1
                             If WhileCount >= 500 Then
-                                ChoiceIndex = True ' exit now
+                                ChoiceMadeFlag = True ' exit now
                             End If
                         End If
                     End If
