@@ -249,8 +249,8 @@ Partial Public Class frmDanceView
                 Case 0 To 19
                     Dim PassedBackgroundColor As Color
                     PassedBackgroundColor = DvDanceInfoRec.Frame(PassedFrameIndex).BackgroundColor
-                    Const FursColor As Boolean = True
-                    ColorDialog(PassedBackgroundColor, FursColor)
+                    Const FullOpenFlag As Boolean = True
+                    ColorDialog(PassedBackgroundColor, FullOpenFlag)
                     ' Frames 0 to 19 keep their colour in the dance info and are saved with the
                     ' dance. Nothing is saved unless the colour actually changed.
                     If PassedBackgroundColor <> DvDanceInfoRec.Frame(PassedFrameIndex).BackgroundColor Then
