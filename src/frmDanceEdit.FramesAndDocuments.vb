@@ -871,7 +871,7 @@ Partial Friend Class frmDanceEdit
     End Sub
 
     ' used and held lists
-    ''' <summary>Job "move the used sequences to a date": they are added to a date the user picks.</summary>
+    ''' <summary>Adds the used sequences to a date the user picks.</summary>
     Private Sub cmdUsedSequencesExportToDate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdUsedSequencesExportToDate.Click
         Try
             Dim Dbs As List(Of String) = Nothing

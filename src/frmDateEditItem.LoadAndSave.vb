@@ -413,7 +413,7 @@ Partial Friend Class frmDateEditItem
         End With
     End Sub
 
-    ''' <summary>Adds the used sequences of a dance the user picks (job: move used sequences to a date).</summary>
+    ''' <summary>Adds the used sequences of a dance the user picks.</summary>
     Private Sub MeSeqImportFromDance()
         Dim DanceName As String = CSDS1.DefaultDanceName
         DanceSelectX.DanceSelect(DanceName, DanceSelectX.DanceSelectTypeEnum.EMPTY_DANCE_BLOCKED)
