@@ -345,8 +345,7 @@ Partial Friend Class frmDateEditItem
     End Sub
 
     Private Sub ToolbarSeq_ItemClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs) Handles ToolbarSeq.ItemClicked
-        Dim V As Integer = NetMisc.ValInt32(Convert.ToString(e.ClickedItem.Tag))
-        Select Case V
+        Select Case NetMisc.ValInt32(Convert.ToString(e.ClickedItem.Tag))
             Case TTSEQ(0) : MeSeqBrowse()
             Case TTSEQ(1) : MeSeqEditByItem()
             Case TTSEQ(2) : MeSeqImportFromDance()
@@ -358,8 +357,7 @@ Partial Friend Class frmDateEditItem
     End Sub
 
     Private Sub ToolbarMusic_ItemClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs) Handles ToolbarMusic.ItemClicked
-        Dim V As Integer = NetMisc.ValInt32(Convert.ToString(e.ClickedItem.Tag))
-        Select Case V
+        Select Case NetMisc.ValInt32(Convert.ToString(e.ClickedItem.Tag))
             Case TTMUS(0) : MeMusicRemove()
             Case TTMUS(1) : MeMusicMove(-MusicIds.Count)
             Case TTMUS(2) : MeMusicMove(-1)

@@ -57,8 +57,7 @@ Friend Class frmFileRenameDialog
     End Function
 
     Private Sub UpdateButtons()
-        Dim S As String = FullNewPathname()
-        cmdOK.Enabled = txtNew.Text.Trim.Length > 0 AndAlso S <> OldPathname
+        cmdOK.Enabled = txtNew.Text.Trim.Length > 0 AndAlso FullNewPathname() <> OldPathname
     End Sub
 
     Private Sub txtNew_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtNew.TextChanged
