@@ -72,7 +72,7 @@ Partial Public Class frmDanceView
     ''' <summary>First record of a sequence frame's list (0-19, 20 used, 21 held); -1 when empty.</summary>
     Private Function FirstPointerGet(ByVal PassedFrameIndex As Integer) As Integer
         Select Case PassedFrameIndex
-            Case 0 To 19 : Return DvDanceInfoRec.Frame(PassedFrameIndex).FirstPtr
+            Case 0 To DV_FRAME_SEQ_UNUSED_LAST : Return DvDanceInfoRec.Frame(PassedFrameIndex).FirstPtr
             Case UsedFrameIndex : Return DvDanceInfoRec.UsedFirstPtr
             Case HeldFrameIndex : Return DvDanceInfoRec.HeldFirstPtr
             Case Else : Return -1
@@ -81,7 +81,7 @@ Partial Public Class frmDanceView
 
     Private Sub FirstPointerSetValue(ByVal PassedFrameIndex As Integer, ByVal NewFirstPtr As Integer)
         Select Case PassedFrameIndex
-            Case 0 To 19 : DvDanceInfoRec.Frame(PassedFrameIndex).FirstPtr = NewFirstPtr
+            Case 0 To DV_FRAME_SEQ_UNUSED_LAST : DvDanceInfoRec.Frame(PassedFrameIndex).FirstPtr = NewFirstPtr
             Case UsedFrameIndex : DvDanceInfoRec.UsedFirstPtr = NewFirstPtr
             Case HeldFrameIndex : DvDanceInfoRec.HeldFirstPtr = NewFirstPtr
         End Select
@@ -96,13 +96,13 @@ Partial Public Class frmDanceView
             Dim OldIndex As Integer = DvActiveFrameIndex
             Dim NewIndex As Integer = -1
             If Direction = 0 Then
-                If NavSeqPreviouslyViewed >= 0 AndAlso NavSeqPreviouslyViewed <= 19 AndAlso NavSeqPreviouslyViewed <> OldIndex Then
+                If NavSeqPreviouslyViewed >= 0 AndAlso NavSeqPreviouslyViewed <= DV_FRAME_SEQ_UNUSED_LAST AndAlso NavSeqPreviouslyViewed <> OldIndex Then
                     If FrameInfoRec(NavSeqPreviouslyViewed).VisibleFlag Then NewIndex = NavSeqPreviouslyViewed
                 End If
             Else
                 Dim StepValue As Integer = Math.Sign(Direction)
                 Dim Cur As Integer = OldIndex
-                If Cur < 0 OrElse Cur > 19 Then Cur = If(StepValue > 0, -1, 20)
+                If Cur < 0 OrElse Cur > DV_FRAME_SEQ_UNUSED_LAST Then Cur = If(StepValue > 0, -1, 20)
                 For N As Integer = 1 To 20
                     Cur = (Cur + StepValue + 20) Mod 20
                     If Cur <> OldIndex AndAlso FrameInfoRec(Cur).VisibleFlag Then
@@ -115,7 +115,7 @@ Partial Public Class frmDanceView
                 MeMessagePanelShow("No other sequence frame")
                 Exit Sub
             End If
-            If OldIndex >= 0 AndAlso OldIndex <= 19 Then NavSeqPreviouslyViewed = OldIndex
+            If OldIndex >= 0 AndAlso OldIndex <= DV_FRAME_SEQ_UNUSED_LAST Then NavSeqPreviouslyViewed = OldIndex
             FrameChange(NewIndex)
         Catch ex As Exception
             ExceptionMessage(ex, "")
@@ -472,13 +472,13 @@ Partial Public Class frmDanceView
 
     Private Sub ContextMenuSelectFrame_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuSelectFrame.Opening
         Dim I As Integer = MeSelectFrameIndex()
-        Dim SeqFrameFlag As Boolean = I >= 0 AndAlso I <= 19
+        Dim SeqFrameFlag As Boolean = I >= 0 AndAlso I <= DV_FRAME_SEQ_UNUSED_LAST
         mnuPopup3FrameTitle.Enabled = SeqFrameFlag OrElse IsDocumentFrame(I)
         mnuPopup3FrameBackgroundColor.Enabled = SeqFrameFlag
         mnuFrameMoveTop.Enabled = SeqFrameFlag AndAlso I > 0
         mnuFrameMoveUp.Enabled = SeqFrameFlag AndAlso I > 0
-        mnuFrameMoveDown.Enabled = SeqFrameFlag AndAlso I < 19
-        mnuFrameMoveBottom.Enabled = SeqFrameFlag AndAlso I < 19
+        mnuFrameMoveDown.Enabled = SeqFrameFlag AndAlso I < DV_FRAME_SEQ_UNUSED_LAST
+        mnuFrameMoveBottom.Enabled = SeqFrameFlag AndAlso I < DV_FRAME_SEQ_UNUSED_LAST
     End Sub
 
     Private Sub mnuPopup3FrameTitle_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuPopup3FrameTitle.Click
@@ -493,7 +493,7 @@ Partial Public Class frmDanceView
     Private Sub MeFrameMove(ByVal MoveTo As CSDS1.EnumMoveTo)
         Try
             Dim I As Integer = MeSelectFrameIndex()
-            If I < 0 OrElse I > 19 Then Exit Sub
+            If I < 0 OrElse I > DV_FRAME_SEQ_UNUSED_LAST Then Exit Sub
             DanceSaveData()
             Dim MovedFlag As Boolean
             DanceFrameMoveX.DanceFrameMove(DvDanceName, I, MoveTo, MovedFlag)
