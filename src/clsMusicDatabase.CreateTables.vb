@@ -323,7 +323,7 @@ Partial Friend Class clsMusicDatabase
 
             Dim x As New clsTableCreator
             x.TableOpen(dbs, TABLE_RATING, False)
-            x.AddField(RATINMUSIC_FIELDNAME_RATING_ID, TcDataType.Long, 0, -1)
+            x.AddField(RATING_RATING_ID, TcDataType.Long, 0, -1)
             x.AddField(RATING_NAME, TcDataType.Text, 0, -1)
             x.TableClose()
             x = Nothing

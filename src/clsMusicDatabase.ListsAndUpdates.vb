@@ -47,7 +47,7 @@ Partial Friend Class clsMusicDatabase
             With rs
                 For TempRating = 0 To PhaseRatingRhythmX.RatingArrayGetCount()
                     .AddNew()
-                    Call DatabaseRoutX.RsUpdate_Int32(rs, RATINMUSIC_FIELDNAME_RATING_ID, TempRating)
+                    Call DatabaseRoutX.RsUpdate_Int32(rs, RATING_RATING_ID, TempRating)
                     Call DatabaseRoutX.RsUpdate_Text(rs, RATING_NAME, PhaseRatingRhythmX.RatingToStr(TempRating))
                     .Update()
                 Next

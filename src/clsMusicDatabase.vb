@@ -89,7 +89,7 @@ Partial Friend Class clsMusicDatabase
     Private Const PHASE_PHASE_ID As String = "PhaseId"
     Private Const PHASE_NAME As String = "PhaseName"
 
-    Private Const RATINMUSIC_FIELDNAME_RATING_ID As String = "RatingId"
+    Private Const RATING_RATING_ID As String = "RatingId"
     Private Const RATING_NAME As String = "RatingName"
 
     Private Const KEY_OF_KEY_OF_ID As String = "KeyOfId"
