@@ -28,7 +28,9 @@ Public Class GridTests
         Info.ColumnAdd("ID", 40, -1, "", 1, "")
         Info.ColumnAdd("Name", 120, -1, "", 2, "")
         Info.ColumnAdd("Level", 60, -1, "", 1, "")
-        XtraGridInitGridView(Gc, "", 1 + 2 + 64, 2)
+        XtraGridInitGridView(Gc, "",
+                             XtraGridOptionMask1X.GRD_PRF_OPT1_OPV_EXTEND_LAST_COL Or XtraGridOptionMask1X.GRD_PRF_OPT1_OPV_MULTI_SELECT Or XtraGridOptionMask1X.GRD_PRF_OPT1_OPV_SHOW_GROUP_PANEL,
+                             XtraGridOptionMask2X.GRD_PRF_OPT2_OPV_SHOW_FIND_PANEL)
         Table = XtraGridCreateFromGridInfo(Gc, Info, Nothing, "ID")
         XtraGridPopulateBefore(Gc, Table)
         Dim Names() As String = {"Carl", "Anna", "Bob", "Dora", "Eve", "Abe"}
