@@ -343,7 +343,7 @@ Public Class SequenceTests
         Dim Ier As SeqIoRoutX.EnumSeqIoError
         Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet("QTEST", 2, 1, Ier)
         Assert.Equal("(HARD)" & vbCrLf & "(9:41:07 AM  Tuesday)" & vbCrLf & "Heads square thru 4", SeqRecordRoutX.SeqRecordToSeqText(R))
-        Assert.NotEqual(0, R.FlagMask And 64)
+        Assert.NotEqual(0, R.FlagMask And DatabaseCsdsX.SEQ_SD_STYLE_BIT)
     End Sub
 
     <Fact> Public Sub ASequenceIsViewedAndTheNextOneShown()

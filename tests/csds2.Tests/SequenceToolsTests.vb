@@ -62,7 +62,7 @@ Public Class SequenceToolsTests
                                 MakeSeqDatabase("heads SQUARE thru 4" & vbCrLf & "swing  thru", "swing thru")
                                 Dim Ier As SeqIoRoutX.EnumSeqIoError
                                 Dim R As SeqRecord = SeqIoRoutX.SeqDbDataRecGet("QTEST", 2, 1, Ier)
-                                R.FlagMask = R.FlagMask Or 64S
+                                R.FlagMask = R.FlagMask Or DatabaseCsdsX.SEQ_SD_STYLE_BIT
                                 SeqIoRoutX.SeqDbDataRecPut("QTEST", 2, R)
                                 Main.mnuSeqCap.PerformClick()
                                 Assert.Equal("heads Square Thru 4" & vbCrLf & "Swing Thru", SeqText(1))
