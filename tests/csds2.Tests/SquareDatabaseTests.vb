@@ -83,7 +83,7 @@ Public Class SquareDatabaseTests
                                 SnapDbRout.SnapDatabaseOpen()
                                 Assert.Equal(1, SnapDbRout.SnapshotDatabaseNRec4)
                                 SnapExportX.SnapExport(csds2.My.MyProject.Forms.frmMain, ExportFile, True)
-                                Assert.Equal(516L, New IO.FileInfo(ExportFile).Length)
+                                Assert.Equal(Of Long)(DatabaseCsdsX.LEN_SNAPSHOT_RECORD, New IO.FileInfo(ExportFile).Length)
                                 SnapJobsX.SnapImport(csds2.My.MyProject.Forms.frmMain)
                                 Assert.Equal(2, SnapDbRout.SnapshotDatabaseNRec4)
                                 SnapDbRout.SnapDatabaseClose()
@@ -404,9 +404,9 @@ Public Class SquareDatabaseTests
         Dim Closed = RunJob(Sub()
                                 MakeSnapDb(1121, 1429)
                                 SNAPROUTX.SnapshotRecordToggleDelete(2, False)
-                                Assert.Equal(4S, SnapRec(2).FlagMask And 4S)
+                                Assert.Equal(DatabaseCsdsX.SNAP_BIT_DELETED, SnapRec(2).FlagMask And DatabaseCsdsX.SNAP_BIT_DELETED)
                                 csds2.My.MyProject.Forms.frmMain.mnuSnapUndeleteAllRecords.PerformClick()
-                                Assert.Equal(0S, SnapRec(2).FlagMask And 4S)
+                                Assert.Equal(0S, SnapRec(2).FlagMask And DatabaseCsdsX.SNAP_BIT_DELETED)
                                 SnapDbRout.SnapDatabaseClose()
                             End Sub,
                             AddressOf AnswerOk)
@@ -599,11 +599,11 @@ Public Class SquareDatabaseTests
     <Fact> Public Sub GetoutsAreGeneratedFromASnapshot()
         Dim Closed = RunJob(Sub()
                                 MakeCallsAndSnapshots()
-                                ' Record 4: swing thru from the lines back to lines, marked (64) for getout generation.
+                                ' Record 4: swing thru from the lines back to lines, marked symmetric for getout generation.
                                 Dim Er As Boolean
                                 Dim Lines As DatabaseCsdsX.StateDataRecord = PERM2SQPX.PermNumberToStateData(134545743, Er)
                                 Dim R As DatabaseCsdsX.SnapshotRecord = SnapRecord(1121, Lines, Lines)
-                                R.FlagMask = 64
+                                R.FlagMask = DatabaseCsdsX.SNAP_BIT_SYMMETRIC
                                 SnapDbRout.SnapshotRecordWrite(4, R, 0)
                                 SnapDbRout.SnapshotDatabaseNRec4 = 4
                                 ' GETOUT.GEN, as the start makes it (of its resolves only allemande left has a snapshot here).
