@@ -167,8 +167,8 @@ Public Class SquareDatabaseTests
                                 If String.IsNullOrEmpty(CSDS1.DateFormatGrid) Then CSDS1.DateFormatGrid = "MM/dd/yyyy"
                                 csds2.My.MyProject.Forms.frmMain.mnuExtractGETOUTsFromSequences.PerformClick()
                                 Assert.Equal(New String() {"Allemande left"}, SqdbTexts("XTRCTGO").ToArray)
-                                Dim X As Boolean
-                                SQDBRT2X.SqdbDatabaseOpen("XTRCTGO", 0S, X)
+                                Dim Er As Boolean
+                                SQDBRT2X.SqdbDatabaseOpen("XTRCTGO", 0S, Er)
                                 Assert.Equal(134545743, SQDBRT2X.SqdbRecordReadByRecIndex(1).Perm)
                                 SQDBRT2X.SqdbDatabaseClose()
                                 SnapDbRout.SnapDatabaseClose()
