@@ -82,7 +82,7 @@ Public Class ListDatabaseTests
         Dim UseCount() As Short = Csds2X.ListDatabase.UseCountArrayGet("Plus")
         Assert.Equal(20003, UseCount.Length)
         Assert.Equal(-1S, UseCount(5))
-        Assert.Equal(10000S, UseCount(20001))
+        Assert.Equal(DatabaseCsdsX.USE_COUNT_THRESHOLD, UseCount(20001))
         UseCount(20001) = 3
         Csds2X.ListDatabase.UseCountArrayPut("Plus", UseCount)
 

@@ -433,8 +433,8 @@ Public Class MainJobsTests
         Assert.Equal("Plus", Selected)
         Assert.Equal("Plus -- my plus", Csds2X.ListDatabase.ListNameAndDescription("Plus"))
         Dim UseCount() As Short = Csds2X.ListDatabase.UseCountArrayGet("Plus")
-        Assert.True(UseCount(20002) < 10000) ' Circulate in the list
-        Assert.True(UseCount(20001) >= 10000) ' Swing Thru left out
+        Assert.True(UseCount(20002) < DatabaseCsdsX.USE_COUNT_THRESHOLD) ' Circulate in the list
+        Assert.True(UseCount(20001) >= DatabaseCsdsX.USE_COUNT_THRESHOLD) ' Swing Thru left out
         Assert.Equal("Plus", LISTROUTX.ListDefaultNameGet())
     End Sub
 
