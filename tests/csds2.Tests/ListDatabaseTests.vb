@@ -161,6 +161,6 @@ Public Class ListDatabaseTests
         Assert.Equal("C5  ", LEVROUTX.LevelIndToLevelStr(3, 0))
         Assert.Equal(2, Csds2X.ListDatabase.HandleToLevelIndex(20001))
         Assert.Equal("A1  ", Csds2X.ListDatabase.HandleToListDbRecord(20002).LevelStr)
-        Assert.Equal(New Short() {0, 0, LDFROUTX.LDFSTATUS_PRIMARY, 0}, Csds2X.ListDatabase.LdfLevelStatusGet(Ldf.LdfId))
+        Assert.Equal(New Short() {0, LDFROUTX.LDFSTATUS_NOT_IN_LIST, LDFROUTX.LDFSTATUS_PRIMARY, LDFROUTX.LDFSTATUS_NOT_IN_LIST}, Csds2X.ListDatabase.LdfLevelStatusGet(Ldf.LdfId))
     End Sub
 End Class
