@@ -114,7 +114,7 @@ Public Class ListDatabaseTests
         Dim Bytes As New List(Of Byte)
         For Each P As String() In {New String() {"CI", "centers in"}, New String() {"CI", "circulate"}, New String() {"ST", "swing thru"}}
             Dim AStr As String = P(0) & vbTab & P(1)
-            Bytes.AddRange(Text.Encoding.GetEncoding("iso-8859-1").GetBytes(AStr.PadRight(90)))
+            Bytes.AddRange(Text.Encoding.GetEncoding("iso-8859-1").GetBytes(AStr.PadRight(DatabaseCsdsX.ABBREVIATION_MAXLEN_ASTR)))
             Bytes.AddRange(BitConverter.GetBytes(0S))
             Bytes.AddRange(BitConverter.GetBytes(CShort(AStr.Length)))
             Bytes.AddRange(BitConverter.GetBytes(CShort(P(0).Length)))

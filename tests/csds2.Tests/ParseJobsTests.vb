@@ -65,7 +65,7 @@ Public Class ParseJobsTests
         Dim Bytes As New List(Of Byte)
         For Each P As String() In Pairs
             Dim AStr As String = P(0) & vbTab & P(1)
-            Bytes.AddRange(Text.Encoding.GetEncoding("iso-8859-1").GetBytes(AStr.PadRight(90)))
+            Bytes.AddRange(Text.Encoding.GetEncoding("iso-8859-1").GetBytes(AStr.PadRight(DatabaseCsdsX.ABBREVIATION_MAXLEN_ASTR)))
             Bytes.AddRange(BitConverter.GetBytes(0S))
             Bytes.AddRange(BitConverter.GetBytes(CShort(AStr.Length)))
             Bytes.AddRange(BitConverter.GetBytes(CShort(P(0).Length)))
