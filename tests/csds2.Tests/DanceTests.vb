@@ -100,7 +100,7 @@ Public Class DanceTests
         Assert.Equal(1, Db.UsedCount())
         Assert.Equal(0, Db.HeldCount())
         ' a new record written by index is added
-        Db.FrameRecordWrite(New DanceInfoRout.DanceFrameRecord With {.SeqDb = "MS", .SeqIndex = 1, .FrameIndex = 21, .Bptr = -1, .Fptr = -1, .IsHeldFlag = True}, 3)
+        Db.FrameRecordWrite(New DanceInfoRout.DanceFrameRecord With {.SeqDb = "MS", .SeqIndex = 1, .FrameIndex = DanceViewX.DV_FRAME_SEQ_HELD, .Bptr = -1, .Fptr = -1, .IsHeldFlag = True}, 3)
         Assert.Equal("MS", Db.FrameRecordRead(3).SeqDb)
         Assert.Equal(-1, Db.FrameRecordRead(9).FrameIndex)     ' no record 9
         Assert.Equal(1, Db.HeldCount())
@@ -142,16 +142,16 @@ Public Class DanceTests
         DanceInfoRout.DanceInfoRecWrite("CLUB", Rec, Ok)
         Assert.True(Ok)
         Dim NAdded As Integer
-        DanceFileRoutX.DanceSequenceAdd("CLUB", 0, 4, True, 3, New String() {"", "PLUS", "PLUS", "PLUS"}, New Integer() {0, 1, 2, 3}, NAdded)
+        DanceFileRoutX.DanceSequenceAdd("CLUB", DanceViewX.DV_FRAME_SEQ_UNUSED_FIRST, CSDS1.MOVETO_LAST, True, 3, New String() {"", "PLUS", "PLUS", "PLUS"}, New Integer() {0, 1, 2, 3}, NAdded)
         Assert.Equal(3, NAdded)
         DanceInfoRout.DanceInfoRecRead("CLUB", Rec, Ok)
         Dim Frm() As DanceInfoRout.DanceFrameRecord = DanceInfoRout.DanceFrmRead("CLUB")
         ' an empty frame takes each new sequence first (DanceSequenceAdd), so the batch ends reversed
-        Assert.Equal("PLUS" & vbCrLf & "   3,2,1", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, 0))
+        Assert.Equal("PLUS" & vbCrLf & "   3,2,1", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, DanceViewX.DV_FRAME_SEQ_UNUSED_FIRST))
 
         ' use the first sequence: unlink it from frame 0, link it as the used list
-        Dim P As Integer = Rec.Frame(0).FirstPtr
-        Rec.Frame(0).FirstPtr = Frm(P).Fptr
+        Dim P As Integer = Rec.Frame(DanceViewX.DV_FRAME_SEQ_UNUSED_FIRST).FirstPtr
+        Rec.Frame(DanceViewX.DV_FRAME_SEQ_UNUSED_FIRST).FirstPtr = Frm(P).Fptr
         Frm(Frm(P).Fptr).Bptr = -1
         Frm(P).IsUsedFlag = True
         Frm(P).Fptr = -1
@@ -163,11 +163,11 @@ Public Class DanceTests
         Frm = DanceInfoRout.DanceFrmRead("CLUB")
         Assert.Equal(2, Rec.UnusedCount)
         Assert.Equal(1, Rec.UsedCount)
-        Assert.Equal("PLUS" & vbCrLf & "   2,1", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, 0))
-        Assert.Equal("PLUS" & vbCrLf & "   3", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, 20))
-        Dim Counts(19) As Integer, Used, Held As Integer
+        Assert.Equal("PLUS" & vbCrLf & "   2,1", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, DanceViewX.DV_FRAME_SEQ_UNUSED_FIRST))
+        Assert.Equal("PLUS" & vbCrLf & "   3", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, DanceViewX.DV_FRAME_SEQ_USED))
+        Dim Counts(DanceViewX.DV_FRAME_SEQ_UNUSED_LAST) As Integer, Used, Held As Integer
         DanceFileRoutX.DanceFileCountSeqsInEachFrame("CLUB", Counts, Used, Held)
-        Assert.Equal(2, Counts(0))
+        Assert.Equal(2, Counts(DanceViewX.DV_FRAME_SEQ_UNUSED_FIRST))
         Assert.Equal(1, Used)
     End Sub
 
@@ -179,7 +179,7 @@ Public Class DanceTests
         Dim Ok As Boolean
         DanceInfoRout.DanceInfoRecWrite("CLUB", Rec, Ok)
         Dim NAdded As Integer
-        DanceFileRoutX.DanceSequenceAdd("CLUB", 0, 4, False, 1, New String() {"", "PLUS"}, New Integer() {0, 1}, NAdded)
+        DanceFileRoutX.DanceSequenceAdd("CLUB", DanceViewX.DV_FRAME_SEQ_UNUSED_FIRST, CSDS1.MOVETO_LAST, False, 1, New String() {"", "PLUS"}, New Integer() {0, 1}, NAdded)
         Assert.Equal(1, NAdded)
         ' The duplicate question gets its second button; any other window is closed.
         Dim Asked As Boolean
@@ -191,12 +191,12 @@ Public Class DanceTests
                                     Next
                                 End Sub
         Answer.Start()
-        DanceFileRoutX.DanceSequenceAdd("CLUB", 0, 4, False, 1, New String() {"", "PLUS"}, New Integer() {0, 1}, NAdded)
+        DanceFileRoutX.DanceSequenceAdd("CLUB", DanceViewX.DV_FRAME_SEQ_UNUSED_FIRST, CSDS1.MOVETO_LAST, False, 1, New String() {"", "PLUS"}, New Integer() {0, 1}, NAdded)
         Answer.Stop()
         Assert.True(Asked)
         Assert.Equal(1, NAdded)
         DanceInfoRout.DanceInfoRecRead("CLUB", Rec, Ok)
-        Assert.Equal("PLUS" & vbCrLf & "   1", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, DanceInfoRout.DanceFrmRead("CLUB"), 0))
+        Assert.Equal("PLUS" & vbCrLf & "   1", DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, DanceInfoRout.DanceFrmRead("CLUB"), DanceViewX.DV_FRAME_SEQ_UNUSED_FIRST))
     End Sub
 
     ' Job: a date is added with its group and location, and a used sequence is recorded on it.
@@ -288,7 +288,7 @@ Public Class DanceTests
             Frm(1) = New DanceInfoRout.DanceFrameRecord With {.SeqDb = "PLUS", .SeqIndex = 4, .Bptr = -1, .Fptr = 2, .IsUsedFlag = True}
             Frm(2) = New DanceInfoRout.DanceFrameRecord With {.SeqDb = "PLUS", .SeqIndex = 9, .Bptr = 1, .Fptr = -1, .IsUsedFlag = True}
             Dim Dbs As List(Of String) = Nothing, Idx As List(Of Integer) = Nothing, Valid As Boolean
-            DanceRout3.SeqListItemsFromText(DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, 20), Dbs, Idx, Valid)
+            DanceRout3.SeqListItemsFromText(DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, Frm, DanceViewX.DV_FRAME_SEQ_USED), Dbs, Idx, Valid)
             Assert.True(Valid)
             Dim Id As Integer = -1
             Dates.AddDate2(New Date(2026, 3, 7), "Town hall", "Squares", Id)

@@ -672,9 +672,9 @@ Public Class DanceAndDateJobsTests
                    MakeSeqDatabase("Heads square thru 4", "Sides square thru 4", "Heads lead right", "Sides lead right")
                    MakeDance("Club night")
                    Dim NAdded As Integer, Ok As Boolean, Rec As New DanceInfoRout.DanceInfoRecord
-                   DanceFileRoutX.DanceSequenceAdd("CLUB", 0, 4, True, 3, New String() {"", "QTEST", "QTEST", "QTEST"}, New Integer() {0, 1, 2, 3}, NAdded)
+                   DanceFileRoutX.DanceSequenceAdd("CLUB", DanceViewX.DV_FRAME_SEQ_UNUSED_FIRST, CSDS1.MOVETO_LAST, True, 3, New String() {"", "QTEST", "QTEST", "QTEST"}, New Integer() {0, 1, 2, 3}, NAdded)
                    DanceInfoRout.DanceInfoRecRead("CLUB", Rec, Ok)
-                   Before = DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, DanceInfoRout.DanceFrmRead("CLUB"), 0)
+                   Before = DanceRout3.FrameSeqListFromFrameIndex("CLUB", Rec, DanceInfoRout.DanceFrmRead("CLUB"), DanceViewX.DV_FRAME_SEQ_UNUSED_FIRST)
                    CSDS1.DefaultDanceName = "CLUB"
                    Main.mnuDanceView.PerformClick()
                    Opened = True ' the view shown and first activated
