@@ -284,7 +284,9 @@ Public Class ParseAndSpecialtyTests
         Dim Worker As New Threading.Thread(
             Sub()
                 Try
-                    For Each SeqType As Integer In {6, 8, 9, 10, 11, 12, 13, 14, 15, 16}
+                    For Each SeqType As Integer In {DatabaseCsdsX.SEQ_TYPE_KALEIDOSCOPE_ROTH, DatabaseCsdsX.SEQ_TYPE_KALEIDOSCOPE_VIC, DatabaseCsdsX.SEQ_TYPE_TANDEM,
+                                                    DatabaseCsdsX.SEQ_TYPE_CONTRA_BECKET, DatabaseCsdsX.SEQ_TYPE_CONTRA_IMPROPER, DatabaseCsdsX.SEQ_TYPE_SICILIAN_CIRCLE,
+                                                    DatabaseCsdsX.SEQ_TYPE_HEX, DatabaseCsdsX.SEQ_TYPE_TRIANGLE, DatabaseCsdsX.SEQ_TYPE_RECTANGLE, DatabaseCsdsX.SEQ_TYPE_EXPLODING}
                         Using F As New frmSpecialtySquares
                             F.PassedSeqType = SeqType
                             F.Show()
@@ -332,7 +334,7 @@ Public Class ParseAndSpecialtyTests
                     SeqDbRoutX.SeqDatabaseCreate2("qtest", "Test sequences", Ier, 1)
                     Csds2X.SeqDatabaseList.Refresh()
                     Answer.Start()
-                    Using F As New frmSpecialtySquares With {.PassedSeqType = 6, .PassedSeqDbName = "QTEST", .PassedSeqIndex = 1}
+                    Using F As New frmSpecialtySquares With {.PassedSeqType = DatabaseCsdsX.SEQ_TYPE_KALEIDOSCOPE_ROTH, .PassedSeqDbName = "QTEST", .PassedSeqIndex = 1}
                         F.Show()
                         Application.DoEvents()
                         F.rtfEditBuffer.Text = "Heads square thru 4"
