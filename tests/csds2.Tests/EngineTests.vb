@@ -185,7 +185,7 @@ Public Class EngineTests
                                         MASTERX.MasterInsert(P)
                                         Csds2X.ListDatabase.UpdateFromEdit()
                                         MASTERX.MasterDeallocateSpace()
-                                        Assert.Equal(20000S, R.Handle)
+                                        Assert.Equal(DatabaseCsdsX.LIST_DATABASE_MIN_USER_HANDLE, R.Handle)
                                         Dim PR As New PARSROUTX.ParseRecord
                                         PR.Initialize()
                                         PR.Text = "SWAP OVER" : PR.LenText = 9 : PR.HandleArray(1) = R.Handle : PR.Unused = ""
@@ -204,7 +204,7 @@ Public Class EngineTests
                                         Dim States() As DatabaseCsdsX.StateDataRecord = Nothing
                                         PINDSEQX.SeqTextExecute(Home, New String() {"", "Swap over"}, 1, H, N, States, FailLine, Err, False)
                                         Assert.Equal("", Err)
-                                        Assert.Equal(20000S, H(1))
+                                        Assert.Equal(DatabaseCsdsX.LIST_DATABASE_MIN_USER_HANDLE, H(1))
                                         For I As Integer = 1 To 8
                                             Dim J As Integer = If(I Mod 2 = 1, I + 1, I - 1)
                                             Assert.Equal(Home.X(J), States(1).X(I)) : Assert.Equal(Home.Y(J), States(1).Y(I))

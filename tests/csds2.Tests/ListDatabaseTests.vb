@@ -45,7 +45,7 @@ Public Class ListDatabaseTests
         Assert.Equal(24, LEVROUTX.LevelsMaxLevelIndex())
         Assert.Equal("MS  ", LEVROUTX.LevelIndToLevelStr(1, 0))
         Assert.Equal(0, Csds2X.ListDatabase.NRec)
-        Assert.Equal(19999S, Csds2X.ListDatabase.LastUserHandle)
+        Assert.Equal(DatabaseCsdsX.LIST_DATABASE_MIN_USER_HANDLE - 1S, Csds2X.ListDatabase.LastUserHandle)
         Assert.False(Csds2X.ListDatabase.ListAtLeastOneExists())
     End Sub
 

@@ -433,7 +433,7 @@ Public Class ParseJobsTests
         MakeAbbreviations({"SQ", "square"}, {"ST", "swing thru"})
         Dim Ticks As Integer = 0
         Dim Closed = RunJob(Sub()
-                                AddCalls(Tuple.Create(1120S, "Square Thru"), Tuple.Create(20000S, "Sq Thru"), Tuple.Create(1121S, "Swing Thru"), Tuple.Create(1121S, "St"))
+                                AddCalls(Tuple.Create(1120S, "Square Thru"), Tuple.Create(DatabaseCsdsX.LIST_DATABASE_MIN_USER_HANDLE, "Sq Thru"), Tuple.Create(1121S, "Swing Thru"), Tuple.Create(1121S, "St"))
                                 csds2.My.MyProject.Forms.frmMain.mnuAbbreviationDatabaseEdit.PerformClick()
                             End Sub,
                             Function(F)
