@@ -99,7 +99,7 @@ Public Class MusicJobsTests
         Assert.True(MusicX.MpSound.FileLoadedFlag)
         Assert.Equal("Jobs Song", MusicX.MpSound.Title)
         Assert.Equal(Id, MusicX.MpSound.UniqueId)
-        Assert.Equal(1, CSDS1.SoundType)                           ' mp3 (MusicInitSoundFileType), from the file, not the title
+        Assert.Equal(Of Integer)(CSDS1.SOUND_MP3, CSDS1.SoundType) ' mp3 (MusicInitSoundFileType), from the file, not the title
     End Sub
 
     <Fact> Public Sub PlayAndPauseFromTheMainWindowAndTheHistoryTakesThePlayedItem()
