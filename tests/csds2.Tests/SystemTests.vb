@@ -167,7 +167,7 @@ Public Class SystemTests
             Csds2X.SeqDatabaseList = New clsSeqDatabaseList
             Csds2X.TipTimer = New clsTipTimer
             ' Values the start reads (IniFileX.CsdsRegistryRead defaults).
-            CSDS1.GlobSmallDancerSize = 24 : CSDS1.GlobLargeDancerSize = 32 : CSDS1.SettingsPrinterPenWidth = 2
+            CSDS1.GlobSmallDancerSize = CSDS1.DEFAULT_DANCER_SIZE_SMALL : CSDS1.GlobLargeDancerSize = CSDS1.DEFAULT_DANCER_SIZE_LARGE : CSDS1.SettingsPrinterPenWidth = 2
             Before = CSDS1.MusicSettings.DisplayOnMainFlag
             Dim Seen As New List(Of String)
             Dim Failure As Exception = Nothing
