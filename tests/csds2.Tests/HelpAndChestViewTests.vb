@@ -52,7 +52,7 @@ Public Class HelpAndChestViewTests
         Assert.False(Failed)
         Rs.AddNew()
         DatabaseRoutX.RsUpdate_Int32(Rs, "UniqueId", Id)
-        DatabaseRoutX.RsUpdate_Int32(Rs, "ProgramId", 1)
+        DatabaseRoutX.RsUpdate_Int32(Rs, "ProgramId", CSDS1.CSDS_HELP_DATABASE_PROGRAM_ID)
         DatabaseRoutX.RsUpdate_Int32(Rs, "DataType", HelpDatabaseX.HELP_DATATYPE_HTML)
         DatabaseRoutX.RsUpdate_Text(Rs, "Title", Title)
         DatabaseRoutX.RsUpdate_Text(Rs, "DataBlob", EncodeDecode.EncodeString(Html, HelpDatabaseX.HelpDbPassword))
@@ -66,7 +66,7 @@ Public Class HelpAndChestViewTests
     <Fact> Public Sub TheHelpViewShowsThePageAskedForAndGoesBackThroughItsHistory()
         Dim Pathname As String = IO.Path.Combine(Folder, "Help.mdb")
         HelpDatabaseX.HelpDatabase = New clsHelpDatabase
-        HelpDatabaseX.HelpDatabase.DatabaseOpen(1, Pathname, 1)
+        HelpDatabaseX.HelpDatabase.DatabaseOpen(CSDS1.CSDS_HELP_DATABASE_PROGRAM_ID, Pathname, 1)
         Dim Failed As Boolean
         Dim Dbs As DAO.Database = DatabaseRout2X.MdbDatabaseOpen(Pathname, Failed)
         Assert.False(Failed)

@@ -565,7 +565,7 @@ Public Class MainJobsTests
                    For Each P In {Tuple.Create(42, "Getting Started"), Tuple.Create(43, "About Dances")}
                        Rs.AddNew()
                        DatabaseRoutX.RsUpdate_Int32(Rs, "UniqueId", P.Item1)
-                       DatabaseRoutX.RsUpdate_Int32(Rs, "ProgramId", 1)
+                       DatabaseRoutX.RsUpdate_Int32(Rs, "ProgramId", CSDS1.CSDS_HELP_DATABASE_PROGRAM_ID)
                        DatabaseRoutX.RsUpdate_Int32(Rs, "DataType", HelpDatabaseX.HELP_DATATYPE_HTML)
                        DatabaseRoutX.RsUpdate_Text(Rs, "Title", P.Item2)
                        DatabaseRoutX.RsUpdate_Text(Rs, "DataBlob", EncodeDecode.EncodeString("<P>" & P.Item2 & "</P>", HelpDatabaseX.HelpDbPassword))
