@@ -79,7 +79,7 @@ Public Class DatabaseLayerTests
         ByteArrayRoutX.ByteArrayInsertInt32Advance(Buf, Ptr, 123456)
         Ptr = 0
         Assert.Equal("Hello", ByteArrayRoutX.ByteArrayExtractStringAdvance(Buf, Ptr, 8))
-        Assert.Equal(CShort(-2), ByteArrayRoutX.ByteArrayExtractInt16Advance(Buf, Ptr))
+        Assert.Equal(-2S, ByteArrayRoutX.ByteArrayExtractInt16Advance(Buf, Ptr))
         Assert.Equal(123456, ByteArrayRoutX.ByteArrayExtractInt32Advance(Buf, Ptr))
         Assert.Equal(14, Ptr)
     End Sub
