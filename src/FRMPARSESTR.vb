@@ -885,7 +885,7 @@ Friend Class frmParseStr
 
     End Sub
 
-    Private Sub txtReconstructedStrinMUSIC_FIELDNAME_KEYDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtReconstructedString.KeyDown
+    Private Sub txtReconstructedString_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtReconstructedString.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
 
         Select Case KeyCode
