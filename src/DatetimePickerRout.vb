@@ -13,11 +13,11 @@ Module DateTimePickerRout
 
     Public Sub DateTimePickerSetValue(ByVal dtPicker As System.Windows.Forms.DateTimePicker, ByVal DateValue As Date)
         'Sets DateTimePicker BETTER than dtPicker.Value = DateValue
-        Dim DiffuxDate As Date
+        Dim UnsetDate As Date
         Try
-            ' DiffuxDate is never assigned, so it holds the default Date. A DateValue whose text
+            ' UnsetDate is never assigned, so it holds the default Date. A DateValue whose text
             ' matches it leaves the picker as it was.
-            If DiffuxDate.ToString <> DateValue.ToString Then
+            If UnsetDate.ToString <> DateValue.ToString Then
                 dtPicker.Value = DateValue
             End If
         Catch ex As Exception

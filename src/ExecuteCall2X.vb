@@ -136,14 +136,14 @@ Partial Module ExecuteCall2X
             '
             TempFoundInfo.FoundFlag = True
             '
-            Dim AllagnCp As Boolean = True
+            Dim AllWildcardFacingFlag As Boolean = True
             For i = 1 To NOutHalf
                 i5 = IdHandl(i)
                 Call StateDataAssignItem(BaseStateData, i, PassedStateData, i5)
                 BaseStateData.Active(i) = True
                 Select Case BaseStateData.Facing(i)
                     Case 129, 130, 131
-                    Case Else : AllagnCp = False
+                    Case Else : AllWildcardFacingFlag = False
                 End Select
             Next i
             BaseStateData.RotationValue = PassedStateData.RotationValue
@@ -312,7 +312,7 @@ Partial Module ExecuteCall2X
                             End If
                         End If
                     Next i
-                    Dim CenterLineCount As Boolean = False
+                    Dim OnCenterLineFlag As Boolean = False
                     For i = 1 To PassedStateData.NDancer
                         If Not MIds(i) Then
                             If OnX Then
@@ -320,7 +320,7 @@ Partial Module ExecuteCall2X
                             Else
                                 pX = NewStateData.X(i)
                             End If
-                            If pX = 0 Then CenterLineCount = True
+                            If pX = 0 Then OnCenterLineFlag = True
                         End If
                     Next i
                     ' Moves unmarked dancers clear of the marked ones across the short axis,
@@ -348,7 +348,7 @@ Partial Module ExecuteCall2X
                     Next i
                     ' An unmarked dancer still on the short-axis centre line was not moved above,
                     ' so the same shift is repeated along the long axis.
-                    If CenterLineCount Then
+                    If OnCenterLineFlag Then
                         '
                         '   Do it all over again.
                         '

@@ -23,7 +23,7 @@ Partial Module ExecuteCall3X
 
         Dim FullHandlist(MAX_N_HANDL) As Short
         Dim NFullHlist As Integer
-        Dim TempSDX As DatabaseCsdsX.ListDbRecord
+        Dim CallListRec As DatabaseCsdsX.ListDbRecord
 
         Dim LongAxis As Integer 'The longer axis of the screen. Assume the square direction is on X.
 
@@ -96,14 +96,14 @@ Partial Module ExecuteCall3X
             While i < PassedNHandl
                 i = i + 1
                 'Search the NewHandle
-                TempSDX = Csds2X.ListDatabase.HandleToListDbRecord(PassedHandl(i))
-                Select Case TempSDX.CallType
+                CallListRec = Csds2X.ListDatabase.HandleToListDbRecord(PassedHandl(i))
+                Select Case CallListRec.CallType
                     Case "N"
-                        Select Case TempSDX.NDancer
+                        Select Case CallListRec.NDancer
                             Case Is < 4
                                 i = PassedNHandl
                             Case 4
-                                If Not (TempSDX.FlagMask And 2048) = 0 Then
+                                If Not (CallListRec.FlagMask And 2048) = 0 Then
                                     'Condition NEQ -> DMD
                                     i = PassedNHandl
                                 Else

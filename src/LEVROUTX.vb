@@ -88,20 +88,20 @@ Module LEVROUTX
         End If
 
         Try
-            Dim X1 As frmLevelSelect
-            X1 = New frmLevelSelect
+            Dim LevelSelectForm As frmLevelSelect
+            LevelSelectForm = New frmLevelSelect
             ' Bit 64 ignores the incoming LevelStr and starts from CSDS1.DefaultLevelStr, so
             ' LevelViewWithLoop's empty start value has no effect.
             If (OptionMask And 64) <> 0 Then
-                X1.LevelSelectLevelStr = CSDS1.DefaultLevelStr.TrimEnd.ToUpper
+                LevelSelectForm.LevelSelectLevelStr = CSDS1.DefaultLevelStr.TrimEnd.ToUpper
             Else
-                X1.LevelSelectLevelStr = LevelStr.TrimEnd.ToUpper
+                LevelSelectForm.LevelSelectLevelStr = LevelStr.TrimEnd.ToUpper
             End If
-            X1.OptionMask = OptionMask
-            X1.PromptStr = PromptStr
-            X1.ShowDialog(Form.ActiveForm)
-            If X1.ReturnValue = MsgBoxResult.Ok Then
-                LevelStr = X1.LevelSelectLevelStr
+            LevelSelectForm.OptionMask = OptionMask
+            LevelSelectForm.PromptStr = PromptStr
+            LevelSelectForm.ShowDialog(Form.ActiveForm)
+            If LevelSelectForm.ReturnValue = MsgBoxResult.Ok Then
+                LevelStr = LevelSelectForm.LevelSelectLevelStr
                 ' Without bit 2, the padded form returned by the form is kept, which LevelView
                 ' needs for its exact match.
                 If (OptionMask And 2) <> 0 Then LevelStr = LevelStr.Trim
@@ -110,8 +110,8 @@ Module LEVROUTX
                 LevelStr = ""
             End If
 
-            X1.Dispose()
-            X1 = Nothing
+            LevelSelectForm.Dispose()
+            LevelSelectForm = Nothing
         Catch ex As Exception
             ExceptionRout.ExceptionMessage(ex, "")
         End Try
