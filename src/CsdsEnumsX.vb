@@ -70,8 +70,8 @@ Public Enum csdsC As Short
 End Enum
 
 ''' <summary>
-''' Calls that ExecuteCall3X.9 treats specially. Calls with no handle in the call list have
-''' negative values, which match no handle.
+''' Calls that ExecuteCall3X.ExtrapolateDoYourPartTwo treats specially. Calls with no handle in
+''' the call list have negative values, which match no handle.
 ''' </summary>
 Public Enum TOKEN As Short
     SPIN_THE_TOP = 1020
