@@ -16,10 +16,10 @@ Module DateGridX
         Try
             DateGridInfo = New clsGridDataInformation
             With DateGridInfo
-                .ColumnAdd(DG_ID, 0, -1, "", 129, "")
-                .ColumnAdd(DG_DATE, 72, -1, "", 2, "")
-                .ColumnAdd(DG_GROUP, 90, -1, "", 2, "")
-                .ColumnAdd(DG_LOCATION, 90, -1, "", 2, "")
+                .ColumnAdd(DG_ID, 0, -1, "", GridRoutX.WIRTYP.NUMERIC, "")
+                .ColumnAdd(DG_DATE, 72, -1, "", GridRoutX.WIRTYP.CHAR, "")
+                .ColumnAdd(DG_GROUP, 90, -1, "", GridRoutX.WIRTYP.CHAR, "")
+                .ColumnAdd(DG_LOCATION, 90, -1, "", GridRoutX.WIRTYP.CHAR, "")
             End With
             XtraGridInitGridView(GridControlDate, GRID_SAVE, 0, 0)
             DateGridDataTable = XtraGridCreateFromGridInfo(GridControlDate, DateGridInfo, MainX.GifImageList, DG_ID)
