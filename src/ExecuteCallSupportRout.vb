@@ -66,9 +66,9 @@ Module ExecuteCallSupportRout
         Select Case Facing
             Case 129
                 StartFacing = 0 : EndFacing = 3 : StepFacing = 1
-            Case 130
+            Case CDSFACE.FACE_HORIZONTAL
                 StartFacing = 0 : EndFacing = 2 : StepFacing = 2
-            Case 131
+            Case CDSFACE.FACE_VERTICAL
                 StartFacing = 1 : EndFacing = 3 : StepFacing = 2
             Case Else
                 StartFacing = Facing : EndFacing = Facing : StepFacing = 1
