@@ -19,12 +19,12 @@ Module IFld2X
         If ShiftAmount1 = 0 Then
             TempWord1 = IWord2
         Else
-            TempWord1 = Altqpro.Shift16Left(IWord2, ShiftAmount1)
+            TempWord1 = BitShiftX.Shift16Left(IWord2, ShiftAmount1)
         End If
         If ShiftAmount2 = 0 Then
             IFld2 = TempWord1
         Else
-            IFld2 = Altqpro.Shift16Right(TempWord1, -ShiftAmount2)
+            IFld2 = BitShiftX.Shift16Right(TempWord1, -ShiftAmount2)
 
         End If
 
@@ -53,17 +53,17 @@ Module IFld2X
         ShiftAmount3 = 15 - EndBit        'left
 
         Mask = -1  '(65535)
-        If ShiftAmount1 <> 0 Then Mask = Altqpro.Shift16Left(Mask, ShiftAmount1)
-        If ShiftAmount2 <> 0 Then Mask = Altqpro.Shift16Right(Mask, -ShiftAmount2)
-        If ShiftAmount3 <> 0 Then Mask = Altqpro.Shift16Left(Mask, ShiftAmount3)
+        If ShiftAmount1 <> 0 Then Mask = BitShiftX.Shift16Left(Mask, ShiftAmount1)
+        If ShiftAmount2 <> 0 Then Mask = BitShiftX.Shift16Right(Mask, -ShiftAmount2)
+        If ShiftAmount3 <> 0 Then Mask = BitShiftX.Shift16Left(Mask, ShiftAmount3)
 
         ShiftAmount1 = 15 - EndBit + StartBit
         ShiftAmount2 = -StartBit
         ' For value 5 with StartBit 4 and EndBit 7, shifting left 12 gives &H5000 and shifting
         ' right 4 gives &H0500.
         TempWord1 = ValueToInsert2
-        If ShiftAmount1 <> 0 Then TempWord1 = Altqpro.Shift16Left(TempWord1, ShiftAmount1)
-        If ShiftAmount2 <> 0 Then TempWord1 = Altqpro.Shift16Right(TempWord1, -ShiftAmount2)
+        If ShiftAmount1 <> 0 Then TempWord1 = BitShiftX.Shift16Left(TempWord1, ShiftAmount1)
+        If ShiftAmount2 <> 0 Then TempWord1 = BitShiftX.Shift16Right(TempWord1, -ShiftAmount2)
 
         ' Not Mask clears the field in IWord2 before the shifted value is merged in.
         IWord2 = (TempWord1 Or (IWord2 And Not Mask))

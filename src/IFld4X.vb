@@ -19,12 +19,12 @@ Module IFld4X
         If ShiftAmount1 = 0 Then
             TempWord1 = IWord4
         Else
-            TempWord1 = Altqpro.Shift32Left(IWord4, ShiftAmount1)
+            TempWord1 = BitShiftX.Shift32Left(IWord4, ShiftAmount1)
         End If
         If ShiftAmount2 = 0 Then
             IFld4 = TempWord1
         Else
-            IFld4 = Altqpro.Shift32Right(TempWord1, -ShiftAmount2)
+            IFld4 = BitShiftX.Shift32Right(TempWord1, -ShiftAmount2)
         End If
 
     End Function
@@ -52,17 +52,17 @@ Module IFld4X
         ShiftAmount3 = 31 - EndBit        'left
 
         Mask = -1
-        If ShiftAmount1 <> 0 Then Mask = Altqpro.Shift32Left(Mask, ShiftAmount1)
-        If ShiftAmount2 <> 0 Then Mask = Altqpro.Shift32Right(Mask, -ShiftAmount2)
-        If ShiftAmount3 <> 0 Then Mask = Altqpro.Shift32Left(Mask, ShiftAmount3)
+        If ShiftAmount1 <> 0 Then Mask = BitShiftX.Shift32Left(Mask, ShiftAmount1)
+        If ShiftAmount2 <> 0 Then Mask = BitShiftX.Shift32Right(Mask, -ShiftAmount2)
+        If ShiftAmount3 <> 0 Then Mask = BitShiftX.Shift32Left(Mask, ShiftAmount3)
 
         ShiftAmount1 = 31 - EndBit + StartBit
         ShiftAmount2 = -StartBit
         ' For value 5 with StartBit 8 and EndBit 15, shifting left 24 gives &H05000000 and
         ' shifting right 8 gives &H00050000.
         TempWord1 = ValueToInsert4
-        If ShiftAmount1 <> 0 Then TempWord1 = Altqpro.Shift32Left(TempWord1, ShiftAmount1)
-        If ShiftAmount2 <> 0 Then TempWord1 = Altqpro.Shift32Right(TempWord1, -ShiftAmount2)
+        If ShiftAmount1 <> 0 Then TempWord1 = BitShiftX.Shift32Left(TempWord1, ShiftAmount1)
+        If ShiftAmount2 <> 0 Then TempWord1 = BitShiftX.Shift32Right(TempWord1, -ShiftAmount2)
 
         ' Not Mask clears the field in IWord4 before the shifted value is merged in.
         IWord4 = (TempWord1 Or (IWord4 And Not Mask))

@@ -1,4 +1,4 @@
-Module Altqpro
+Module BitShiftX
     ''' <summary>
     ''' VB masks an Integer shift count to 0..31, so a count of 32 shifts by 0.
     ''' </summary>
