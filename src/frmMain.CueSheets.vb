@@ -1,5 +1,5 @@
 ''' <summary>
-''' frmMain's Music menu items for the cue sheet and lyrics databases (jobs C1-C3).
+''' frmMain's Music menu items for the cue sheet and lyrics databases.
 ''' </summary>
 Partial Friend Class frmMain
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' frmMain's Sequence menu items not in frmMain.11.vb: move within via grid, move all, print
+''' frmMain's Sequence menu items not in frmMain.SequenceParseMenus.vb: move within via grid, move all, print
 ''' incomplete sequences, proofread all databases and the tools of SeqToolsX,
 ''' out-of-range moves and optimizing.
 ''' </summary>

@@ -18,7 +18,7 @@ Partial Friend Class frmMusicHistory
             PreviewCommentsFlag = RegistryX.RegistryReadBoolean(REG_PREVIEW_COMMENTS, True)
             XtraGridPreviewInit(GridControl1, "Comments", PreviewCommentsFlag, 0)
             CheckBoxRoutX.CheckBoxSetValue(chkCloseWindowWhenLoaded, RegistryX.RegistryReadBoolean(CLOSE_WHEN_LOADED, False))
-            ' The handlers of the window's other piece (frmMusicHistory.2.vb) are joined here.
+            ' The handlers in frmMusicHistory.GridMenu.vb carry no Handles clause; they are attached here.
             AddHandler cmdListen.Click, AddressOf cmdListen_Click
             AddHandler mnuPopupListen.Click, AddressOf mnuPopupListen_Click
             AddHandler mnuPreferences.Click, AddressOf mnuPreferences_Click

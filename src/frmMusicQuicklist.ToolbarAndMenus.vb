@@ -1,10 +1,10 @@
 ''' <summary>
-''' The music quick list window: toolbar, keys and the menu commands not joined elsewhere.
+''' The music quick list window: toolbar, keys and the menu commands not handled elsewhere.
 ''' </summary>
 Partial Friend Class frmMusicQuicklist
 
     ''' <summary>
-    ''' The handlers of frmMusicQuicklist.2.vb and .3.vb that carry no Handles clause.
+    ''' The handlers of frmMusicQuicklist.MoveAndFilters.vb and frmMusicQuicklist.ToolsMenu.vb that carry no Handles clause.
     ''' </summary>
     Private Sub MeJoinHandlers()
         AddHandler mnuImportFromFile.Click, AddressOf mnuImportFromFile_Click
