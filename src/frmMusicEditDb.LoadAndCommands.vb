@@ -164,7 +164,7 @@ Partial Friend Class frmMusicEditDb
                 Case "Title" : Rec.Title = Value
                 Case "Artist" : Rec.Artist = Value
                 Case "Flags"
-                    ReDim Rec.FlagMask(6)
+                    ReDim Rec.FlagMask(clsMusicFlags.BIT_MASK_LAST_ARRAY_INDEX)
                     Dim ErrStr As String = ""
                     MusicFlags.MusicRecSetFlagsByAbbreviationList(Rec, Value, ErrStr)
                 Case "Rating" : Rec.Rating = CShort(Val(Value))
@@ -234,7 +234,7 @@ Partial Friend Class frmMusicEditDb
                 .DurationSec = MusicDurationX.MusicGetDurationSec(Rec)
                 .LoopEndTimeSec = .DurationSec
                 If FlagMask IsNot Nothing Then
-                    For I As Integer = 1 To Math.Min(6, FlagMask.Length - 1)
+                    For I As Integer = 1 To Math.Min(clsMusicFlags.BIT_MASK_LAST_ARRAY_INDEX, FlagMask.Length - 1)
                         .FlagMask(I) = FlagMask(I)
                     Next
                 End If

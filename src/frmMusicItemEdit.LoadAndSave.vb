@@ -196,12 +196,12 @@ Partial Friend Class frmMusicItemEdit
     Private Sub cmdFlags_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdFlags.Click
         Dim F As New frmMusicItemFlags
         F.ItemTitle = MusicX.MusicGetIdStr(MusicRecToEdit)
-        For I As Integer = 1 To 6
+        For I As Integer = 1 To clsMusicFlags.BIT_MASK_LAST_ARRAY_INDEX
             F.FlagMask(I) = MusicRecToEdit.FlagMask(I)
         Next
         F.ShowDialog()
         If F.ReturnValue <> MsgBoxResult.Ok Then Exit Sub
-        For I As Integer = 1 To 6
+        For I As Integer = 1 To clsMusicFlags.BIT_MASK_LAST_ARRAY_INDEX
             MusicRecToEdit.FlagMask(I) = F.FlagMask(I)
         Next
         lblFlags.Text = MusicFlags.BitValueToStr(MusicRecToEdit, 1)

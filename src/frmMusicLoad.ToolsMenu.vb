@@ -69,9 +69,9 @@ Partial Friend Class frmMusicLoad
                 Dim Found As Boolean
                 Dim Rec As DatabaseCsdsX.MusicRecord = MusicDatabase.RecordReadByUniqueId(Ids(K), Found, 64)
                 If Not Found Then Continue For
-                If Rec.FlagMask Is Nothing Then ReDim Rec.FlagMask(6)
+                If Rec.FlagMask Is Nothing Then ReDim Rec.FlagMask(clsMusicFlags.BIT_MASK_LAST_ARRAY_INDEX)
                 Dim Changed As Boolean = False
-                For I As Integer = 1 To 6
+                For I As Integer = 1 To clsMusicFlags.BIT_MASK_LAST_ARRAY_INDEX
                     Dim M As Short = If(SetFlag, Rec.FlagMask(I) Or FF.FlagMask(I), Rec.FlagMask(I) And Not FF.FlagMask(I))
                     If M <> Rec.FlagMask(I) Then Rec.FlagMask(I) = M : Changed = True
                 Next
