@@ -58,10 +58,10 @@ Partial Friend Class frmSeqEditGraphics
             SeqTypeStr = SeqNumDancersToStrX.SeqNumDancersToStr(PrNDancer)
             lblSeqType.Text = SeqTypeStr & "   " & MaxLevelStr.Trim
             cmdHexAdjust.Visible = PrHexFlag
-            cmdResolveToHome.Visible = (PrSeqSeqType = 4)
+            cmdResolveToHome.Visible = (PrSeqSeqType = SEQ_TYPE_MODULE)
 
             GetOrig()
-            SdFormatFlag = (OrigSeqRec.FlagMask And &H40S) <> 0
+            SdFormatFlag = (OrigSeqRec.FlagMask And SEQ_SD_STYLE_BIT) <> 0
             lblSdFormat.Visible = SdFormatFlag
             Csds2X.ListDatabase.ListPopulateComboBox(comboListName, 16)
             InPrintListFlag = Csds2X.SeqPrintList.ItemIsInList(PrSeqDbName, PrSeqIndex4)
@@ -118,7 +118,7 @@ Partial Friend Class frmSeqEditGraphics
     Private Sub TextRestore()
         Try
             Dim NotFoundFlag As Boolean
-            CheckBoxSetValue(chkStar, (OrigSeqRec.FlagMask And &H2S) <> 0)
+            CheckBoxSetValue(chkStar, (OrigSeqRec.FlagMask And SEQ_STAR_BIT) <> 0)
             SeqRout2X.SeqFillComboDifficulty(comboDifficulty, OrigSeqRec.Difficulty)
             SeqRout2X.SeqFillComboRating(comboRating, OrigSeqRec.Rating)
             ComboBoxRoutX.ComboBoxSetListIndexByItem(comboListName, If(OrigListName.Length > 0, OrigListName, "<none>"), NotFoundFlag, 4)
@@ -335,7 +335,7 @@ Partial Friend Class frmSeqEditGraphics
     End Function
 
     Private Function AttributesChanged() As Boolean
-        If CheckBoxIsChecked(chkStar) <> ((OrigSeqRec.FlagMask And &H2S) <> 0) Then Return True
+        If CheckBoxIsChecked(chkStar) <> ((OrigSeqRec.FlagMask And SEQ_STAR_BIT) <> 0) Then Return True
         If ComboBoxRoutX.ComboBoxGetSelectedItemId(comboDifficulty) <> OrigSeqRec.Difficulty Then Return True
         If ComboBoxRoutX.ComboBoxGetSelectedItemId(comboRating) <> OrigSeqRec.Rating Then Return True
         Return ListNameFromCombo() <> OrigListName
@@ -364,7 +364,7 @@ Partial Friend Class frmSeqEditGraphics
             End If
             Dim Rec As DatabaseCsdsX.SeqRecord = StoredSeqRec()
             Rec.ListName = NewListName
-            Rec.FlagMask = If(CheckBoxIsChecked(chkStar), Rec.FlagMask Or &H2S, Rec.FlagMask And &HFFFDS)
+            Rec.FlagMask = If(CheckBoxIsChecked(chkStar), Rec.FlagMask Or SEQ_STAR_BIT, Rec.FlagMask And &HFFFDS)
             Rec.Difficulty = CByte(ComboBoxRoutX.ComboBoxGetSelectedItemId(comboDifficulty))
             Rec.Rating = CByte(ComboBoxRoutX.ComboBoxGetSelectedItemId(comboRating))
             If Not TextUnchanged() Then
@@ -378,7 +378,7 @@ Partial Friend Class frmSeqEditGraphics
                 Else
                     Dim NeedToEdit As SEQEDITX.EnumNeedToEdit
                     PROCSEQXX.ProcSeq(PrSeqDbName, PrSeqIndex4, Rec, True, NeedToEdit, 16)
-                    If (Rec.FlagMask And &H1S) = 0 Then
+                    If (Rec.FlagMask And SEQ_PROOFREAD_BIT) = 0 Then
                         Rec.LastModifiedDay = Today.Day
                         Rec.LastModifiedMonth = Today.Month
                         Rec.LastModifiedYear = Today.Year
@@ -609,14 +609,14 @@ Partial Friend Class frmSeqEditGraphics
             ToolbarRoutX.TbAddWithMenu(Toolbar1, TB(TB_PROPERTIES), 46, "Properties", mnuProperties)
             ToolbarRoutX.TbSep(Toolbar1)
             ToolbarRoutX.TbAddWithMenu(Toolbar1, TB(TB_NEW_SEQ), 70, "New sequence  [Graphics]", mnuChangeSeqNew)
-            ToolbarRoutX.TbAddWithMenu(Toolbar1, TB(TB_EDIT_SEQ), 9, "Edit sequence  [Graphics]", mnuChangeSeqEdit)
+            ToolbarRoutX.TbAddWithMenu(Toolbar1, TB(TB_EDIT_SEQ), MainX.MIL.EDIT, "Edit sequence  [Graphics]", mnuChangeSeqEdit)
             ToolbarRoutX.TbSep(Toolbar1)
             ToolbarRoutX.TbAddWithMenu(Toolbar1, TB(TB_HISTORY), 44, "Recent sequence  (Ctrl+P)", mnuSeqHistoryList)
             ToolbarRoutX.TbAddWithMenu(Toolbar1, TB(TB_SAME_DB_NEW), 70, "New sequence - same database  (Ctrl+N)", mnuSameDbNew)
             ToolbarRoutX.TbAddWithMenu(Toolbar1, TB(TB_PREVIOUS), 26, "Previous sequence - same database", mnuSameDbPrevious)
             ToolbarRoutX.TbAddWithMenu(Toolbar1, TB(TB_NEXT), 27, "Next sequence - same database", mnuSameDbNext)
             ToolbarRoutX.TbSep(Toolbar1)
-            ToolbarRoutX.TbAddWithMenu(Toolbar1, TB(TB_EDIT_TEXT), 9, "Edit as text  (Ctrl+E)", mnuEditText)
+            ToolbarRoutX.TbAddWithMenu(Toolbar1, TB(TB_EDIT_TEXT), MainX.MIL.EDIT, "Edit as text  (Ctrl+E)", mnuEditText)
             ToolbarRoutX.TbAddWithMenu(Toolbar1, TB(TB_FIND_CALL), 237, "Find call via prefix and call  (Ctrl+F)", mnuShowMeViaPrefixAndCall)
             ToolbarRoutX.TbAddWithMenu(Toolbar1, TB(TB_FIND_GETOUT), 125, "Find getout  (Ctrl+G)", mnuFindGetout)
             ToolbarRoutX.TbAddWithMenu(Toolbar1, TB(TB_PROGRESSION), 205, "Show progression", mnuShowProgression)
@@ -743,7 +743,7 @@ Partial Friend Class frmSeqEditGraphics
     Private Sub Me_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ThisFormFtt = True
         Try
-            SetPictureRout.FormSetIcon(Me, 9)
+            SetPictureRout.FormSetIcon(Me, MainX.MIL.EDIT)
             BlueOrBlackX.BlueOrBlackInitAll(Me, 1)
             ComboBoxRoutX.ComboBoxAutoIncrementEnable(comboListName)
             ToolbarInitialize()
