@@ -92,7 +92,7 @@ Partial Public Class frmMusicDanceHistory
     End Sub
 
     Private Function MeFocusedMusicId() As Integer
-        Return CInt(Val(XtraGridRout1X.XtraGridGetCellValueIntegerFromFirstSelectedRow(GridControl1, FIELDNAME_MUSIC_UNIQUE_ID)))
+        Return XtraGridRout1X.XtraGridGetCellValueIntegerFromFirstSelectedRow(GridControl1, FIELDNAME_MUSIC_UNIQUE_ID)
     End Function
 
     Private Sub MeAfterNavigate()
