@@ -143,11 +143,11 @@ Friend Class frmListEditByItem
     ''' </summary>
     Private Sub UpdateSaveData()
         Try
-            Dim VgrV As DevExpress.XtraGrid.Views.Grid.GridView = XtraGridViewGetGridView(GridControl1)
-            If VgrV Is Nothing Then Exit Sub
-            Dim C As Integer = VgrV.DataRowCount
+            Dim ListGridView As DevExpress.XtraGrid.Views.Grid.GridView = XtraGridViewGetGridView(GridControl1)
+            If ListGridView Is Nothing Then Exit Sub
+            Dim C As Integer = ListGridView.DataRowCount
             Dim A(C) As String
-            With VgrV
+            With ListGridView
                 Dim Handle As Integer
                 For I As Integer = 0 To .DataRowCount - 1
                     If .IsValidRowHandle(I) Then

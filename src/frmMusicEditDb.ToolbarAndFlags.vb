@@ -398,10 +398,10 @@ Partial Friend Class frmMusicEditDb
             Dim SelRows As Integer
             Dim RowIndex As Integer
             Dim SelectedRow As Boolean
-            Dim BlankString As String
+            Dim ProgressCaption As String
 
             'begin
-            BlankString = String.Empty
+            ProgressCaption = String.Empty
 
             'initialize counters
             I0 = 0
@@ -409,13 +409,13 @@ Partial Friend Class frmMusicEditDb
             'initialize progress screen
             Select Case ModificationType
                 Case 0
-                    BlankString = "Clearing Genre Flag(s)..."
+                    ProgressCaption = "Clearing Genre Flag(s)..."
                 Case 1
-                    BlankString = "Setting Genre Flag(s)..."
+                    ProgressCaption = "Setting Genre Flag(s)..."
             End Select
 
             'initialize progress screen
-            Call IpBegin(BlankString, "", 0, False)
+            Call IpBegin(ProgressCaption, "", 0, False)
             ' The gauge runs over every database record, not just the selected ones, because the
             ' scan below visits them all.
             InProgressControl1.GaugeMaxValue = Csds2X.EditMusicDatabase.NRec

@@ -274,11 +274,11 @@ Partial Friend Class frmMusicQuicklist
 	
 	Public Sub UpdateUniqueId(ByVal UniqueId As Integer)
 		Try
-            Dim musicRec As Integer
+            Dim IRec As Integer
             ' MusicQuick is indexed here by uid, not by list position.
-            musicRec = MusicQuick(UniqueId)
+            IRec = MusicQuick(UniqueId)
             ' Refreshes just this one grid row from the list's current record.
-            MusicGridUpdateItemByUniqueId(GridControl1, GridDataTable, UniqueId, musicRec)
+            MusicGridUpdateItemByUniqueId(GridControl1, GridDataTable, UniqueId, IRec)
 		Catch ex As Exception
 			ExceptionMessage(ex, "")
 		End Try
@@ -348,10 +348,10 @@ Partial Friend Class frmMusicQuicklist
 
     Private Sub MeRating()
         Try
-            Dim itemCount As Boolean
+            Dim OneItemSelected As Boolean
             ' The flag is True only when exactly one row is selected. Only then is a current
             ' rating shown.
-            itemCount = XtraGridSelectedCount(GridControl1) = 1
+            OneItemSelected = XtraGridSelectedCount(GridControl1) = 1
 
             Dim uid As Integer
             uid = XtraGridGetUniqueIdOfFocusedRow(GridControl1)
@@ -360,7 +360,7 @@ Partial Friend Class frmMusicQuicklist
             Dim rating As Integer
             Dim ItemTitle As String
             Dim found As Boolean
-            If itemCount Then
+            If OneItemSelected Then
                 Dim itemrec As DatabaseCsdsX.MusicRecord
                 itemrec = MusicDatabase.RecordReadByUniqueId(uid, found, 0)
                 ' If the record cannot be read from the database, no dialog is shown.
@@ -378,17 +378,17 @@ Partial Friend Class frmMusicQuicklist
             ' restored after ChangeRating.
             uidArray = XtraGridGetSelectedArrayUniqueId(GridControl1, "ID")
 
-            Dim j9 As New frmRatingItem
-            j9.ItemTitle = ItemTitle
-            j9.RatingVal = rating
-            j9.ShowDialog()
+            Dim RatingForm As New frmRatingItem
+            RatingForm.ItemTitle = ItemTitle
+            RatingForm.RatingVal = rating
+            RatingForm.ShowDialog()
             Dim Ok As Boolean
             ' A ReturnValue of 1 means the user accepted the dialog. Any other value leaves
             ' ratings unchanged.
-            Ok = j9.ReturnValue = 1
-            rating = j9.RatingVal
-            j9.Dispose()
-            j9 = Nothing
+            Ok = RatingForm.ReturnValue = 1
+            rating = RatingForm.RatingVal
+            RatingForm.Dispose()
+            RatingForm = Nothing
 
             If Ok Then
                 ChangeRating(rating)

@@ -476,9 +476,9 @@ Partial Friend Class frmMyMsgBox
     End Sub
 
     Private Sub MeSelectionChanged()
-        Dim ccc, rrr As Integer
-        RtfGetRowAndColumn(RichTextBox1, rrr, ccc)
-        ToolStripStatusLabel1.Text = "row " & rrr & "     " & "column " & ccc
+        Dim ColNum, RowNum As Integer
+        RtfGetRowAndColumn(RichTextBox1, RowNum, ColNum)
+        ToolStripStatusLabel1.Text = "row " & RowNum & "     " & "column " & ColNum
         UpdateButtons()
     End Sub
 

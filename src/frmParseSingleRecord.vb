@@ -238,7 +238,7 @@ Friend Class frmParseSingleRecord
     End Sub
 
     Private Sub MeUpdateGetinGetout()
-        Dim MessageStr As Boolean
+        Dim AsymmetricFlag As Boolean
         Dim I As Integer
 
         Try
@@ -291,7 +291,7 @@ Friend Class frmParseSingleRecord
             Dim FormNameTemp As Integer
             Dim position As Integer
 
-            SQDBROUTX.SqdbCalcForm(SdRecord.Perm, FormNameTemp, StateData.Couple, StateData.Sex, StateData.Facing, MessageStr, 0)
+            SQDBROUTX.SqdbCalcForm(SdRecord.Perm, FormNameTemp, StateData.Couple, StateData.Sex, StateData.Facing, AsymmetricFlag, 0)
 
             For I = 1 To 8
                 ' The formation tables are indexed one past the value returned by SqdbCalcForm.
