@@ -723,8 +723,7 @@ Partial Public Class frmMusicCompositeHistory
                     Msg = Msg & vbCrLf
                     Msg = Msg & ActionStr & " this item?"
                     MsgTitle = "Several items selected"
-                    Dim Sel As MsgBoxResult = MyMsgBox2(Msg, vbOKCancel, MsgTitle, MMB2.NONE, 2, 0, 0, "", "", "")
-                    If Sel = vbOK Then
+                    If MyMsgBox2(Msg, vbOKCancel, MsgTitle, MMB2.NONE, 2, 0, 0, "", "", "") = vbOK Then
                         ' With bit 1 of OptionMask clear, the selection is cut down to the focused
                         ' row. GetMusicUniqueId needs exactly one selected row, so it can then
                         ' return that row's ID. Every caller in this form passes 0.

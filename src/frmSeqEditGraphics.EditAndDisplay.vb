@@ -716,8 +716,7 @@ Partial Friend Class frmSeqEditGraphics
     End Sub
 
     Private Sub ToolbarEditBottom_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles ToolbarEditBottom.ItemClicked
-        Dim ButtonNum As Double = Val(e.ClickedItem.Tag)
-        Select Case ButtonNum
+        Select Case Val(e.ClickedItem.Tag)
             Case TBB(TBB_EXECUTE) : ForwardOneLine()
             Case TBB(TBB_UNDO_LINE) : UndoOneLine()
             Case TBB(TBB_UNDO_ALL) : UndoAllLines()
@@ -727,8 +726,7 @@ Partial Friend Class frmSeqEditGraphics
     End Sub
 
     Private Sub ToolbarListXX_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles ToolbarListXX.ItemClicked
-        Dim ButtonNum As Double = Val(e.ClickedItem.Tag)
-        Select Case ButtonNum
+        Select Case Val(e.ClickedItem.Tag)
             Case TS(TS_VIEW_LIST) : MeViewList()
             Case TS(TS_INSERT) : ListInsertSelectedCall()
             Case TS(TS_EDIT_USE) : ListEditUseCount()
