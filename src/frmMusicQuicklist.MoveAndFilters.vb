@@ -663,7 +663,7 @@ Partial Friend Class frmMusicQuicklist
 				' All missing lists are pruned, not just the one clicked, and the menu is then
 				' rebuilt from the pruned history.
 				RemoveItemsNotFoundFromHistoryList()
-                HistoryMenuUpdate(QuickListHistory, Macaroni, Me.mnuDashFileHistory)
+                HistoryMenuUpdate(QuickListHistory, QuickListHistoryMenuItems, Me.mnuDashFileHistory)
 				Exit Sub
 			End If
 			

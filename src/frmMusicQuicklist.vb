@@ -108,7 +108,7 @@ Partial Friend Class frmMusicQuicklist
     ''' <summary>
     ''' Nothing until an array is assigned; check it before indexing or reading its length.
     ''' </summary>
-    Public Macaroni() As ToolStripMenuItem
+    Public QuickListHistoryMenuItems() As ToolStripMenuItem
     Private MeScaleHeight As Integer
     Private MeScaleWidth As Integer
     Private GridDataTable As DataTable
