@@ -17,7 +17,7 @@ Module WebBrowserX
     ' modeless Show falls back to modal.
     Dim DoModal As Boolean = ((OptionMask4 And 1) = 0)
     Dim Frm As frmMyWebBrowser
-    Dim Oset As String
+    Dim ExtraInfo As String
 
     Try
 
@@ -56,8 +56,8 @@ Module WebBrowserX
 
     Catch ex As System.Exception
       ' The mask is written in octal, so a mask of 10 reads "&O12".
-      Oset = "URL = " & Url & vbCrLf & vbCrLf & "OptionMask4 = &O" & Oct(OptionMask4)
-      csds2.ExceptionRout.ExceptionMessage(ex, Oset)
+      ExtraInfo = "URL = " & Url & vbCrLf & vbCrLf & "OptionMask4 = &O" & Oct(OptionMask4)
+      csds2.ExceptionRout.ExceptionMessage(ex, ExtraInfo)
 
     End Try
   End Sub
@@ -76,7 +76,7 @@ Module WebBrowserX
                                   ByVal OptionMask4 As Integer)
 
     Dim DoModal As Boolean = ((OptionMask4 And 1) = 0)
-    Dim Oset As String
+    Dim ExtraInfo As String
 
 
     Try
@@ -122,8 +122,8 @@ Module WebBrowserX
 
 
     Catch ex As System.Exception
-      Oset = "URL = " & Url & vbCrLf & vbCrLf & "OptionMask4 = &O" & Oct(OptionMask4)
-      csds2.ExceptionRout.ExceptionMessage(ex, Oset)
+      ExtraInfo = "URL = " & Url & vbCrLf & vbCrLf & "OptionMask4 = &O" & Oct(OptionMask4)
+      csds2.ExceptionRout.ExceptionMessage(ex, ExtraInfo)
 
     End Try
   End Sub
