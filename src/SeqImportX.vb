@@ -140,9 +140,9 @@ Module SeqImportX
       ErrorFlag = False
 
       Dim TextLine As String
-      Dim Carron As String
-      Dim CarronString As String
-      Dim CarronValue As Short
+      Dim FirstChar As String
+      Dim TestStr As String
+      Dim YearValue As Short
       Dim IndexStart As Integer
 
       Dim StartAt As Integer
@@ -238,8 +238,8 @@ Module SeqImportX
         End If
 
         If TextLine.Length > 0 Then
-          Carron = TextLine.Substring(0, 1)
-          Select Case Carron
+          FirstChar = TextLine.Substring(0, 1)
+          Select Case FirstChar
             Case "<"
               'ignore lines starting with "<" which is used as a comment char
               TextLine = ""
@@ -333,9 +333,9 @@ Module SeqImportX
               ElseIf TextLine.Length > 24 Then
                 ' Characters 21-24 are read as a number. A value from 1951 to 2499 marks the line
                 ' as a sequence header.
-                CarronString = Mid(TextLine, 21, 4)
-                CarronValue = NetMisc.ValInt16(CarronString)
-                If CarronValue > 1950 And CarronValue < 2500 Then
+                TestStr = Mid(TextLine, 21, 4)
+                YearValue = NetMisc.ValInt16(TestStr)
+                If YearValue > 1950 And YearValue < 2500 Then
                   SeqParsingCompleteFlag = True
                   Add1 = False
                   Add3 = False
@@ -561,8 +561,8 @@ Module SeqImportX
                 End If
                 ReadSdXDateFlag3 = False
 
-                CarronString = TextLine.Trim.ToUpper
-                If CarronString.Length >= 8 AndAlso Mid(CarronString, 1, 8) = "WARNING:" Then
+                TestStr = TextLine.Trim.ToUpper
+                If TestStr.Length >= 8 AndAlso Mid(TestStr, 1, 8) = "WARNING:" Then
                   AddFlag = True
                 End If
 
