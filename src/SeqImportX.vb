@@ -146,7 +146,7 @@ Module SeqImportX
       Dim IndexStart As Integer
 
       Dim StartAt As Integer
-      Dim EndSex As Integer
+      Dim EndAt As Integer
 
       Dim ReadSdXDateFlag3 As Boolean
 
@@ -266,10 +266,10 @@ Module SeqImportX
                 If Mid(TextLine, 1, 5) = "#REC=" Then
                   If TextLine.Substring(TextLine.Length - 1) = "#" Then
                     StartAt = 6
-                    EndSex = TextLine.Length() - 1
-                    ' For example, "#REC=12345#" (length 11) gives StartAt 6 and EndSex 10. Mid
+                    EndAt = TextLine.Length() - 1
+                    ' For example, "#REC=12345#" (length 11) gives StartAt 6 and EndAt 10. Mid
                     ' returns "12345", and the line becomes the tag line "((12345))".
-                    TextLine = "((" & Mid(TextLine, StartAt, EndSex - StartAt + 1) & "))"
+                    TextLine = "((" & Mid(TextLine, StartAt, EndAt - StartAt + 1) & "))"
                   End If
                 End If
               End If
@@ -278,10 +278,10 @@ Module SeqImportX
                 If Mid(TextLine, 1, 8) = "#AUTHOR=" Then
                   If TextLine.Substring(TextLine.Length - 1) = "#" Then
                     StartAt = 9
-                    EndSex = TextLine.Length() - 1
+                    EndAt = TextLine.Length() - 1
                     ' Same pattern as #REC=. For "#AUTHOR=xy#" the text from character 9 up to the
                     ' closing "#" is wrapped as "((xy))".
-                    TextLine = "((" & Mid(TextLine, StartAt, EndSex - StartAt + 1) & "))"
+                    TextLine = "((" & Mid(TextLine, StartAt, EndAt - StartAt + 1) & "))"
                   End If
                 End If
               End If
@@ -293,8 +293,8 @@ Module SeqImportX
                   SavedType = -1
                   If TextLine.Substring(TextLine.Length - 1) = "#" Then
                     StartAt = 10
-                    EndSex = TextLine.Length() - 1
-                    SavedType = NetMisc.ValInt32(Mid(TextLine, StartAt, EndSex - StartAt + 1))
+                    EndAt = TextLine.Length() - 1
+                    SavedType = NetMisc.ValInt32(Mid(TextLine, StartAt, EndAt - StartAt + 1))
                   End If
                   TextLine = ""
                 End If
