@@ -42,10 +42,10 @@ Module ProofSequencesX
             Dim ReductionLevelStr As String = String.Empty
             Dim FirstLastPtrListStr As String = String.Empty
             Dim ProofFlags As StructProofFlags
-            Dim EmbellOkFlag As Boolean
-            Call PRFROUTX.ProofGetReductionType("", ReductionLevelStr, FirstLastPtrListStr, ProofFlags, EmbellOkFlag, 3)
-            ' A false EmbellOkFlag ends the whole command with nothing proofread.
-            If (EmbellOkFlag = False) Then Exit Sub
+            Dim SuccessFlag As Boolean
+            Call PRFROUTX.ProofGetReductionType("", ReductionLevelStr, FirstLastPtrListStr, ProofFlags, SuccessFlag, 3)
+            ' A false SuccessFlag ends the whole command with nothing proofread.
+            If (SuccessFlag = False) Then Exit Sub
             Dim dbcap As String = "Sequence Database " & ReductionLevelStr
 
             Dim [error] As SeqIoRoutX.EnumSeqIoError
