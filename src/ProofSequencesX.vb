@@ -650,7 +650,7 @@ Module ProofSequencesX
                            ByVal NewStateData As DatabaseCsdsX.StateDataRecord, _
                            ByVal CallName As String)
 
-        Dim CtrdPinwheel(8) As Integer
+        Dim SortKey(8) As Integer
         Dim SkPb(8) As Integer
         Dim SkPm(8) As Integer
         Dim sb21 As StringBuilder = New StringBuilder()
@@ -809,12 +809,12 @@ Module ProofSequencesX
                         For i1 As Integer = 1 To 8
                             ' The sort key is X*100+Y, so X=3, Y=-1 gives 299. This orders dancers
                             ' by X, then by Y, as long as Y stays between -49 and 49.
-                            CtrdPinwheel(i1) = (StartStateData.X(i1) * 100) + StartStateData.Y(i1)
+                            SortKey(i1) = (StartStateData.X(i1) * 100) + StartStateData.Y(i1)
                         Next
 
                         ' SkPb comes back as a linked order: SkPb(0) is the first dancer, SkPb(i)
                         ' is the dancer after i, and 0 ends the list.
-                        QI4SORTX.QI4Sort(CtrdPinwheel, 8, SkPb, SkPm)
+                        QI4SORTX.QI4Sort(SortKey, 8, SkPb, SkPm)
 
                         Dim ConvertedCenterData1 As String = ""
                         Dim CenterDataR1 As String = ""
