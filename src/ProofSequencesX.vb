@@ -816,8 +816,8 @@ Module ProofSequencesX
                         ' is the dancer after i, and 0 ends the list.
                         QI4SORTX.QI4Sort(SortKey, 8, SkPb, SkPm)
 
-                        Dim ConvertedCenterData1 As String = ""
-                        Dim CenterDataR1 As String = ""
+                        Dim BefStr As String = ""
+                        Dim AftStr As String = ""
 
                         Dim iperson As Integer = SkPb(0)
                         Do While iperson > 0
@@ -850,9 +850,9 @@ Module ProofSequencesX
                             ' Bef holds "x,y,facing,roll,sexdep,hsdep;" for each dancer in sorted
                             ' order. Aft uses the same dancer order but only x,y,facing,roll, so
                             ' the two strings match up dancer by dancer.
-                            ConvertedCenterData1 = ConvertedCenterData1 & CStr(CInt(StartStateData.X(iperson))) & "," & CStr(CInt(StartStateData.Y(iperson))) & "," & CStr(CInt(StartStateData.Facing(iperson))) & "," & CStr(CInt(StartStateData.Roll(iperson))) & "," & sexdep & "," & hsdep & ";"
+                            BefStr = BefStr & CStr(CInt(StartStateData.X(iperson))) & "," & CStr(CInt(StartStateData.Y(iperson))) & "," & CStr(CInt(StartStateData.Facing(iperson))) & "," & CStr(CInt(StartStateData.Roll(iperson))) & "," & sexdep & "," & hsdep & ";"
 
-                            CenterDataR1 = CenterDataR1 & CStr(CInt(EndStateData.X(iperson))) & "," & CStr(CInt(EndStateData.Y(iperson))) & "," & CStr(CInt(EndStateData.Facing(iperson))) & "," & CStr(CInt(EndStateData.Roll(iperson))) & ";"
+                            AftStr = AftStr & CStr(CInt(EndStateData.X(iperson))) & "," & CStr(CInt(EndStateData.Y(iperson))) & "," & CStr(CInt(EndStateData.Facing(iperson))) & "," & CStr(CInt(EndStateData.Roll(iperson))) & ";"
 
                             iperson = SkPb(iperson)
 
@@ -860,7 +860,7 @@ Module ProofSequencesX
 
                         ' The handle list begins and ends with a comma, so handles 12 and 34 give
                         ' ",12,34,".
-                        Dim PersonFields1 As String = ","
+                        Dim HandleListStr As String = ","
 
                         ' A 1467 still in the lead position here is dropped. This runs inside the
                         ' pass loop, so it can happen once on each pass.
@@ -872,7 +872,7 @@ Module ProofSequencesX
                         End If
 
                         For i1 As Integer = 1 To NHandl
-                            PersonFields1 = PersonFields1 & CStr(CInt(Handl(i1))) & ","
+                            HandleListStr = HandleListStr & CStr(CInt(Handl(i1))) & ","
                         Next
 
                         Dim CallNameInput1 As String = PARSROUTX.HandleListToCallName(Handl, NHandl)
@@ -892,12 +892,12 @@ Module ProofSequencesX
                         sb21.Append("CallName,")
                         sb21.Append("Text)")
                         sb21.Append(" VALUES (")
-                        sb21.Append(SqlAddSurroundingSingleQuotes(ConvertedCenterData1) & ",")
+                        sb21.Append(SqlAddSurroundingSingleQuotes(BefStr) & ",")
                         ' XXX marks the end of the key used to drop duplicates after the sort. It
                         ' sits right after the HandleList value and is removed when the line is
                         ' written out.
-                        sb21.Append(SqlAddSurroundingSingleQuotes(PersonFields1) & ",XXX")
-                        sb21.Append(SqlAddSurroundingSingleQuotes(CenterDataR1) & ",")
+                        sb21.Append(SqlAddSurroundingSingleQuotes(HandleListStr) & ",XXX")
+                        sb21.Append(SqlAddSurroundingSingleQuotes(AftStr) & ",")
                         sb21.Append(CStr(igd) & ",")
                         sb21.Append(LongIndicatorFlag.ToString() & ",")
                         sb21.Append(CStr(dsign) & ",")
