@@ -878,7 +878,7 @@ Module ProofSequencesX
                         Dim CallNameInput1 As String = PARSROUTX.HandleListToCallName(Handl, NHandl)
                         ' The level index is turned into a level string and then into the web
                         ' level index.
-                        Dim CallIdInt1 As Integer = WebLevelRout.WebLevelIndFromWebLevelStr(LEVROUTX.LevelIndToLevelStr(PARSROUTX.HandleListToLevelIndex(Handl, NHandl), 1), 1)
+                        Dim WebLevelInd As Integer = WebLevelRout.WebLevelIndFromWebLevelStr(LEVROUTX.LevelIndToLevelStr(PARSROUTX.HandleListToLevelIndex(Handl, NHandl), 1), 1)
 
                         sb21.Length = 0
                         sb21.Append("INSERT INTO WriteSeqTable (")
@@ -901,7 +901,7 @@ Module ProofSequencesX
                         sb21.Append(CStr(igd) & ",")
                         sb21.Append(LongIndicatorFlag.ToString() & ",")
                         sb21.Append(CStr(dsign) & ",")
-                        sb21.Append(CallIdInt1.ToString() & ",")
+                        sb21.Append(WebLevelInd.ToString() & ",")
                         sb21.Append(SqlAddSurroundingSingleQuotes(CallName) & ",")
                         sb21.Append(SqlAddSurroundingSingleQuotes(CallNameInput1))
 
