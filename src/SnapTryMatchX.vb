@@ -79,7 +79,7 @@ Module SnapTryMatchX
         Dim Best(16) As Integer
         Dim Indexes(16) As Integer
         Dim offsetCw As Short
-        Dim RoundAboutFlag As Boolean
+        Dim SexDependentFlag As Boolean
         Dim BeauCoupFlag As Boolean
         Dim SnapData As SnapDataRecord
         Dim DefaultStateData As StateDataRecord
@@ -215,7 +215,7 @@ Module SnapTryMatchX
 
             ' 25 Mar 2013 - changed this to use the flag setting
             ' (all previously saved data will contain a zero here).
-            RoundAboutFlag = (snapRec.FlagMask And 16) <> 0 And (OptionMask And 8) = 0
+            SexDependentFlag = (snapRec.FlagMask And 16) <> 0 And (OptionMask And 8) = 0
 
             ' this function gets all of the flags in one call
             MeGetDepFlags(Handl, NHandl, snapRec, DepFlags)
@@ -244,7 +244,7 @@ Module SnapTryMatchX
                 SaveStarNumber = FuzzyNDancer  'the value preset into fuzzydancer
                 ' Best maps each current dancer to a record position; it is read later when
                 ' building the new state.
-                Call SnapDataCompareWithStateData(SnapData, CurStateData, DepFlags, RoundAboutFlag, FormSymmetricFlag, Best, Ans4, RotCw, FuzzyNDancer, TryRotCw, XeqMask)
+                Call SnapDataCompareWithStateData(SnapData, CurStateData, DepFlags, SexDependentFlag, FormSymmetricFlag, Best, Ans4, RotCw, FuzzyNDancer, TryRotCw, XeqMask)
                 If (Ans4) Then
                     If (NRot = 2) Then
                         ' A four-dancer star matched with a FuzzyNDancer of 2 is refused.
