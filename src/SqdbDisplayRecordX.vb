@@ -42,8 +42,8 @@ Module SqdbDisplayRecordX
 
         Dim ScanUntil As Int32
         Dim SaveFrom As Int32
-        Dim StartAt As Int32
-        Dim EndSave As Int32
+        Dim PermBlockEnd As Int32
+        Dim PermBlockStart As Int32
         Dim FirstIndex As Int32
         Dim TotalNRec As Int32
 
@@ -76,15 +76,15 @@ Module SqdbDisplayRecordX
                 Case 1
                     TotalNRec = 0
                     If (SqdbSearchRec.PermFindStart4 <= 0) Then
-                        EndSave = -1
-                        StartAt = -2
+                        PermBlockStart = -1
+                        PermBlockEnd = -2
                     Else
-                        ' EndSave holds the perm block's first index and StartAt its last, so
-                        ' EndSave..StartAt ascends. The -1/-2 pair above marks an empty range that
-                        ' no index can fall in. Example: a block of 10..14 adds 5 to TotalNRec.
-                        EndSave = SqdbSearchRec.PermFindStart4
-                        StartAt = SqdbSearchRec.PermFindEnd4
-                        TotalNRec = TotalNRec + StartAt - EndSave + 1
+                        ' PermBlockStart..PermBlockEnd is the perm block, first index to last. The
+                        ' -1/-2 pair above marks an empty range that no index can fall in. Example: a
+                        ' block of 10..14 adds 5 to TotalNRec.
+                        PermBlockStart = SqdbSearchRec.PermFindStart4
+                        PermBlockEnd = SqdbSearchRec.PermFindEnd4
+                        TotalNRec = TotalNRec + PermBlockEnd - PermBlockStart + 1
                     End If
 
                     If (SqdbDatabaseNRec4 <= SqdbLastRecSorted4) Then
@@ -100,7 +100,7 @@ Module SqdbDisplayRecordX
                     End If
 
                     ' With both ranges empty no record is read, and the search ends as not found.
-                    If (EndSave <= 0 And SaveFrom <= 0) Then AllDoneFlag = True
+                    If (PermBlockStart <= 0 And SaveFrom <= 0) Then AllDoneFlag = True
 
                     FindPermStr = PermNumberToPermStr(SqdbSearchRec.FindPerm4)
                     MsgText = " Searching for perm # " & FindPermStr & "... "
@@ -176,16 +176,16 @@ Module SqdbDisplayRecordX
                                 ' in neither range jumps to the start of the next range in
                                 ' ascending order.
                                 If (SaveFrom > 0 AndAlso LPIndex >= SaveFrom AndAlso LPIndex <= ScanUntil) Then CheckFlag = False
-                                If (EndSave > 0 AndAlso LPIndex >= EndSave AndAlso LPIndex <= StartAt) Then CheckFlag = False
+                                If (PermBlockStart > 0 AndAlso LPIndex >= PermBlockStart AndAlso LPIndex <= PermBlockEnd) Then CheckFlag = False
                                 If (CheckFlag = True) Then
                                     If (SaveFrom > 0) Then
-                                        If (EndSave > 0) Then
-                                            If (LPIndex < EndSave) Then LPIndex = EndSave Else LPIndex = SaveFrom
+                                        If (PermBlockStart > 0) Then
+                                            If (LPIndex < PermBlockStart) Then LPIndex = PermBlockStart Else LPIndex = SaveFrom
                                         Else
                                             LPIndex = SaveFrom
                                         End If
                                     Else
-                                        LPIndex = EndSave
+                                        LPIndex = PermBlockStart
                                     End If
                                 End If
                             Case 2
@@ -205,20 +205,20 @@ Module SqdbDisplayRecordX
                             Case 1
                                 CheckFlag = True
                                 If (SaveFrom > 0 AndAlso LPIndex >= SaveFrom AndAlso LPIndex <= ScanUntil) Then CheckFlag = False
-                                If (EndSave > 0 AndAlso LPIndex >= EndSave AndAlso LPIndex <= StartAt) Then CheckFlag = False
+                                If (PermBlockStart > 0 AndAlso LPIndex >= PermBlockStart AndAlso LPIndex <= PermBlockEnd) Then CheckFlag = False
                                 If (CheckFlag = True) Then
 
                                     If (SaveFrom > 0) Then
-                                        If (EndSave > 0) Then
+                                        If (PermBlockStart > 0) Then
                                             ' Scanning down, an index below the perm block jumps
                                             ' to the tail's end, which is the next range going
                                             ' backward past index 1.
-                                            If (LPIndex < EndSave) Then LPIndex = ScanUntil Else LPIndex = StartAt
+                                            If (LPIndex < PermBlockStart) Then LPIndex = ScanUntil Else LPIndex = PermBlockEnd
                                         Else
                                             LPIndex = ScanUntil
                                         End If
                                     Else
-                                        LPIndex = StartAt
+                                        LPIndex = PermBlockEnd
                                     End If
                                 End If
                             Case 2
