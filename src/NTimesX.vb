@@ -111,7 +111,7 @@ Module NTimesX
     End Sub
     ''' <summary>
     ''' Expands the first top-level trigger in Handl in place. The run of handles before the trigger
-    ''' is written HexPointer more times, NumbTemp may be inserted into the last copy, and NHandl is
+    ''' is written NCopies more times, NumbTemp may be inserted into the last copy, and NHandl is
     ''' updated. Handl is 1-based and PassedMaxNHandl caps the new length. Lists of one handle or
     ''' none are left alone.
     ''' </summary>
@@ -150,7 +150,7 @@ Module NTimesX
         Dim PathsAtTheEnd As Integer
         Dim NumberStartPut As Integer
         Dim TotalNewHandles As Integer
-        Dim HexPointer As Integer
+        Dim NCopies As Integer
         Dim PreExtra As String
         Dim CleanUpFlag As Boolean
         Dim StringA As String
@@ -177,14 +177,14 @@ Module NTimesX
                         Case 203, 231, 643, 828, 1027, 1870, 32375, 2148
                             TotalNewHandles = TotalNewHandles + 1
                     End Select
-                    HexPointer = -1 ' Hex Mods
+                    NCopies = -1 ' Hex Mods
 
                     KeepScanningFlag = True
                     BeginCrawl = 0
-                    ' Scans forward for the first trigger. HexPointer becomes the number of
+                    ' Scans forward for the first trigger. NCopies becomes the number of
                     ' copies, NumbTemp the handle to add at the end (-1 for none), and RangeLow
                     ' the number of handles that make up the trigger.
-                    Do While (KeepScanningFlag And (HexPointer = -1))
+                    Do While (KeepScanningFlag And (NCopies = -1))
                         BeginCrawl = BeginCrawl + 1
                         If (BeginCrawl > NHandl) Then
                             KeepScanningFlag = False
@@ -208,71 +208,71 @@ Module NTimesX
                                         RangeLow = 1
                                         Select Case CurHand
                                             Case 1249 '"OTHERWISE"
-                                                HexPointer = 1
+                                                NCopies = 1
                                             Case 1501 '"SPLIT SCREEN"
-                                                HexPointer = 2
+                                                NCopies = 2
                                             Case 1502 '"OPEN WINDOW"
-                                                HexPointer = 3
+                                                NCopies = 3
                                             Case 1946 '"POP-UP"
-                                                HexPointer = 4
+                                                NCopies = 4
                                                 '
                                             Case 1497 '"OVERLAY IMAGE"
-                                                HexPointer = 1
+                                                NCopies = 1
                                                 NumbTemp = 1488
                                             Case 1775 '"QUIT OVERLAY (IMAGE)"
-                                                HexPointer = 1
+                                                NCopies = 1
                                                 NumbTemp = 1491
                                             Case 1776 '"QUIT OVERLAY (SOUND)"
-                                                HexPointer = 1
+                                                NCopies = 1
                                                 NumbTemp = 1490
                                             Case 1777 '"LOOP AUDIO"
-                                                HexPointer = 1
+                                                NCopies = 1
                                                 NumbTemp = 1487
                                             Case 1778 '"QUIT LOOP AUDIO"
-                                                HexPointer = 1
+                                                NCopies = 1
                                                 NumbTemp = 1489
                                                 '
                                             Case 1498 '"KEEP OVERLAY UP (IMAGE)"
-                                                HexPointer = 2
+                                                NCopies = 2
                                                 NumbTemp = 1488
                                             Case 2030 '"KEEP LOOP AUDIO"
-                                                HexPointer = 2
+                                                NCopies = 2
                                                 NumbTemp = 1487
                                             Case 2173 '"DONT KEEP LOOP AUDIO"
-                                                HexPointer = 2
+                                                NCopies = 2
                                                 NumbTemp = 1489
                                                 '
                                             Case 1499 '"SHOW OVERLAY"
-                                                HexPointer = 3
+                                                NCopies = 3
                                                 NumbTemp = 1488
                                             Case 1886 '"LOOP AUDIO FOR"
-                                                HexPointer = 3
+                                                NCopies = 3
                                                 NumbTemp = 1487
                                             Case 2174 '"DONT LOOP AUDIO"
-                                                HexPointer = 3
+                                                NCopies = 3
                                                 NumbTemp = 1489
                                                 '
                                             Case 1500 '"SHOW OVERLAY IN SEPARATE WINDOW"
-                                                HexPointer = 4
+                                                NCopies = 4
                                                 NumbTemp = 1488
                                             Case 1887 '"KEEP LOOPING AUDIO"
-                                                HexPointer = 4
+                                                NCopies = 4
                                                 NumbTemp = 1487
                                             Case 2175 '"DO NOT KEEP LOOPING AUDIO"
-                                                HexPointer = 4
+                                                NCopies = 4
                                                 NumbTemp = 1489
 
                                             Case 1819
-                                                HexPointer = 5
+                                                NCopies = 5
                                                 NumbTemp = 1488
                                             Case 1820
-                                                HexPointer = 6
+                                                NCopies = 6
                                                 NumbTemp = 1488
                                             Case 1821
-                                                HexPointer = 7
+                                                NCopies = 7
                                                 NumbTemp = 1488
                                             Case Else
-                                                HexPointer = -1
+                                                NCopies = -1
                                                 ' --------- Identifier(s) and N TIMES EXPANDABLE
                                                 If (BeginCrawl >= 3) Then
                                                     RangeLow = 2
@@ -281,15 +281,15 @@ Module NTimesX
                                                     If (CurHand = 1680) Then
                                                         Select Case Handl(BeginCrawl - 1)
                                                             Case 1483
-                                                                HexPointer = 4
+                                                                NCopies = 4
                                                             Case 1484
-                                                                HexPointer = 5
+                                                                NCopies = 5
                                                             Case 1485
-                                                                HexPointer = 6
+                                                                NCopies = 6
                                                             Case 1486
-                                                                HexPointer = 7
+                                                                NCopies = 7
                                                             Case 1681
-                                                                HexPointer = 8
+                                                                NCopies = 8
                                                         End Select
                                                     End If
                                                 End If
@@ -300,7 +300,7 @@ Module NTimesX
                                             PriorHand = Handl(BeginCrawl - 1)
                                             Select Case PriorHand
                                                 Case 20, 121, 587, 712, 871, 881, 1313, 32765
-                                                    HexPointer = -1
+                                                    NCopies = -1
                                             End Select
                                         End If
                                     End If
@@ -323,7 +323,7 @@ Module NTimesX
 
                 ' Ends with no expansion when no trigger was found or the openers and closers
                 ' before it do not balance.
-                If ((HexPointer <= 0) Or Not (TotalNewHandles = 0)) Then
+                If ((NCopies <= 0) Or Not (TotalNewHandles = 0)) Then
                     GoTo SeeYaLater
                 End If
                 If ((BeginCrawl - RangeLow + 1) > 1) Then
@@ -532,11 +532,11 @@ Module NTimesX
                         NewTop = RangeHigh - LookAhead
                     End If
 
-                    ' The new length is the handles before the trigger, plus HexPointer copies of
+                    ' The new length is the handles before the trigger, plus NCopies copies of
                     ' NewTop handles, plus a 1710 before every copy but the first, plus the
                     ' optional end handle, plus the saved tail. Example: A B C 1249 D with block B
                     ' C gives 3 + 2*1 + 0 + 0 + 1 = 6, which produces A B C B C D.
-                    ToBeInserted = BeginCrawl - RangeLow + (NewTop * HexPointer) + PathsAtTheEnd + (NumberStartPut * (HexPointer - 1)) + EndCrawl
+                    ToBeInserted = BeginCrawl - RangeLow + (NewTop * NCopies) + PathsAtTheEnd + (NumberStartPut * (NCopies - 1)) + EndCrawl
                     ' + Paths at the End + '1710PRECEEDED paths                       --Paths at Beginning + repetitions (2) + Paths at the end.
                     If (ToBeInserted > PassedMaxNHandl) Then
                         ' When the result would be too long, no copies are made. The saved tail is
@@ -549,7 +549,7 @@ Module NTimesX
                         ' The original block stays in place. The copies are written from the first
                         ' trigger position onward, overwriting the trigger handles, and the tail
                         ' is restored after them.
-                        For OpPos = 1 To HexPointer
+                        For OpPos = 1 To NCopies
                             If ((OpPos > 1) AndAlso (NumberStartPut > 0)) Then
                                 ListEndedFlag = ListEndedFlag + 1
                                 Handl(ListEndedFlag) = NumbTempi
@@ -562,7 +562,7 @@ Module NTimesX
                                 Handl(ListEndedFlag) = Handl((LookAhead + II))
                             Next II
                         Next OpPos
-                        BeginCrawl = BeginCrawl + ((NewTop * HexPointer) + (NumberStartPut * (HexPointer - 1)) + PathsAtTheEnd)
+                        BeginCrawl = BeginCrawl + ((NewTop * NCopies) + (NumberStartPut * (NCopies - 1)) + PathsAtTheEnd)
                         ' + Paths put at the end + '1710
                         If (PathsAtTheEnd = 1) Then
                             StopMode = True
