@@ -92,7 +92,7 @@ Module DivideAndConquerX
 		Dim OldFlag As Boolean
 		Dim PushScootIndicator As Integer
 		Dim DancerCoord(16) As Integer
-		Dim ShaftFormation As EnumSplitInd
+		Dim SplitInd As EnumSplitInd
 		Dim SplitPhantomTidalFlag As Boolean
 		Dim UndoC1PhantomTwinDiamondFlag As Boolean
 		Dim ExtendGroupsFlag As Boolean
@@ -221,7 +221,7 @@ Module DivideAndConquerX
 
 			StartXeqMask = XeqMask
 
-			ShaftFormation = EnumSplitInd.NONE
+			SplitInd = EnumSplitInd.NONE
 
 			If PassedStateData.NDancer = 4 Then
 
@@ -277,9 +277,9 @@ Module DivideAndConquerX
 							If DebugFlag Then ExecDebugTwo(DebugFlag, "DivideAndConquer", ECR, WkStateData1, WkStateData2, PassedHandl, PassedNHandl, FoundInfoRecTemp1, StartXeqMask, "SPOT C - Group = " & Group)
 							If FoundInfoRecTemp3.FoundFlag Then
 								If FoundInfoRecTemp2.FoundPriority <= FoundInfoRecTemp3.FoundPriority Then
-									ShaftFormation = EnumSplitInd.SAME_X
+									SplitInd = EnumSplitInd.SAME_X
 								Else
-									ShaftFormation = EnumSplitInd.SAME_Y
+									SplitInd = EnumSplitInd.SAME_Y
 								End If
 								FoundRecIndex = FoundInfoRecTemp3.FoundSnapshotRecIndex
 								FoundMasterId = FoundInfoRecTemp3.FoundSnapshotMasterId
@@ -633,7 +633,7 @@ Module DivideAndConquerX
 
 			' A direction found by the box pairing test overrides the depth and command rules
 			' above. SAME_X chops on X and SAME_Y chops on Y.
-			Select Case ShaftFormation
+			Select Case SplitInd
 				Case EnumSplitInd.SAME_X
 					StartChopHorizontalFlag = False
 				Case EnumSplitInd.SAME_Y
