@@ -709,14 +709,14 @@ Done:   Call CallStackPop("ExtrapolateDistorted1x4")
             For i = 1 To 4
                 pPY(i) = -1
             Next i
-            Dim RockOn As Integer = 4
+            Dim NUnfilledSpots As Integer = 4
             Dim POSS(4) As Integer
             Dim TWHERE(4) As Integer
             Dim JWHERE(4) As Integer
             Dim ANS As Integer
-            ' RockOn counts unfilled spots. Each pass pairs every free spot with its nearest free
-            ' dancer and fixes only the closest pairings.
-            Do While RockOn > 0
+            ' Each pass pairs every free spot with its nearest free dancer and fixes only the
+            ' closest pairings.
+            Do While NUnfilledSpots > 0
                 '
                 '   For every unmatched dancer in IDMap, find the closest dancer to fill each position.
                 '
@@ -761,7 +761,7 @@ Done:   Call CallStackPop("ExtrapolateDistorted1x4")
                 For i = 1 To 4
                     If pPY(i) = -1 Then
                         If TWHERE(i) = ANS Then
-                            RockOn -= 1
+                            NUnfilledSpots -= 1
                             pPY(i) = JWHERE(i)
                             pPX(pPY(i)) = i
                             ' Another free dancer in the same quadrant that shares the
