@@ -37,7 +37,7 @@ Partial Module ExecuteCall2X
         Dim XD(16) As Integer, YD(16) As Integer
         Dim ExtrapolationType(16) As Integer 'Partner of each dancer, -1 if none yet
         Dim FacingCouple As Boolean
-        Dim Loosealignment As ExecuteCall1X.XEQ
+        Dim SavedXeqMask As ExecuteCall1X.XEQ
         Dim ControlFacings() As Short
         ' The flags are indexed by coordinate+31 and cover -31..31. True means the row or column
         ' is kept when coordinates are compressed.
@@ -78,7 +78,7 @@ Partial Module ExecuteCall2X
             ' Read before RemoveLeadingTokens, so the command tests below use the handle as it was
             ' passed.
             CommandHold = PassedHandl(1)
-            Loosealignment = XeqMask
+            SavedXeqMask = XeqMask
 
             CommandNum = 1
             RemoveLeadingTokens(CommandNum, PassedHandl, PassedNHandl, LeadingHandl, NLeadingHandl)
@@ -738,8 +738,8 @@ NEX2:
             End If
 
             ' The call runs on the couple formation, and its result lands in OriginalState.
-            ExecuteCall(ECR, WorkStateData, OriginalState, LeadingHandl, NLeadingHandl, FoundInfoRec, Loosealignment)
-            If DebugFg Then ExecDebugTwo(DebugFg, "ExtrapolateAsCouples", ECR, WorkStateData, OriginalState, LeadingHandl, NLeadingHandl, FoundInfoRec, Loosealignment, "After ExecuteCall")
+            ExecuteCall(ECR, WorkStateData, OriginalState, LeadingHandl, NLeadingHandl, FoundInfoRec, SavedXeqMask)
+            If DebugFg Then ExecDebugTwo(DebugFg, "ExtrapolateAsCouples", ECR, WorkStateData, OriginalState, LeadingHandl, NLeadingHandl, FoundInfoRec, SavedXeqMask, "After ExecuteCall")
             If FoundInfoRec.FoundFlag Then
                 'Convert to single dancers
                 For Person = 1 To PassedStateData.NDancer
