@@ -48,7 +48,7 @@ Partial Module ExecuteCall2X
         Dim ShapeY1, ShapeX1, ShapeY2, ShapeX2 As Integer
         Dim MoreCouples As Boolean, i As Integer
         Dim MaxDancersRequired As Integer
-        Dim NewPeopleInterceptX As Integer, NewPeopleInterceptY As Integer
+        Dim CoupleDancer1 As Integer, CoupleDancer2 As Integer
 
         ReDim LeadingHandl(80)
         ReDim ControlFacings(7)
@@ -673,38 +673,38 @@ NEX2:
                 Case 273, 948, 983, 1150
                     For Person = 1 To PassedStateData.NDancer \ 2
                         CoupleType(Person) = 5 'keep the offsets of the dancers in the couple
-                        NewPeopleInterceptX = NewPeopleCouples(Person, 1)
-                        NewPeopleInterceptY = NewPeopleCouples(Person, 2)
+                        CoupleDancer1 = NewPeopleCouples(Person, 1)
+                        CoupleDancer2 = NewPeopleCouples(Person, 2)
 
-                        If NewPeopleInterceptX = -1 Or NewPeopleInterceptY = -1 Then GoTo NE_X
-                        If CallDataHold.X(NewPeopleInterceptX) = CallDataHold.X(NewPeopleInterceptY) Then
+                        If CoupleDancer1 = -1 Or CoupleDancer2 = -1 Then GoTo NE_X
+                        If CallDataHold.X(CoupleDancer1) = CallDataHold.X(CoupleDancer2) Then
                             JX = 0
-                        ElseIf CallDataHold.X(NewPeopleInterceptX) < CallDataHold.X(NewPeopleInterceptY) Then
+                        ElseIf CallDataHold.X(CoupleDancer1) < CallDataHold.X(CoupleDancer2) Then
                             JX = -1
                         Else
                             JX = 1
                         End If
-                        XD(NewPeopleInterceptX) = JX
-                        XD(NewPeopleInterceptY) = -JX
+                        XD(CoupleDancer1) = JX
+                        XD(CoupleDancer2) = -JX
 
-                        If CallDataHold.Y(NewPeopleInterceptX) = CallDataHold.Y(NewPeopleInterceptY) Then
+                        If CallDataHold.Y(CoupleDancer1) = CallDataHold.Y(CoupleDancer2) Then
                             JX = 0
-                        ElseIf CallDataHold.Y(NewPeopleInterceptX) < CallDataHold.Y(NewPeopleInterceptY) Then
+                        ElseIf CallDataHold.Y(CoupleDancer1) < CallDataHold.Y(CoupleDancer2) Then
                             JX = -1
                         Else
                             JX = 1
                         End If
-                        YD(NewPeopleInterceptX) = JX
-                        YD(NewPeopleInterceptY) = -JX
+                        YD(CoupleDancer1) = JX
+                        YD(CoupleDancer2) = -JX
                     Next
             End Select
 
             ' Every couple slot must hold two dancers before the call runs.
             For Person = 1 To PassedStateData.NDancer \ 2
-                NewPeopleInterceptX = NewPeopleCouples(Person, 1)
-                If NewPeopleInterceptX <= 0 Then GoTo NE_X
-                NewPeopleInterceptY = NewPeopleCouples(Person, 2)
-                If NewPeopleInterceptY <= 0 Then GoTo NE_X
+                CoupleDancer1 = NewPeopleCouples(Person, 1)
+                If CoupleDancer1 <= 0 Then GoTo NE_X
+                CoupleDancer2 = NewPeopleCouples(Person, 2)
+                If CoupleDancer2 <= 0 Then GoTo NE_X
 
             Next
             '
