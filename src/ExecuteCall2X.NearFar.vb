@@ -320,14 +320,14 @@ Partial Module ExecuteCall2X
                 For NDancer = 1 To NDancerTest
                     III = 0
 
-                    Dim indexer As Boolean = True
-                    While indexer
+                    Dim SearchingFlag As Boolean = True
+                    While SearchingFlag
                         III += 1
                         If (III > PassedStateData.NDancer) Then
-                            indexer = False
+                            SearchingFlag = False
                         ElseIf (TempStateData.Couple(III) = MiniStateData.Couple(NDancer) AndAlso TempStateData.Sex(III) = MiniStateData.Sex(NDancer)) Then
                             StateDataRoutinesX.StateDataAssignItem(NewStateData, III, ResultsStateData, NDancer)
-                            indexer = False
+                            SearchingFlag = False
                         End If
                     End While
                 Next NDancer
