@@ -555,7 +555,7 @@ Partial Module ExecuteCall3X
         Dim C1 As Integer
         Dim DancerList(16) As Integer
         Dim Handle(80) As Short
-        Dim KnowledgeInFront As Integer
+        Dim NLeading As Integer
         Dim N1 As Integer
         Dim Temp1 As Integer
         Dim W1 As Integer
@@ -574,22 +574,22 @@ Partial Module ExecuteCall3X
 
             ' Counts the leading identifier handles. Those handles are copied out and resolved
             ' into DancerList and N1.
-            KnowledgeInFront = HandleListCountLeadingIdentifiers(PassedHandl, PassedNHandl)
+            NLeading = HandleListCountLeadingIdentifiers(PassedHandl, PassedNHandl)
 
             If (ECR.DebugFlag) Then
                 ECR.WhatStr = "ExtrapolateIdentifierPhantomWlc"
             End If
 
             Temp1 = 0
-            For C1 = 1 To KnowledgeInFront
+            For C1 = 1 To NLeading
                 Temp1 += 1
                 Handle(Temp1) = PassedHandl(C1)
             Next
-            IdDancersFromHandleList(Handle, Temp1, PassedStateData, DancerList, N1, KnowledgeInFront)
+            IdDancersFromHandleList(Handle, Temp1, PassedStateData, DancerList, N1, NLeading)
 
             ' Only one leading identifier is handled. Any other count returns with FoundInfoRec
             ' cleared.
-            If (KnowledgeInFront <> 1) Then
+            If (NLeading <> 1) Then
                 Exit Try
             End If
 
@@ -603,7 +603,7 @@ Partial Module ExecuteCall3X
             ' Handle is overwritten with the handles after the identifier, which make up the call
             ' to run. Temp1 now counts those.
             Temp1 = 0
-            For C1 = KnowledgeInFront + 1 To PassedNHandl
+            For C1 = NLeading + 1 To PassedNHandl
                 Temp1 += 1
                 Handle(Temp1) = PassedHandl(C1)
             Next
