@@ -51,12 +51,12 @@ Partial Module ExecuteCall3X
         Dim ExpandedNHandl As Integer
         Dim XP As String = ""
         Dim YP As String = ""
-        Dim ExecInhibitDebug As Boolean = False
+        Dim DebugFlag As Boolean = False
 
         Try
-            ' ExecInhibitDebug is fixed at False here, so only ECR.DebugFlag turns on the trace.
-            If ExecInhibitDebug Or ECR.DebugFlag Then
-                Call ExecDebugRoutineEnter(ExecInhibitDebug, "ExtrapolateSingle", PassedStateData, PassedHandl, PassedNHandl, XeqMask)
+            ' DebugFlag is fixed at False here, so only ECR.DebugFlag turns on the trace.
+            If DebugFlag Or ECR.DebugFlag Then
+                Call ExecDebugRoutineEnter(DebugFlag, "ExtrapolateSingle", PassedStateData, PassedHandl, PassedNHandl, XeqMask)
             End If
 
             ' -----------------------------------------------------
@@ -358,8 +358,8 @@ TryAgain6or3:
                     ' Now try to get the call to work.
                     '
                     Call ExecuteCall1X.ExecuteCall(ECR, ExpandedStateData, ExpandedNewStateData, ExpandedCall, ExpandedNHandl, FoundInfo, XeqInherited)
-                    If ExecInhibitDebug Then
-                        Call ExecDebugTwo(ExecInhibitDebug, "ExtrapolateSingle", ECR, PassedStateData, NewStateData, ExpandedCall, ExpandedNHandl, FoundInfoRec, XeqInherited, "After ExecuteCall")
+                    If DebugFlag Then
+                        Call ExecDebugTwo(DebugFlag, "ExtrapolateSingle", ECR, PassedStateData, NewStateData, ExpandedCall, ExpandedNHandl, FoundInfoRec, XeqInherited, "After ExecuteCall")
                     End If
 
                     ' At this point, "FoundInfo.FoundFlag" tells us whether it worked.
@@ -451,7 +451,7 @@ Quit_ExtrapolateSingle:
         ' ---------------------------------------------------------
         ' Exit gracefully ...
 
-        If ExecInhibitDebug Or ECR.DebugFlag Then
+        If DebugFlag Or ECR.DebugFlag Then
             Call ExecDebugRoutineExit(ECR.DebugFlag, "ExtrapolateSingle", ECR, PassedStateData, NewStateData, PassedHandl, PassedNHandl, FoundInfoRec, XeqMask)
         End If
 
