@@ -34,7 +34,7 @@ Module Extrapolate2x4To2x4
             Dim NewXpos As Integer
             Dim NewYpos As Integer
             Dim NumberToIgnoreInSearchInt As Short
-            Dim NumHocks As Integer
+            Dim NumHorizontal As Integer
             Dim RequestedCall As Short
             Dim RequestedCall2 As Short
             Dim ShouldRoll As Boolean
@@ -87,15 +87,15 @@ Module Extrapolate2x4To2x4
             ' the copy, not to PassedStateData.
             If Not Square Then StateDataRoutinesX.StateDataConvertByRotating(CurrentStateData, True)
 
-            ' Cnt counts dancers facing 1 or 3, and NumHocks counts those facing 0 or 2. Any other
-            ' code, 129 included, is counted in neither. The counting runs after the rotation, so
-            ' the pairs refer to the rotated frame.
+            ' Cnt counts dancers facing 1 or 3, and NumHorizontal counts those facing 0 or 2. Any
+            ' other code, 129 included, is counted in neither. The counting runs after the
+            ' rotation, so the pairs refer to the rotated frame.
             Cnt = 0
-            NumHocks = 0
+            NumHorizontal = 0
             For FirstDancerX1 = 1 To 8
                 Select Case CurrentStateData.Facing((FirstDancerX1))
                     Case 1, 3 : Cnt += 1
-                    Case 0, 2 : NumHocks += 1
+                    Case 0, 2 : NumHorizontal += 1
                 End Select
             Next FirstDancerX1
 
@@ -103,11 +103,11 @@ Module Extrapolate2x4To2x4
             ' Facing 129 is rewritten only when every dancer with a facing in 0..3 falls in one
             ' pair. All in 1/3 gives 131, and all in 0/2 gives 130. A mix, or no dancer in 0..3 at
             ' all, leaves 129 for GetFacingRange as it is. Example: facings 1,3,1,129,3,1,129,3
-            ' give Cnt = 6 and NumHocks = 0, so both 129s become 131.
-            If Cnt > 0 AndAlso NumHocks = 0 Then
+            ' give Cnt = 6 and NumHorizontal = 0, so both 129s become 131.
+            If Cnt > 0 AndAlso NumHorizontal = 0 Then
                 ShouldRoll = True
                 A = 131
-            ElseIf NumHocks > 0 AndAlso Cnt = 0 Then
+            ElseIf NumHorizontal > 0 AndAlso Cnt = 0 Then
                 ShouldRoll = True
                 A = 130
             End If
