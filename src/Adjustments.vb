@@ -216,7 +216,7 @@ Module Adjustments
         Try
             Dim j, X, Y, winner1, winner2 As Int32
 
-            Dim OtherSex As Int32
+            Dim Count1 As Int32
 
             If Not CurStateData.NDancer = 8 Then GoTo 1000
 
@@ -238,7 +238,7 @@ Module Adjustments
             winner2 = 0
             Dim Count2 As Int32
             Count2 = 0
-            OtherSex = 0
+            Count1 = 0
 
             For i As Int32 = 1 To CurStateData.NDancer
                 j = 0 'winner
@@ -251,7 +251,7 @@ Module Adjustments
                     j = 1
                 ElseIf (Abs(X) = 2) Or (Abs(X) = 1) Or (Abs(Y) = 2) Or (Abs(Y) = 1) Then
                     If (Abs(X) = 3) Or (Abs(X) = 5) Then
-                        OtherSex = OtherSex + 1
+                        Count1 = Count1 + 1
                         j = 2
 
                     ElseIf (Abs(Y) = 3) Or (Abs(Y) = 5) Then
@@ -282,17 +282,17 @@ Module Adjustments
 
             ' Passes only when exactly four outer dancers exist and all of them have their large
             ' coordinate on the same axis. That means 4 and 0, or 0 and 4.
-            If ((OtherSex <> 0) OrElse (Count2 <> 4)) AndAlso ((OtherSex <> 4) OrElse (Count2 <> 0)) Then
+            If ((Count1 <> 0) OrElse (Count2 <> 4)) AndAlso ((Count1 <> 4) OrElse (Count2 <> 0)) Then
                 GoTo 1000
             End If
 
-            Dim ThisSex As Boolean
-            ThisSex = Count2 > 0
+            Dim AdjustXFlag As Boolean
+            AdjustXFlag = Count2 > 0
 
             For i As Int32 = 1 To CurStateData.NDancer
 
                 If WinnerArray(i) = 2 Then
-                    If ThisSex Then
+                    If AdjustXFlag Then
 
                         Y = CurStateData.X(i)
                     Else
@@ -300,12 +300,12 @@ Module Adjustments
                         Y = CurStateData.Y(i)
                     End If
 
-                    ' Only a ±2 coordinate is squeezed. For example, with ThisSex true, (2, 3)
+                    ' Only a ±2 coordinate is squeezed. For example, with AdjustXFlag true, (2, 3)
                     ' becomes (1, 3).
                     If Abs(Y) = 2 Then
 
                         Y = Sign(Y) * 1
-                        If ThisSex Then
+                        If AdjustXFlag Then
                             CurStateData.X(i) = Y
 
                         Else
