@@ -206,8 +206,8 @@ Module DatabaseExportImport
                                     ' with the header.
                                     Case Else
                                         If Sample Then
-                                            Dim Id As String = TableName & "." & FieldData(i).FieldName & vbCrLf & vbCrLf & "Unhandled FieldType = " & FieldData(i).FieldType.ToString & vbCrLf & vbCrLf & "via TableExport"
-                                            MsgBox(Id, MsgBoxStyle.Exclamation, "TableExport")
+                                            Dim Msg As String = TableName & "." & FieldData(i).FieldName & vbCrLf & vbCrLf & "Unhandled FieldType = " & FieldData(i).FieldType.ToString & vbCrLf & vbCrLf & "via TableExport"
+                                            MsgBox(Msg, MsgBoxStyle.Exclamation, "TableExport")
                                         End If
                                 End Select
                             Next i
