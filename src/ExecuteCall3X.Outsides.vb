@@ -16,7 +16,7 @@ Partial Module ExecuteCall3X
 
         Dim i As Integer, J1 As Integer, n1 As Integer
         Dim CenterMax, TandemMax As Integer
-        Dim PhantomRaught As Integer
+        Dim PhantomOffset As Integer
         ' Indexed by dancer number, so NDancer must not exceed 16.
         Dim ExtrapolatePerson(16) As Boolean 'To identify the real dancer pairs.
         Dim CenterPerson(16) As Integer 'Indices of the center persons in the state record.
@@ -192,7 +192,7 @@ Partial Module ExecuteCall3X
                     'this is the MINUS side of the screen
                     If W < Xmin Then
                         'Offset ++ : the max absence
-                        PhantomRaught = System.Math.Abs(W - Xmin)
+                        PhantomOffset = System.Math.Abs(W - Xmin)
                         ' Moves a minus-side center inward past the outside span so the centers
                         ' alone form a compact setup. Example: Xmin = -3 and W = -5 give -5 + 4 =
                         ' -1. W = -4 would give 0, which is clamped to -1.
@@ -209,7 +209,7 @@ Partial Module ExecuteCall3X
                     'this is the PLUS side of the screen
                     If W > Xmax Then
                         'Offset --: the max absence
-                        PhantomRaught = System.Math.Abs(W - Xmax)
+                        PhantomOffset = System.Math.Abs(W - Xmax)
                         ' Mirror of the minus side. Example: Xmax = 3 and W = 7 give 7 - 4 = 3. W
                         ' = 4 would give 0, which is clamped to 1.
                         W = W - (Xmax + 1)
