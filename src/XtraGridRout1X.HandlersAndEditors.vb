@@ -114,7 +114,7 @@ Partial Module XtraGridRout1X
         Dim Grid As GridView
         Dim i As Integer
         Dim ArrayResult(0) As String
-        Dim ChiaveStr As String
+        Dim DebugString As String
 
         Try
             Grid = XtraGridViewGetGridView(GridControl)
@@ -134,8 +134,8 @@ Partial Module XtraGridRout1X
             End With
 
         Catch ex As Exception
-            ChiaveStr = "FieldName = " & FieldName
-            ExceptionMessage(ex, ChiaveStr)
+            DebugString = "FieldName = " & FieldName
+            ExceptionMessage(ex, DebugString)
 
             ReDim ArrayResult(0)
         End Try
@@ -390,7 +390,7 @@ ExitSub:
                                         ByVal FieldName As String, ByVal FieldValue As String)
         Dim Grid As GridView
         Dim intRow, ParentRow As Integer
-        Dim ChiaveStr As String
+        Dim DebugString As String
 
         Try
             Grid = XtraGridViewGetGridView(GridControl)
@@ -411,8 +411,8 @@ ExitSub:
             End With
 
         Catch exc As Exception
-            ChiaveStr = "FieldName = " & FieldName
-            ExceptionMessage(exc, ChiaveStr)
+            DebugString = "FieldName = " & FieldName
+            ExceptionMessage(exc, DebugString)
         End Try
     End Sub
 
@@ -423,7 +423,7 @@ ExitSub:
                                         ByVal FieldName As String, ByVal FieldValue As Integer)
         Dim Grid As GridView
         Dim intRow, ParentRow As Integer
-        Dim ChiaveStr As String
+        Dim DebugString As String
 
         Try
             Grid = XtraGridViewGetGridView(GridControl)
@@ -442,8 +442,8 @@ ExitSub:
             End With
 
         Catch exc As Exception
-            ChiaveStr = "FieldName = " & FieldName
-            ExceptionMessage(exc, ChiaveStr)
+            DebugString = "FieldName = " & FieldName
+            ExceptionMessage(exc, DebugString)
         End Try
     End Sub
 
@@ -455,7 +455,7 @@ ExitSub:
 
         Dim Grid As GridView
         Dim FilterInfoX1 As ColumnFilterInfo
-        Dim ChiaveStr As String
+        Dim DebugString As String
 
         Try
             Grid = XtraGridViewGetGridView(GridControl)
@@ -472,8 +472,8 @@ ExitSub:
             End With
 
         Catch exc As Exception
-            ChiaveStr = "FieldName = " & FieldName
-            ExceptionMessage(exc, ChiaveStr)
+            DebugString = "FieldName = " & FieldName
+            ExceptionMessage(exc, DebugString)
         End Try
 
     End Sub
@@ -493,7 +493,7 @@ ExitSub:
         Dim ImageList As ImageCollection
         Dim EditorX As RepositoryItemImageComboBox
         Dim i As Integer
-        Dim ChiaveStr As String
+        Dim DebugString As String
 
         Try
             ImageList = New ImageCollection()
@@ -531,8 +531,8 @@ ExitSub:
             End With
 
         Catch exc As Exception
-            ChiaveStr = "FieldName = " & FieldName
-            ExceptionMessage(exc, ChiaveStr)
+            DebugString = "FieldName = " & FieldName
+            ExceptionMessage(exc, DebugString)
         End Try
     End Sub
 
@@ -547,7 +547,7 @@ ExitSub:
         Dim View As ColumnView
         Dim EditorX As RepositoryItemRadioGroup
         Dim i As Integer
-        Dim ChiaveStr As String
+        Dim DebugString As String
 
         Try
             EditorX = TryCast(GridControl.RepositoryItems.Add("RadioGroup"), RepositoryItemRadioGroup)
@@ -568,8 +568,8 @@ ExitSub:
             End With
 
         Catch exc As Exception
-            ChiaveStr = "FieldName = " & FieldName
-            ExceptionMessage(exc, ChiaveStr)
+            DebugString = "FieldName = " & FieldName
+            ExceptionMessage(exc, DebugString)
         End Try
     End Sub
 
@@ -603,7 +603,7 @@ ExitSub:
         Dim DataTableX As DataTable
         Dim EditorX As RepositoryItemLookUpEdit
         Dim i As Integer
-        Dim ChiaveStr As String
+        Dim DebugString As String
         Dim StrErr As String
         Try
             DataTableX = New DataTable()
@@ -645,9 +645,9 @@ ExitSub:
             End With
 
         Catch exc As Exception
-            ChiaveStr = "FieldName = " & FieldName & vbCrLf & _
+            DebugString = "FieldName = " & FieldName & vbCrLf & _
                 "NItem=" & NItem
-            ExceptionMessage(exc, ChiaveStr)
+            ExceptionMessage(exc, DebugString)
         End Try
     End Sub
 
