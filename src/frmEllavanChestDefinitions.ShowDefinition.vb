@@ -27,7 +27,7 @@ Private Sub ShowDef(Optional ByVal SpecifiedLanguage As Integer = -1)
     Dim Dummy As Boolean
     Dim Dummy2 As Boolean
     Dim CallInd As Integer
-    Dim FirmlyBound As Boolean
+    Dim Flag As Boolean
     Dim FoundCallerlabDefFlag As Boolean
 
     Dim P As Integer
@@ -87,9 +87,9 @@ Private Sub ShowDef(Optional ByVal SpecifiedLanguage As Integer = -1)
         txtHidden.Text = CallText
     Else
 
-    ' FirmlyBound stays True, so English is used, unless a translation has both its flag set and
+    ' Flag stays True, so English is used, unless a translation has both its flag set and
     ' non-empty text.
-    FirmlyBound = True
+    Flag = True
 
     If SpecifiedLanguage = -1 Then
         CurrentLanguageInd = DesiredLanguageInd
@@ -103,35 +103,35 @@ Private Sub ShowDef(Optional ByVal SpecifiedLanguage As Integer = -1)
         Case 7 'ChineseInd
             If EllavanChestRec.ChineseFlag Then
                 If EllavanChestRec.ChineseText.Length > 0 Then
-                    FirmlyBound = False
+                    Flag = False
                     WorkText = EllavanChestRec.ChineseText
                 End If
             End If
         Case 6 'CzechInd
             If EllavanChestRec.CzechFlag Then
                 If EllavanChestRec.CzechText.Length > 0 Then
-                    FirmlyBound = False
+                    Flag = False
                     WorkText = EllavanChestRec.CzechText
                 End If
             End If
         Case 5 'DanishInd
             If EllavanChestRec.DanishFlag Then
                 If EllavanChestRec.DanishText.Length > 0 Then
-                    FirmlyBound = False
+                    Flag = False
                     WorkText = EllavanChestRec.DanishText
                 End If
             End If
         Case 3 'GermanInd
             If EllavanChestRec.GermanFlag Then
                 If EllavanChestRec.GermanText.Length > 0 Then
-                    FirmlyBound = False
+                    Flag = False
                     WorkText = EllavanChestRec.GermanText
                 End If
             End If
         Case 2 'JapaneseInd
             If EllavanChestRec.JapaneseFlag Then
                 If EllavanChestRec.JapaneseText.Length > 0 Then
-                    FirmlyBound = False
+                    Flag = False
                     WorkText = EllavanChestRec.JapaneseText
                     ' Only Japanese text is written to a temp file and navigated to, instead of
                     ' being set as inner HTML.
@@ -141,13 +141,13 @@ Private Sub ShowDef(Optional ByVal SpecifiedLanguage As Integer = -1)
         Case 4 'SwedishInd
             If EllavanChestRec.SwedishFlag Then
                 If EllavanChestRec.SwedishText.Length > 0 Then
-                    FirmlyBound = False
+                    Flag = False
                     WorkText = EllavanChestRec.SwedishText
                 End If
             End If
     End Select
 
-    If FirmlyBound Then
+    If Flag Then
         WorkText = EllavanChestRec.EnglishText
         ' This resets the index so the current language matches the text actually shown.
         CurrentLanguageInd = 1
@@ -228,18 +228,18 @@ Do While ZeroInd > 0
 
     TitleText = CallName
 
-    ' From here FirmlyBound means the name starts with "- ". Such names lose the prefix and get no
+    ' From here Flag means the name starts with "- ". Such names lose the prefix and get no
     ' level suffix. Example: "- Foo" gives "Foo", and "Foo" gives "Foo -- [Mainstream, Plus]".
-    FirmlyBound = False
+    Flag = False
     If TitleText.Length > 2 Then
         If VB.Mid(TitleText, 1, 2) = "- " Then
-            FirmlyBound = True
+            Flag = True
             TitleText = VB.Mid(TitleText, 3)
         End If
         HtmlRoutX.HtmlRemoveTagKeepInsides(TitleText, "EM")
     End If
 
-    If FirmlyBound = False Then
+    If Flag = False Then
         If CurLevel.Trim.Length > 0 Then
             TitleText = TitleText + " -- [" + CurLevel + "]"
         End If
