@@ -831,7 +831,7 @@ Friend Class clsPrintList
     Dim DbName As String
     Dim J As Boolean
     Dim LastJ As Boolean
-    Dim ModifiedIntoStr As Integer
+    Dim CrLfPos As Integer
     Dim TempStr As String
     Dim TempStr2 As String
     Dim K As Integer
@@ -881,18 +881,18 @@ Friend Class clsPrintList
           ' Lines are split on CRLF only. For "AB" CRLF CRLF "C", the first step takes "AB" and
           ' moves to position 5. The second finds the break at 5, takes a zero-length line and
           ' moves to 7. The last step takes "C".
-          ModifiedIntoStr = InStr(ChainStartPoint, ActualStr, vbNewLine)
-          If ModifiedIntoStr <= 0 Then
+          CrLfPos = InStr(ChainStartPoint, ActualStr, vbNewLine)
+          If CrLfPos <= 0 Then
             LastJ = False
             If ChainStartPoint <= ActualStr.Length Then TempStr = ActualStr.Substring(ChainStartPoint - 1, ActualStr.Length - ChainStartPoint + 1)
           Else
             ' Position 1 comes back only for text that starts with CRLF; that break is skipped.
-            If ModifiedIntoStr = 1 Then
-              ChainStartPoint = ModifiedIntoStr + 2
+            If CrLfPos = 1 Then
+              ChainStartPoint = CrLfPos + 2
             Else
-              ModifiedIntoStr = ModifiedIntoStr + 1
-              TempStr = ActualStr.Substring(ChainStartPoint - 1, ModifiedIntoStr - ChainStartPoint + 1 - 2)
-              ChainStartPoint = ModifiedIntoStr + 1
+              CrLfPos = CrLfPos + 1
+              TempStr = ActualStr.Substring(ChainStartPoint - 1, CrLfPos - ChainStartPoint + 1 - 2)
+              ChainStartPoint = CrLfPos + 1
               If ChainStartPoint > ActualStr.Length Then
                 LastJ = False
               End If
@@ -1266,7 +1266,7 @@ Friend Class clsPrintList
     Dim DbName As String
     Dim J As Boolean
     Dim LastJ As Boolean
-    Dim ModifiedIntoStr As Integer
+    Dim CrLfPos As Integer
     Dim TempStr As String
     Dim TempStr2 As String
     Dim K As Integer
@@ -1304,17 +1304,17 @@ Friend Class clsPrintList
         LastJ = True
         While LastJ
           TempStr = ""
-          ModifiedIntoStr = InStr(ChainStartPoint, ActualStr, vbNewLine)
-          If ModifiedIntoStr <= 0 Then
+          CrLfPos = InStr(ChainStartPoint, ActualStr, vbNewLine)
+          If CrLfPos <= 0 Then
             LastJ = False
             If ChainStartPoint <= ActualStr.Length Then TempStr = ActualStr.Substring(ChainStartPoint - 1, ActualStr.Length - ChainStartPoint + 1)
           Else
-            If ModifiedIntoStr = 1 Then
-              ChainStartPoint = ModifiedIntoStr + 2
+            If CrLfPos = 1 Then
+              ChainStartPoint = CrLfPos + 2
             Else
-              ModifiedIntoStr = ModifiedIntoStr + 1
-              TempStr = ActualStr.Substring(ChainStartPoint - 1, ModifiedIntoStr - ChainStartPoint + 1 - 2)
-              ChainStartPoint = ModifiedIntoStr + 1
+              CrLfPos = CrLfPos + 1
+              TempStr = ActualStr.Substring(ChainStartPoint - 1, CrLfPos - ChainStartPoint + 1 - 2)
+              ChainStartPoint = CrLfPos + 1
               If ChainStartPoint > ActualStr.Length Then
                 LastJ = False
               End If
