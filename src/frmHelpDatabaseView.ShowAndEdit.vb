@@ -36,8 +36,8 @@ Partial Friend Class frmHelpDatabaseView
         Dim CurrentMenuKey As String
         Dim TitleStr As String = String.Empty ' Title for history
         Dim IdStr As String = String.Empty ' ID for history
-        Dim Busy2 As Boolean
-        Dim Busy3 As Boolean
+        Dim ErrorFlag As Boolean
+        Dim ErrorFlag2 As Boolean
 
         Try
             If HistoryMoveIpFlag = False Then ' Do not make changes if moving through history via BACK arrow
@@ -159,10 +159,10 @@ Partial Friend Class frmHelpDatabaseView
                             ' Scans and decodes every page on each image view, so the cost grows
                             ' with the page count.
                             Dim SqlWhere As String = "SELECT * FROM HelpDb WHERE DataType = " & DatabaseType.BODY
-                            Dim rs1 As DAO.Recordset = RecordsetOpenSql(dbs, SqlWhere, Busy2, 0)
-                            ' Busy2 True means no recordset was opened. Exit Try skips the display
+                            Dim rs1 As DAO.Recordset = RecordsetOpenSql(dbs, SqlWhere, ErrorFlag, 0)
+                            ' ErrorFlag True means no recordset was opened. Exit Try skips the display
                             ' update and the history entry.
-                            If Busy2 = True Then
+                            If ErrorFlag = True Then
                                 Exit Try
                             End If
                             If rs1.RecordCount > 0 Then
@@ -305,9 +305,9 @@ Partial Friend Class frmHelpDatabaseView
                             ' 42 from matching a link to 420.
                             Dim SearchStr As String = UNIQUEID_LINK & DbRec.UniqueId & Chr(34) & ">"
                             Dim SqlWhere As String = "SELECT * FROM HelpDb WHERE DataType = " & DatabaseType.BODY
-                            ' As above, Busy3 True means no recordset, and the page is not shown.
-                            Dim rs1 As DAO.Recordset = RecordsetOpenSql(dbs, SqlWhere, Busy3, 0)
-                            If Busy3 = True Then
+                            ' As above, ErrorFlag2 True means no recordset, and the page is not shown.
+                            Dim rs1 As DAO.Recordset = RecordsetOpenSql(dbs, SqlWhere, ErrorFlag2, 0)
+                            If ErrorFlag2 = True Then
                                 Exit Try
                             End If
                             If rs1.RecordCount > 0 Then
@@ -499,7 +499,7 @@ Partial Friend Class frmHelpDatabaseView
         Dim EditStr As String
         Dim EditDialogReturn As Boolean = False
         Dim rs As DAO.Recordset
-        Dim Busy2 As Boolean
+        Dim ErrorFlag As Boolean
         Dim SqlWhere As String
         Dim ProgramCode As Int32
 
@@ -510,8 +510,8 @@ Partial Friend Class frmHelpDatabaseView
         Try
 
             SqlWhere = "SELECT * FROM HelpDb WHERE UniqueId = " & NavUniqueId
-            rs = RecordsetOpenSql(dbs, SqlWhere, Busy2, 0)
-            If Busy2 = True Then
+            rs = RecordsetOpenSql(dbs, SqlWhere, ErrorFlag, 0)
+            If ErrorFlag = True Then
                 Exit Try
             End If
             If rs.RecordCount > 0 Then
@@ -561,7 +561,7 @@ Partial Friend Class frmHelpDatabaseView
 
         Dim EditDialogReturn As Boolean = False
 
-        Dim Busy2 As Boolean
+        Dim ErrorFlag As Boolean
         Dim SqlWhere As String
         Dim RsOpen As Boolean = False
 
@@ -572,8 +572,8 @@ Partial Friend Class frmHelpDatabaseView
             ' This is kept in a field because MeEditCallBack writes through it. It must stay open
             ' until the editor has closed and the callback has run, and it is closed only after
             ' that.
-            EditHtmlRecordset = RecordsetOpenSql(dbs, SqlWhere, Busy2, 0)
-            If Busy2 = True Then
+            EditHtmlRecordset = RecordsetOpenSql(dbs, SqlWhere, ErrorFlag, 0)
+            If ErrorFlag = True Then
                 Exit Try
             End If
             RsOpen = True
