@@ -379,7 +379,7 @@ Module SEQEDITX
         Try
 
             Dim Dif As Boolean
-            Dim Difficult As Boolean
+            Dim StarFlag As Boolean
 
             Dim ier As EnumSeqIoError
 
@@ -434,7 +434,7 @@ Module SEQEDITX
                 .ShowDialog()
                 ReturnValue = .ReturnValue
                 InPrintListFlag = .InPrintListFlag
-                Difficult = .StarFlag
+                StarFlag = .StarFlag
                 Difficulty = .DifficultyInd
                 Rating = .RatingInd
                 GraphicsModeFlag = .GraphicsModeFlag
@@ -448,7 +448,7 @@ Module SEQEDITX
             End If
 
             Dif = False
-            If Difficult Then
+            If StarFlag Then
                 If (SeqRec.FlagMask And 2) = 0 Then
                     Dif = True
                     SeqRec.FlagMask = SeqRec.FlagMask Or 2
