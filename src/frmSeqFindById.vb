@@ -224,9 +224,9 @@ Friend Class frmSeqFindById
                     .Maximum = LocalEndIndex
                 End With
                 lblRange.Text = StartIndex & " to " & LocalEndIndex
-                Dim BiggestSeqId As Integer
-                BiggestSeqId = CInt(NumericUpDown1.Value)
-                If BiggestSeqId < StartIndex Or BiggestSeqId > LocalEndIndex Then
+                Dim LocalSeqId As Integer
+                LocalSeqId = CInt(NumericUpDown1.Value)
+                If LocalSeqId < StartIndex Or LocalSeqId > LocalEndIndex Then
                     NumericUpDown1.Value = StartIndex
                 End If
             End If
