@@ -344,7 +344,7 @@ Done:
         Dim Delimiter As String
         Dim ParseOnlyFlag As Boolean
         Dim BrokenUpStr As String
-        Dim YxMacroDelta As Integer
+        Dim Indentation As Integer
         Dim ReportStr As String
         Dim NumIterations As Integer
         Dim SqlRecordCount As Integer
@@ -422,16 +422,16 @@ Done:
                     ' 42" has 12 characters, so 12 dashes.
                     OutStr &= vbCrLf & Space(Header.Length).Replace(" ", "-")
                     OutStr &= vbCrLf & ChoreoDbSeqTypeIndToStr(YxRecord.SeqTypeInd) & vbCrLf
-                    YxMacroDelta = 3
+                    Indentation = 3
                     For NumToken = 1 To EndLoop
                         ' Parsing above used the unchanged lines. Here continuation lines are
                         ' indented by the same 3 spaces passed to BreakUpOutputLine.
                         If LinesArr(NumToken).Contains(vbLf) Then
-                            LinesArr(NumToken) = LinesArr(NumToken).Replace(vbLf, vbLf & Space(YxMacroDelta))
+                            LinesArr(NumToken) = LinesArr(NumToken).Replace(vbLf, vbLf & Space(Indentation))
                         End If
-                        OutStr &= BreakUpOutputLine(LinesArr(NumToken), YxMacroDelta, 0, 80, 9) & vbCrLf
+                        OutStr &= BreakUpOutputLine(LinesArr(NumToken), Indentation, 0, 80, 9) & vbCrLf
                     Next  ' NumToken
-                    ' The joined report text is indented three spaces, matching YxMacroDelta.
+                    ' The joined report text is indented three spaces, matching Indentation.
                     OutStr &= vbCrLf & "   " & BrokenUpStr & vbCrLf
                     SbOutStr.AppendLine(OutStr)
                 End If
