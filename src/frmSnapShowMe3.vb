@@ -899,7 +899,7 @@ Friend Class frmSnapShowMe3
         Dim FoundInfo As ExecuteCall1X.FoundInfoRecord
 
         Dim NewLevelIndex As Integer
-        Dim FullReconstructFlag As Boolean
+        Dim ParseOkFlag As Boolean
         Dim ParseErrorFlag As Boolean
         Dim PictValidFlag As Boolean
 
@@ -954,9 +954,9 @@ Friend Class frmSnapShowMe3
 
                 ConTok = XtraGridGetCellValueStringFromFocusedRow(GridControl1, FIELDNAME_CALL_NAME)
 
-                ParseCallName(ConTok, NewLevelIndex, Handl, X, FullReconstructFlag, ParseErrMsg, ParseErrorFlag, 0)
+                ParseCallName(ConTok, NewLevelIndex, Handl, X, ParseOkFlag, ParseErrMsg, ParseErrorFlag, 0)
 
-                If FullReconstructFlag = True Then
+                If ParseOkFlag = True Then
                     ' The button width minus 32 leaves room for the button image. With the
                     ' 144-pixel buttons this allows 112 pixels of text.
                     Y = (cmdShowDef(0).Width - 32)
