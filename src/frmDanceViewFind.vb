@@ -234,7 +234,7 @@ Friend Class frmDanceViewFind
     Private Sub Me_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim X As Integer
         Dim Y As Integer
-        Dim InvalidatedFlag As Boolean
+        Dim FoundFlag As Boolean
         Dim Excep As Exception
 
         'window size is fixed.
@@ -326,9 +326,9 @@ Friend Class frmDanceViewFind
                     Call CheckBoxSetValue(chkStar, CSDS1.DanceViewFind.StarFlag)
                     Call CheckBoxSetValue(chkEndsAtHome, CSDS1.DanceViewFind.EndsAtHomeFlag)
                     Call CheckBoxSetValue(chkDifficulty, CSDS1.DanceViewFind.DifficultyFlag)
-                    Call ComboBoxSetListIndexByItemData(comboDifficulty, CSDS1.DanceViewFind.DifficultyValue, InvalidatedFlag, 1)
+                    Call ComboBoxSetListIndexByItemData(comboDifficulty, CSDS1.DanceViewFind.DifficultyValue, FoundFlag, 1)
                     Call CheckBoxSetValue(chkRating, CSDS1.DanceViewFind.RatingFlag)
-                    Call ComboBoxSetListIndexByItemData(comboRating, CSDS1.DanceViewFind.RatingValue, InvalidatedFlag, 1)
+                    Call ComboBoxSetListIndexByItemData(comboRating, CSDS1.DanceViewFind.RatingValue, FoundFlag, 1)
                     HandleToLimit = CSDS1.DanceViewFind.HandleToLimit
 
                 Case DatabaseCsdsX.EnumDvfCalledFrom.SeqView
@@ -345,9 +345,9 @@ Friend Class frmDanceViewFind
                     Call CheckBoxSetValue(chkStar, CSDS1.SeqViewFind.StarFlag)
                     Call CheckBoxSetValue(chkEndsAtHome, CSDS1.SeqViewFind.EndsAtHomeFlag)
                     Call CheckBoxSetValue(chkDifficulty, CSDS1.SeqViewFind.DifficultyFlag)
-                    Call ComboBoxSetListIndexByItemData(comboDifficulty, CSDS1.SeqViewFind.DifficultyValue, InvalidatedFlag, 1)
+                    Call ComboBoxSetListIndexByItemData(comboDifficulty, CSDS1.SeqViewFind.DifficultyValue, FoundFlag, 1)
                     Call CheckBoxSetValue(chkRating, CSDS1.SeqViewFind.RatingFlag)
-                    Call ComboBoxSetListIndexByItemData(comboRating, CSDS1.SeqViewFind.RatingValue, InvalidatedFlag, 1)
+                    Call ComboBoxSetListIndexByItemData(comboRating, CSDS1.SeqViewFind.RatingValue, FoundFlag, 1)
                     HandleToLimit = CSDS1.SeqViewFind.HandleToLimit
             End Select
             If HandleToLimit <= 0 Then
