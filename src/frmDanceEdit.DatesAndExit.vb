@@ -208,7 +208,7 @@ Partial Friend Class frmDanceEdit
         Dim DummyBoolean As Boolean
         Dim IndexArray() As Integer
         Dim DummyStr As String = String.Empty
-        Dim CostsList As String = String.Empty
+        Dim SeqListStr As String = String.Empty
         Dim NProcessed As Integer = 0
         Dim i As Integer
         Dim ErrorFlag As Boolean
@@ -281,7 +281,7 @@ Partial Friend Class frmDanceEdit
                     Buffer = Buffer & " - " & ExtraStr
                 End If
 
-                IndexArray = FreqCountX.SeqListFreqCountScanOnly(Me, List1, Buffer, False, DummyStr, CallFilterNProcessed, ErrCode, CostsList, ErrorFlag)
+                IndexArray = FreqCountX.SeqListFreqCountScanOnly(Me, List1, Buffer, False, DummyStr, CallFilterNProcessed, ErrCode, SeqListStr, ErrorFlag)
                 If Not ErrorFlag Then
                     CallFilterLoadData(IndexArray)
                     ToolbarCallFilter.Visible = True
