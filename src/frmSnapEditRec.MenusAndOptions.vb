@@ -45,11 +45,11 @@ Partial Friend Class frmSnapEditRec
             TempTop = lblSelectedDancerHeader.Top + lblSelectedDancerHeader.Height + 2
             CenterRout.ComboBoxMove(ComboDancer, (ScaleWidth - ComboDancer.Width) \ 2, TempTop, -1)
             CenterRout.GroupBoxMove(GroupBoxFields, 8, TempTop - 8, -1)
-            Dim MetroLeg As Integer
-            Dim MetroTop As Integer
-            MetroLeg = (ScaleWidth - ToolbarSelect.Width) \ 2
-            MetroTop = ComboDancer.Top + ComboDancer.Height + 4
-            CenterRout.ToolbarMove(ToolbarSelect, MetroLeg, MetroTop, -1)
+            Dim ToolbarLeft As Integer
+            Dim ToolbarTop As Integer
+            ToolbarLeft = (ScaleWidth - ToolbarSelect.Width) \ 2
+            ToolbarTop = ComboDancer.Top + ComboDancer.Height + 4
+            CenterRout.ToolbarMove(ToolbarSelect, ToolbarLeft, ToolbarTop, -1)
 
             'Position the DancerRec at the bottom.
             UpdatePanelPosition()
