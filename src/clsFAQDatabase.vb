@@ -247,9 +247,9 @@ Public Class clsFaqDatabase
         End If
 
         ' Already in progress (avoid calling itself).
-        Static CurlyInProgressFlag As Boolean = False
-        If CurlyInProgressFlag = True Then Exit Sub
-        CurlyInProgressFlag = True
+        Static InProgressFlag As Boolean = False
+        If InProgressFlag = True Then Exit Sub
+        InProgressFlag = True
 
 
         Try
@@ -548,7 +548,7 @@ Public Class clsFaqDatabase
         ' A run that stopped early still closes its progress window.
         If cip IsNot Nothing Then cip.EndForm()
 
-        CurlyInProgressFlag = False
+        InProgressFlag = False
     End Sub
 
     Private Shared Sub AutoGetData(ByVal RecordId As Integer,
