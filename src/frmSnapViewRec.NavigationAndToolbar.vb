@@ -525,7 +525,7 @@ Partial Friend Class frmSnapViewRec
 
     Private Sub UpdateToolbar()
         Dim State As Boolean
-        Dim ProxMirrorRecordIndex4 As Int32
+        Dim MirrorRecordIndex4 As Int32
         Try
 
             'Enable/disable menu
@@ -551,8 +551,8 @@ Partial Friend Class frmSnapViewRec
 
             ' The mirror button is enabled only when a mirror record index greater than zero is
             ' found for the current record.
-            Call ADDREC2X.SnapFindMirrorRec(MeRecIndex4, ProxMirrorRecordIndex4)
-            State = (ProxMirrorRecordIndex4 > 0)
+            Call ADDREC2X.SnapFindMirrorRec(MeRecIndex4, MirrorRecordIndex4)
+            State = (MirrorRecordIndex4 > 0)
             Call TbButtonEnable(Toolbar1, TB(16), State)
             mnuMirrorRec.Enabled = State
 
