@@ -367,7 +367,7 @@ Partial Friend Class frmMusicLoad
     Public Sub MeResize()
 
         Dim width As Integer
-        Dim MargineBottom As Integer
+        Dim GridHeight As Integer
         Dim top2 As Integer
         Dim y As Integer
 
@@ -388,14 +388,14 @@ Partial Friend Class frmMusicLoad
             ' The grid takes the height left over after the rows above, the player row and 32
             ' pixels of margin. For example, height 600, top 200 and player 60 give 600 - 200 - 60
             ' - 32 = 308.
-            MargineBottom = MeScaleHeight - top2 - MusicControl1.Height - 32
+            GridHeight = MeScaleHeight - top2 - MusicControl1.Height - 32
             ' 8 pixels of margin on each side. Width 800 gives a grid from 8 to 792, and
             ' cmdClose's right edge is aligned to 792.
             width = MeScaleWidth - 16
-            GridControl1.SetBounds(8, top2, width, MargineBottom)
+            GridControl1.SetBounds(8, top2, width, GridHeight)
 
             ' The checkbox and button row starts 8 pixels below the grid.
-            top2 = top2 + MargineBottom + 8
+            top2 = top2 + GridHeight + 8
             Call PanelMove(panelCheckboxes, 8, top2, -1)
 
             y = top2
