@@ -33,7 +33,7 @@ Partial Public Class frmSpecialtySquares
         Dim CMVV, IndexLastCall As Integer
         Dim ESS() As Short
         Dim CallNameRecognized, TwoPrograms As Boolean
-        Dim WhatStr2, StrFunny As String
+        Dim WhatStr2, CallName As String
         Dim ECTS As ExecuteCall1X.ExecuteCallRecord
         Dim oc() As Boolean
 
@@ -442,8 +442,8 @@ Partial Public Class frmSpecialtySquares
                                     ' line.
                                     ReDim ESS(5)
                                     WhatStr2 = String.Empty
-                                    StrFunny = "Press Ahead"
-                                    PARSCNAMX.ParseCallName(StrFunny, CMVV, ESS, IndexLastCall, CallNameRecognized, WhatStr2, TwoPrograms, 9)
+                                    CallName = "Press Ahead"
+                                    PARSCNAMX.ParseCallName(CallName, CMVV, ESS, IndexLastCall, CallNameRecognized, WhatStr2, TwoPrograms, 9)
 
                                     If Not CallNameRecognized Then GoTo NotPossibleM
 
@@ -469,8 +469,8 @@ Partial Public Class frmSpecialtySquares
                                 ' sets, and set 9 is rebuilt only if that succeeds.
                                 ReDim ESS(5)
                                 WhatStr2 = String.Empty
-                                StrFunny = "Press Ahead & Trade"
-                                PARSCNAMX.ParseCallName(StrFunny, CMVV, ESS, IndexLastCall, CallNameRecognized, WhatStr2, TwoPrograms, 9)
+                                CallName = "Press Ahead & Trade"
+                                PARSCNAMX.ParseCallName(CallName, CMVV, ESS, IndexLastCall, CallNameRecognized, WhatStr2, TwoPrograms, 9)
 
                                 If Not CallNameRecognized Then GoTo NotPossibleM
 
