@@ -124,11 +124,17 @@ Public MustInherit Class MainJobsBase
         Next
     End Sub
 
-    ' The dance view is given a second to load its pages, then closed; Viewed is its dance.
+    ' The dance view is given a second to load its pages, then closed; Viewed is its dance. It is
+    ' not closed from a tick that runs inside its own code (a DoEvents of its first activation).
     Private ViewSeen As Diagnostics.Stopwatch
     Protected Function ViewShown(ByRef Viewed As String) As Boolean
         If ViewSeen Is Nothing Then ViewSeen = Diagnostics.Stopwatch.StartNew : Viewed = CSDS1.DvDanceName
+        If New Diagnostics.StackTrace().GetFrames().Any(Function(Frame) InView(Frame.GetMethod().DeclaringType)) Then Return True
         Return ViewSeen.ElapsedMilliseconds < 1000
+    End Function
+
+    Private Shared Function InView(ByVal T As Type) As Boolean
+        Return T IsNot Nothing AndAlso (T Is GetType(frmDanceView) OrElse InView(T.DeclaringType))
     End Function
 
     ' Swing Thru (20001, Plus) and Circulate (20002, Mainstream) in the list database, as its editor
