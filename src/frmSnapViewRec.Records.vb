@@ -1,16 +1,6 @@
 Partial Friend Class frmSnapViewRec
     Inherits System.Windows.Forms.Form
 
-    ' Snapshot FlagMask bits shown by the check boxes.
-    Private Const FLAG_DELETED As Short = 4
-    Private Const FLAG_PRIVATE As Short = 8
-    Private Const FLAG_SEX_DEPENDENT As Short = 16
-    Private Const FLAG_GETOUT_GENERATED As Short = 1
-    Private Const FLAG_MIRROR_SAME As Short = 128
-    Private Const FLAG_PROTECTED As Short = 2048
-    Private Const FLAG_NO_FUZZY As Short = 4096
-    Private Const FLAG_NON_STANDARD As Short = 8192
-
     Private Sub Me_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Try
             FormLoadedFlag = False
@@ -149,14 +139,14 @@ Partial Friend Class frmSnapViewRec
                 ComboBoxRoutX.ComboBoxSetListIndexByItemData(comboPriority, .Priority, Nothing, 1)
                 comboMinNBeat.SelectedIndex = Math.Min(CInt(.MinNBeat), comboMinNBeat.Items.Count - 1)
                 comboMaxNBeat.SelectedIndex = Math.Min(CInt(.MaxNBeat), comboMaxNBeat.Items.Count - 1)
-                CheckBoxSetValue(chkPrivate, (.FlagMask And FLAG_PRIVATE) <> 0)
-                CheckBoxSetValue(chkProtected, (.FlagMask And FLAG_PROTECTED) <> 0)
-                CheckBoxSetValue(chkNoFuzzy, (.FlagMask And FLAG_NO_FUZZY) <> 0)
-                CheckBoxSetValue(chkNonStandard, (.FlagMask And FLAG_NON_STANDARD) <> 0)
-                CheckBoxSetValue(chkGetoutGenerated, (.FlagMask And FLAG_GETOUT_GENERATED) <> 0)
-                CheckBoxSetValue(chkSexDependent, (.FlagMask And FLAG_SEX_DEPENDENT) <> 0)
-                CheckBoxSetValue(chkMirrorSame, (.FlagMask And FLAG_MIRROR_SAME) <> 0)
-                panelDeleted.Visible = (.FlagMask And FLAG_DELETED) <> 0
+                CheckBoxSetValue(chkPrivate, (.FlagMask And SNAP_BIT_PRIVATE) <> 0)
+                CheckBoxSetValue(chkProtected, (.FlagMask And SNAP_BIT_PROTECTED) <> 0)
+                CheckBoxSetValue(chkNoFuzzy, (.FlagMask And SNAP_BIT_NO_FUZZY) <> 0)
+                CheckBoxSetValue(chkNonStandard, (.FlagMask And SNAP_BIT_NON_STANDARD) <> 0)
+                CheckBoxSetValue(chkGetoutGenerated, (.FlagMask And SNAP_BIT_GETOUTGEN) <> 0)
+                CheckBoxSetValue(chkSexDependent, (.FlagMask And SNAP_BIT_SEXDEP) <> 0)
+                CheckBoxSetValue(chkMirrorSame, (.FlagMask And SNAP_BIT_MIRROR_SAME) <> 0)
+                panelDeleted.Visible = (.FlagMask And SNAP_BIT_DELETED) <> 0
                 lblHex.Visible = (.FlagMask And SNAP_BIT_HEX) <> 0
                 cmdHexAdjust.Visible = lblHex.Visible
                 lblAsymmetric.Visible = (.FlagMask And (2 Or 256)) <> 0
@@ -311,16 +301,16 @@ Partial Friend Class frmSnapViewRec
                 Dim Tlm As Date
                 If Not Date.TryParse(If(Rec.TLM, ""), Tlm) OrElse Tlm < .MinTlm OrElse Tlm > .MaxTlm Then Return False
             End If
-            If .SearchOnPrivateFlag AndAlso ((Rec.FlagMask And FLAG_PRIVATE) <> 0) <> .PrivateValueFlag Then Return False
-            If .SearchOnProtectedFlag AndAlso ((Rec.FlagMask And FLAG_PROTECTED) <> 0) <> .ProtectedValueFlag Then Return False
-            If .SearchOnNoFuzzyFlag AndAlso ((Rec.FlagMask And FLAG_NO_FUZZY) <> 0) <> .NoFuzzyValueFlag Then Return False
-            If .SearchOnNonStandardFlag AndAlso ((Rec.FlagMask And FLAG_NON_STANDARD) <> 0) <> .NonStandardValueFlag Then Return False
-            If .SearchOnDeletedFlag AndAlso ((Rec.FlagMask And FLAG_DELETED) <> 0) <> .DeletedValueFlag Then Return False
-            If .SearchOnGetoutGenFlag AndAlso ((Rec.FlagMask And FLAG_GETOUT_GENERATED) <> 0) <> .GetoutGenValueFlag Then Return False
+            If .SearchOnPrivateFlag AndAlso ((Rec.FlagMask And SNAP_BIT_PRIVATE) <> 0) <> .PrivateValueFlag Then Return False
+            If .SearchOnProtectedFlag AndAlso ((Rec.FlagMask And SNAP_BIT_PROTECTED) <> 0) <> .ProtectedValueFlag Then Return False
+            If .SearchOnNoFuzzyFlag AndAlso ((Rec.FlagMask And SNAP_BIT_NO_FUZZY) <> 0) <> .NoFuzzyValueFlag Then Return False
+            If .SearchOnNonStandardFlag AndAlso ((Rec.FlagMask And SNAP_BIT_NON_STANDARD) <> 0) <> .NonStandardValueFlag Then Return False
+            If .SearchOnDeletedFlag AndAlso ((Rec.FlagMask And SNAP_BIT_DELETED) <> 0) <> .DeletedValueFlag Then Return False
+            If .SearchOnGetoutGenFlag AndAlso ((Rec.FlagMask And SNAP_BIT_GETOUTGEN) <> 0) <> .GetoutGenValueFlag Then Return False
             If .SearchOnHexFlag AndAlso ((Rec.FlagMask And SNAP_BIT_HEX) <> 0) <> .HexValueFlag Then Return False
-            If .SearchOnMirrorSameFlag AndAlso ((Rec.FlagMask And FLAG_MIRROR_SAME) <> 0) <> .MirrorSameValueFlag Then Return False
+            If .SearchOnMirrorSameFlag AndAlso ((Rec.FlagMask And SNAP_BIT_MIRROR_SAME) <> 0) <> .MirrorSameValueFlag Then Return False
             If .SearchOnResolveFlag AndAlso ((Rec.FlagMask And 64) <> 0) <> .ResolveValueFlag Then Return False
-            If .SearchOnSexDepFlag AndAlso ((Rec.FlagMask And FLAG_SEX_DEPENDENT) <> 0) <> .SexDepValueFlag Then Return False
+            If .SearchOnSexDepFlag AndAlso ((Rec.FlagMask And SNAP_BIT_SEXDEP) <> 0) <> .SexDepValueFlag Then Return False
             If .SearchOnAsymmetricFlag AndAlso ((Rec.FlagMask And (2 Or 256)) <> 0) <> .AsymmetricValueFlag Then Return False
             If .SearchOnMasterIdFlag AndAlso (Rec.MasterUniqueId > 0) <> .MasterIdValueFlag Then Return False
             If .SearchOnBefCircularFlag AndAlso SNAPROUTX.SnapRecToStateData(Rec, SNAPROUTX.EnumBeforeAfter.BEFORE).CircularFlag <> .BefCircularValueFlag Then Return False
@@ -393,13 +383,13 @@ Partial Friend Class frmSnapViewRec
         If DoNotUpdateFlag OrElse UpdateIpFlag OrElse Not FormLoadedFlag Then Exit Sub
         UpdateIpFlag = True
         Try
-            FlagUpdate(MeSnapRec.FlagMask, FLAG_PRIVATE, CheckBoxIsChecked(chkPrivate))
-            FlagUpdate(MeSnapRec.FlagMask, FLAG_PROTECTED, CheckBoxIsChecked(chkProtected))
-            FlagUpdate(MeSnapRec.FlagMask, FLAG_NO_FUZZY, CheckBoxIsChecked(chkNoFuzzy))
-            FlagUpdate(MeSnapRec.FlagMask, FLAG_NON_STANDARD, CheckBoxIsChecked(chkNonStandard))
-            FlagUpdate(MeSnapRec.FlagMask, FLAG_GETOUT_GENERATED, CheckBoxIsChecked(chkGetoutGenerated))
-            FlagUpdate(MeSnapRec.FlagMask, FLAG_SEX_DEPENDENT, CheckBoxIsChecked(chkSexDependent))
-            FlagUpdate(MeSnapRec.FlagMask, FLAG_MIRROR_SAME, CheckBoxIsChecked(chkMirrorSame))
+            FlagUpdate(MeSnapRec.FlagMask, SNAP_BIT_PRIVATE, CheckBoxIsChecked(chkPrivate))
+            FlagUpdate(MeSnapRec.FlagMask, SNAP_BIT_PROTECTED, CheckBoxIsChecked(chkProtected))
+            FlagUpdate(MeSnapRec.FlagMask, SNAP_BIT_NO_FUZZY, CheckBoxIsChecked(chkNoFuzzy))
+            FlagUpdate(MeSnapRec.FlagMask, SNAP_BIT_NON_STANDARD, CheckBoxIsChecked(chkNonStandard))
+            FlagUpdate(MeSnapRec.FlagMask, SNAP_BIT_GETOUTGEN, CheckBoxIsChecked(chkGetoutGenerated))
+            FlagUpdate(MeSnapRec.FlagMask, SNAP_BIT_SEXDEP, CheckBoxIsChecked(chkSexDependent))
+            FlagUpdate(MeSnapRec.FlagMask, SNAP_BIT_MIRROR_SAME, CheckBoxIsChecked(chkMirrorSame))
             SnapDbRout.SnapshotRecordWrite(MeRecIndex4, MeSnapRec, 0)
         Catch ex As Exception
             ExceptionMessage(ex)
