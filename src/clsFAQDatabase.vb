@@ -400,7 +400,7 @@ Public Class clsFaqDatabase
                         ' Add any new web records which were inserted before this database record
                         ' NOTE: These web record Ids better be less than any other Ids in the 
                         ' database table or they will not be inserted in order.
-                        Do While LastId < CurDbId - 1
+                        Do While LastId < CurDbId - 1 AndAlso LastId < Count
                             LastId = LastId + 1
                             If DataArr(LastId).Length > 0 Then
 
@@ -439,7 +439,9 @@ Public Class clsFaqDatabase
                             CurDbModDateTimeStr = Format(TempDateTime, "yyyy-MM-dd HH:mm:ss")
                         End If
 
-                        If (CurDbModDateTimeStr < DataArr(CurDbId)) Then
+                        ' A local record past the web's last id has no web version and is left as it is.
+                        If CurDbId > Count Then
+                        ElseIf (CurDbModDateTimeStr < DataArr(CurDbId)) Then
                             AutoGetData(CurDbId, DataOkayFlag, CurShortTitle, CurQuestion, CurAnswer, CurCategoryId, CurSectionId, CurModDateTimeStr, CurCreateDateTimeStr)
 
                             ' Replace this record in database.
