@@ -61,7 +61,7 @@ Partial Public Class frmWebChoreoDatabase
         Dim SeqTypeInd As Short
         Dim ModuleFromInd As Short
         Dim CuErrorFlag As Boolean
-        Dim UploadErrorFlag As Boolean
+        Dim UploadSuccessFlag As Boolean
 
         ZzDbHdl = New clsSeqDatabase
         Dim RefreshHdl As New clsRefresh
@@ -180,10 +180,13 @@ Partial Public Class frmWebChoreoDatabase
                     Url = "https://www.ellavan.example/choreodb/makeseqdatabase2.php?SqlId=5551212&SeqType=" _
                             & WebSeqTypeInd & "&SeqLevel=" & LevelInd & "&file=" & DatabaseName
 
-                    ' A download error only shows a message, and whatever text came back is still
-                    ' written and imported. Only a failed temp-file write ends the run.
+                    ' A download error shows a message and ends the run, like a failed temp-file
+                    ' write, before the old database is deleted.
                     CuUrl = WebMiscRout.GetUrlContentsText(Url, CuErrorFlag, 0, 100, "", "")
-                    If CuErrorFlag Then MsgBox("Error on " & Url)
+                    If CuErrorFlag Then
+                        MsgBox("Error on " & Url)
+                        GoTo Done
+                    End If
                     CuTempFile = FileRoutX.FolderAndFilename(CSDS1.HtmlTempFolder, DatabaseName & ".tmp")
                     FileRoutX.FileContentsWriteString(CuTempFile, CuUrl, CuErrorFlag)
                     If CuErrorFlag Then GoTo Done
@@ -216,13 +219,21 @@ Partial Public Class frmWebChoreoDatabase
                     If ME_errormsg <> SeqIoRoutX.EnumSeqIoError.SUCCESS Then GoTo Done
                     SeqImportX.SeqImportFromTextFile(SeqImportX.EnumSeqImportFormType.WebChoreoDb, Me, ZzDbHdl, 1, CuTempFile, "", CuErrorFlag)
                     ZzDbHdl.DatabaseClose()
+                    If CuErrorFlag Then
+                        MsgBox("Error on import of " & CuTempFile)
+                        GoTo Done
+                    End If
 
                     ' The temp download is removed once imported. The file uploaded is the
                     ' database at BaseDatabaseName, which has been closed just above.
                     FileRoutX.FileDelete(CuTempFile, 0)
 
                     UploadRoutHttp.HttpUploadAndWait(Me, "Http - Upload File", "https://www.ellavan.example/csdsupload/web_seqmdb_upload.php", _
-                                    BaseDatabaseName, "", UploadErrorFlag, 1)
+                                    BaseDatabaseName, "", UploadSuccessFlag, 1)
+                    If Not UploadSuccessFlag Then
+                        MsgBox("Error on upload of " & BaseDatabaseName)
+                        GoTo Done
+                    End If
 
                     If CancelFlag Then YxSeqTypeInd = 1000
                 Loop
@@ -391,6 +402,8 @@ Done:
                 NumIterations += 1
 
                 YxRecord = WebChoreoDatabase.ChoreoRecFromRecordset(PaRecordset)
+                ' A record that could not be read comes back with RecordId -1.
+                SuccessFlag = (YxRecord.RecordId <> -1)
 
                 Delimiter = ","
 
