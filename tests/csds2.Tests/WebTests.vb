@@ -281,7 +281,7 @@ Public Class WebJobsTests
 
     <Fact> Public Sub TheWebChoreoWindowShowsWhatItsAutoUpdateFetched()
         ServeChoreoRecord()
-        Dim Started As Boolean, Rows As Integer
+        Dim Started, Parsed As Boolean, Rows As Integer
         RunJob(Sub(Main)
                    PlainContext()
                    Main.mnuWebChoreoDatabase.PerformClick()
@@ -293,9 +293,16 @@ Public Class WebJobsTests
                                 Return Later(F, Sub() W.mnuAutoUpdateFromWeb.PerformClick())
                             End If
                             Rows = W.GridView1.DataRowCount
-                            Return Rows = 0 OrElse Csds2X.WebChoreoDatabase.UpdateIpFlag
+                            If Rows = 0 OrElse Csds2X.WebChoreoDatabase.UpdateIpFlag Then Return True
+                            ' Tools > Parse all then counts the record it read as processed.
+                            If Not Parsed Then
+                                Parsed = True
+                                Return Later(F, Sub() W.mnuToolsParseAll.PerformClick())
+                            End If
+                            Return Not Messages.Any(Function(M) M.Contains("processed."))
                         End Function)
         Assert.Equal(1, Rows)
+        Assert.Contains("1 record processed.", Messages.Single(Function(M) M.Contains("processed.")))
     End Sub
 
     ' Upgrade files that are databases (a chest definition as ELLAVAN_CHEST.UPG, a square cue sheet as
@@ -458,9 +465,14 @@ Public Class WebJobsTests
         Serve("faqdb/records/1.txt", Text.Encoding.UTF8.GetBytes(String.Join(vbLf, {"#BEGIN#", "#RECORDID:1#", "#SECTIONID:1#", "#CATEGORYID:4#",
             "#SHORTTITLE:Tip timer#", "#MODDATETIME:2026-11-02 10:00:00#", "#CREATEDATETIME:2026-11-02 10:00:00#", "#Q1#", "How is the tip timer set?", "#Q2#",
             "#A1#", "In Preferences.", "#A2#", "#END#"}) & vbLf))
-        Dim HelpTitles() As String = Nothing, FaqTitle As String = Nothing, Answer As String = Nothing
+        Dim HelpTitles() As String = Nothing, FaqTitle As String = Nothing, Answer As String = Nothing, FaqItems As Integer
         RunJob(Sub(Main)
                    PlainContext()
+                   ' A local FAQ item past the web's last id (1) stays as it is.
+                   Dim Failed As Boolean
+                   Dim Dbs As DAO.Database = DatabaseRout2X.MdbDatabaseOpen(IO.Path.Combine(CSDS1.MdbFolder, "faq.mdb"), Failed)
+                   DatabaseRout2X.SqlExecute(Dbs, "INSERT INTO FaqDb (RecordId, ShortTitle, SectionId) VALUES (7, 'Local tip', 2)", 0)
+                   DatabaseRout2X.MdbDatabaseClose(Dbs)
                    Main.mnuAutoUpdateFromWeb.PerformClick()
                    Main.mnuHelpDatabase.PerformClick()
                    Main.mnuFaqDatabase.PerformClick()
@@ -477,13 +489,14 @@ Public Class WebJobsTests
                             ElseIf TypeOf F Is frmFaqDatabaseView Then
                                 Dim V As frmFaqDatabaseView = CType(F, frmFaqDatabaseView)
                                 If V.txtAnswer.Text = "" Then Return True
-                                FaqTitle = V.ListView1.Items(0).SubItems(1).Text : Answer = V.txtAnswer.Text
+                                FaqTitle = V.ListView1.Items(0).SubItems(1).Text : Answer = V.txtAnswer.Text : FaqItems = V.ListView1.Items.Count
                             End If
                             Return Told(F)
                         End Function)
         Assert.Equal(New String() {"Getting around"}, HelpTitles)
         Assert.Equal("Tip timer", FaqTitle)
         Assert.Equal("In Preferences.", Answer)
+        Assert.Equal(2, FaqItems)
         Assert.Equal(2, Messages.Where(Function(M) M.StartsWith("1 added")).Count)
     End Sub
 
