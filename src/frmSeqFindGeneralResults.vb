@@ -1236,8 +1236,9 @@ Friend Class frmSeqFindGeneralResults
                 Loop
                 HoldM.EndForm()
                 HoldM = Nothing
-                CurSeqIndex = NewSeqIndex
-                CurSeqDb = NewSeqDb
+                ' The current row's slot was updated in place if its sequence moved.
+                CurSeqIndex = FoundSeqIndex(CurId)
+                CurSeqDb = FoundSeqDb(CurId)
                 If Not RemoveIfMovedFlag Then
                     LoadData(CurId)
                     XtraGridRout1X.XtraGridSelectByArrayUniqueId(GridControl1, SelectedArray, 1, 1, -1)
