@@ -504,6 +504,9 @@ Partial Public Class frmDanceView
                             ' MAX_N_CURDATA are parsed but not recorded.
                             If j <= MAX_N_CURDATA Then CurrentSeqLineValid (j) = LineOkFlag
                         Next   'next line of sequence text
+                        ' Marked current only once rebuilt, so the early branches and a failed
+                        ' header read leave it to be rebuilt on the next call.
+                        CurrentSeqDataValidFlag = True
                     End If
 
                 End If  'CurrentSeqDataValidFlag
@@ -567,10 +570,6 @@ Partial Public Class frmDanceView
         End Try
 
         DancerPositionPopupUpdate
-        ' The cache is marked current on every exit, including the early branches and a failed
-        ' parse. Later calls reuse CurrentSeqStateData and CurrentSeqLineValid until something
-        ' clears this flag.
-        CurrentSeqDataValidFlag = True
         Running = False
     End Sub
 
