@@ -23,8 +23,9 @@ Module TreeViewRout
             If DumpAllNodesFlag OrElse tvnd.Name.Contains(ParentNodeIndicator) Then
                '   - Ok to dump because No indicator given, or indicator found
                strBldr.Append(tvnd.Text)
-               ' The Tag is shown in brackets only when it is non-empty, for example "Pumps (17)".
-               If DumpNodeTagFlag AndAlso (tvnd.Tag.ToString.Length > 0) Then
+               ' The Tag is shown in brackets only when it is non-empty, for example "Pumps (17)"; a node
+               ' with no Tag, such as the blank child of option bit 8, shows none.
+               If DumpNodeTagFlag AndAlso (Convert.ToString(tvnd.Tag).Length > 0) Then
                   strBldr.Append(" (" & tvnd.Tag.ToString & ")")
                End If
                strBldr.AppendLine()
@@ -59,7 +60,7 @@ Module TreeViewRout
                OutStr.AppendLine("<empty text, name=" & tnode.Name & ">")
             Else
                OutStr.Append(ChildNodeText)
-               If DumpNodeTagFlag AndAlso (tnode.Tag.ToString.Length > 0) Then
+               If DumpNodeTagFlag AndAlso (Convert.ToString(tnode.Tag).Length > 0) Then
                   OutStr.Append(" (" & tnode.Tag.ToString & ")")
                End If
                OutStr.AppendLine()
