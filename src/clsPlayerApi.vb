@@ -272,8 +272,8 @@ Friend Class clsPlayerApi
             Return 0
         End Get
         Set(ByVal Value As Integer)
-            ' Values outside -100 to 100 are ignored.
-            If Value < -100 Or Value > 100 Then
+            ' Values outside 0 to 100 are ignored; 50 is the centre.
+            If Value < 0 Or Value > 100 Then
                 Return
             End If
 
