@@ -74,7 +74,7 @@ Module ListViewRout
                 .Sort()
 
             End With
-            MeUpdateSortIcons(ListView1, KeyTransBefore, KeyTransAfter, OptionMask)
+            MeUpdateSortIcons(ListView1, DesiredKey, KeyTransBefore, KeyTransAfter, OptionMask)
         Catch EX As Exception
             MsgBox("ListViewSortInit Error: Order = " & CInt(SortOrder))
         End Try
@@ -104,7 +104,7 @@ Module ListViewRout
                 .Sort()
             End With
             ListViewFocusedItemEnsureVisible(ListView1)
-            MeUpdateSortIcons(ListView1, KeyTransBefore, KeyTransAfter, OptionMask)
+            MeUpdateSortIcons(ListView1, KeyId, KeyTransBefore, KeyTransAfter, OptionMask)
         Catch EX As Exception
             ExceptionMessage(EX, "")
         End Try
@@ -114,10 +114,9 @@ Module ListViewRout
     ''' Bit 64 of OptionMask marks the sorted column with a "+  " or "-  " text prefix; otherwise
     ''' ImageKey is set to "0" (no icon), "1" (ascending) or "2" (descending).
     ''' </summary>
-    Private Sub MeUpdateSortIcons(ByVal ListView1 As ListView, ByVal KeyTransBefore As Short, ByVal KeyTransAfter As Short, ByVal OptionMask As Short)
+    Private Sub MeUpdateSortIcons(ByVal ListView1 As ListView, ByVal SortKeyId As Integer, ByVal KeyTransBefore As Short, ByVal KeyTransAfter As Short, ByVal OptionMask As Short)
         Try
             With ListView1
-                Dim SortKeyId As Short
                 Dim X As String
                 Dim IconChar As Integer
                 Dim IconStr As String
