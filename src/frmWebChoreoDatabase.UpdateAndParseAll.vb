@@ -230,10 +230,8 @@ Partial Public Class frmWebChoreoDatabase
 
                     UploadRoutHttp.HttpUploadAndWait(Me, "Http - Upload File", "https://www.ellavan.example/csdsupload/web_seqmdb_upload.php", _
                                     BaseDatabaseName, "", UploadSuccessFlag, 1)
-                    If Not UploadSuccessFlag Then
-                        MsgBox("Error on upload of " & BaseDatabaseName)
-                        GoTo Done
-                    End If
+                    ' A failed upload has reported itself.
+                    If Not UploadSuccessFlag Then GoTo Done
 
                     If CancelFlag Then YxSeqTypeInd = 1000
                 Loop

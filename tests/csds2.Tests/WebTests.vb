@@ -308,6 +308,31 @@ Public Class WebJobsTests
     ' Upgrade files that are databases (a chest definition as ELLAVAN_CHEST.UPG, a square cue sheet as
     ' SquareCue.mdb, made here by the program's own classes) replace the open ones; a file the web
     ' lacks (the lyrics) leaves the database as it was and nothing beside it.
+    ' Tools > Update web seq databases: when the web refuses the first database's upload (its folder
+    ' there is a file), the run stops there and builds no other.
+    <Fact> Public Sub AFailedUploadStopsTheWebSeqDatabaseUpdate()
+        ServeChoreoRecord()
+        IO.Directory.Delete(IO.Path.Combine(Web.Store, "csds2"))
+        Serve("csds2", {})
+        Dim Started, Finished As Boolean
+        RunJob(Sub(Main)
+                   PlainContext()
+                   Main.mnuWebChoreoDatabase.PerformClick()
+               End Sub, Function(F)
+                            If Not TypeOf F Is frmWebChoreoDatabase Then Return Told(F)
+                            If Started Then Return Not Finished
+                            Started = True
+                            Return Later(F, Sub()
+                                                CType(F, frmWebChoreoDatabase).mnuToolsUpdateWebSeqDatabases.PerformClick()
+                                                ' The upload's failure was reported (and logged).
+                                                IO.File.Delete(SystemToolsX.ErrorLogPathname())
+                                                Finished = True
+                                            End Sub)
+                        End Function)
+        Assert.True(IO.File.Exists(IO.Path.Combine(CSDS1.SeqFolder, "WMSCS.SeqMdb")))
+        Assert.False(IO.File.Exists(IO.Path.Combine(CSDS1.SeqFolder, "WM.SeqMdb")))
+    End Sub
+
     <Fact> Public Sub UpgradeDataFilesReplaceTheirDatabases()
         Dim Cue As New DatabaseCsdsX.CueSheetRecord With {.Title = "Try Cue"}, Found As DatabaseCsdsX.CueSheetRecord = Nothing, CallName As String = Nothing
         Dim Lyrics As String = Nothing, LyricsBefore() As Byte = Nothing
