@@ -308,28 +308,38 @@ Public Class WebJobsTests
     ' Upgrade files that are databases (a chest definition as ELLAVAN_CHEST.UPG, a square cue sheet as
     ' SquareCue.mdb, made here by the program's own classes) replace the open ones; a file the web
     ' lacks (the lyrics) leaves the database as it was and nothing beside it.
-    ' Tools > Update web seq databases: when the web refuses the first database's upload (its folder
-    ' there is a file), the run stops there and builds no other.
-    <Fact> Public Sub AFailedUploadStopsTheWebSeqDatabaseUpdate()
+    ' Tools > Update web seq databases: a download the web fails (a record there is a folder) stops the
+    ' run before the old database is replaced; an upload it refuses (its folder there is a file)
+    ' stops the run after the first database, building no other.
+    <Fact> Public Sub AFailedDownloadOrUploadStopsTheWebSeqDatabaseUpdate()
         ServeChoreoRecord()
+        IO.Directory.CreateDirectory(IO.Path.Combine(Web.Store, "choreodb", "records", "9.txt"))
         IO.Directory.Delete(IO.Path.Combine(Web.Store, "csds2"))
         Serve("csds2", {})
-        Dim Started, Finished As Boolean
+        Dim Started, Finished, Kept As Boolean, Old As String = Nothing
         RunJob(Sub(Main)
                    PlainContext()
+                   MakeSeqDatabase("heads square thru four")
+                   Old = IO.Path.Combine(CSDS1.SeqFolder, "WMSCS.SeqMdb")
+                   IO.File.Copy(SeqIoRoutX.SeqDatabasePathnameFromSeqDbName("QTEST"), Old)
                    Main.mnuWebChoreoDatabase.PerformClick()
                End Sub, Function(F)
                             If Not TypeOf F Is frmWebChoreoDatabase Then Return Told(F)
                             If Started Then Return Not Finished
                             Started = True
+                            Dim W As frmWebChoreoDatabase = CType(F, frmWebChoreoDatabase)
                             Return Later(F, Sub()
-                                                CType(F, frmWebChoreoDatabase).mnuToolsUpdateWebSeqDatabases.PerformClick()
-                                                ' The upload's failure was reported (and logged).
+                                                Dim Before() As Byte = IO.File.ReadAllBytes(Old)
+                                                W.mnuToolsUpdateWebSeqDatabases.PerformClick()
+                                                Kept = Before.SequenceEqual(IO.File.ReadAllBytes(Old))
+                                                IO.Directory.Delete(IO.Path.Combine(Web.Store, "choreodb", "records", "9.txt"))
+                                                W.mnuToolsUpdateWebSeqDatabases.PerformClick()
+                                                ' The failures were reported (and logged).
                                                 IO.File.Delete(SystemToolsX.ErrorLogPathname())
                                                 Finished = True
                                             End Sub)
                         End Function)
-        Assert.True(IO.File.Exists(IO.Path.Combine(CSDS1.SeqFolder, "WMSCS.SeqMdb")))
+        Assert.True(Kept)
         Assert.False(IO.File.Exists(IO.Path.Combine(CSDS1.SeqFolder, "WM.SeqMdb")))
     End Sub
 
