@@ -719,6 +719,71 @@ Public Class DanceAndDateJobsTests
         Assert.Equal("QTEST" & vbCrLf & "   4", DanceRout3.FrameSeqListFromFrameIndex("CLUB", After, Frm, 1))
     End Sub
 
+    ' In the dance view with the formation window on and no row highlighted, Next moves frame F1
+    ' from QTEST-2 (a line that does not parse) to QTEST-1 (a remark only, danced from the squared
+    ' set). Row highlighting is then turned on in the main window's preferences, and Enter
+    ' highlights the first line of QTEST-1: the formation window shows its formation.
+    <Fact> Public Sub AHighlightAfterANewSequenceShowsItsFormation()
+        Dim Opened, Moved, PrefsClosed, Pressed As Boolean, Stage As Integer = 0
+        Dim PanelShown, FormationShown As Boolean
+        RunJob(Sub(Main)
+                   MakeSeqDatabase("{Squared set}", "Xyzzy")
+                   MakeDance("Club night")
+                   Dim NAdded As Integer
+                   DanceFileRoutX.DanceSequenceAdd("CLUB", DanceViewX.DV_FRAME_SEQ_UNUSED_FIRST, CSDS1.MOVETO_LAST, True, 2, New String() {"", "QTEST", "QTEST"}, New Integer() {0, 1, 2}, NAdded)
+                   CSDS1.DefaultDanceName = "CLUB"
+                   DanceViewX.DanceViewSettings.ShowFormationWindowFlag = True
+                   Main.mnuDanceView.PerformClick()
+                   Opened = True ' the view shown and first activated
+               End Sub,
+            Function(F)
+                Select Case True
+                    Case TypeOf F Is frmDanceView
+                        Dim V As frmDanceView = CType(F, frmDanceView)
+                        ' Each step waits until the formation window's update of the last has run.
+                        If Not Opened OrElse V.TimerUpdatePict.Enabled Then Return True
+                        Select Case Stage
+                            Case 0
+                                Stage = 1
+                                Return Later(F, Sub()
+                                                    V.mnuNext.PerformClick()
+                                                    Moved = True
+                                                End Sub)
+                            Case 1
+                                If Not Moved Then Return True
+                                Stage = 2
+                                Return Later(F, Sub()
+                                                    csds2.My.MyProject.Forms.frmMain.mnuPreferences.PerformClick()
+                                                    PrefsClosed = True
+                                                End Sub)
+                            Case 2
+                                If Not PrefsClosed Then Return True
+                                Stage = 3
+                                Return Later(F, Sub()
+                                                    GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F, New Object() {New KeyEventArgs(Keys.Enter)})
+                                                    Pressed = True
+                                                End Sub)
+                            Case 3
+                                If Not Pressed Then Return True
+                                PanelShown = V.PanelCurrentPosition.Visible
+                                FormationShown = V.PictureDvcpAfter.Visible
+                        End Select
+                        Return False
+                    Case TypeOf F Is frmPreferences
+                        Dim P As frmPreferences = CType(F, frmPreferences)
+                        If Not P.chkDanceViewShowFormationWindow.Checked Then Return True ' not yet filled
+                        P.chkDanceViewHighlightRow.Checked = True
+                        Return False ' closed: saved
+                End Select
+                Return False
+            End Function)
+        DanceViewX.DanceViewSettings.HighlightRowFlag = False
+        DanceViewX.DanceViewSettings.ShowFormationWindowFlag = False
+        DanceViewX.DanceViewRegistryWrite()
+        Assert.True(PanelShown, "the formation window is hidden")
+        Assert.True(FormationShown, "the formation window shows no formation")
+    End Sub
+
     ' The results of the dance view's Find all (QTEST-1 and QTEST-2 hold "Swing thru"): with the
     ' preview pane hidden, Properties shows the row focused after the load, not the one selected then.
     <Fact> Public Sub TheFindAllResultsActOnTheFocusedRowWithThePreviewHidden()
